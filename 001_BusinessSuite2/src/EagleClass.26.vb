@@ -1,0 +1,4 @@
+Partial Public Class EagleClass
+
+
+End Class

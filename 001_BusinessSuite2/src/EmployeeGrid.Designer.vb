@@ -1,0 +1,29 @@
+Partial Class EmployeeGrid
+    Inherits System.Windows.Forms.DataGrid
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'EmployeeGrid
+        '
+        Me.CaptionText = "Employee"
+        Me.ReadOnly = True
+        Me.Size = New System.Drawing.Size(760, 120)
+        Me.TabStop = False
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+End Class

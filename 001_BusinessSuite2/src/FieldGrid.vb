@@ -1,0 +1,348 @@
+Option Explicit On
+
+Imports System.ComponentModel
+Imports System.Data
+Imports System.Windows.Forms
+
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Read-only DataGrid listing Field rows. Callers set FindByFieldID, SortBy and ShowColumn, call
+''' LoadField, then call TransferToVariable and read piFieldID and psFieldName.
+''' </summary>
+Public Class FieldGrid
+
+    Private MDI As New mdiBusinessSuite2
+
+    Private iRowCount As Integer
+    Private iRowIndex As Integer
+
+    ''' <summary>
+    ''' True except while a fill is running, so code reacting to the rebinding can tell that a load
+    ''' is under way.
+    ''' </summary>
+    Private _NotLoadDataSet As Boolean = True
+
+    Private bDesign As Boolean
+
+    Private sEagleControlString As String
+
+    Private dvField As New DataView
+    Private dsField As New DataSet
+    Private iRowHeaderWidth As Integer = 57
+
+    '-----------------------------------
+    '-----------------------------------
+    Public piFieldID As Integer
+    ''' <summary>
+    ''' Set by TransferToVariable. Both reset to 0 and an empty string when no row with an ID is
+    ''' current.
+    ''' </summary>
+    Public psFieldName As String
+
+    '-----------------------------------
+    '-----------------------------------
+    Private fsFindFieldID As String
+    Private osSortField As String
+    '-----------------------------------
+    '-----------------------------------
+    Private _SortBy As eSortOrder
+    Private GridStyle As String
+    '-----------------------------------
+    Private csColumn As String
+    '-----------------------------------
+    '-----------------------------------
+    Private _ShowColumn As eGridStyle
+    '-----------------------------------
+    '-----------------------------------
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+        '-------------------------------
+        fsFindFieldID = " FieldID > 0 "
+        ' By default every positive ID loads in ascending ID order, so row 0 stays out until
+        ' FindByFieldID is set to -2 or -3.
+        osSortField = " FieldID "
+    End Sub
+
+    '===============================
+    '===============================
+    Public Sub LoadField()
+
+        _NotLoadDataSet = False
+
+        sbrFillFieldGrid()
+
+        ' Reset even when the fill failed, because sbrFillFieldGrid shows its own errors instead
+        ' of throwing.
+        _NotLoadDataSet = True
+    End Sub
+    '------------------------------------
+    '------------------------------------
+    Public Sub TransferToVariable()
+        sbrTransferToVariable()
+
+    End Sub
+    '------------------------------------
+    '------------------------------------
+    Public ReadOnly Property RowCount() As Integer
+        Get
+            RowCount = iRowCount
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Updated only by TransferToVariable, not when the selection moves.
+    ''' </summary>
+    Public ReadOnly Property RowIndex() As Integer
+        Get
+            RowIndex = iRowIndex
+        End Get
+    End Property
+
+
+    Public ReadOnly Property DataSet() As DataSet
+        Get
+            DataSet = dsField
+        End Get
+    End Property
+    '--------------------------------------------
+    '--------------------------------------------
+    Public ReadOnly Property NotLoadDataSet() As Boolean
+        Get
+            NotLoadDataSet = _NotLoadDataSet
+        End Get
+    End Property
+    '--------------------------------------------
+    '--------------------------------------------
+    Public WriteOnly Property Designing() As eDesign
+        Set(ByVal Value As eDesign)
+            If Value = eDesign.No Then
+                bDesign = False
+            Else
+                bDesign = True
+            End If
+        End Set
+    End Property
+    '------------------------------------------------
+    '------------------------------------------------
+    Private Sub sbrFillFieldGrid()
+
+        ' An empty USER_ID selects Windows authentication. Otherwise LOCAL_ADMIN chooses the sa
+        ' login over the user's own SQL login.
+        If mdiBusinessSuite2.USER_ID = "" Then
+            sEagleControlString = "Server=" & mdiBusinessSuite2.SERVER_NAME & ";DataBase =" _
+            & mdiBusinessSuite2.DATABASE & ";Integrated Security=SSPI; Trusted_Connection=yes; "
+        Else
+            If mdiBusinessSuite2.LOCAL_ADMIN = True Then
+                sEagleControlString = "Server=" & mdiBusinessSuite2.SERVER_NAME & "; DataBase =" _
+               & mdiBusinessSuite2.DATABASE & "; User ID=sa; Password=" & mdiBusinessSuite2.SA_PASSWORD _
+               & "; "
+            Else
+                sEagleControlString = "Server=" & mdiBusinessSuite2.SERVER_NAME & "; DataBase =" _
+               & mdiBusinessSuite2.DATABASE & "; User ID=" & mdiBusinessSuite2.USER_ID _
+               & "; Password=" & mdiBusinessSuite2.PASSWORD & "; "
+            End If
+        End If
+
+        Dim cnBS As New SqlConnection(sEagleControlString)
+        Dim cmdBS As New SqlCommand
+
+        Try
+
+            Dim sSelect As String
+            '-------------------------------------------------------
+            '-------------------------------------------------------
+            sSelect = "SELECT * FROM Field" _
+                   & " WHERE " & fsFindFieldID _
+                   & " ORDER BY " & osSortField
+            ' The filter and sort text come from FindByFieldID and SortBy, so changes to them
+            ' apply only on the next load.
+            Dim daBaseField As New SqlDataAdapter(sSelect, cnBS)
+            '-------------------------------------------------------
+            '-------------------------------------------------------
+            dsField.Clear()
+            ' The Clear above is needed because Fill appends to an existing dtField, which would
+            ' duplicate rows on reload. Fill opens and closes the connection itself.
+            daBaseField.Fill(dsField, "dtField")
+            iRowCount = dsField.Tables("dtField").Rows.Count
+            '-------------------------------------------------------
+            '-------------------------------------------------------
+            dvField = New DataView(dsField.Tables("dtField"))
+            ' The table name dtField must match the MappingName set in ShowColumn, or the grid
+            ' shows its default columns.
+            DataSource = dvField
+
+        Catch sbrError As Exception
+            ' Errors are shown and not rethrown, so LoadField returns normally and RowCount keeps
+            ' its earlier value.
+            MsgBox(sbrError.Message)
+        Finally
+            cnBS.Close()
+        End Try
+
+    End Sub
+
+    '--------------------------------------
+    '--------------------------------------
+    Private Sub sbrTransferToVariable()
+        ' A negative index means there is no current row.
+        iRowIndex = Me.CurrentRowIndex
+        If iRowIndex >= 0 Then
+            ' Only the ID cell is checked for DBNull. The name in column 1 is taken as it is.
+            If IsDBNull(Me.Item(iRowIndex, 0)) = False Then
+                Dim NewConst As eGridStyle = _ShowColumn
+                ' With Option Strict off the cell converts implicitly, and a value that is not
+                ' numeric raises InvalidCastException.
+                piFieldID = Me.Item(iRowIndex, 0)
+                psFieldName = Me.Item(iRowIndex, 1)
+            Else
+                piFieldID = 0
+                psFieldName = ""
+            End If
+        Else
+            piFieldID = 0
+            psFieldName = ""
+        End If
+    End Sub
+    '--------------------------------------
+    '--------------------------------------
+    Public WriteOnly Property FindByFieldID() As Integer
+
+        Set(ByVal Value As Integer)
+            ' 0 gives all positive IDs, -2 only ID 0, and -3 every ID from 0 up. Any other value,
+            ' -1 included, matches that exact ID, e.g. 7 gives " FieldID = 7 ".
+            Select Case Value
+                Case 0 : fsFindFieldID = " FieldID > 0 "
+                Case -2 : fsFindFieldID = " FieldID = 0 "
+                Case -3 : fsFindFieldID = " FieldID >= 0 "
+                Case Else : fsFindFieldID = " FieldID = " & Value
+            End Select
+
+        End Set
+    End Property
+    '--------------------------------------
+    '--------------------------------------
+    Public Property SortBy() As eSortOrder
+
+        Get
+            SortBy = _SortBy
+        End Get
+        Set(ByVal Value As eSortOrder)
+            _SortBy = Value
+            ' The numeric cases follow the declaration order of eSortOrder, so reordering the enum
+            ' changes which sort each name picks. A value outside 0 to 3 keeps the previous sort.
+            Select Case Value
+                Case 0 : osSortField = " FieldID "
+                Case 1 : osSortField = " FieldID DESC "
+                Case 2 : osSortField = " FieldName "
+                Case 3 : osSortField = " FieldName DESC "
+            End Select
+        End Set
+    End Property
+
+    Public Enum eSortOrder
+        FieldID
+        FieldID_DESC
+        FieldName
+        FieldName_DESC
+    End Enum
+
+    Public Enum eDesign
+        No
+        Yes
+    End Enum
+    '--------------------------------------
+    '--------------------------------------
+    Public Property ShowColumn() As eGridStyle
+
+        Get
+            ShowColumn = _ShowColumn
+        End Get
+        Set(ByVal Value As eGridStyle)
+            _ShowColumn = Value
+            ' Clearing first lets this property be set again, since the collection rejects a
+            ' second style with the same MappingName.
+            TableStyles.Clear()
+
+            Dim myGridStyle As DataGridTableStyle = New DataGridTableStyle
+            With myGridStyle
+                .MappingName = "dtField"
+                .AlternatingBackColor = System.Drawing.Color.WhiteSmoke
+            End With
+            '-----------------------------------------------------------------------------------------------
+            '-----------------------------------------------------------------------------------------------
+            Dim FieldID As New DataGridTextBoxColumn
+            With FieldID
+                .MappingName = "FieldID"
+                .HeaderText = "FieID"
+                ' Width 0 hides the column but keeps it in the style. Only the FullList_Auto case
+                ' below widens Name and Note.
+                .Width = 0
+            End With
+            '-----------------------------------------------------------------------------------------------
+            '-----------------------------------------------------------------------------------------------
+            Dim FieldName As New DataGridTextBoxColumn
+            With FieldName
+                .MappingName = "FieldName"
+                .HeaderText = "Field"
+                .Width = 0
+            End With
+            '-----------------------------------------------------------------------------------------------
+            '-----------------------------------------------------------------------------------------------
+            Dim FieldNote As New DataGridTextBoxColumn
+            With FieldNote
+                .MappingName = "FieldNote"
+                .HeaderText = "Note"
+                .Width = 0
+            End With
+            '-----------------------------------------------------------------------------------------------
+            '-----------------------------------------------------------------------------------------------
+            Dim FieldIcon As New DataGridTextBoxColumn
+            With FieldIcon
+                .MappingName = "FieldIcon"
+                .HeaderText = "Icon"
+                .Width = 0
+            End With
+
+            With myGridStyle.GridColumnStyles
+                '-----------------------------------------------------------------------------------------------
+                '-----------------------------------------------------------------------------------------------
+                Select Case _ShowColumn
+                    '-------------------------------------------------------------------------------------------
+                    '-------------------------------------------------------------------------------------------
+                    'FullList_Auto
+                    '-------------------------------------------------------------------------------------------
+                    Case 0
+                        ' Name and Note split the width left after the 57-pixel row header 40/60.
+                        ' At the designer width of 368, the remaining 311 becomes 124 and 187. The
+                        ' split is not recalculated when the grid is resized.
+                        FieldName.Width = (Width - iRowHeaderWidth - 0) * 0.4
+                        FieldNote.Width = (Width - iRowHeaderWidth - 0) * 0.6
+                End Select
+                ' TransferToVariable reads column 0 as the ID and column 1 as the name, so keep
+                ' this order.
+                .Add(FieldID)
+                .Add(FieldName)
+                .Add(FieldNote)
+                .Add(FieldIcon)
+
+            End With
+
+            TableStyles.Add(myGridStyle)
+
+        End Set
+    End Property
+
+
+    '----------------------------------------------
+    '----------------------------------------------
+    Public Enum eGridStyle
+        FullList_Auto
+    End Enum
+End Class

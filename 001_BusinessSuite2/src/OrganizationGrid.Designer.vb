@@ -1,0 +1,26 @@
+Partial Class OrganizationGrid
+    Inherits System.Windows.Forms.DataGrid
+
+    Private components As System.ComponentModel.IContainer
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.CaptionText = "Organization"
+        Me.ReadOnly = True
+        Me.Size = New System.Drawing.Size(760, 150)
+        Me.TabStop = False
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+End Class

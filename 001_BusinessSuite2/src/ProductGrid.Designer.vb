@@ -1,0 +1,35 @@
+Imports Microsoft.VisualBasic
+Imports System.Diagnostics
+Partial Class ProductGrid
+    Inherits System.Windows.Forms.DataGrid
+
+    'Control overrides dispose to clean up the component list.
+    Protected Overrides Overloads Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <DebuggerStepThrough()> Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'ProductGrid
+        '
+        Me.CaptionText = "Product"
+        Me.ReadOnly = True
+        Me.Size = New System.Drawing.Size(368, 184)
+        Me.TabStop = False
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+End Class

@@ -1,0 +1,38 @@
+Partial Class ProductSaleGrid
+    Inherits System.Windows.Forms.DataGrid
+
+#Region "Dispose"
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+#End Region
+
+#Region "Windows Form Designer generated code"
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'ProductSaleGrid 
+        '
+        Me.CaptionText = "Product Sale"
+        Me.ReadOnly = True
+        Me.Size = New System.Drawing.Size(496, 240)
+        Me.TabStop = False
+
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+    End Sub
+
+#End Region
+
+End Class

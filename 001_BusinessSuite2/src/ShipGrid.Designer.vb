@@ -1,0 +1,23 @@
+Partial Class ShipGrid
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerNonUserCode()> Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        ' 
+        ' ShipGrid
+        ' 
+        Me.CaptionText = "Shipment"
+        Me.ReadOnly = True
+        Me.Size = New System.Drawing.Size(512, 80)
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+    End Sub
+
+End Class

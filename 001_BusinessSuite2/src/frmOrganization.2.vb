@@ -1,0 +1,10 @@
+Imports NebulaClassLibrary
+
+Partial Public Class frmOrganization
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class

@@ -1,0 +1,6 @@
+Imports NebulaClassLibrary
+Partial Public Class frmProductSale
+    Inherits System.Windows.Forms.Form
+
+
+End Class

@@ -1,0 +1,60 @@
+Partial Class mdiBusinessSuite2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mitUserOption As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMaterialBuy As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMaterialBuyQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMaterialBuyList As System.Windows.Forms.MenuItem
+    Friend WithEvents mitPerson As System.Windows.Forms.MenuItem
+    Friend WithEvents mitTransactList As System.Windows.Forms.MenuItem
+    Friend WithEvents mitAccount As System.Windows.Forms.MenuItem
+    Friend WithEvents mitAccountQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitAccountList As System.Windows.Forms.MenuItem
+    Friend WithEvents mitCompany As System.Windows.Forms.MenuItem
+    Friend WithEvents mitItem As System.Windows.Forms.MenuItem
+    Friend WithEvents mitWebBrowser As System.Windows.Forms.MenuItem
+    Friend WithEvents mitRemittance As System.Windows.Forms.MenuItem
+    Friend WithEvents mitVoucher As System.Windows.Forms.MenuItem
+    Friend WithEvents mitVoucherQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReprintVoucher As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReprintDiscrepancyReturn As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReceivingDiscrepancy As System.Windows.Forms.MenuItem
+    Friend WithEvents mitDeliveryOrder As System.Windows.Forms.MenuItem
+    Friend WithEvents mitDiscrepancyReplace As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReceivingDiscrepancyQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReceivingDiscrepancySheet As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMenu As System.Windows.Forms.MenuItem
+    Friend WithEvents mitInstalmentQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitHowToStart As System.Windows.Forms.MenuItem
+    Friend WithEvents mitLicenseAgreement As System.Windows.Forms.MenuItem
+    Friend WithEvents pnlDatabase As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents mitDatabaseSetup As System.Windows.Forms.MenuItem
+    Friend WithEvents rmnList As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnStandard As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnFinanceTool As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnFinanceToolQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnFinanceToolList As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnSale As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnSaleQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnSaleList As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnPurchaseQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnPurchaseList As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnUser As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnSetup As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMaterialCostQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitProductPriceQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitCompanyQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitCompanyList As System.Windows.Forms.MenuItem
+    Friend WithEvents mitPersonQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mitPersonList As System.Windows.Forms.MenuItem
+    Friend WithEvents mitRemittanceQuery As System.Windows.Forms.MenuItem
+    Friend WithEvents mlnLogInOut As System.Windows.Forms.MenuItem
+    Friend WithEvents mitSupport As System.Windows.Forms.MenuItem
+    Friend WithEvents mitWebInfo As System.Windows.Forms.MenuItem
+    Friend WithEvents rmnAdministration As System.Windows.Forms.MenuItem
+    Friend WithEvents mitRegistration As System.Windows.Forms.MenuItem
+    Friend WithEvents mitActivation As System.Windows.Forms.MenuItem
+    Friend WithEvents mitUpdateUserLicense As System.Windows.Forms.MenuItem
+    Friend WithEvents mitRefreshConfig As System.Windows.Forms.MenuItem
+
+End Class

@@ -1,0 +1,31 @@
+Partial Class ReportViewer
+    Inherits CrystalDecisions.Windows.Forms.CrystalReportViewer
+
+    'ReportViewer overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        '
+        'ReportViewer
+        '
+        Me.DockPadding.Top = 80
+        Me.Name = "ReportViewer"
+        Me.Size = New System.Drawing.Size(792, 512)
+
+    End Sub
+
+End Class

@@ -1,0 +1,67 @@
+using System.Windows.Forms;
+
+namespace CalvaFen {
+    public static class NEnum {
+
+        /// <summary>
+        /// Result of the remote file check. Err means the request failed for a reason other than
+        /// 404.
+        /// </summary>
+        public enum EXIST {
+            Yes, No, Err, Redirect
+        }
+        public enum DB_ENGINE {
+            SQLite,
+            Nebula_SQLite,
+            Demo_SQLite,
+            SQLServer,
+            Nebula_SQLServer,
+            Demo_SQLServer,
+            LocalDB,
+            Demo_LocalDB
+        }
+        public enum DB_TYPE {
+            SQL_Server, LocalDB, SQLite
+        }
+        /// <summary>
+        /// Three-way filter where All means no restriction.
+        /// </summary>
+        public enum BOOLEAN {
+            All, Yes, No
+        }
+        public enum SQL_SERVER_VERSION {
+            SQL2008, SQL2012, SQL2014, SQL2016
+        }
+        public enum COLUMN {
+            All,
+            Minimum,
+            Basic,
+            REPORT_ID
+        }
+        public enum OS {
+            WIN95, NT4, WIN98, WINME,
+            WIN2K, WINXP, SVR03, VISTA, SVR08, SVR08R2, WIN7, WIN8, SVR12, WIN8_1, SVR12R2, WIN10, SVR16
+        }
+        /// <summary>
+        /// The names suggest choices for handling items that already exist, but only the names are
+        /// given here.
+        /// </summary>
+        public enum POP {
+            ALL,
+            NONE,
+            EXCL_EXIST,
+            THROW_EX
+        }
+        public enum TIME_UNIT {
+            None,
+            Auto,
+            Tick,
+            MicroSecond,
+            MilliSecond,
+            Second,
+            Minute,
+            Hour,
+            Day
+        }
+    }
+}

@@ -1,0 +1,265 @@
+using System;
+
+namespace DrabeNix
+{
+      /// <summary>
+      /// Helpers that strip characters, substrings, prefixes and URL parts from strings.
+      /// </summary>
+      public static class NTrim
+      {
+            /// <summary>
+            /// Removes every case-insensitive occurrence of each string in aRemove, in argument
+            /// order. Null or whitespace-only input returns "", and null or empty entries in
+            /// aRemove are skipped.
+            /// </summary>
+            public static string 除指定資料(string sWholeSentence, params string[] aRemove)
+            {
+                  #region 變數宣告
+                  int j = 0;
+                  int iLenth = 0;
+                  int iRemove = 0;
+                  #endregion
+
+                  #region 程式內容
+                  if (sWholeSentence == null) return "";
+
+                  if (!String.IsNullOrEmpty(sWholeSentence.Trim()))
+                  {
+                        iLenth = sWholeSentence.Length;
+                        foreach (string curRemove in aRemove)
+                        {
+                              if (!String.IsNullOrEmpty(curRemove))
+                              {
+                                    iRemove = curRemove.Length;
+                                    // Searching starts again from the beginning after each
+                                    // removal, so joins that form new matches are removed too. For
+                                    // example, removing "ab" from "aabb" gives "ab" and then "".
+                                    do
+                                    {
+                                          // The +1 maps IndexOf's -1 to 0, which ends the loop.
+                                          j = sWholeSentence.IndexOf(curRemove, StringComparison.OrdinalIgnoreCase) + 1;
+                                          if (j > 0)
+                                          {
+                                                sWholeSentence = sWholeSentence.Remove(j - 1, iRemove);
+                                                iLenth = sWholeSentence.Length;
+                                          }
+                                    } while (j != 0);
+                              }
+                        }
+                        return sWholeSentence;
+                  }
+                  else
+                  {
+                        return "";
+                  }
+                  #endregion
+            } //除指定資料
+
+            /// <summary>
+            /// Cuts the string at the first cCharater. bAfterCharacter true keeps the character, so
+            /// ("key=val", '=', true) gives "key=", and false gives "key". The result is trimmed.
+            /// </summary>
+            public static string 除往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter)
+            {
+                  #region 變數宣告
+                  int j = 0;
+                  int iLenth = 0;
+                  #endregion
+
+                  #region 程式內容
+                  if (string.IsNullOrEmpty(sWholeSentence)) return "";
+                  j = sWholeSentence.IndexOf(cCharater);
+                  iLenth = sWholeSentence.Length;
+                  // When the character is absent, the input comes back unchanged and untrimmed.
+                  if (j < 0) return sWholeSentence;
+                  if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
+                  else
+                  {
+                        return sWholeSentence.Substring(0, j).Trim();
+                  }
+                  #endregion
+            } // 除往後資料
+
+            /// <summary>
+            /// Same as 除往後資料 but cuts at the last occurrence. ("a/b/c", '/', false) gives "a/b".
+            /// </summary>
+            public static string 除最後往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter)
+            {
+                  #region 變數宣告
+                  int j = 0;
+                  int iLenth = 0;
+                  #endregion
+
+                  #region 程式內容
+                  if (string.IsNullOrEmpty(sWholeSentence)) return "";
+                  j = sWholeSentence.LastIndexOf(cCharater);
+                  iLenth = sWholeSentence.Length;
+                  if (j < 0) return sWholeSentence;
+                  if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
+                  else
+                  {
+                        return sWholeSentence.Substring(0, j).Trim();
+                  }
+                  #endregion
+            } // 除最後往後資料
+
+            /// <summary>
+            /// Drops cCharater once when it is the last character after trimming, so "a,b, " gives
+            /// "a,b". Otherwise the original, untrimmed string is returned.
+            /// </summary>
+            public static string 除最後資料(string sWholeSentence, char cCharater)
+            {
+                  #region 變數宣告
+                  int j = 0;
+                  int iLenth = 0;
+                  #endregion
+
+                  #region 程式內容
+                  if (string.IsNullOrEmpty(sWholeSentence)) return "";
+                  j = sWholeSentence.Trim().LastIndexOf(cCharater);
+                  iLenth = sWholeSentence.Trim().Length;
+                  if (j == iLenth - 1)
+                  {
+                        return sWholeSentence.Trim().Substring(0, j).Trim();
+                  }
+                  else
+                  {
+                        return sWholeSentence;
+                  }
+                  #endregion
+            } // 除最後資料
+
+            /// <summary>
+            /// Removes every chrSpliter after trimming the ends. For example, "12-34-56" with '-'
+            /// gives "123456". Null returns "".
+            /// </summary>
+            public static string 除句間符號(string sWholeSentence, char chrSpliter)
+            {
+                  #region 變數宣告
+
+                  System.String[] aSericalNumber = null;
+                  System.String aSericalNumber_to_String;
+                  System.String sSerialNumber;
+
+                  #endregion
+
+                  #region 程式內容
+                  if (sWholeSentence == null) return "";
+                  aSericalNumber_to_String = "";
+                  aSericalNumber = sWholeSentence.Trim().Split(chrSpliter);
+
+                  foreach (string sSingleWord in aSericalNumber)
+                  {
+                        sSerialNumber = sSingleWord;
+                        aSericalNumber_to_String = aSericalNumber_to_String + sSerialNumber;
+                  }
+                  return aSericalNumber_to_String;
+                  #endregion
+            } //除句間符號
+
+            /// <summary>
+            /// Removes only the space character; tabs and other whitespace stay. Null returns "".
+            /// </summary>
+            public static string 除空格(string sWholeSentence)
+            {
+                  #region 變數宣告
+                  Int32 icount;
+                  System.String aSericalNumber_to_String;
+                  #endregion
+
+                  #region 程式內容
+                  aSericalNumber_to_String = "";
+                  if (sWholeSentence == null) return "";
+                  for (icount = 0; icount < sWholeSentence.Length; icount++)
+                  {
+                        if (sWholeSentence.Substring(icount, 1) != " ")
+                        {
+                              aSericalNumber_to_String = aSericalNumber_to_String + sWholeSentence.Substring(icount, 1);
+                        }
+                  }
+                  return aSericalNumber_to_String;
+                  #endregion
+            } //除空格
+
+            /// <summary>
+            /// Formats a decimal without trailing fraction zeros, for example 2.500 gives "2.5" and
+            /// 3.00 gives "3". Output uses the current culture's decimal separator.
+            /// </summary>
+            public static string 除小數點之零(Decimal dNumber)
+            {
+                  #region 變數宣告
+                  Int32 i = 0;
+                  Decimal dCheckZero = 0;
+                  #endregion
+
+                  #region 程式內容
+                  // Whole values go through Convert.ToInt32, so they must fit in Int32 or an
+                  // OverflowException is thrown.
+                  if (dNumber % 1 == 0)
+                  {
+                        return Convert.ToString(Convert.ToInt32(dNumber));
+                  }
+                  else
+                  {
+                        // Finds the smallest count of decimal places i at which the value times
+                        // 10^i is whole. That count becomes the "f" format precision.
+                        do
+                        {
+                              i++;
+                              dCheckZero = Convert.ToDecimal(dNumber * (decimal)Math.Pow(10, i));
+                        } while (!(dCheckZero % 1 == 0));
+                        return dNumber.ToString("f" + Convert.ToString(i));
+                  }
+                  #endregion
+            } //除小數點之零
+
+            /// <summary>
+            /// Strips a listed three-letter control-type prefix from a name, such as "btn" in
+            /// "btnSave". The match is case-sensitive, and the name must be at least three
+            /// characters long after NExtract.取指定資料, or Substring throws.
+            /// </summary>
+            public static string 除物件名重複種類碼(string sControlName)
+            {
+                  #region 程式內容
+                  #region 變數宣告
+                  string[] strUnneededAfix = { "gbx", "tab", "grd", "btn", "lbl", "txt", "inf", "chk", "rad", "frm", "fie", "sum", "spe" };
+                  
+                  #endregion
+
+                  sControlName = DrabeNix.NExtract.取指定資料(sControlName, 0, '0');
+                  if (Array.IndexOf(strUnneededAfix, sControlName.Substring(0, 3)) >= 0)
+                  {
+                        return DrabeNix.NExtract.取往後資料(sControlName, 3);
+                  }
+                  else
+                  {
+                        return sControlName ;
+                  }
+                  #endregion
+            } //除物件名重複種類碼
+
+
+            public static string 除網址開頭(string iurlURL)
+            {
+                  return System.Text.RegularExpressions.Regex.Replace(iurlURL, "http://|https://|ftp://|ftps://|www.", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+
+            }//除網址開頭
+
+            /// <summary>
+            /// Reduces a site address by collapsing listed folder and default-page segments to "/"
+            /// and then dropping the last "/" and anything after it. For example,
+            /// "site.com/Product/Default.aspx" becomes "site.com/Default.aspx", then "site.com/",
+            /// then "site.com".
+            /// </summary>
+            public static String 除標準文件夾網頁(String iurlAddress)
+            {
+                  iurlAddress = System.Text.RegularExpressions.Regex.Replace(iurlAddress, "/Product/|/Gallery/|/Directory/|/Download/|/Domains/", "/", System.Text.RegularExpressions.RegexOptions.IgnoreCase).Trim();
+                  iurlAddress = System.Text.RegularExpressions.Regex.Replace(iurlAddress, "/Default.aspx|/Index.htm", "/", System.Text.RegularExpressions.RegexOptions.IgnoreCase).Trim();
+                  if (iurlAddress.EndsWith("/"))
+                  {
+                        iurlAddress = DrabeNix.NTrim.除最後往後資料(iurlAddress, '/', false);
+                  }
+                  return iurlAddress;
+            }
+      } //class
+} //namespace

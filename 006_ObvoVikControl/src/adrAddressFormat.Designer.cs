@@ -1,0 +1,31 @@
+namespace ObvoVikControl
+{
+    partial class adrAddressFormat
+    {
+        private System.ComponentModel.IContainer components = null;
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        #region Component Designer generated code
+
+        private void InitializeComponent()
+        {
+            this.SuspendLayout();
+            // 
+            // adrAddressFormat
+            // 
+            this.SelectedIndexChanged += new System.EventHandler(this.Me_SelectedIndexChanged);
+            this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.Me_KeyUp);
+            this.ResumeLayout(false);
+        }
+
+        #endregion
+    }
+}

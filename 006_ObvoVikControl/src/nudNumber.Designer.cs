@@ -1,0 +1,33 @@
+namespace ObvoVikControl
+{
+    partial class nudNumber
+    {
+        private System.ComponentModel.IContainer components = null;
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        #region Component Designer generated code
+
+        private void InitializeComponent()
+        {
+            ((System.ComponentModel.ISupportInitialize)(this)).BeginInit();
+            this.SuspendLayout();
+            // 
+            // nudNumber
+            // 
+            this.ValueChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
+            this.EnabledChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
+            ((System.ComponentModel.ISupportInitialize)(this)).EndInit();
+            this.ResumeLayout(false);
+        }
+
+        #endregion
+    }
+}
