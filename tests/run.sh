@@ -1,0 +1,32 @@
+#!/bin/bash
+# Builds every part, the stand-ins, the examples and the tests, starts the services the tests need
+# (PostgreSQL and the SQL Server stand-in, Xvfb where there is no display) and runs all tests under Mono.
+# The last line reads "N passed, N failed".
+set -u
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+CONF=${CONFIGURATION:-Release}
+dotnet build BusinessSuite2.sln -c "$CONF" -nologo -v q -clp:ErrorsOnly || exit 1
+if [ -f stubs/SqlServer/start.sh ]; then bash stubs/SqlServer/start.sh || exit 1; fi
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
+  export DISPLAY=:97
+  sleep 1
+fi
+PKGS=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+RUNNER="$PKGS/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe"
+mkdir -p tests/results
+rc=0
+for t in CSharpTests VBTests; do
+  dll="tests/$t/bin/$CONF/net48/$t.dll"
+  mono "$RUNNER" "$dll" -noshadow -parallel none -xml "tests/results/$t.xml" || rc=1
+done
+python3 - <<'PY'
+import glob, xml.etree.ElementTree as ET
+p = f = 0
+for x in glob.glob("tests/results/*.xml"):
+    for a in ET.parse(x).getroot().iter("assembly"):
+        p += int(a.get("passed", 0)); f += int(a.get("failed", 0)) + int(a.get("errors", 0) or 0)
+print(f"{p} passed, {f} failed")
+PY
+exit $rc
