@@ -4,7 +4,7 @@ Imports System.Text
 Imports System.Windows.Forms
 Partial Public Class EagleClass
 
-    Public ptPersonNote As String
+    'Public ptPersonNote As String
 
     Public Sub 改人物(ByVal eUpdateField As eUpdate, ByVal iPersonID As Integer, ByVal iCommunicationID As Integer, ByVal iSaluteID As Integer, ByVal iGenderID As Integer, ByVal sFullName As String, ByVal sGivenName As String, ByVal sSurname As String, ByVal sIdentityNo As String, Optional ByVal tPersonNote As String = "", Optional ByVal bDisconPerson As Boolean = False, Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         sPopTitle = 譯句子("Correct Person")

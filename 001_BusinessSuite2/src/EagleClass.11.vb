@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class EagleClass
 
 
-    Public ptEmployeeNote As String
+    'Public ptEmployeeNote As String
 
 #Region "員工"
 

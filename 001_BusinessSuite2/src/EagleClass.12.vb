@@ -9,9 +9,9 @@ Partial Public Class EagleClass
 
 #Region " Item "
 
-    Public ptItemFeature As String
-    Public ptItemSpecification As String
-    Public ptItemNote As String
+    'Public ptItemFeature As String
+    'Public ptItemSpecification As String
+    'Public ptItemNote As String
 
     Public Sub 刪項目(ByVal iItemID As Integer, _
                       Optional ByVal ePopMessage As ePOP = ePOP.ALL)

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports System.Text
 
 Partial Public Class EagleClass
-    Public ptCompanyNote As String
-    Public ptBankNote As String
+    'Public ptCompanyNote As String
+    'Public ptBankNote As String
 
 #Region "Company"
 

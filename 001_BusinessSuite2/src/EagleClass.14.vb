@@ -12,8 +12,8 @@ Partial Public Class EagleClass
 
 
 
-    Public ptSupplierNote As String
-    Public ptCustomerNote As String
+    'Public ptSupplierNote As String
+    'Public ptCustomerNote As String
 
     '----------------------------------------------------------------------------------------------------------------------- Supplier
     Public Sub 增供應商(ByVal iCompanyID As Integer, ByVal iCurrencyID As Integer, ByVal ORGANIZATION_ID As Integer, ByVal iPaymentID As Integer, _

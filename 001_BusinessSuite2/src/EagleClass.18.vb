@@ -3,8 +3,8 @@ Imports System.Text
 
 Partial Public Class EagleClass
 
-    Public ptRepayNote As String
-    Public ptAccountNote As String
+    'Public ptRepayNote As String
+    'Public ptAccountNote As String
 
     ''' <summary>
     ''' Loads one Account row into the public fields. All fields are reset first, so if no row

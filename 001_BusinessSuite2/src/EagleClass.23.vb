@@ -6,7 +6,7 @@ Partial Public Class EagleClass
 #Region "Purchase Order"
 
     'Purchase Order Detail Info
-    Public ptPurchaseNote As String
+    'Public ptPurchaseNote As String
 
     Public Sub 讀採購訂單(ByVal iPurchaseID As Integer)
         ' Every field is reset before the read, so a missing row leaves the defaults and

@@ -5,7 +5,7 @@ Partial Public Class EagleClass
 
 #Region " Buy Material "
 
-    Public ptBuyNote As String
+    'Public ptBuyNote As String
 
     ''' <summary>
     ''' Every field is reset first, so a failed or empty read leaves defaults rather than values

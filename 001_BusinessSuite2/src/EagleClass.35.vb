@@ -3,7 +3,7 @@ Imports System.Text
 
 Partial Public Class EagleClass
 
-    Public ptOrderNote As String
+    'Public ptOrderNote As String
 
 #Region " Customer Order "
 

@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class EagleClass
 
 #Region " Product Sale Instruction & Product Sale "
-  Public ptSaleNote As String
+  'Public ptSaleNote As String
 
   Public Sub 刪產品銷售(ByVal iSaleID As Integer, Optional ByVal ePopMessage As ePOP = ePOP.ALL)
     sPopTitle = 譯句子("Delete ProductSale")

@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class EagleClass
 
 #Region "憑單 VOUCHER"
-    Public ptVoucherNote As String
+    'Public ptVoucherNote As String
 
     ''' <summary>
     ''' Adds a voucher unless its number is already used. On success piVoucherID holds the new ID

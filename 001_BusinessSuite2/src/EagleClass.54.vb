@@ -8,8 +8,8 @@ Partial Public Class EagleClass
     ''' These fields are shared by every call on the instance, and each call overwrites them before
     ''' use.
     ''' </summary>
-    Private selEagle, sSubPop, sTableName, _
-        sDecimalName, sIntegerName, sqlTOP As String
+    Private selEagle As String ', sSubPop, sTableName, (declared in EagleClass.vb)
+    '    sDecimalName, sIntegerName, sqlTOP As String
 #End Region
 
 #Region "00  Return Integer Value Eagle Table by valid ID"

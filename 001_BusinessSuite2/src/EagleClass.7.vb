@@ -5,7 +5,7 @@ Partial Public Class EagleClass
 
 
 #Region "DataList Variables"
-    Public ptPaymentNote As String
+    'Public ptPaymentNote As String
 
 #End Region
 

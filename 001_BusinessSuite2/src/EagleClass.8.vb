@@ -3,8 +3,8 @@ Imports System.Text
 
 Partial Public Class EagleClass
 
-    Public ptOrganizationNote As String
-    Public ptShipNote As String
+    'Public ptOrganizationNote As String
+    'Public ptShipNote As String
 
     ''' <summary>
     ''' Outputs are reset before the query, so when no ship row exists the method leaves empty

@@ -178,12 +178,12 @@ Partial Public Class FieldComboBox
         Organization
     End Enum
 
-    Enum eEditable
-        Never
-        OnlyIDZero
-        Always
-        NotAtIDZero
-    End Enum
+    'Enum eEditable (declared in FieldComboBox.vb)
+    '    Never
+    '    OnlyIDZero
+    '    Always
+    '    NotAtIDZero
+    'End Enum
 
     Enum ePersonGroup
         All

@@ -10,13 +10,13 @@ Partial Public Class mdiBusinessSuite2
     ''' These are Shared, so every instance sees the same values. sbrMenuManagement overwrites
     ''' RIGHT_GLOBAL and all the RIGHT_* levels on each call.
     ''' </summary>
-    Public Shared EMPLOYEE_ID As Integer,
-        LOGIN_PERSON_ID As Integer, EXCLUSIVE As Boolean,
-        LOCAL_ADMIN As Boolean,
-        RIGHT_PURCHASING As Integer, RIGHT_INVOICING As Integer, RIGHT_INVENTORY As Integer, RIGHT_PRODUCT_SALE As Integer,
-        RIGHT_FINANCE_TOOL As Integer, RIGHT_CONTACT As Integer,
-        RIGHT_GLOBAL As Boolean,
-        CONFIG_HASHTABLE As Hashtable
+    Public Shared EMPLOYEE_ID As Integer ', (the rest are declared in mdiBusinessSuite2.vb and .2.vb)
+    '    LOGIN_PERSON_ID As Integer, EXCLUSIVE As Boolean,
+    '    LOCAL_ADMIN As Boolean,
+    '    RIGHT_PURCHASING As Integer, RIGHT_INVOICING As Integer, RIGHT_INVENTORY As Integer, RIGHT_PRODUCT_SALE As Integer,
+    '    RIGHT_FINANCE_TOOL As Integer, RIGHT_CONTACT As Integer,
+    '    RIGHT_GLOBAL As Boolean,
+    '    CONFIG_HASHTABLE As Hashtable
 
     ''' <summary>
     ''' The order matters: compute the rights, load htAccessMenu, set the root menus, reveal items
