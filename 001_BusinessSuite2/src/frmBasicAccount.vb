@@ -40,7 +40,7 @@ Public Class frmBasicAccount
     Private Sub sbrApplyOption()
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
@@ -56,7 +56,7 @@ Public Class frmBasicAccount
 
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
         End With

@@ -1,5 +1,5 @@
-Imports NebulaClassLibrary.EagleClass
-Imports NebulaClassLibrary.clsMDIClass
+Imports BusinessSuite2.EagleClass
+Imports BusinessSuite2.clsMDIClass
 Imports RalleTro
 
 

@@ -10,7 +10,7 @@ Partial Class frmCommonEditor
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents fcbComboBox As RalleTro.FieldComboBox
+    Friend WithEvents fcbComboBox As BusinessSuite2.FieldComboBox
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnCorrect As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
@@ -27,7 +27,7 @@ Partial Class frmCommonEditor
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.fcbComboBox = New RalleTro.FieldComboBox
+        Me.fcbComboBox = New BusinessSuite2.FieldComboBox
         Me.btnDelete = New System.Windows.Forms.Button
         Me.btnCorrect = New System.Windows.Forms.Button
         Me.btnExit = New System.Windows.Forms.Button
@@ -38,7 +38,7 @@ Partial Class frmCommonEditor
 
         'fcbComboBox
         '
-        Me.fcbComboBox.AllowEdit = RalleTro.FieldComboBox.eEditable.Always
+        Me.fcbComboBox.AllowEdit = BusinessSuite2.FieldComboBox.eEditable.Always
         Me.fcbComboBox.BackColor = System.Drawing.SystemColors.Window
         Me.fcbComboBox.ForeColor = System.Drawing.Color.Black
         Me.fcbComboBox.Location = New System.Drawing.Point(8, 24)

@@ -61,7 +61,7 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
 
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
@@ -70,7 +70,7 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
 
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
@@ -92,7 +92,7 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
 
         With crvReportViewer
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .DateFormat = clsEagle.取選擇值("rfbReportDateFormat|Index", ORGANIZATION_ID)

@@ -55,7 +55,7 @@ Public Class frmCustomerList
         '***Eagle         
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .APPLICATION_DATA_DIRECTORY = mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY
@@ -65,7 +65,7 @@ Public Class frmCustomerList
         '***MDI
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
@@ -92,7 +92,7 @@ Public Class frmCustomerList
         '***Report
         With crvReportViewer
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .DateFormat = clsEagle.取選擇值("rfbReportDateFormat|Index", ORGANIZATION_ID)

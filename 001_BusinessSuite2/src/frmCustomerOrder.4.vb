@@ -15,7 +15,7 @@ Partial Public Class frmCustomerOrder
     End Sub
     Private Sub sbrApplyOption()
         With clsEagle
-            .ServerName = SERVER_NAME : .Database = DATABASE : .UserID = USER_ID : .Password = PASSWORD : .Translate = TRANSLATE_DATASET
+            .ServerName = SERVER_NAME : .Database = mdiBusinessSuite2.DATABASE : .UserID = USER_ID : .Password = PASSWORD : .Translate = TRANSLATE_DATASET
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
             dteOrderDate.CustomFormat = FORMAT_DATE
             dteOrderETA.CustomFormat = FORMAT_DATE
@@ -23,7 +23,7 @@ Partial Public Class frmCustomerOrder
             bLockShip = .取選擇值("chkLockShip", ORGANIZATION_ID)
         End With
         With clsMDI
-            .ServerName = SERVER_NAME : .Database = DATABASE : .UserID = USER_ID : .Password = PASSWORD : .HelpTipDataSet = HELPTIP_DATASET
+            .ServerName = SERVER_NAME : .Database = mdiBusinessSuite2.DATABASE : .UserID = USER_ID : .Password = PASSWORD : .HelpTipDataSet = HELPTIP_DATASET
         End With
         With nudOrderDiscount
             ' The lock options are kept in fields so sbrApplyConfig can apply the same state

@@ -65,7 +65,7 @@ Public Class frmEmployeeList
         ' Eagle
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
@@ -75,7 +75,7 @@ Public Class frmEmployeeList
         'MDI class
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
@@ -111,7 +111,7 @@ Public Class frmEmployeeList
         ' ReportViewer Control
         With crvReportViewer
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .DateFormat = clsEagle.取選擇值("rfbReportDateFormat|Index", ORGANIZATION_ID)

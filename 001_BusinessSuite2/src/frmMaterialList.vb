@@ -56,18 +56,18 @@ Public Class frmMaterialList
 
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
             .Translate = TRANSLATE_DATASET
         End With
 
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
         End With
 
@@ -81,9 +81,9 @@ Public Class frmMaterialList
 
         With crvReportViewer
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             ' The date format is read per organization on every load.
             .DateFormat = clsEagle.取選擇值("rfbReportDateFormat|Index", ORGANIZATION_ID)
         End With

@@ -84,45 +84,45 @@ Partial Public Class frmOrganization
 
         'Organization
         With fcbFieldName
-            .DisplayField = RalleTro.FieldComboBox.eField.Field
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.Field
             .LoadDataSet()
         End With
 
         'Location
         With fcbCurrencyName
-            .DisplayField = RalleTro.FieldComboBox.eField.CurrencyName
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.CurrencyName
             .LoadDataSet()
         End With
 
         With fcbCityName
-            .DisplayField = RalleTro.FieldComboBox.eField.CityName
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.CityName
             .LoadDataSet()
         End With
 
         With fcbStateName
-            .DisplayField = RalleTro.FieldComboBox.eField.StateName
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.StateName
             .LoadDataSet()
         End With
 
         With fcbCountryName
-            .DisplayField = RalleTro.FieldComboBox.eField.CountryName
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.CountryName
             .LoadDataSet()
         End With
 
         'Combo Box
         With dcbOrganizationName
-            .DisplayField = RalleTro.DistinctComboBox.eField.CompanyName
+            .DisplayField = BusinessSuite2.DistinctComboBox.eField.CompanyName
             .LoadDistinctData()
         End With
 
         With dcbOrganizationBranch
-            .DisplayField = RalleTro.DistinctComboBox.eField.CompanyBranch
+            .DisplayField = BusinessSuite2.DistinctComboBox.eField.CompanyBranch
             .LoadDistinctData()
         End With
 
         'Grid Template
         With grdOrganization
-            .ShowColumn = RalleTro.OrganizationGrid.eGridStyle.Particular_Auto
+            .ShowColumn = BusinessSuite2.OrganizationGrid.eGridStyle.Particular_Auto
         End With
 
     End Sub
@@ -588,13 +588,13 @@ Partial Public Class frmOrganization
         With grdOrganization
             Select Case sRadioButton
                 Case "radParticular"
-                    .ShowColumn = RalleTro.OrganizationGrid.eGridStyle.Particular_Auto
+                    .ShowColumn = BusinessSuite2.OrganizationGrid.eGridStyle.Particular_Auto
                 Case "radLocation"
-                    .ShowColumn = RalleTro.OrganizationGrid.eGridStyle.Location_Auto
+                    .ShowColumn = BusinessSuite2.OrganizationGrid.eGridStyle.Location_Auto
                 Case "radContact"
-                    .ShowColumn = RalleTro.OrganizationGrid.eGridStyle.Contact_Auto
+                    .ShowColumn = BusinessSuite2.OrganizationGrid.eGridStyle.Contact_Auto
                 Case Else
-                    .ShowColumn = RalleTro.OrganizationGrid.eGridStyle.Particular_Auto
+                    .ShowColumn = BusinessSuite2.OrganizationGrid.eGridStyle.Particular_Auto
             End Select
         End With
 

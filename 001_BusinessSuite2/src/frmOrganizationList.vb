@@ -50,9 +50,9 @@ Public Class frmOrganizationList
 
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
 
             .Translate = TRANSLATE_DATASET
@@ -60,9 +60,9 @@ Public Class frmOrganizationList
 
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
         End With
 
@@ -84,9 +84,9 @@ Public Class frmOrganizationList
 
         With crvReportViewer
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .DateFormat = clsEagle.取選擇值("rfbReportDateFormat|Index", ORGANIZATION_ID)
         End With
 

@@ -14,7 +14,7 @@ Partial Public Class frmProductSale
     ''' change flags.
     ''' </summary>
     Private Sub sbrVariable()
-        If DESIGN Then
+        If mdiBusinessSuite2.DESIGN Then
             Text = "PrdID:" & iProductID & _
                  "  SalID:" & iSaleID & _
                  "  SalInstID:" & CStr(fcbSaleNo.SelectedValue) & _

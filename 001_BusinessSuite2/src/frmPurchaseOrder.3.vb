@@ -35,9 +35,9 @@ Partial Public Class frmPurchaseOrder
         'Set All local & class setting
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
             .Translate = TRANSLATE_DATASET
             dtePurchaseDate.CustomFormat = FORMAT_DATE
@@ -48,9 +48,9 @@ Partial Public Class frmPurchaseOrder
 
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
         End With
 

@@ -12,10 +12,10 @@ Partial Class frmReprintDiscrepancyDebitNote
     End Sub
     Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents btnAllowRePrint As System.Windows.Forms.Button
-    Friend WithEvents fcbDebitNo As Nebula.FieldComboBox
+    Friend WithEvents fcbDebitNo As BusinessSuite2.FieldComboBox
     Friend WithEvents lblDebitNoteNo As System.Windows.Forms.Label
     Friend WithEvents infReprint As System.Windows.Forms.Label
-    Friend WithEvents fcbSupplierWithDebit As Nebula.FieldComboBox
+    Friend WithEvents fcbSupplierWithDebit As BusinessSuite2.FieldComboBox
     Friend WithEvents FormContextMenu As System.Windows.Forms.ContextMenu
     Friend WithEvents cmnChangeLabel As System.Windows.Forms.MenuItem
     Friend WithEvents lblSupplierNameBranch As System.Windows.Forms.Label
@@ -35,8 +35,8 @@ Partial Class frmReprintDiscrepancyDebitNote
         Me.btnExit = New System.Windows.Forms.Button
         Me.btnAllowRePrint = New System.Windows.Forms.Button
         Me.lblSupplierNameBranch = New System.Windows.Forms.Label
-        Me.fcbSupplierWithDebit = New Nebula.FieldComboBox
-        Me.fcbDebitNo = New Nebula.FieldComboBox
+        Me.fcbSupplierWithDebit = New BusinessSuite2.FieldComboBox
+        Me.fcbDebitNo = New BusinessSuite2.FieldComboBox
         Me.lblDebitNoteNo = New System.Windows.Forms.Label
         Me.infReprint = New System.Windows.Forms.Label
         Me.FormContextMenu = New System.Windows.Forms.ContextMenu
@@ -72,7 +72,7 @@ Partial Class frmReprintDiscrepancyDebitNote
         '
         'fcbSupplierWithDebit
         '
-        Me.fcbSupplierWithDebit.AllowEdit = Nebula.FieldComboBox.eEditable.Never
+        Me.fcbSupplierWithDebit.AllowEdit = BusinessSuite2.FieldComboBox.eEditable.Never
         Me.fcbSupplierWithDebit.BackColor = System.Drawing.Color.LightYellow
         Me.fcbSupplierWithDebit.DisplayMember = "CompanyNameBranch"
         Me.fcbSupplierWithDebit.ForeColor = System.Drawing.Color.Blue
@@ -88,7 +88,7 @@ Partial Class frmReprintDiscrepancyDebitNote
         '
         'fcbDebitNo
         '
-        Me.fcbDebitNo.AllowEdit = Nebula.FieldComboBox.eEditable.Never
+        Me.fcbDebitNo.AllowEdit = BusinessSuite2.FieldComboBox.eEditable.Never
         Me.fcbDebitNo.BackColor = System.Drawing.Color.LightYellow
         Me.fcbDebitNo.DisplayMember = "DebitNo"
         Me.fcbDebitNo.ForeColor = System.Drawing.Color.Blue

@@ -44,25 +44,25 @@ Public Class frmReprintDiscrepancyDebitNote
         End With
 
         With Me.fcbSupplierWithDebit
-            .DisplayField = Nebula.FieldComboBox.eField.SupplierWithBillDebit
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.SupplierWithBillDebit
             .FindByORGANIZATION_ID = mdiBusinessSuite2.ORGANIZATION_ID
             ' Only printed notes are listed, since only those have a flag to clear.
-            .FindByPrint = Nebula.FieldComboBox.eBoolean.Yes
-            .FindByBill = Nebula.FieldComboBox.eBoolean.No
-            .DisplayField = Nebula.FieldComboBox.eField.SupplierWithBillDebit
+            .FindByPrint = BusinessSuite2.FieldComboBox.eBoolean.Yes
+            .FindByBill = BusinessSuite2.FieldComboBox.eBoolean.No
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.SupplierWithBillDebit
             .LoadDataSet()
         End With
 
         With Me.fcbDebitNo
 
-            .DisplayField = Nebula.FieldComboBox.eField.BillDebitNo
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.BillDebitNo
             .FindByORGANIZATION_ID = mdiBusinessSuite2.ORGANIZATION_ID
-            .FindByPrint = Nebula.FieldComboBox.eBoolean.Yes
+            .FindByPrint = BusinessSuite2.FieldComboBox.eBoolean.Yes
             ' Restricts the list to notes dated within the current data period.
             .FindFromDate = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
             .FindTillDate = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
-            .FindByBill = Nebula.FieldComboBox.eBoolean.No
-            .DisplayField = Nebula.FieldComboBox.eField.BillDebitNo
+            .FindByBill = BusinessSuite2.FieldComboBox.eBoolean.No
+            .DisplayField = BusinessSuite2.FieldComboBox.eField.BillDebitNo
             .LoadDataSet()
         End With
     End Sub
@@ -197,7 +197,7 @@ Public Class frmReprintDiscrepancyDebitNote
                 ' After the flag is cleared the list is reloaded, so the note no longer appears
                 ' among printed ones; the supplier filter is applied again afterwards.
                 clsEagle.標材料差異索款指示已列印(CInt(.SelectedValue), False)
-                .DisplayField = Nebula.FieldComboBox.eField.BillDebitNo
+                .DisplayField = BusinessSuite2.FieldComboBox.eField.BillDebitNo
                 .LoadDataSet()
                 .ViewBySupplierID = CInt(Me.fcbSupplierWithDebit.SelectedValue)
             End With

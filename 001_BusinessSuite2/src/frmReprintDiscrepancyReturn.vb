@@ -38,7 +38,7 @@ Public Class frmReprintDiscrepancyReturn
         With clsEagle
 
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
@@ -50,7 +50,7 @@ Public Class frmReprintDiscrepancyReturn
         With clsMDI
 
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
             .Password = PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET

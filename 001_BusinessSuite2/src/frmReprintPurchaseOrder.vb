@@ -30,17 +30,17 @@ Public Class frmReprintPurchaseOrder
     Private Sub sbrApplyConfig()
         With clsEagle
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
             .Translate = TRANSLATE_DATASET
         End With
         With clsMDI
             .ServerName = SERVER_NAME
-            .Database = DATABASE
+            .Database = mdiBusinessSuite2.DATABASE
             .UserID = USER_ID
-            .Password = PASSWORD
+            .Password = mdiBusinessSuite2.PASSWORD
             .HelpTipDataSet = HELPTIP_DATASET
         End With
         With fcbSupplierWithPurchase

@@ -73,7 +73,7 @@ Partial Public Class mdiBusinessSuite2
         sbrMenu_AllInvisible(True)
         sbrLoginStandardMenu(bLoggedOn)
 
-        HELPTIP_DATASET = CLS_EAGLE.讀幫助XML()
+        HELPTIP_DATASET = clsEagle.讀幫助XML()
 
         'Initialize
         SHOW_TOOL_TIP = True
@@ -90,11 +90,11 @@ Partial Public Class mdiBusinessSuite2
             SYSTEM_DIRECTORY = Environment.GetFolderPath(Environment.SpecialFolder.System)
             APPLICATION_DATA_DIRECTORY = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Harbor Lane Works\Business Suite 2\"
             clsEagle.APPLICATION_DATA_DIRECTORY = APPLICATION_DATA_DIRECTORY
-            CLS_NEBULA.檢增文件夾(APPLICATION_DATA_DIRECTORY, False)
-            CLS_NEBULA.檢增文件夾(APPLICATION_DATA_DIRECTORY & "Error\", False)
+            clsNebula.檢增文件夾(APPLICATION_DATA_DIRECTORY, False)
+            clsNebula.檢增文件夾(APPLICATION_DATA_DIRECTORY & "Error\", False)
             PARAMETER_PATH = APPLICATION_DATA_DIRECTORY & "Parameter.bin"
             EAGLE_PROGRAM_DIRECTORY = PROGRAM_DIRECTORY & "Eagle\"
-            CLS_NEBULA.檢增文件夾(EAGLE_PROGRAM_DIRECTORY, False)
+            clsNebula.檢增文件夾(EAGLE_PROGRAM_DIRECTORY, False)
             CONFIG_PATH = APPLICATION_DATA_DIRECTORY & "Config.bin"
             DOCUMENT_DIRECTORY = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\"
 
@@ -109,7 +109,7 @@ Partial Public Class mdiBusinessSuite2
             sComputerName = SystemInformation.ComputerName
             SERVER_NAME = SystemInformation.ComputerName & INSTANCE_NAME
             If File.Exists("Module.ini") Then
-                htModule = CLS_NEBULA.開文件檔至散列表("Module.ini", False)
+                htModule = clsNebula.開文件檔至散列表("Module.ini", False)
                 bSingleModule = True
             Else : bSingleModule = False
             End If
@@ -119,7 +119,7 @@ Partial Public Class mdiBusinessSuite2
 
                 bProgramReady = False
 
-                With CLS_NEBULA
+                With clsNebula
 
                     Dim objfrmStatus As New frmStatus
 
@@ -149,8 +149,8 @@ Partial Public Class mdiBusinessSuite2
 
             Else
                 'Open Config
-                CONFIG_HASHTABLE = CLS_NEBULA.開二元檔至散列表(CONFIG_PATH, True)
-                PARAMETER_HASHTABLE = CLS_NEBULA.開二元檔至散列表(PARAMETER_PATH, True)
+                CONFIG_HASHTABLE = clsNebula.開二元檔至散列表(CONFIG_PATH, True)
+                PARAMETER_HASHTABLE = clsNebula.開二元檔至散列表(PARAMETER_PATH, True)
 
 
                 'Verify Registration Info
@@ -164,7 +164,7 @@ Partial Public Class mdiBusinessSuite2
                     Else
                         'Check Database Engine Installed?
 
-                        If CLS_NEBULA.檢已安裝場合_是視窗行政官(INSTANCE_NAME) Then
+                        If clsNebula.檢已安裝場合_是視窗行政官(INSTANCE_NAME) Then
 
                             If PRODUCT_VERSION > CInt(CONFIG_HASHTABLE("VerValue")) Then
 
@@ -186,14 +186,14 @@ Partial Public Class mdiBusinessSuite2
 
                                     If .UpdateSuccess Then
                                         'Version No
-                                        CLS_NEBULA.維散列表(CONFIG_HASHTABLE, "Version", VERSION_NO)
+                                        clsNebula.維散列表(CONFIG_HASHTABLE, "Version", VERSION_NO)
                                         'Version Value
-                                        CLS_NEBULA.維散列表(CONFIG_HASHTABLE, "VerValue", PRODUCT_VERSION.ToString)
+                                        clsNebula.維散列表(CONFIG_HASHTABLE, "VerValue", PRODUCT_VERSION.ToString)
                                         'SQL Server Version
-                                        CLS_NEBULA.維散列表(CONFIG_HASHTABLE, "SQL Server", "2008")
+                                        clsNebula.維散列表(CONFIG_HASHTABLE, "SQL Server", "2008")
 
                                         sbrUpdateConfiguration()
-                                        CLS_NEBULA.存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
+                                        clsNebula.存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
 
                                         MsgBox("Database successfully updated.")
 
@@ -208,7 +208,7 @@ Partial Public Class mdiBusinessSuite2
                             Else
                                 If CBool(CONFIG_HASHTABLE("Database Attached")) = False Then
                                     sbrUpdateConfiguration()
-                                    CLS_NEBULA.存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
+                                    clsNebula.存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
                                 End If
 
                                 bProgramReady = True
@@ -220,7 +220,7 @@ Partial Public Class mdiBusinessSuite2
 
                                 MsgBox("Database Engine not found.", MsgBoxStyle.Critical, "Verify Database Engine")
                                 'Update config file
-                                With CLS_NEBULA
+                                With clsNebula
                                     .維散列表(CONFIG_HASHTABLE, "Client", "True")
                                     .維散列表(CONFIG_HASHTABLE, "Database Engine Installed", "False")
                                     .維散列表(CONFIG_HASHTABLE, "Demo", "False")
@@ -240,11 +240,11 @@ Partial Public Class mdiBusinessSuite2
                     bProgramReady = False
 
                     'Remove Config File
-                    CLS_NEBULA.檢增文件夾(EAGLE_PROGRAM_DIRECTORY & "Removed\", False)
+                    clsNebula.檢增文件夾(EAGLE_PROGRAM_DIRECTORY & "Removed\", False)
                     mbrOkCancel = MsgBox("Configuration file unmatch, system will create a new configuration file to replace present file.", MsgBoxStyle.OkCancel, "Configuration")
 
                     If mbrOkCancel = MsgBoxResult.Ok Then
-                        With CLS_NEBULA
+                        With clsNebula
                             .檢移和取代文件(EAGLE_PROGRAM_DIRECTORY & "Config.bin", EAGLE_PROGRAM_DIRECTORY & "Removed\Config.bin", True)
 
                             CONFIG_HASHTABLE = clsEagle.創散列表_結構(SystemInformation.ComputerName, INSTANCE_NAME, DATABASE)
@@ -289,7 +289,7 @@ Partial Public Class mdiBusinessSuite2
 
     Private Sub mdiBusinessSuite_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If LOGIN_PERSON_ID > 0 Then
-            clsEagle.改人物_在線(LOGIN_PERSON_ID, False, ePOP.NONE)
+            clsEagle.改人物_在線(LOGIN_PERSON_ID, False, EagleClass.ePOP.NONE)
         End If
     End Sub
 
@@ -338,7 +338,7 @@ Partial Public Class mdiBusinessSuite2
                 pnlOrganizationName.Text = "Organization: "
             Else
                 If LOCAL_ADMIN = False Then
-                    clsEagle.改人物_在線(LOGIN_PERSON_ID, False, ePOP.NONE)
+                    clsEagle.改人物_在線(LOGIN_PERSON_ID, False, EagleClass.ePOP.NONE)
                 End If
                 pnlUserName.Text = clsEagle.譯句子("User Name: ")
                 pnlOrganizationName.Text = clsEagle.譯句子("Organization: ")
@@ -363,7 +363,7 @@ Partial Public Class mdiBusinessSuite2
 
         Dim frm As New frmLogin
 
-        With CLS_NEBULA
+        With clsNebula
 
             frm.Icon = Icon
 
@@ -400,7 +400,7 @@ Partial Public Class mdiBusinessSuite2
                         CURRENCY_ID = clsEagle.取證_依證(eTable.ORGANIZATION, ORGANIZATION_ID, 0, eGetInteger.CURRENCY_ID)
 
                         If frm.txtComputer.Text.Trim <> "DEVPC01.example" Then
-                            clsEagle.維設備(CONFIG_HASHTABLE("UUID"), CONFIG_HASHTABLE("ProcessorID"), CONFIG_HASHTABLE("Install Date"), ePOP.ALL)
+                            clsEagle.維設備(CONFIG_HASHTABLE("UUID"), CONFIG_HASHTABLE("ProcessorID"), CONFIG_HASHTABLE("Install Date"), EagleClass.ePOP.ALL)
                             If CStr(CONFIG_HASHTABLE("License")) = "Trial" Then
                                 clsEagle.讀設備(CONFIG_HASHTABLE("UUID"), CONFIG_HASHTABLE("ProcessorID"))
 
@@ -431,7 +431,7 @@ Partial Public Class mdiBusinessSuite2
                             sOrganizationName = clsEagle.譯句子("General")
                             pnlUserName.Text = clsEagle.譯句子("User Name: Administrator")
                         Else
-                            clsEagle.改人物_在線(LOGIN_PERSON_ID, True, ePOP.NONE)
+                            clsEagle.改人物_在線(LOGIN_PERSON_ID, True, EagleClass.ePOP.NONE)
                             sOrganizationName = clsEagle.取字串_依證(eTable.ORGANIZATION, ORGANIZATION_ID, eGetString.COMPANY_NAME_BRANCH)
                             pnlUserName.Text = clsEagle.譯句子("User Name: ") & frm.rsFullName
                         End If
@@ -485,13 +485,13 @@ Partial Public Class mdiBusinessSuite2
         Dim arrString() As String, sData As String
 
         objfrmStatus.Show("Please wait while configuring the program...", "Status", 0)
-        sData = CLS_NEBULA.下載資料(DOMAIN & "/Register.aspx?ProductID=" & PRODUCT_ID & "&Version=" & PRODUCT_VERSION & "&ProcessorID=" & CStr(CONFIG_HASHTABLE("ProcessorID")) & "&UUID=" & CStr(CONFIG_HASHTABLE("UUID")) & "&Task=ObtainLicense", False)
+        sData = clsNebula.下載資料(DOMAIN & "/Register.aspx?ProductID=" & PRODUCT_ID & "&Version=" & PRODUCT_VERSION & "&ProcessorID=" & CStr(CONFIG_HASHTABLE("ProcessorID")) & "&UUID=" & CStr(CONFIG_HASHTABLE("UUID")) & "&Task=ObtainLicense", False)
         arrString = sData.Split("|"c)
 
         If UBound(arrString) = 8 AndAlso CBool(arrString(0)) Then
-            With CLS_NEBULA
+            With clsNebula
                 If (CBool(arrString(6))) Then
-                    clsEagle.維設備_終止(CONFIG_HASHTABLE("UUID"), CONFIG_HASHTABLE("ProcessorID"), CBool(arrString(6)), ePOP.ALL)
+                    clsEagle.維設備_終止(CONFIG_HASHTABLE("UUID"), CONFIG_HASHTABLE("ProcessorID"), CBool(arrString(6)), EagleClass.ePOP.ALL)
                     .維散列表(CONFIG_HASHTABLE, "License", "Cancelled")
                     .存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
                 End If
