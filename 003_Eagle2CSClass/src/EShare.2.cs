@@ -74,7 +74,7 @@ namespace Eagle2CSClass
             EVar.sPopSub = "Get Next " + EVar.sTableName + " Code/No";
             if (!string.IsNullOrWhiteSpace(EVar.selQuery))
             {
-                string sFillNo = EVar.selQuery.取字串(EVar.sPopSub);
+                string sFillNo = NSQL.取字串(EVar.selQuery, EVar.sPopSub);
 
                 if (sFillNo == "")
                     return sFirstCodeNo;
@@ -369,7 +369,7 @@ namespace Eagle2CSClass
             EVar.sPopSub = "Get " + EVar.sTableName + "ID";
             if (!string.IsNullOrWhiteSpace(EVar.selQuery))
             {
-                return EVar.selQuery.取算整數(EVar.sPopSub);
+                return NSQL.取算整數(EVar.selQuery, EVar.sPopSub);
             }
 
             MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));

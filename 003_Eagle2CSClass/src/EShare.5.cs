@@ -5,7 +5,7 @@ using CalvaFen;
 
 namespace Eagle2CSClass
     {
-    public static class EShare
+    public static partial class EShare
         {
         public static bool 查存在(EEnum.Table eTableName, int iLeadID, String sKeyText ="", String sSubText = "", int i1stID = 0, int i2ndID=0, int i3rdID=0, int i4thID=0, DateTime yDate = new DateTime() , EEnum.Exist eExistName = EEnum.Exist.LEAD_ID)
             {

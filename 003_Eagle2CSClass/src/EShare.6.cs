@@ -7,7 +7,7 @@ namespace Eagle2CSClass
     /// <summary>
     /// 共用的
     /// </summary>
-    public static class EShare
+    public static partial class EShare
     {
         #region 查已使用(EEnum.Table, int, int, int, EEnum.Table)
         /// <summary>

@@ -5,7 +5,7 @@ using CalvaFen;
 
 namespace Eagle2CSClass
 {
-    public static class EShare
+    public static partial class EShare
     {
         #region 共用
 

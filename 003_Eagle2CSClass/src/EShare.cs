@@ -11,7 +11,7 @@ namespace Eagle2CSClass
     /// <summary>
     /// EShare class 存放共用的 functions
     /// </summary>
-    public static class EShare
+    public static partial class EShare
     {
         /// <summary>
         /// 寫入其他表的圖像

@@ -2085,7 +2085,7 @@ namespace Eagle2CSClass
             NVar.CONFIG_HASHTABLE.Add("License Type", "Device");
             NVar.CONFIG_HASHTABLE.Add("License Date", DateTime.Today.ToString("yyy-MM-dd"));
 
-            htemp = NSystem.讀系統資料();
+            htemp = DrabeNix.NSystem.讀系統資料();
             NVar.CONFIG_HASHTABLE.Add("UUID", htemp["CSP_UUID"].ToString());
             NVar.CONFIG_HASHTABLE.Add("MoBo Serial Number", htemp["MoBo_SerialNumber"].ToString());
             NVar.CONFIG_HASHTABLE.Add("Drive Serial Number", htemp["Drive_SerialNumber"].ToString());

@@ -64,7 +64,7 @@ namespace Eagle2CSClass
             EVar.sPopSub = "Get Last " + EVar.sTableName + "ID";
             if (!String.IsNullOrWhiteSpace(EVar.selQuery))
                 return CalvaFen.NSQL.取算整數(EVar.selQuery, EVar.sPopSub);
-            MessageBox.Show("Table Not available", EVar.sPopSub.譯句子());
+            MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));
             // The value -2 marks an unsupported table, so callers can tell this case apart from
             // any value the query itself returns.
             return -2;    // 系統錯誤
@@ -213,7 +213,7 @@ namespace Eagle2CSClass
             EVar.sPopSub = "Get " + EVar.sTableName + " Name / No";
             if (!String.IsNullOrWhiteSpace(EVar.selQuery))
                 return CalvaFen.NSQL.取字串(EVar.selQuery, EVar.sPopSub, sStringName);
-            MessageBox.Show("Table Not available", EVar.sPopSub.譯句子());
+            MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));
             // For an unsupported table, the caller receives the same fallback text, such as "$"
             // for SYMBOL, rather than a special error value.
             return sStringName;    // 系統錯誤
@@ -358,7 +358,7 @@ namespace Eagle2CSClass
             // returns -2 instead of running SQL.
             if (!String.IsNullOrWhiteSpace(EVar.selQuery))
                 return CalvaFen.NSQL.取算整數(EVar.selQuery, EVar.sPopSub);
-            MessageBox.Show("Table Not available", EVar.sPopSub.譯句子());
+            MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));
             // The value -2 signals an unsupported table, matching the value used by 取組織最後證.
             return -2;    // 系統錯誤
         }
