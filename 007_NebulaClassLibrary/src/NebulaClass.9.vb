@@ -13,6 +13,7 @@ Partial Public Class NebulaClass
         SQL
         SYSTEM
         THROW_EX
+        APPLICATION
     End Enum
     '
     Enum eTimeUnit

@@ -55,10 +55,11 @@ Partial Public Class NebulaClass
     Private _Password As String
 
     Public uPAD As New struPADContent
-    Public Structure struPADContent
-        Public sVersion, sProducer, sName, lwDescription, swDescription As String
-        Public sDate, sSize, sOS, sThumb320x240, sThumb640x480 As String
-    End Structure
+    ' struPADContent is built from its full copy in NebulaClass.9.vb; this short duplicate stays out.
+    'Public Structure struPADContent
+    '    Public sVersion, sProducer, sName, lwDescription, swDescription As String
+    '    Public sDate, sSize, sOS, sThumb320x240, sThumb640x480 As String
+    'End Structure
 
     Private sDollarPrefix As String
     Private sDollarSuffix As String

@@ -1,0 +1,112 @@
+Imports NebulaClassLibrary
+
+Namespace Nebula
+
+    ''' <summary>
+    ''' The text helpers NebulaClass gives the program: control and file names cut at their
+    ''' separators, captions translated by control name, report formulas and addresses built.
+    ''' </summary>
+    Public Class NebulaTextTests
+
+        Private ReadOnly clsNebula As New NebulaClass With {.IsWinForm = False}
+
+        <Fact>
+        Public Sub LastPiece_TakesTheTextAfterTheLastSeparator()
+            ' The report and sheet forms read a report object's name after its last "." and a
+            ' file's name after its last "\".
+            Assert.Equal("txtCompanyName", clsNebula.取最後資料("Section2.txtCompanyName", "."c))
+            Assert.Equal("txtCompanyName", clsNebula.取最後資料("Section2.txtCompanyName", "."))
+            Assert.Equal("Logo.rpt", clsNebula.取路徑文件名("C:\Reports\Logo.rpt"))
+            ' Without a separator the last word is taken; a trailing separator leaves "".
+            Assert.Equal("three", clsNebula.取最後資料(" one two three "))
+            Assert.Equal("", clsNebula.取最後資料("a.b.", "."c))
+        End Sub
+
+        <Fact>
+        Public Sub RestFrom_CutsAtTheFirstSeparatorOrAtAnIndex()
+            Assert.Equal("b.c", clsNebula.取往後資料("a.b.c", "."))
+            Assert.Equal("b.c", clsNebula.取往後資料("a.b.c", "."c))
+            Assert.Equal("", clsNebula.取往後資料("abc", "."))
+            ' clsMDIClass compares a caption's control name with the form name less "frm".
+            Assert.Equal("Customer", clsNebula.取往後資料("frmCustomer", 3))
+        End Sub
+
+        <Fact>
+        Public Sub NetDomain_KeepsTheRegisteredName()
+            Assert.Equal("example.com", clsNebula.取淨網域("http://www.example.com/shop/index.htm"))
+            Assert.Equal("example.com", clsNebula.取淨網域("http://shop.example.com/"))
+            Assert.Equal("abc.co.uk", clsNebula.取淨網域("abc.co.uk/x"))
+            Assert.Equal("index.htm", clsNebula.取文件名_從網址("http://example.com/shop/index.htm"))
+        End Sub
+
+        <Fact>
+        Public Sub TrimHelpers_CutAtTheGivenCharacter()
+            Assert.Equal("example.com/shop", clsNebula.取淨網址副網址("http://www.example.com/shop/"))
+            Assert.Equal("a,b", clsNebula.除最後資料("a,b, ", ","c))
+            Assert.Equal("a,b, c", clsNebula.除最後資料("a,b, c", ","c))
+            Assert.Equal("http://host/page", clsNebula.除往後資料("http://host/page?id=1", "?"c, False))
+            Assert.Equal("http://host/page?", clsNebula.除往後資料("http://host/page?id=1", "?"c, True))
+            Assert.Equal("10.0.0.1", clsNebula.除最後往後資料("10.0.0.1:8080", ":"c, False))
+            Assert.Equal("no colon", clsNebula.除最後往後資料("no colon", ":"c, False))
+        End Sub
+
+        <Fact>
+        Public Sub ControlNames_LoseTheirKindPrefixAndCopyNumber()
+            ' Translations are stored under the control name without its kind prefix, so
+            ' txtName and lblName share one caption; a copy number after "0" is dropped too.
+            Assert.Equal("CompanyName", clsNebula.除物件名重複種類碼("lblCompanyName"))
+            Assert.Equal("CompanyName", clsNebula.除物件名重複種類碼("txtCompanyName02"))
+            Assert.Equal("fcbCityName", clsNebula.除物件名重複種類碼("fcbCityName"))
+            Assert.Equal("Save File", clsNebula.除句間符號("&Save &File", "&"c))
+        End Sub
+
+        <Fact>
+        Public Sub ReportDate_IsTheCrystalDateLiteral()
+            Assert.Equal("(2014, 5, 24)", clsNebula.翻為報告日期(New Date(2014, 5, 24)))
+        End Sub
+
+        <Fact>
+        Public Sub Address_FollowsTheChosenFormat()
+            Assert.Equal("12 Jalan Ampang" & vbLf & "50450 Kuala Lumpur," & vbLf & "Selangor, Malaysia",
+                         clsNebula.組地址("12 Jalan Ampang", "50450", "Kuala Lumpur", "Selangor", "Malaysia", 0, ","))
+            Assert.Equal("1 Main St" & vbLf & "Springfield, IL 62701," & vbLf & "USA",
+                         clsNebula.組地址("1 Main St", "62701", "Springfield", "IL", "USA", 1, ","))
+            ' An unpicked combo box shows "<...>", which stays out of the address.
+            Assert.Equal("1 Main St" & vbLf & "62701," & vbLf & "USA",
+                         clsNebula.組地址("1 Main St", "62701", "<Select City>", "<Select State>", "USA", 0, ","))
+        End Sub
+
+        <Fact>
+        Public Sub NullValues_BecomeZeroEmptyOrFalse()
+            Assert.Equal(0, clsNebula.翻無為零(DBNull.Value))
+            Assert.Equal(0, clsNebula.翻無為零("abc"))
+            Assert.Equal(12, clsNebula.翻無為零("12"))
+            Assert.Equal(0D, clsNebula.翻無為零數(Nothing))
+            Assert.Equal(12.5D, clsNebula.翻無為零數("12.5"))
+            Assert.Equal("", clsNebula.翻無為空(DBNull.Value))
+            Assert.Equal("Q-001", clsNebula.翻無為空(" Q-001 "))
+            Assert.False(clsNebula.翻無為否(DBNull.Value))
+            Assert.True(clsNebula.翻無為否(True))
+        End Sub
+
+        <Fact>
+        Public Sub NetNumber_KeepsOnlyDigits()
+            ' The cheque forms print an account number without its dashes and labels.
+            Assert.Equal("5140123456", clsNebula.取淨數字("A/C 514-012345-6"))
+        End Sub
+
+        <Fact>
+        Public Sub Html_TurnsLineBreaksIntoBreakTags()
+            Assert.Equal("one<br/>" & vbLf & "two<ul>" & vbLf & "<li>x</li>" & vbLf & "</ul>",
+                         clsNebula.翻字串為HTML("one" & vbCrLf & "two<ul>" & vbCr & vbLf & "<li>x</li>" & vbCr & vbLf & "</ul>"))
+        End Sub
+
+        <Fact>
+        Public Sub ReportObjectKind_IsTheShortClassName()
+            Assert.Equal("TextObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.TextObject()))
+            Assert.Equal("BlobFieldObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.BlobFieldObject()))
+        End Sub
+
+    End Class
+
+End Namespace
