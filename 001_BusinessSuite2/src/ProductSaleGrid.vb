@@ -931,6 +931,11 @@ Public Class ProductSaleGrid
         Yes = 1
     End Enum
 
+    Public Enum eFind
+        NoneOrBlank = -2
+        All = -3
+    End Enum
+
     Public Enum eGridStyle
         ProductSale_Auto = 0
         ProductSaleQuery_Auto = 1

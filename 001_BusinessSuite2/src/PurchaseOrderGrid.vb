@@ -10,7 +10,8 @@ Imports CrystalDecisions.Shared
 ''' </summary>
 Public Class PurchaseOrderGrid : Inherits DataGrid
 #Region "Variables for Searching and Sorting"
-
+    Private fsFindPurchaseInstID, fsFindORGANIZATION_ID, fsFindWarehouseOrgID, fsFindShipOrgID, fsFindBillOrgID As String
+    Private fsFindPurchaseNo, fsFindFieldID, fsFindSupplierID, fsFindMaterialID, fsFindPurchaseClear, fsFindPurchaseInstPrint As String
 #End Region
 
 #Region "Load Arrangement, Filter and Sort 13/10/2003"

@@ -1,6 +1,10 @@
 Partial Class frmAccount
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
 #Region " Windows Form Designer generated code "
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -1,6 +1,10 @@
 Partial Class frmChangeLabel
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     'Form 覆寫 Dispose 以清除元件清單。
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing AndAlso components IsNot Nothing Then

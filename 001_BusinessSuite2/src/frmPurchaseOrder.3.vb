@@ -58,6 +58,9 @@ Partial Public Class frmPurchaseOrder
         bMouseUpMaterialCost = True
         bMouseUpPurchaseOrder = False
     End Sub
+    Enum eRight
+        ReadAndWrite = 3
+    End Enum
     Private Sub sbrApplyConfig()
         'Configure The form in according to Config for this Suite
         If CONFIG_HASHTABLE.Item("FinanceTool2Lic") Then

@@ -1,6 +1,10 @@
 Partial Class frmPurchaseOrderQuery
 	Inherits System.Windows.Forms.Form
 
+	Public Sub New()
+		InitializeComponent()
+	End Sub
+
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
