@@ -21,13 +21,14 @@ namespace CalvaFen {
             Demo_LocalDB
         }
         public enum DB_TYPE {
-            SQL_Server, LocalDB, SQLite
+            SQL_Server, LocalDB, SQLite,
+            SQLITE = SQLite, SQLSERVER = SQL_Server, SQL_SERVER = SQL_Server, MSSQL = SQL_Server, SQLExpress = SQL_Server, MYSQL
         }
         /// <summary>
         /// Three-way filter where All means no restriction.
         /// </summary>
         public enum BOOLEAN {
-            All, Yes, No
+            All, Yes, No, 不論 = All, 是 = Yes, 否 = No
         }
         public enum SQL_SERVER_VERSION {
             SQL2008, SQL2012, SQL2014, SQL2016
@@ -36,7 +37,8 @@ namespace CalvaFen {
             All,
             Minimum,
             Basic,
-            REPORT_ID
+            REPORT_ID,
+            NORMAL = All, ADDRESS, BARCODE
         }
         public enum OS {
             WIN95, NT4, WIN98, WINME,
@@ -50,7 +52,8 @@ namespace CalvaFen {
             ALL,
             NONE,
             EXCL_EXIST,
-            THROW_EX
+            THROW_EX,
+            空白, 硬報, 軟報, 靜默, ERROR, evError, OK, 無, 彈, Z_彈, SHOW, NO, HIDE, 顯示, 檢碼, NUMBER, OPTION, MSG_EXIST, LOG, MSG, SUB_LINE, Below
         }
         public enum TIME_UNIT {
             None,

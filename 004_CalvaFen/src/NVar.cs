@@ -198,18 +198,54 @@ namespace CalvaFen
         public static Hashtable htNumber_Cn;
         public static Hashtable htNumber_Tw;
 
+        // Web site and server settings read by DrabeNix and ObvoVikControl. IS_LOCAL_SERVER picks
+        // DIRECTORY_LOCAL_WEB over DIRECTORY_REMOTE_WEB (both end with a backslash).
+        public static bool IS_LOCAL_SERVER;
+        public static bool IS_MOBILE_DEVICE;
+        public static string DIRECTORY_LOCAL_WEB;
+        public static string DIRECTORY_REMOTE_WEB;
+        public static string DIRECTORY_DB_DUPLICATE_TO_SD;
+        public static string DIRECTORY_DB_DUPLICATE_TO_DISK;
+        public static string REQUEST_SCRIPT_NAME;
+        public static string DATABASE_CAPTION;
+        public static string WEBSERVER_CODE;
+        public static string HOST_COMPANY;
+        public static string URL_MAIL_SERVER;
+        public static string URL_ROOT_DOMAIN;
+        public static string SUBDOMAIN_NAME;
+        public static string SITE_NAME;
+        public static string SITE_CODE;
+        public static string FORMAT_PRICE = "n2";
+        public static DataSet dsData = new DataSet();
+        public static DataSet DATASET_TASK = new DataSet();
+
+        // Task switches that DrabeNix NSupport.讀工作 reads from Bin\Task.xml (TaskID 1 to 10).
+        // The defaults are the values it gives a switch whose TaskSet is empty.
+        public static bool TASK_SERVER_ACTIVE = true;
+        public static string TASK_SERVER_ACTIVE_DETAIL = "";
+        public static bool TASK_DESIGN_MODE;
+        public static bool TASK_HIDE_ADSENSE;
+        public static bool TASK_HIDE_INTEXT_ADS;
+        public static bool TASK_DISABLE_STATISTIC;
+        public static bool TASK_DISABLE_SUBMIT;
+        public static string TASK_DISABLE_SUBMIT_DETAIL = "";
+        public static bool TASK_DISABLE_ANALYSIS;
+        public static bool TASK_HIDE_AFFILIATE = true;
+        public static bool TASK_DISABLE_UNBLOCK;
+        public static bool TASK_DISABLE_RECORD;
+
         /// <summary>
         /// Sets the type, alias, folders and SQL clause fragments for the chosen engine. Set
         /// DATABASE_NAME first, because it is read at the end.
         /// </summary>
         public static void 讀設資料庫登入(NEnum.DB_ENGINE eDBServer)
         {
-            // Plain, Melvato_ and Demo_ variants of an engine map to the same type. An engine not
+            // Plain, Nebula_ and Demo_ variants of an engine map to the same type. An engine not
             // listed here leaves ENUM_DATABASE_TYPE and the folders unchanged.
             switch (eDBServer)
             {
                 case NEnum.DB_ENGINE.SQLServer:
-                case NEnum.DB_ENGINE.Melvato_SQLServer:
+                case NEnum.DB_ENGINE.Nebula_SQLServer:
                 case NEnum.DB_ENGINE.Demo_SQLServer:
                     ENUM_DATABASE_TYPE = NEnum.DB_TYPE.SQL_Server;
                     DATABASE_ALIAS = "SQL Server";
@@ -235,7 +271,7 @@ namespace CalvaFen
                     DIRECTORY_DATABASE = DIRECTORY_BIN;
                     break;
                 case NEnum.DB_ENGINE.SQLite:
-                case NEnum.DB_ENGINE.Melvato_SQLite:
+                case NEnum.DB_ENGINE.Nebula_SQLite:
                 case NEnum.DB_ENGINE.Demo_SQLite:
                     ENUM_DATABASE_TYPE = NEnum.DB_TYPE.SQLite;
                     DATABASE_ALIAS = "SQLite";

@@ -103,7 +103,8 @@ namespace DrabeNix
             Demo_SQLServer,
             LocalDB,
             Website_SQLite,
-            MochaHost_SQLite
+            MochaHost_SQLite,
+            Access
         }
 
         public enum UPDATE

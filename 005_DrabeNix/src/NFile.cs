@@ -10,6 +10,8 @@ using System.Text.RegularExpressions;
 using System.Collections;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Security.AccessControl;
+using NVar = CalvaFen.NVar;
+using NConvert = CalvaFen.NConvert;
 
 namespace DrabeNix
 {

@@ -5,6 +5,8 @@ using System.IO;
 using System.ComponentModel;
 using System.Web;
 using System.Security.Cryptography;
+using NVar = CalvaFen.NVar;
+using NConvert = CalvaFen.NConvert;
 
     namespace DrabeNix
     {

@@ -6,6 +6,8 @@ using System.Security.Cryptography;
 using System.Windows.Forms;   //MessageBox
 using System.Drawing;  //需參照 system.drawing.dll
 using System.Data;            //需參照 System.Data.dll
+using NVar = CalvaFen.NVar;
+using NConvert = CalvaFen.NConvert;
 
 namespace DrabeNix
 {

@@ -5,6 +5,7 @@ using System.Text.RegularExpressions;  //Regex
 using System.Windows.Forms;   //MessageBox
 using System.Security.Principal;
 using System.Collections;
+using NVar = CalvaFen.NVar;
 
 namespace DrabeNix
 {
@@ -185,7 +186,7 @@ namespace DrabeNix
                         catch (Exception ex)
                         {
                               if (bPopMessage == (Boolean)true) MessageBox.Show(ex.Message, "Get UUID", MessageBoxButtons.OK, MessageBoxIcon.Error);
-                              else DrabeNix.NVar.ERROR_MESSAGE = "Get UUID - " + ex.Message;
+                              else NVar.ERROR_MESSAGE = "Get UUID - " + ex.Message;
                               return uuid;
 
                         }
@@ -227,7 +228,7 @@ namespace DrabeNix
                         catch (Exception ex)
                         {
                               if (bPopMessage == (Boolean)true) MessageBox.Show(ex.Message, "Get ProcessorID", MessageBoxButtons.OK, MessageBoxIcon.Error);
-                              else DrabeNix.NVar.ERROR_MESSAGE = "Get ProcessorID - " + ex.Message;
+                              else NVar.ERROR_MESSAGE = "Get ProcessorID - " + ex.Message;
                               return cpuID;
                         }
 

@@ -59,7 +59,7 @@ namespace DrabeNix
             /// Cuts the string at the first cCharater. bAfterCharacter true keeps the character, so
             /// ("key=val", '=', true) gives "key=", and false gives "key". The result is trimmed.
             /// </summary>
-            public static string 除往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter)
+            public static string 除往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
                   int j = 0;
@@ -83,7 +83,7 @@ namespace DrabeNix
             /// <summary>
             /// Same as 除往後資料 but cuts at the last occurrence. ("a/b/c", '/', false) gives "a/b".
             /// </summary>
-            public static string 除最後往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter)
+            public static string 除最後往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
                   int j = 0;

@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.Text.RegularExpressions;
+using NVar = CalvaFen.NVar;
 
 namespace DrabeNix
 {
