@@ -7,7 +7,8 @@ CREATE VIEW vAccountTypeWithAccount
 AS
 SELECT DISTINCT 
     ISNULL(a0.AccountTypeID, 0) AS AccountTypeID,
-    ISNULL(a1.AccountTypeName, N'') AS AccountTypeName
+    ISNULL(a1.AccountTypeName, N'') AS AccountTypeName,
+    ISNULL(a0.DisconAccount, 0) AS DisconAccount
 FROM Account a0
     LEFT JOIN AccountType a1 ON a1.AccountTypeID = a0.AccountTypeID
 GO
@@ -22,7 +23,8 @@ SELECT DISTINCT
     ISNULL(ISNULL(a1.AccountCode, N'') + N' ' + ISNULL(a1.AccountNo, N''), N'') AS AccountCodeNo,
     ISNULL(ISNULL(a1.AccountName, N'') + N' (' + ISNULL(a1.AccountNo, N'') + N')', N'') AS AccountNameNo,
     ISNULL(ISNULL(a2.CompanyCode, N'') + N' ' + ISNULL(a1.AccountName, N'') + N' (' + ISNULL(a1.AccountNo, N'') + N')', N'') AS CompanyCodeAccountNameNo,
-    ISNULL(ISNULL(a2.CompanyCode, N'') + N' ' + ISNULL(a1.AccountNo, N''), N'') AS CompanyCodeAccountNo
+    ISNULL(ISNULL(a2.CompanyCode, N'') + N' ' + ISNULL(a1.AccountNo, N''), N'') AS CompanyCodeAccountNo,
+    ISNULL(a1.DisconAccount, 0) AS DisconAccount
 FROM Transact a0
     LEFT JOIN Account a1 ON a1.AccountID = a0.AccountID
     LEFT JOIN Company a2 ON a2.CompanyID = a0.CompanyID
@@ -61,11 +63,11 @@ SELECT
     ISNULL(a4.DisconCustomer, 0) AS DisconCustomer,
     ISNULL(a5.DisconOrganization, 0) AS DisconOrganization,
     ISNULL(a0.DisconAccount, 0) AS DisconAccount,
-    ISNULL(a2.BankID, 0) AS BankID,
-    ISNULL(a4.CustomerID, 0) AS CustomerID,
-    ISNULL(a5.CompanyID, 0) AS OrganizationComID,
+    a2.BankID AS BankID,
+    a4.CustomerID AS CustomerID,
+    a5.CompanyID AS OrganizationComID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
-    ISNULL(a3.SupplierID, 0) AS SupplierID,
+    a3.SupplierID AS SupplierID,
     ISNULL(ISNULL(a0.AccountCode, N'') + N' ' + ISNULL(a0.AccountNo, N''), N'') AS AccountCodeNo,
     ISNULL(ISNULL(a0.AccountName, N'') + N' (' + ISNULL(a0.AccountNo, N'') + N')', N'') AS AccountNameNo,
     ISNULL(ISNULL(a1.CompanyCode, N'') + N' ' + ISNULL(a0.AccountName, N'') + N' (' + ISNULL(a0.AccountNo, N'') + N')', N'') AS CompanyCodeAccountNameNo
@@ -133,9 +135,18 @@ CREATE VIEW vCategoryWithItem
 AS
 SELECT DISTINCT 
     ISNULL(a0.CategoryID, 0) AS CategoryID,
-    ISNULL(a1.CategoryName, N'') AS CategoryName
+    a2.ItemID AS MaterialItmID,
+    ISNULL(a2.OrganizationID, 0) AS MaterialOrgID,
+    a3.ItemID AS ProductItmID,
+    ISNULL(a3.OrganizationID, 0) AS ProductOrgID,
+    ISNULL(a1.CategoryName, N'') AS CategoryName,
+    ISNULL(a0.DisconItem, 0) AS DisconItem,
+    a2.DisconMaterial AS DisconMaterial,
+    a3.DisconProduct AS DisconProduct
 FROM Item a0
     LEFT JOIN Category a1 ON a1.CategoryID = a0.CategoryID
+    LEFT JOIN Material a2 ON a2.ItemID = a0.ItemID
+    LEFT JOIN Product a3 ON a3.ItemID = a0.ItemID
 GO
 
 CREATE VIEW vCommunication_Unuse
@@ -160,10 +171,10 @@ CREATE VIEW vCompany_Bank_Supplier_Customer_Organization
 AS
 SELECT 
     ISNULL(a0.CompanyID, 0) AS CompanyID,
-    ISNULL(a1.DisconBank, 0) AS DisconBank,
-    ISNULL(a3.DisconCustomer, 0) AS DisconCustomer,
-    ISNULL(a4.DisconOrganization, 0) AS DisconOrganization,
-    ISNULL(a2.DisconSupplier, 0) AS DisconSupplier
+    a1.DisconBank AS DisconBank,
+    a3.DisconCustomer AS DisconCustomer,
+    a4.DisconOrganization AS DisconOrganization,
+    a2.DisconSupplier AS DisconSupplier
 FROM Company a0
     LEFT JOIN Bank a1 ON a1.CompanyID = a0.CompanyID
     LEFT JOIN Supplier a2 ON a2.CompanyID = a0.CompanyID
@@ -199,14 +210,18 @@ SELECT
     ISNULL(a1.MailAddress, N'') AS MailAddress,
     ISNULL(a1.AddressFormat, 0) AS AddressFormat,
     ISNULL(a0.DisconCompany, 0) AS DisconCompany,
-    ISNULL(a2.BankID, 0) AS BankID,
-    ISNULL(a2.OrganizationID, 0) AS BankOrgID,
-    ISNULL(a4.CustomerID, 0) AS CustomerID,
-    ISNULL(a4.OrganizationID, 0) AS CustomerOrgID,
-    ISNULL(a5.OrganizationID, 0) AS OrganizationOrgID,
-    ISNULL(a3.SupplierID, 0) AS SupplierID,
-    ISNULL(a3.OrganizationID, 0) AS SupplierOrgID,
-    ISNULL(ISNULL(a0.CompanyName, N'') + N' (' + ISNULL(a0.RegistrationNo, N'') + N')', N'') AS CompanyNameRegistrationNo
+    a2.BankID AS BankID,
+    a2.OrganizationID AS BankOrgID,
+    a4.CustomerID AS CustomerID,
+    a4.OrganizationID AS CustomerOrgID,
+    a5.OrganizationID AS OrganizationOrgID,
+    a3.SupplierID AS SupplierID,
+    a3.OrganizationID AS SupplierOrgID,
+    ISNULL(ISNULL(a0.CompanyName, N'') + N' (' + ISNULL(a0.RegistrationNo, N'') + N')', N'') AS CompanyNameRegistrationNo,
+    a2.DisconBank AS DisconBank,
+    a4.DisconCustomer AS DisconCustomer,
+    a5.DisconOrganization AS DisconOrganization,
+    a3.DisconSupplier AS DisconSupplier
 FROM Company a0
     LEFT JOIN Communication a1 ON a1.CommunicationID = a0.CommunicationID
     LEFT JOIN Bank a2 ON a2.CompanyID = a0.CompanyID
@@ -221,18 +236,35 @@ GO
 CREATE VIEW vCountryWithCompany
 AS
 SELECT DISTINCT 
+    a3.BankID AS BankID,
+    a3.OrganizationID AS BankOrgID,
     ISNULL(a1.CountryID, 0) AS CountryID,
-    ISNULL(a2.CountryName, N'') AS CountryName
+    a5.CustomerID AS CustomerID,
+    a5.OrganizationID AS CustomerOrgID,
+    a6.OrganizationID AS OrganizationOrgID,
+    a4.SupplierID AS SupplierID,
+    a4.OrganizationID AS SupplierOrgID,
+    ISNULL(a2.CountryName, N'') AS CountryName,
+    a3.DisconBank AS DisconBank,
+    ISNULL(a0.DisconCompany, 0) AS DisconCompany,
+    a5.DisconCustomer AS DisconCustomer,
+    a6.DisconOrganization AS DisconOrganization,
+    a4.DisconSupplier AS DisconSupplier
 FROM Company a0
     LEFT JOIN Communication a1 ON a1.CommunicationID = a0.CommunicationID
     LEFT JOIN Country a2 ON a2.CountryID = a1.CountryID
+    LEFT JOIN Bank a3 ON a3.CompanyID = a0.CompanyID
+    LEFT JOIN Supplier a4 ON a4.CompanyID = a0.CompanyID
+    LEFT JOIN Customer a5 ON a5.CompanyID = a0.CompanyID
+    LEFT JOIN Organization a6 ON a6.CompanyID = a0.CompanyID
 GO
 
 CREATE VIEW vCountryWithEmployee
 AS
 SELECT DISTINCT 
     ISNULL(a2.CountryID, 0) AS CountryID,
-    ISNULL(a3.CountryName, N'') AS CountryName
+    ISNULL(a3.CountryName, N'') AS CountryName,
+    a0.DisconEmployee AS DisconEmployee
 FROM Employee a0
     LEFT JOIN Organization a1 ON a1.OrganizationID = a0.OrganizationID
     LEFT JOIN Currency a2 ON a2.CurrencyID = a1.CurrencyID
@@ -242,11 +274,21 @@ GO
 CREATE VIEW vCountryWithPerson
 AS
 SELECT DISTINCT 
+    a5.OrganizationID AS BankOrgID,
     ISNULL(a1.CountryID, 0) AS CountryID,
-    ISNULL(a2.CountryName, N'') AS CountryName
+    a7.OrganizationID AS CustomerOrgID,
+    a4.OrganizationID AS EmployeeOrgID,
+    a6.OrganizationID AS SupplierOrgID,
+    ISNULL(a2.CountryName, N'') AS CountryName,
+    ISNULL(a0.DisconPerson, 0) AS DisconPerson
 FROM Person a0
     LEFT JOIN Communication a1 ON a1.CommunicationID = a0.CommunicationID
     LEFT JOIN Country a2 ON a2.CountryID = a1.CountryID
+    LEFT JOIN Incharge a3 ON a3.PersonID = a0.PersonID
+    LEFT JOIN Employee a4 ON a4.PersonID = a0.PersonID
+    LEFT JOIN Bank a5 ON a5.CompanyID = a3.CompanyID
+    LEFT JOIN Supplier a6 ON a6.CompanyID = a3.CompanyID
+    LEFT JOIN Customer a7 ON a7.CompanyID = a3.CompanyID
 GO
 
 CREATE VIEW vCurrency_Forex
@@ -286,7 +328,7 @@ SELECT
     ISNULL(a0.CollectionDone, 0) AS CollectionDone,
     ISNULL(a3.FieldID, 0) AS FieldID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
-    ISNULL(a0.InvoiceInstPrint, 0) AS InvoiceInstPrint
+    a0.InvoiceInstPrint AS InvoiceInstPrint
 FROM CustomerInvoiceInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Currency a2 ON a2.CurrencyID = a1.CurrencyID
@@ -330,7 +372,7 @@ SELECT
     ISNULL(a1.InvoiceDone, 0) AS InvoiceDone,
     ISNULL(a3.InvoiceAfterInstClear, 0) AS InvoiceAfterInstClear,
     ISNULL(a3.OrderInstClear, 0) AS OrderInstClear,
-    ISNULL(a3.CustomerID, 0) AS CustomerID,
+    a3.CustomerID AS CustomerID,
     ISNULL(a13.FieldID, 0) AS FieldID,
     ISNULL(a3.PaymentID, 0) AS PaymentID,
     ISNULL(a5.InvoiceInstPrint, 0) AS InvoicePrint
@@ -353,8 +395,9 @@ GO
 CREATE VIEW vCustomerOrderInstruction_CollectionDone
 AS
 SELECT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a0.OrderInstID, 0) AS OrderInstID,
+    CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.CollectionDone = 1) THEN 1 ELSE 0 END AS bit) AS CollectionDone,
     ISNULL(a0.OrderNo, N'') AS OrderNo
 FROM CustomerOrderInstruction a0
 GO
@@ -362,12 +405,13 @@ GO
 CREATE VIEW vCustomerOrderInstruction_InstInvoiceDone
 AS
 SELECT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a0.InvoiceCusID, 0) AS InvoiceCusID,
     ISNULL(a0.OrderInstID, 0) AS OrderInstID,
     ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN DeliveryOrderInstruction di ON di.DeliveryInstID = d.DeliveryInstID WHERE co.OrderInstID = a0.OrderInstID AND di.InstInvoiceDone = 1) THEN 1 ELSE 0 END AS bit), 0) AS InstInvoiceDone,
     ISNULL(a0.InvoiceAfterInstClear, 0) AS InvoiceAfterInstClear,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit), 0) AS InvoiceInstPrint,
+    CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS InvoiceInstPrint,
+    a0.OrderDate AS OrderDate,
     ISNULL(a0.OrderInstClear, 0) AS OrderInstClear,
     ISNULL(a0.OrderNo, N'') AS OrderNo
 FROM CustomerOrderInstruction a0
@@ -376,9 +420,9 @@ GO
 CREATE VIEW vCustomerOrderInstruction_InvoiceInstPrint
 AS
 SELECT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a0.OrderInstID, 0) AS OrderInstID,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit), 0) AS InvoiceInstPrint,
+    CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS InvoiceInstPrint,
     ISNULL(a0.OrderInstClear, 0) AS OrderInstClear,
     ISNULL(a0.OrderInstPrint, 0) AS OrderInstPrint,
     ISNULL(a0.OrderNo, N'') AS OrderNo
@@ -457,7 +501,7 @@ SELECT
     ISNULL(a7.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a2.DeliveryCusID, 0) AS DeliveryCusID,
     ISNULL(a5.FieldID, 0) AS FieldID,
-    ISNULL(a2.OrganizationID, 0) AS ProductStoreOrgID,
+    a2.OrganizationID AS ProductStoreOrgID,
     ISNULL(a2.OrderSurcharge, 0) AS OrderSurcharge,
     ISNULL((a0.OrderPrice + a0.OrderFee) * (1 + a0.OrderCharge) * a0.OrderQuantity * (1 + a3.OfferTax + a3.OfferGST), 0) AS OrderTaxedSum
 FROM CustomerOrder a0
@@ -475,35 +519,44 @@ GO
 CREATE VIEW vCustomerWithDelivery
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    a0.CustomerID AS CustomerID,
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.DeliveryInstPrint AS DeliveryInstPrint,
+    ISNULL(a2.InvoiceDone, 0) AS InvoiceDone
 FROM DeliveryOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN DeliveryOrder a2 ON a2.DeliveryInstID = a0.DeliveryInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vCustomerWithDeliveryUnCollect
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(a0.DeliveryInstPrint, 0) AS DeliveryInstPrint
+    a0.CustomerID AS CustomerID,
+    ISNULL(a5.FieldID, 0) AS FieldID,
+    a4.CollectionDone AS CollectionDone,
+    ISNULL(a5.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.DeliveryInstPrint AS DeliveryInstPrint
 FROM DeliveryOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN DeliveryOrder a2 ON a2.DeliveryInstID = a0.DeliveryInstID
+    LEFT JOIN CustomerInvoice a3 ON a3.DeliveryID = a2.DeliveryID
+    LEFT JOIN CustomerInvoiceInstruction a4 ON a4.InvoiceInstID = a3.InvoiceInstID
+    LEFT JOIN Company a5 ON a5.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vCustomerWithInvoice
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.FieldID, 0) AS FieldID,
+    a0.CollectionDone AS CollectionDone,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.InvoiceInstPrint AS InvoiceInstPrint
 FROM CustomerInvoiceInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -512,10 +565,12 @@ GO
 CREATE VIEW vCustomerWithOffer
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.FieldID, 0) AS FieldID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.OfferDate AS OfferDate,
+    a0.OfferWETill AS OfferWETill
 FROM Offer a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -524,10 +579,11 @@ GO
 CREATE VIEW vCustomerWithOfferOrder
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.FieldID, 0) AS FieldID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.OfferDate AS OfferDate,
     a0.OfferWETill AS OfferWETill,
     ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM UnitPrice up INNER JOIN CustomerOrder co ON co.PriceID = up.PriceID INNER JOIN CustomerOrderInstruction coi ON coi.OrderInstID = co.OrderInstID WHERE up.OfferID = a0.OfferID AND coi.OrderInstClear = 1) THEN 1 ELSE 0 END AS bit), 0) AS OrderInstClear
 FROM Offer a0
@@ -538,23 +594,26 @@ GO
 CREATE VIEW vCustomerWithOrder
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    a0.CustomerID AS CustomerID,
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a2.OrderClear, 0) AS OrderClear,
+    ISNULL(a0.OrderInstPrint, 0) AS OrderInstPrint
 FROM CustomerOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN CustomerOrder a2 ON a2.OrderInstID = a0.OrderInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vCustomerWithOrderUnPrint
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.FieldID, 0) AS FieldID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN DeliveryOrderInstruction di ON di.DeliveryInstID = d.DeliveryInstID WHERE co.OrderInstID = a0.OrderInstID AND di.DeliveryInstPrint = 1) THEN 1 ELSE 0 END AS bit), 0) AS DeliveryInstPrint,
+    CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN DeliveryOrderInstruction di ON di.DeliveryInstID = d.DeliveryInstID WHERE co.OrderInstID = a0.OrderInstID AND di.DeliveryInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS DeliveryInstPrint,
     ISNULL(a0.OrderInstClear, 0) AS OrderInstClear
 FROM CustomerOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
@@ -564,10 +623,12 @@ GO
 CREATE VIEW vCustomerWithSale
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.FieldID, 0) AS FieldID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a0.SaleCollectionDone, 0) AS SaleCollectionDone,
+    ISNULL(a0.SaleInstPrint, 0) AS SaleInstPrint
 FROM ProductSaleInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -620,10 +681,11 @@ GO
 CREATE VIEW vDeliveryOrderInstruction_InvoiceCusID
 AS
 SELECT DISTINCT 
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a0.DeliveryInstID, 0) AS DeliveryInstID,
     ISNULL(a3.InvoiceCusID, 0) AS InvoiceCusID,
-    ISNULL(a0.DeliveryInstPrint, 0) AS DeliveryInstPrint,
+    a0.DeliveryDate AS DeliveryDate,
+    a0.DeliveryInstPrint AS DeliveryInstPrint,
     ISNULL(a0.DeliveryNo, N'') AS DeliveryNo,
     ISNULL(a0.InstInvoiceDone, 0) AS InstInvoiceDone,
     ISNULL(a3.InvoiceAfterInstClear, 0) AS InvoiceAfterInstClear,
@@ -682,7 +744,7 @@ SELECT
     ISNULL(a8.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a11.FieldID, 0) AS FieldID,
     ISNULL(a0.InvoiceDone, 0) AS DeliveryClear,
-    ISNULL(a2.DeliveryInstPrint, 0) AS DeliveryInstPrint
+    a2.DeliveryInstPrint AS DeliveryInstPrint
 FROM DeliveryOrder a0
     LEFT JOIN CustomerOrder a1 ON a1.OrderID = a0.OrderID
     LEFT JOIN DeliveryOrderInstruction a2 ON a2.DeliveryInstID = a0.DeliveryInstID
@@ -713,7 +775,7 @@ SELECT
     ISNULL(a0.DeliveryQuantity, 0) AS DeliveryQuantity,
     ISNULL(a3.InvoiceAfterInstClear, 0) AS InvoiceAfterInstClear,
     ISNULL(a0.InvoiceDone, 0) AS InvoiceDone,
-    ISNULL(a6.InvoiceInstPrint, 0) AS InvoiceInstPrint,
+    a6.InvoiceInstPrint AS InvoiceInstPrint,
     ISNULL(a6.InvoiceInstReceived, 0) AS InvoiceInstReceived,
     ISNULL(a3.OrderInstClear, 0) AS OrderInstClear,
     ISNULL(a4.ProductTolerance, 0) AS ProductTolerance,
@@ -806,10 +868,26 @@ GO
 CREATE VIEW vFieldWithCompany
 AS
 SELECT DISTINCT 
+    a2.BankID AS BankID,
+    a2.OrganizationID AS BankOrgID,
+    a4.CustomerID AS CustomerID,
+    a4.OrganizationID AS CustomerOrgID,
     ISNULL(a0.FieldID, 0) AS FieldID,
+    a5.OrganizationID AS OrganizationOrgID,
+    a3.SupplierID AS SupplierID,
+    a3.OrganizationID AS SupplierOrgID,
+    a2.DisconBank AS DisconBank,
+    ISNULL(a0.DisconCompany, 0) AS DisconCompany,
+    a4.DisconCustomer AS DisconCustomer,
+    a5.DisconOrganization AS DisconOrganization,
+    a3.DisconSupplier AS DisconSupplier,
     ISNULL(a1.FieldName, N'') AS FieldName
 FROM Company a0
     LEFT JOIN Field a1 ON a1.FieldID = a0.FieldID
+    LEFT JOIN Bank a2 ON a2.CompanyID = a0.CompanyID
+    LEFT JOIN Supplier a3 ON a3.CompanyID = a0.CompanyID
+    LEFT JOIN Customer a4 ON a4.CompanyID = a0.CompanyID
+    LEFT JOIN Organization a5 ON a5.CompanyID = a0.CompanyID
 GO
 
 CREATE VIEW vForm
@@ -885,15 +963,15 @@ SELECT
     ISNULL(a0.BillInstID, 0) AS BillInstID,
     ISNULL(a9.BillOrgID, 0) AS BillOrgID,
     ISNULL(a0.BuyInstID, 0) AS BuyInstID,
-    ISNULL(a6.CustomerID, 0) AS CustomerID,
+    a6.CustomerID AS CustomerID,
     ISNULL(a0.InvoiceInstID, 0) AS InvoiceInstID,
     ISNULL(a6.OrganizationID, 0) AS InvoiceOrgID,
     ISNULL(a0.SaleInstID, 0) AS SaleInstID,
-    ISNULL(a5.SupplierID, 0) AS SupplierID,
-    ISNULL(a5.BillPaymentDone, 0) AS BillPaymentDone,
+    a5.SupplierID AS SupplierID,
+    a5.BillPaymentDone AS BillPaymentDone,
     a6.CollectionDate AS CollectionDate,
-    ISNULL(a6.CollectionDone, 0) AS CollectionDone,
-    ISNULL(a6.InvoiceInstPrint, 0) AS InvoiceInstPrint,
+    a6.CollectionDone AS CollectionDone,
+    a6.InvoiceInstPrint AS InvoiceInstPrint,
     a5.PaymentDate AS PaymentDate
 FROM Instalment a0
     LEFT JOIN Transact a1 ON a1.TransactID = a0.FromTransactID
@@ -915,8 +993,8 @@ SELECT
     ISNULL(a1.OrganizationID, 0) AS MaterialOrgID,
     ISNULL(a2.ProductID, 0) AS ProductID,
     ISNULL(a2.OrganizationID, 0) AS ProductOrgID,
-    ISNULL(a1.DisconMaterial, 0) AS DisconMaterial,
-    ISNULL(a2.DisconProduct, 0) AS DisconProduct
+    a1.DisconMaterial AS DisconMaterial,
+    a2.DisconProduct AS DisconProduct
 FROM Item a0
     LEFT JOIN Material a1 ON a1.ItemID = a0.ItemID
     LEFT JOIN Product a2 ON a2.ItemID = a0.ItemID
@@ -938,7 +1016,8 @@ SELECT
     a0.PositionWEFrom AS PositionWEFrom,
     a0.PositionWETill AS PositionWETill,
     ISNULL(a0.JobDescription, N'') AS JobDescription,
-    ISNULL(a0.OldPosition, 0) AS OldPosition
+    ISNULL(a0.OldPosition, 0) AS OldPosition,
+    a1.DisconEmployee AS DisconEmployee
 FROM JobPosition a0
     LEFT JOIN Employee a1 ON a1.EmployeeID = a0.EmployeeID
     LEFT JOIN Person a2 ON a2.PersonID = a1.PersonID
@@ -1008,20 +1087,25 @@ CREATE VIEW vMaterialDisposeNo
 AS
 SELECT 
     ISNULL(a0.DisposeInstID, 0) AS DisposeInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a1.BillDone, 0) AS BillDone,
+    a0.DisposeDate AS DisposeDate,
     ISNULL(a0.DisposeNo, N'') AS DisposeNo
 FROM MaterialDisposeInstruction a0
+    LEFT JOIN MaterialReceive a1 ON a1.DisposeInstID = a0.DisposeInstID
 GO
 
 CREATE VIEW vMaterialReceiveInstruction_BillPaymentDone
 AS
 SELECT DISTINCT 
+    ISNULL(a3.BillOrgID, 0) AS BillOrgID,
     ISNULL(a0.ReceiveInstID, 0) AS ReceiveInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a3.BillAfterInstClear, 0) AS BillAfterInstClear,
-    ISNULL(a5.BillPaymentDone, 0) AS BillPaymentDone,
+    a5.BillPaymentDone AS BillPaymentDone,
     ISNULL(a0.InstDiscrepancy, 0) AS InstDiscrepancy,
     ISNULL(a3.PurchaseInstClear, 0) AS PurchaseInstClear,
+    a0.ReceiveDate AS ReceiveDate,
     ISNULL(a0.ReceiveNo, N'') AS ReceiveNo
 FROM MaterialReceiveInstruction a0
     LEFT JOIN MaterialReceive a1 ON a1.ReceiveInstID = a0.ReceiveInstID
@@ -1147,18 +1231,25 @@ CREATE VIEW vMaterialReplaceNo
 AS
 SELECT 
     ISNULL(a0.ReplaceInstID, 0) AS ReplaceInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a1.BillDone, 0) AS BillDone,
+    a0.ReplaceDate AS ReplaceDate,
     ISNULL(a0.ReplaceNo, N'') AS ReplaceNo
 FROM MaterialReplaceInstruction a0
+    LEFT JOIN MaterialReceive a1 ON a1.ReplaceInstID = a0.ReplaceInstID
 GO
 
 CREATE VIEW vMaterialReturnNo
 AS
 SELECT 
     ISNULL(a0.ReturnInstID, 0) AS ReturnInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a1.BillDone, 0) AS BillDone,
+    a0.ReturnDate AS ReturnDate,
+    ISNULL(a0.ReturnInstPrint, 0) AS ReturnInstPrint,
     ISNULL(a0.ReturnNo, N'') AS ReturnNo
 FROM MaterialReturnInstruction a0
+    LEFT JOIN MaterialReceive a1 ON a1.ReturnInstID = a0.ReturnInstID
 GO
 
 CREATE VIEW vMaterial_Cost_Warehouse
@@ -1246,13 +1337,13 @@ CREATE VIEW vOffer_Price
 AS
 SELECT 
     ISNULL(a1.CurrencyID, 0) AS CurrencyID,
-    ISNULL(a0.CustomerID, 0) AS CustomerID,
+    a0.CustomerID AS CustomerID,
     ISNULL(a2.ItemID, 0) AS ItemID,
     ISNULL(a0.OfferID, 0) AS OfferID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a1.ProductID, 0) AS ProductID,
     ISNULL(a1.DeliveryIn, 0) AS DeliveryIn,
-    ISNULL(a2.DisconProduct, 0) AS DisconProduct,
+    a2.DisconProduct AS DisconProduct,
     a0.OfferDate AS OfferDate,
     a0.OfferWETill AS OfferWETill,
     ISNULL(a1.Price, 0) AS Price,
@@ -1338,16 +1429,16 @@ GO
 CREATE VIEW vPerson_Communication
 AS
 SELECT 
-    ISNULL(a4.OrganizationID, 0) AS BankOrgID,
+    a4.OrganizationID AS BankOrgID,
     ISNULL(a0.CommunicationID, 0) AS CommunicationID,
     ISNULL(a2.CompanyID, 0) AS CompanyID,
     ISNULL(a1.CountryID, 0) AS CountryID,
-    ISNULL(a6.OrganizationID, 0) AS CustomerOrgID,
-    ISNULL(a3.OrganizationID, 0) AS EmployeeOrgID,
+    a6.OrganizationID AS CustomerOrgID,
+    a3.OrganizationID AS EmployeeOrgID,
     ISNULL(a0.GenderID, 0) AS GenderID,
     ISNULL(a0.PersonID, 0) AS PersonID,
     ISNULL(a0.SaluteID, 0) AS SaluteID,
-    ISNULL(a5.OrganizationID, 0) AS SupplierOrgID,
+    a5.OrganizationID AS SupplierOrgID,
     ISNULL(a0.DisconPerson, 0) AS DisconPerson,
     ISNULL(a1.Email, N'') AS Email,
     ISNULL(a0.FullName, N'') AS FullName,
@@ -1368,17 +1459,25 @@ GO
 CREATE VIEW vPerson_Incharge_Employee
 AS
 SELECT 
-    ISNULL(a3.BankID, 0) AS BankID,
-    ISNULL(a3.OrganizationID, 0) AS BankOrgID,
-    ISNULL(a5.CustomerID, 0) AS CustomerID,
-    ISNULL(a5.OrganizationID, 0) AS CustomerOrgID,
-    ISNULL(a2.OrganizationID, 0) AS EmployeeOrgID,
-    ISNULL(a1.CompanyID, 0) AS InchargeComID,
-    ISNULL(a6.CompanyID, 0) AS OrganizationComID,
+    a3.BankID AS BankID,
+    a3.OrganizationID AS BankOrgID,
+    CASE WHEN a3.BankID IS NOT NULL THEN a1.PersonID END AS BankPerID,
+    a5.CustomerID AS CustomerID,
+    a5.OrganizationID AS CustomerOrgID,
+    CASE WHEN a5.CustomerID IS NOT NULL THEN a1.PersonID END AS CustomerPerID,
+    a2.OrganizationID AS EmployeeOrgID,
+    a2.PersonID AS EmployeePerID,
+    a1.CompanyID AS InchargeComID,
+    a6.CompanyID AS OrganizationComID,
     ISNULL(a0.PersonID, 0) AS PersonID,
-    ISNULL(a4.SupplierID, 0) AS SupplierID,
-    ISNULL(a4.OrganizationID, 0) AS SupplierOrgID,
-    ISNULL(a2.DisconEmployee, 0) AS DisconEmployee,
+    a4.SupplierID AS SupplierID,
+    a4.OrganizationID AS SupplierOrgID,
+    CASE WHEN a4.SupplierID IS NOT NULL THEN a1.PersonID END AS SupplierPerID,
+    a3.DisconBank AS DisconBank,
+    a5.DisconCustomer AS DisconCustomer,
+    a2.DisconEmployee AS DisconEmployee,
+    ISNULL(a0.DisconPerson, 0) AS DisconPerson,
+    a4.DisconSupplier AS DisconSupplier,
     ISNULL(a0.FullName, N'') AS FullName,
     ISNULL(ISNULL(a0.FullName, N'') + N' (' + ISNULL(a0.IdentityNo, N'') + N')', N'') AS FullNameIdentity,
     ISNULL(ISNULL(a0.FullName, N'') + N' ' + ISNULL(a7.SaluteName, N''), N'') AS FullNameSalute,
@@ -1434,7 +1533,7 @@ SELECT
     ISNULL(a1.OfferID, 0) AS OfferID,
     ISNULL(a0.ProductID, 0) AS ProductID,
     ISNULL(a0.ProductPageID, 0) AS ProductPageID,
-    ISNULL(a2.DisconProduct, 0) AS DisconProduct,
+    a2.DisconProduct AS DisconProduct,
     ISNULL(a0.ShowProduct, 0) AS ShowProduct
 FROM ProductPage a0
     LEFT JOIN UnitPrice a1 ON a1.ProductID = a0.ProductID
@@ -1637,8 +1736,8 @@ CREATE VIEW vPurchaseOrderInstruction_BillPaymentDone
 AS
 SELECT 
     ISNULL(a0.PurchaseInstID, 0) AS PurchaseInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit), 0) AS BillPaymentDone,
+    a0.SupplierID AS SupplierID,
+    CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit) AS BillPaymentDone,
     ISNULL(a0.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint,
     ISNULL(a0.PurchaseNo, N'') AS PurchaseNo
@@ -1648,10 +1747,12 @@ GO
 CREATE VIEW vPurchaseOrderInstruction_InstBillDone
 AS
 SELECT 
+    ISNULL(a0.BillOrgID, 0) AS BillOrgID,
     ISNULL(a0.PurchaseInstID, 0) AS PurchaseInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a0.BillAfterInstClear, 0) AS BillAfterInstClear,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit), 0) AS BillPaymentDone,
+    CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit) AS BillPaymentDone,
+    a0.PurchaseDate AS PurchaseDate,
     ISNULL(a0.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a0.PurchaseNo, N'') AS PurchaseNo
 FROM PurchaseOrderInstruction a0
@@ -1699,7 +1800,7 @@ SELECT
     ISNULL(a7.FieldID, 0) AS FieldID,
     ISNULL(a2.OrganizationID, 0) AS OrganizationID,
     ISNULL(a2.ShipOrgID, 0) AS ShipOrgID,
-    ISNULL(a2.OrganizationID, 0) AS WarehouseOrgID,
+    a2.OrganizationID AS WarehouseOrgID,
     ISNULL(a2.PurchaseInstPrint, 0) AS PurchaseInstPrint,
     ISNULL((a0.PurchaseCost + a0.PurchaseFee) * (1 + a0.PurchaseCharge) * a0.PurchaseQuantity * (1 + a5.QuoteTax + a5.QuoteGST), 0) AS PurchaseTaxedSum
 FROM PurchaseOrder a0
@@ -1749,10 +1850,10 @@ SELECT
     ISNULL(a1.MaterialID, 0) AS MaterialID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.QuoteID, 0) AS QuoteID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a1.Cost, 0) AS Cost,
     ISNULL(a1.CostNote, N'') AS CostNote,
-    ISNULL(a2.DisconMaterial, 0) AS DisconMaterial,
+    a2.DisconMaterial AS DisconMaterial,
     ISNULL(a1.MaterialCharge, 0) AS MaterialCharge,
     ISNULL(a1.MaterialFee, 0) AS MaterialFee,
     ISNULL(a1.MaterialMOQ, 0) AS MaterialMOQ,
@@ -1769,9 +1870,15 @@ CREATE VIEW vReceiveDiscrepancyNo
 AS
 SELECT 
     ISNULL(a0.DiscrepancyInstID, 0) AS DiscrepancyInstID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a0.DiscrepancyNo, N'') AS DiscrepancyNo
+    a0.SupplierID AS SupplierID,
+    a0.DiscrepancyDate AS DiscrepancyDate,
+    ISNULL(a0.DiscrepancyNo, N'') AS DiscrepancyNo,
+    ISNULL(a1.ToDebit, 0) AS ToDebit,
+    ISNULL(a1.ToDispose, 0) AS ToDispose,
+    ISNULL(a1.ToReplace, 0) AS ToReplace,
+    ISNULL(a1.ToReturn, 0) AS ToReturn
 FROM ReceiveDiscrepancyInstruction a0
+    LEFT JOIN MaterialReceive a1 ON a1.DiscrepancyInstID = a0.DiscrepancyInstID
 GO
 
 CREATE VIEW vReceiveDiscrepancy_PurchaseOrder
@@ -1995,9 +2102,12 @@ CREATE VIEW vSupplierWithBillDebit
 AS
 SELECT DISTINCT 
     ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
+    a0.BillPaymentDone AS BillPaymentDone,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a0.DebitInstPrint, 0) AS DebitInstPrint,
+    ISNULL(a0.DebitNo, N'') AS DebitNo
 FROM SupplierBillInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2007,7 +2117,8 @@ CREATE VIEW vSupplierWithBuy
 AS
 SELECT DISTINCT 
     ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a0.BuyPaymentDone, 0) AS BuyPaymentDone,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
 FROM MaterialBuyInstruction a0
@@ -2018,48 +2129,62 @@ GO
 CREATE VIEW vSupplierWithDiscrepancy
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a2.DiscrepancyClear, 0) AS DiscrepancyClear,
+    ISNULL(a2.ToDebit, 0) AS ToDebit,
+    ISNULL(a2.ToDispose, 0) AS ToDispose,
+    ISNULL(a2.ToReplace, 0) AS ToReplace,
+    ISNULL(a2.ToReturn, 0) AS ToReturn
 FROM ReceiveDiscrepancyInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN MaterialReceive a2 ON a2.DiscrepancyInstID = a0.DiscrepancyInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplierWithDiscrepancyUnPaid
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE mr.DiscrepancyInstID = a0.DiscrepancyInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit), 0) AS BillPaymentDone,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE mr.DiscrepancyInstID = a0.DiscrepancyInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit) AS BillPaymentDone,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a2.ToDebit, 0) AS ToDebit,
+    ISNULL(a2.ToDispose, 0) AS ToDispose,
+    ISNULL(a2.ToReplace, 0) AS ToReplace,
+    ISNULL(a2.ToReturn, 0) AS ToReturn
 FROM ReceiveDiscrepancyInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN MaterialReceive a2 ON a2.DiscrepancyInstID = a0.DiscrepancyInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplierWithPurchase
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a2.PurchaseClear, 0) AS PurchaseClear,
+    ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint
 FROM PurchaseOrderInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN PurchaseOrder a2 ON a2.PurchaseInstID = a0.PurchaseInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplierWithPurchaseUnBill
 AS
 SELECT DISTINCT 
     ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN MaterialReceiveInstruction mri ON mri.ReceiveInstID = mr.ReceiveInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND mri.InstBillDone = 1) THEN 1 ELSE 0 END AS bit), 0) AS InstBillDone,
+    CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN MaterialReceiveInstruction mri ON mri.ReceiveInstID = mr.ReceiveInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND mri.InstBillDone = 1) THEN 1 ELSE 0 END AS bit) AS InstBillDone,
     ISNULL(a0.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint
 FROM PurchaseOrderInstruction a0
@@ -2071,9 +2196,11 @@ CREATE VIEW vSupplierWithQuote
 AS
 SELECT DISTINCT 
     ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    a0.QuoteDate AS QuoteDate,
+    a0.QuoteWETill AS QuoteWETill
 FROM Quotation a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2083,11 +2210,12 @@ CREATE VIEW vSupplierWithQuotePurchase
 AS
 SELECT DISTINCT 
     ISNULL(a5.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a5.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a4.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a4.PurchaseInstPrint, 0) AS PurchaseInstPrint,
+    a0.QuoteDate AS QuoteDate,
     a0.QuoteWETill AS QuoteWETill
 FROM Quotation a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
@@ -2100,37 +2228,47 @@ GO
 CREATE VIEW vSupplierWithReceive
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a2.DiscrepancyInstID, 0) AS DiscrepancyInstID,
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a2.BillDone, 0) AS BillDone,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
 FROM MaterialReceiveInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN MaterialReceive a2 ON a2.ReceiveInstID = a0.ReceiveInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplierWithReceiveUnPaid
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a5.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    a4.BillPaymentDone AS BillPaymentDone,
+    ISNULL(a5.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
 FROM MaterialReceiveInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN MaterialReceive a2 ON a2.ReceiveInstID = a0.ReceiveInstID
+    LEFT JOIN SupplierBill a3 ON a3.ReceiveID = a2.ReceiveID
+    LEFT JOIN SupplierBillInstruction a4 ON a4.BillInstID = a3.BillInstID
+    LEFT JOIN Company a5 ON a5.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplierWithReturn
 AS
 SELECT DISTINCT 
-    ISNULL(a2.FieldID, 0) AS FieldID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
-    ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(a3.FieldID, 0) AS FieldID,
+    a0.SupplierID AS SupplierID,
+    ISNULL(a3.CompanyName, N'') AS CompanyName,
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a2.DiscrepancyClear, 0) AS DiscrepancyClear,
+    ISNULL(a0.ReturnInstPrint, 0) AS ReturnInstPrint
 FROM MaterialReturnInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+    LEFT JOIN MaterialReceive a2 ON a2.ReturnInstID = a0.ReturnInstID
+    LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vSupplier_Communication
@@ -2142,12 +2280,12 @@ SELECT
     ISNULL(a1.FieldID, 0) AS FieldID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.PaymentID, 0) AS PaymentID,
-    ISNULL(a0.SupplierID, 0) AS SupplierID,
+    a0.SupplierID AS SupplierID,
     ISNULL(a1.CompanyBranch, N'') AS CompanyBranch,
     ISNULL(a1.CompanyCode, N'') AS CompanyCode,
     ISNULL(a1.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a1.CompanyName, N'') + N'(' + ISNULL(a1.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(a0.DisconSupplier, 0) AS DisconSupplier,
+    a0.DisconSupplier AS DisconSupplier,
     ISNULL(a2.Email, N'') AS Email,
     ISNULL(a2.MailAddress, N'') AS MailAddress,
     ISNULL(a0.SupplierNote, N'') AS SupplierNote
@@ -2160,9 +2298,11 @@ CREATE VIEW vTitleWithEmployee
 AS
 SELECT DISTINCT 
     ISNULL(a0.TitleID, 0) AS TitleID,
+    a2.DisconEmployee AS DisconEmployee,
     ISNULL(a1.TitleName, N'') AS TitleName
 FROM JobPosition a0
     LEFT JOIN JobTitle a1 ON a1.TitleID = a0.TitleID
+    LEFT JOIN Employee a2 ON a2.EmployeeID = a0.EmployeeID
 GO
 
 CREATE VIEW vTransact_Remittance
@@ -2238,6 +2378,7 @@ SELECT
     ISNULL(a5.DisconCompany, 0) AS DisconCompany,
     ISNULL(a7.DisconPerson, 0) AS DisconPerson,
     ISNULL(a8.OrganizationID, 0) AS AccountOrgID,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.OrganizationID, 0) AS VoucherOrgID
 FROM Voucher a0
     LEFT JOIN Transact a1 ON a1.TransactID = a0.TransactID
