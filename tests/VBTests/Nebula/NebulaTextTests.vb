@@ -103,8 +103,8 @@ Namespace Nebula
 
         <Fact>
         Public Sub ReportObjectKind_IsTheShortClassName()
-            Assert.Equal("TextObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.TextObject()))
-            Assert.Equal("BlobFieldObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.BlobFieldObject()))
+            Assert.Equal("TextObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.TextObject("txtTitle", "Quotation")))
+            Assert.Equal("BlobFieldObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.BlobFieldObject("picLogo", "Organization.Logo")))
         End Sub
 
     End Class
