@@ -438,7 +438,7 @@ Partial Public Class EagleClass
         If EMPLOYEE_ID > 0 Then
             ' The existence check looks for any JobPosition row with this EmployeeID, not for a
             ' particular position.
-            If 查存在(eTable.JOBPOSITION, , , , EMPLOYEE_ID, , , , , eExist.EMPLOYEE_ID) Then
+            If 查存在(eTable.JOBPOSITION, 0, , , EMPLOYEE_ID, , , , , eExist.EMPLOYEE_ID) Then
                 sbEagle = New StringBuilder
                 sbEagle.Append("UPDATE JobPosition SET ")
                 sbEagle.Append("PositionWETill='" & yPositionWETill.Date.ToString("yyy-MM-dd") & "', ")

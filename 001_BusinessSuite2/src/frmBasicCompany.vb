@@ -444,13 +444,13 @@ Public Class frmBasicCompany
                 sSupportName = "State"
                 Call clsEagle.增州(.Text, EagleClass.ePOP.SYSTEM)
                 If clsEagle.pbSuccess Then .LoadDataSet()
-                .SelectedValue = clsEagle.piStateID()
+                .SelectedValue = clsEagle.piStateID
             End With
             With fcbCityName
                 sSupportName = "City"
                 Call clsEagle.增城市(.Text, EagleClass.ePOP.SYSTEM)
                 If clsEagle.pbSuccess Then .LoadDataSet()
-                .SelectedValue = clsEagle.piCityID()
+                .SelectedValue = clsEagle.piCityID
             End With
             sSupportName = "Communication"
             ' The mail address is composed before the empty check, so tMailAddress is set even

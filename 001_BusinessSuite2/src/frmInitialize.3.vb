@@ -95,7 +95,7 @@ Partial Public Class frmInitialize
             sFirstInvoiceNo = .psFirstNo
             iPrefixInvoiceNoLen = .piPrefixLength
             iDigitInvoiceNoLen = .piDigitLength
-            If .pbDataRead() Then
+            If .pbDataRead Then
                 txtPrefixInvoiceNo.Text = .psFirstNo.Substring(0, .piPrefixLength)
                 numDigitInvoiceNo.Text = .psFirstNo.Substring(.piPrefixLength + 2, .piDigitLength)
             Else
@@ -108,7 +108,7 @@ Partial Public Class frmInitialize
             sFirstSaleNo = .psFirstNo
             iPrefixSaleNoLen = .piPrefixLength
             iDigitSaleNoLen = .piDigitLength
-            If .pbDataRead() Then
+            If .pbDataRead Then
                 txtPrefixSaleNo.Text = .psFirstNo.Substring(0, .piPrefixLength)
                 numDigitSaleNo.Text = .psFirstNo.Substring(.piPrefixLength + 2, .piDigitLength)
             Else
@@ -147,7 +147,7 @@ Partial Public Class frmInitialize
             sFirstDiscrepancyNo = .psFirstNo
             iPrefixDiscrepancyNoLen = .piPrefixLength
             iDigitDiscrepancyNoLen = .piDigitLength
-            If .pbDataRead() Then
+            If .pbDataRead Then
                 txtPrefixDiscrepancyNo.Text = .psFirstNo.Substring(0, .piPrefixLength)
                 numDigitDiscrepancyNo.Text = .psFirstNo.Substring(.piPrefixLength + 2, .piDigitLength)
             Else
@@ -186,7 +186,7 @@ Partial Public Class frmInitialize
             sFirstDisposeNo = .psFirstNo
             iPrefixDisposeNoLen = .piPrefixLength
             iDigitDisposeNoLen = .piDigitLength
-            If .pbDataRead() Then
+            If .pbDataRead Then
                 txtPrefixDisposeNo.Text = .psFirstNo.Substring(0, .piPrefixLength)
                 numDigitDisposeNo.Text = .psFirstNo.Substring(.piPrefixLength + 2, .piDigitLength)
             Else

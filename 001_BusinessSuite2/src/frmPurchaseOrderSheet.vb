@@ -100,7 +100,7 @@ Public Class frmPurchaseOrderSheet
             Me.txtReportTitle.Text = .取選擇值(mdiBusinessSuite2.ORGANIZATION_ID, _
                                                .編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, _
                                                            Me.Name, _
-                                                           txtReportTitle.Name), _
+                                                           txtReportTitle.Name, ""), _
                                                            "Purchase Order")
 
             Me.bLetterHeadImage = .取選擇值("chkLetterHeadImage", mdiBusinessSuite2.ORGANIZATION_ID)
@@ -208,7 +208,7 @@ Public Class frmPurchaseOrderSheet
 
     Private Sub sbrApplyParameter()
 
-        clsMDI.用表格物件最後設定值(mdiBusinessSuite2.ORGANIZATION_ID, Me, , , mdiBusinessSuite2.PARAMETER_HASHTABLE)
+        clsMDI.用表格物件最後設定值(mdiBusinessSuite2.ORGANIZATION_ID, Me, "", "", mdiBusinessSuite2.PARAMETER_HASHTABLE)
 
     End Sub
 
@@ -221,22 +221,22 @@ Public Class frmPurchaseOrderSheet
             ' The printer is stored only when an item is selected, so typed or empty printer text
             ' does not replace the saved one.
             If cbxPrinter.SelectedIndex >= 0 Then .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                                    clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name), _
-                                    clsEagle.編最後列印設定值碼(, , , , cbxPrinter.Text))
+                                    clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, "", ""), _
+                                    clsEagle.編最後列印設定值碼(0, 0, True, False, cbxPrinter.Text))
             .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, txtReportNote.Name), _
+                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, txtReportNote.Name, ""), _
                                                     txtReportNote.Text)
             .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkHideLetterhead.Name), _
+                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkHideLetterhead.Name, ""), _
                                                     chkHideLetterhead.Checked)
             .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                    clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkShowSignature.Name), _
+                    clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkShowSignature.Name, ""), _
                                         chkShowSignature.Checked)
             .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkExport.Name), _
+                                clsEagle.編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, Me.Name, chkExport.Name, ""), _
                                                     chkExport.Checked)
 
-            .存散列表至二元檔(mdiBusinessSuite2.PARAMETER_PATH, mdiBusinessSuite2.PARAMETER_HASHTABLE)
+            .存散列表至二元檔(mdiBusinessSuite2.PARAMETER_PATH, mdiBusinessSuite2.PARAMETER_HASHTABLE, True)
         End With
 
     End Sub
@@ -247,7 +247,7 @@ Public Class frmPurchaseOrderSheet
             If bTitleChanged Then .維選擇(mdiBusinessSuite2.ORGANIZATION_ID, _
                                            .編散列表匙(mdiBusinessSuite2.ORGANIZATION_ID, _
                                                        Me.Name, _
-                                                       txtReportTitle.Name), _
+                                                       txtReportTitle.Name, ""), _
                                                        txtReportTitle.Text)
 
 
@@ -594,14 +594,14 @@ Public Class frmPurchaseOrderSheet
                 htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
                 htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, rptTargetReport)
                 htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, rptTargetReport)
-                htReportObjectSetting = clsEagle.維散列表_箋頭設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID)
-                htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, clsNebula.取最後資料(rptTargetReport.ToString, "."c))
+                htReportObjectSetting = clsEagle.維散列表_箋頭設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, 0, 0)
+                htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, clsNebula.取最後資料(rptTargetReport.ToString, "."c), 0, 0, 0, False)
             End If
 
             ' When letterhead is not hidden by the user, it is still hidden through the True
             ' overload if no letterhead image is configured.
             If chkHideLetterhead.Checked Then
-                htReportObjectSetting = clsMDI.維散列表_隱藏報告箋頭(htReportObjectSetting, rptTargetReport)
+                htReportObjectSetting = clsMDI.維散列表_隱藏報告箋頭(htReportObjectSetting, rptTargetReport, False)
             Else
                 If Not bLetterHeadImage Then htReportObjectSetting = clsMDI.維散列表_隱藏報告箋頭(htReportObjectSetting, rptTargetReport, True)
             End If
