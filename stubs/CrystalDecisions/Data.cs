@@ -95,7 +95,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 
     /// <summary>
     /// Turns a record selection formula into a SQL condition: {Table.Field}, = &lt;&gt; &lt; &gt;
-    /// &lt;= &gt;=, True/False, numbers, quoted strings, DateTime(y,m,d[,h,n,s]) (also Date(..)),
+    /// &lt;= &gt;=, True/False, numbers, quoted strings, DateTime(y,m,d[,h,n,s]) (also Date(..)), #date#,
     /// "IN DateTime(..) TO DateTime(..)", AND/OR/NOT and parentheses. Values become @p0, @p1 ...
     /// </summary>
     internal class SelectionFormula
@@ -202,6 +202,17 @@ namespace CrystalDecisions.CrystalReports.Engine
                 if (int.TryParse(token, NumberStyles.AllowLeadingSign, CultureInfo.InvariantCulture, out whole)) return Value(whole);
                 return Value(decimal.Parse(token, NumberStyles.Number, CultureInfo.InvariantCulture));
             }
+            if (token.StartsWith("#"))
+            {
+                // A #date# literal, as the program's own culture writes a date.
+                string text = token.Trim('#');
+                DateTime date;
+                if (!DateTime.TryParse(text, CultureInfo.CurrentCulture, DateTimeStyles.None, out date))
+                {
+                    date = DateTime.Parse(text, CultureInfo.InvariantCulture);
+                }
+                return Value(date);
+            }
             if (token.Equals("True", StringComparison.OrdinalIgnoreCase)) return Value(true);
             if (token.Equals("False", StringComparison.OrdinalIgnoreCase)) return Value(false);
             if (token.Equals("DateTime", StringComparison.OrdinalIgnoreCase) || token.Equals("Date", StringComparison.OrdinalIgnoreCase))
@@ -250,6 +261,12 @@ namespace CrystalDecisions.CrystalReports.Engine
                         if (text[i] == c) { i++; break; }
                         i++;
                     }
+                }
+                else if (c == '#')
+                {
+                    i = text.IndexOf('#', i + 1);
+                    if (i < 0) throw new FormatException("Unclosed '#' in selection formula.");
+                    i++;
                 }
                 else if (c == '<' || c == '>')
                 {

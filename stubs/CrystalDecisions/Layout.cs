@@ -60,7 +60,7 @@ namespace CrystalDecisions.CrystalReports.Engine
                 string field = column.Contains(".") ? column.Substring(column.LastIndexOf('.') + 1) : column;
                 string key = used.Add(field) ? field : column.Replace(".", "");
                 int width = image ? 1440 : 1800;
-                def.Add(def.Sections[PageHeader], new TextObject("lbl" + key, Caption(field)) { Left = left, Width = width });
+                def.Add(def.Sections[PageHeader], new TextObject("lbl" + key, Caption(key)) { Left = left, Width = width });
                 if (image)
                 {
                     def.Add(def.Sections[Detail], new BlobFieldObject("img" + key, "{" + column + "}") { Left = left, Width = width, Height = 1440 });
@@ -89,8 +89,11 @@ namespace CrystalDecisions.CrystalReports.Engine
         public static IEnumerable<string> TableNames(string from)
         {
             if (string.IsNullOrEmpty(from)) yield break;
+            // A derived table "(SELECT ...) name" counts by its name.
+            string outer = from;
+            while (Regex.IsMatch(outer, @"\([^()]*\)")) outer = Regex.Replace(outer, @"\([^()]*\)", "");
             var seen = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
-            foreach (Match m in Regex.Matches(from, @"(?:^|\bJOIN\s+|,\s*)\(*\s*([A-Za-z_][A-Za-z0-9_]*)", RegexOptions.IgnoreCase))
+            foreach (Match m in Regex.Matches(outer, @"(?:^|\bJOIN\s+|,)\s*(?:AS\s+)?([A-Za-z_][A-Za-z0-9_]*)", RegexOptions.IgnoreCase))
             {
                 if (seen.Add(m.Groups[1].Value)) yield return m.Groups[1].Value;
             }
