@@ -1,0 +1,43 @@
+using System;
+using CalvaFen;
+using Eagle2CSClass;
+
+namespace Eagle2CSClass.Example
+{
+    /// <summary>
+    /// A caller's part: connects to the Eagle2 database, adds a customer (its address and company first)
+    /// and reads it back. Argument: a connection string; without one, the NEBULA08 instance on this computer.
+    /// </summary>
+    internal static class Program
+    {
+        private static int Main(string[] args)
+        {
+            NVar.DATABASE_NAME = "Eagle2";
+            NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
+            NVar.CONNECTION_STRING = args.Length > 0 ? args[0]
+                : "Server=" + Environment.MachineName + "\\NEBULA08; DataBase =" + NVar.DATABASE_NAME + "; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
+            NVar.ORGANIZATION_ID = 1;
+
+            // An existing company is taken as it is (MSG_EXIST), and so is its customer.
+            EMaster.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "03-1234567", "", "", "sales@example.com", "1 Harbour Road, 10000", 0);
+            EMaster.增公司(EVar.piCommunicationID, 0, "EXA", "Example Trading", "Main", "REG-1", "", false, NEnum.POP.MSG_EXIST);
+            int iCustomerID = EShare.取證(EEnum.Table.CUSTOMER, "", "", EVar.piCompanyID, NVar.ORGANIZATION_ID);
+            if (iCustomerID < 0)
+            {
+                EMaster.增客戶(EVar.piCompanyID, 0, 0, "Pays by cheque", false);
+                iCustomerID = EVar.piCustomerID;
+            }
+
+            EMaster.讀客戶(iCustomerID);
+            if (!NVar.DATA_READ)
+            {
+                Console.WriteLine("Customer " + iCustomerID + " could not be read.");
+                return 1;
+            }
+            Console.WriteLine("Customer " + iCustomerID + ": " + EVar.psCompanyCode + " " + EVar.psCompanyName + " (" + EVar.psCompanyBranch + ")");
+            Console.WriteLine("  Note: " + EVar.ptCustomerNote);
+            Console.WriteLine("  Address: " + EVar.ptMailAddress);
+            return 0;
+        }
+    }
+}

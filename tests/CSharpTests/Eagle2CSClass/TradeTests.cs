@@ -1,0 +1,195 @@
+using System;
+using CalvaFen;
+using Eagle2CSClass;
+using Xunit;
+
+namespace CSharpTests.Eagle2CSClass
+{
+    /// <summary>Purchasing (order, receive, bill, stock) and its sales mirror (order, delivery, invoice, stock).</summary>
+    [Collection("Eagle2CSClass")]
+    public class TradeTests
+    {
+        public TradeTests() { Db.Open(); }
+
+        private static int PurchaseLine(out int iSupplierID, out int iMaterialID)
+        {
+            iSupplierID = Db.NewSupplier();
+            iMaterialID = Db.NewMaterial();
+            int iCostID = Db.NewCost(iSupplierID, iMaterialID, Db.NewCurrency(), 2.5m);
+            int iPurchaseInstID = Db.NewPurchaseOrder(iSupplierID);
+            EPurchase.積採購訂單(iPurchaseInstID, iCostID, 10m, 2.5m, 0m, 0.1m, DateTime.Today.AddDays(7), "");
+            return EVar.piPurchaseID;
+        }
+
+        private static int OrderLine(out int iCustomerID, out int iProductID)
+        {
+            iCustomerID = Db.NewCustomer();
+            iProductID = Db.NewProduct();
+            int iPriceID = Db.NewPrice(iCustomerID, iProductID, Db.NewCurrency(), 12m);
+            int iOrderInstID = Db.NewCustomerOrder(iCustomerID);
+            ESale.積客戶訂單(iOrderInstID, iPriceID, 10m, 12m, 0m, 0m, DateTime.Today.AddDays(7), "", false);
+            return EVar.piOrderID;
+        }
+
+        [Fact]
+        public void PurchaseOrder_SameCostLinesAddUp()
+        {
+            int iSupplierID, iMaterialID;
+            int iPurchaseID = PurchaseLine(out iSupplierID, out iMaterialID);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            EPurchase.讀採購訂單(iPurchaseID);
+            int iPurchaseInstID = EVar.piPurchaseInstID, iCostID = EVar.piCostID;
+
+            EPurchase.積採購訂單(iPurchaseInstID, iCostID, 5m, 2.5m, 0m, 0.1m, DateTime.Today.AddDays(7), "");
+            Assert.Equal(iPurchaseID, EVar.piPurchaseID);
+            EPurchase.讀採購訂單(iPurchaseID);
+            Assert.True(NVar.DATA_READ, NVar.ERROR_MESSAGE);
+            Assert.Equal(15m, EVar.pdPurchaseQuantity);
+            Assert.Equal(2.5m, EVar.pmPurchaseCost);
+            Assert.Equal(0.1m, EVar.pcPurchaseCharge);
+            Assert.Equal(15m, EPurchase.算採購訂單_餘數(iPurchaseID));
+        }
+
+        [Fact]
+        public void MaterialReceive_CountsAgainstTheOrder()
+        {
+            int iSupplierID, iMaterialID;
+            int iPurchaseID = PurchaseLine(out iSupplierID, out iMaterialID);
+            EPurchase.新材料接收指示(iSupplierID, 0, NVar.ORGANIZATION_ID, Db.Unique("DO"), DateTime.Today, "", false);
+            EPurchase.增材料接收(EVar.piReceiveInstID, iPurchaseID, 4m, "", false);
+            int iReceiveID = EVar.piReceiveID;
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            EPurchase.讀材料接收(iReceiveID);
+            Assert.True(NVar.DATA_READ, NVar.ERROR_MESSAGE);
+            Assert.Equal(iPurchaseID, EVar.piPurchaseID);
+            Assert.Equal(4m, EVar.pdReceiveQuantity);
+            Assert.False(EVar.pbBillDone);
+            Assert.Equal(4m, EPurchase.算採購訂單_總接收(iPurchaseID));
+        }
+
+        [Fact]
+        public void SupplierBill_MarksTheReceiptBilled()
+        {
+            int iSupplierID, iMaterialID;
+            int iPurchaseID = PurchaseLine(out iSupplierID, out iMaterialID);
+            EPurchase.新材料接收指示(iSupplierID, 0, NVar.ORGANIZATION_ID, Db.Unique("DO"), DateTime.Today, "", false);
+            EPurchase.增材料接收(EVar.piReceiveInstID, iPurchaseID, 10m, "", false);
+            int iReceiveID = EVar.piReceiveID;
+
+            EPurchase.新供應商帳單指示(iSupplierID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("BL"), DateTime.Today, DateTime.Today.AddDays(30), "");
+            int iBillInstID = EVar.piBillInstID;
+            EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, iReceiveID, 27.5m, "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            EPurchase.讀供應商帳單(EVar.piBillID);
+            Assert.Equal(iReceiveID, EVar.piReceiveID);
+            Assert.Equal(27.5m, EVar.pmBillDiscountSum);
+            EPurchase.讀材料接收(iReceiveID);
+            Assert.True(EVar.pbBillDone);
+            Assert.Equal(27.5m, EPurchase.算供應商帳單指示_稅後小總額(iBillInstID));
+        }
+
+        [Fact]
+        public void MaterialStock_IsInLessOut()
+        {
+            int iMaterialID = Db.NewMaterial();
+            EPurchase.增材料倉庫(iMaterialID, 0, NVar.ORGANIZATION_ID, DateTime.Today, 7m, 0m, "GRN-1", "");
+            EPurchase.增材料倉庫(iMaterialID, 0, NVar.ORGANIZATION_ID, DateTime.Today, 0m, 2m, "ISS-1", "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(5m, EPurchase.算材料庫存(iMaterialID));
+        }
+
+        [Fact]
+        public void CustomerOrder_SamePriceLinesAddUp()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            ESale.讀客戶訂單(iOrderID);
+            int iOrderInstID = EVar.piOrderInstID, iPriceID = EVar.piPriceID;
+
+            ESale.積客戶訂單(iOrderInstID, iPriceID, 3m, 12m, 0m, 0m, DateTime.Today.AddDays(7), "", false);
+            Assert.Equal(iOrderID, EVar.piOrderID);
+            ESale.讀客戶訂單(iOrderID);
+            Assert.True(NVar.DATA_READ, NVar.ERROR_MESSAGE);
+            Assert.Equal(13m, EVar.pdOrderQuantity);
+            Assert.Equal(12m, EVar.pmOrderPrice);
+            Assert.Equal(13m, ESale.算客戶訂單_餘數(iOrderID));
+        }
+
+        [Fact]
+        public void Delivery_CountsAgainstTheOrder()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 6m, "", false);
+            int iDeliveryID = EVar.piDeliveryID;
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            ESale.讀產品交貨(iDeliveryID);
+            Assert.True(NVar.DATA_READ, NVar.ERROR_MESSAGE);
+            Assert.Equal(iOrderID, EVar.piOrderID);
+            Assert.Equal(6m, EVar.pdDeliveryQuantity);
+            Assert.False(EVar.pbInvoiceDone);
+            Assert.Equal(6m, ESale.算客戶訂單_總交貨(iOrderID));
+        }
+
+        [Fact]
+        public void Invoice_MarksTheDeliveryInvoiced()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
+            int iDeliveryID = EVar.piDeliveryID;
+
+            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
+            int iInvoiceInstID = EVar.piInvoiceInstID;
+            ESale.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120m, "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            ESale.讀客戶發票(EVar.piInvoiceID);
+            Assert.Equal(iDeliveryID, EVar.piDeliveryID);
+            Assert.Equal(120m, EVar.pmInvoiceDiscountSum);
+            ESale.讀產品交貨(iDeliveryID);
+            Assert.True(EVar.pbInvoiceDone);
+            Assert.Equal(120m, ESale.算客戶發票指示_稅後小總額(iInvoiceInstID));
+        }
+
+        [Fact]
+        public void ProductStock_IsInLessOut()
+        {
+            int iProductID = Db.NewProduct();
+            Assert.False(ESale.查產品貨倉有紀錄(iProductID));
+            ESale.增產品貨倉(iProductID, 0, NVar.ORGANIZATION_ID, DateTime.Today, 9m, 0m, "MFG-1", "");
+            ESale.增產品貨倉(iProductID, 0, NVar.ORGANIZATION_ID, DateTime.Today, 0m, 4m, "DO-1", "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.True(ESale.查產品貨倉有紀錄(iProductID));
+            Assert.Equal(5m, ESale.算產品存貨(iProductID));
+        }
+
+        [Fact]
+        public void Prices_AverageOverTheOffersOfTheDay()
+        {
+            int iCustomerID = Db.NewCustomer(), iProductID = Db.NewProduct(), iCurrencyID = Db.NewCurrency();
+            Db.NewPrice(iCustomerID, iProductID, iCurrencyID, 10m);
+            Db.NewPrice(iCustomerID, iProductID, iCurrencyID, 20m);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(15m, ESubMaster.算平均價格(iProductID, iCurrencyID, NVar.ORGANIZATION_ID, DateTime.Today));
+            Assert.Equal(0m, ESubMaster.算平均價格(iProductID, iCurrencyID, NVar.ORGANIZATION_ID, DateTime.Today.AddDays(-1)));
+        }
+
+        [Fact]
+        public void Costs_AverageOverTheQuotationsOfTheDay()
+        {
+            int iSupplierID = Db.NewSupplier(), iMaterialID = Db.NewMaterial(), iCurrencyID = Db.NewCurrency();
+            Db.NewCost(iSupplierID, iMaterialID, iCurrencyID, 3m);
+            Db.NewCost(iSupplierID, iMaterialID, iCurrencyID, 5m);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(4m, ESubMaster.算平均成本(iMaterialID, iCurrencyID, DateTime.Today));
+            Assert.False(ESubMaster.查材料報價_已使用(EVar.piQuoteID));   // no purchase order uses it yet
+        }
+    }
+}
