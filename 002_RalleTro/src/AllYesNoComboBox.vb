@@ -1,0 +1,60 @@
+Option Explicit On
+
+''' <summary>
+''' Pick-only filter combo of All, Yes and No. The list and sheet forms read its Text: "Yes" and
+''' "No" add a condition to their selection, any other text (All) adds none.
+''' </summary>
+Public Class AllYesNoComboBox
+
+    Private sLastText As String
+    Private _AllowEdit As Boolean
+
+    Public Property AllowEdit() As Boolean
+        Get
+            AllowEdit = _AllowEdit
+        End Get
+        Set(ByVal Value As Boolean)
+            _AllowEdit = Value
+            If _AllowEdit Then
+                Me.ForeColor = System.Drawing.SystemColors.WindowText
+            Else
+                Me.ForeColor = System.Drawing.Color.Blue
+            End If
+        End Set
+    End Property
+
+    Public Sub LoadAllYesNo()
+        sbrFillAllYesNo()
+    End Sub
+
+    Private Sub sbrFillAllYesNo()
+
+        Dim cbItems As System.Windows.Forms.ComboBox.ObjectCollection
+
+        cbItems = Me.Items
+        cbItems.Clear()
+
+        cbItems.Add("All")
+        cbItems.Add("Yes")
+        cbItems.Add("No")
+
+        cbItems = Nothing
+        ' All comes first, so a list opens with no filter.
+        Me.SelectedIndex = 0
+        Me.sLastText = Me.Text
+
+    End Sub
+
+#Region "Change Back To Last Value"
+    Private Sub Me_KeyUp(ByVal sender As Object,
+              ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+        Me.Text = Me.sLastText
+    End Sub
+
+    Private Sub Me_SelectedIndexChanged(ByVal sender As Object,
+              ByVal e As System.EventArgs) Handles MyBase.SelectedIndexChanged
+        Me.sLastText = Me.Text
+    End Sub
+#End Region
+
+End Class
