@@ -1,0 +1,94 @@
+using System;
+using System.Data;
+using System.IO;
+using DrabeNix;
+using Xunit;
+using NVar = CalvaFen.NVar;
+
+namespace CSharpTests.DrabeNix
+{
+    /// <summary>DrabeNix's own jobs: Task.xml switches, PAD files, system queries, web addresses.</summary>
+    [Collection("NVar")]
+    public class DrabeNixTests : IDisposable
+    {
+        private readonly string dirWeb = Path.Combine(Path.GetTempPath(), "dntest-" + Guid.NewGuid().ToString("N")) + Path.DirectorySeparatorChar;
+
+        public DrabeNixTests()
+        {
+            Directory.CreateDirectory(dirWeb);
+            NVar.IS_WINFORM = false;
+        }
+
+        public void Dispose()
+        {
+            Directory.Delete(dirWeb, true);
+        }
+
+        [Fact]
+        public void TaskXml_SetsTheTaskSwitches()
+        {
+            // NSupport reads <web folder>Bin\Task.xml, which Mono resolves to Bin/Task.xml.
+            Directory.CreateDirectory(dirWeb + "Bin");
+            File.WriteAllText(Path.Combine(dirWeb, "Bin", "Task.xml"),
+                "<Tasks><Task><TaskID>1</TaskID><TaskSet>false</TaskSet><TaskDetail>Upgrading</TaskDetail></Task>" +
+                "<Task><TaskID>6</TaskID><TaskSet>true</TaskSet><TaskDetail>ignored</TaskDetail></Task>" +
+                "<Task><TaskID>8</TaskID></Task></Tasks>");
+            NVar.IS_LOCAL_SERVER = true;
+            NVar.DIRECTORY_LOCAL_WEB = dirWeb;
+            NVar.TASK_HIDE_AFFILIATE = false;
+
+            NSupport.讀工作();
+
+            Assert.True(NVar.DATA_READ, NVar.ERROR_MESSAGE);
+            Assert.False(NVar.TASK_SERVER_ACTIVE);
+            Assert.Equal("Upgrading", NVar.TASK_SERVER_ACTIVE_DETAIL);   // the reason is kept while switched off
+            Assert.True(NVar.TASK_DISABLE_SUBMIT);
+            Assert.Equal("", NVar.TASK_DISABLE_SUBMIT_DETAIL);
+            Assert.True(NVar.TASK_HIDE_AFFILIATE);                        // no TaskSet reads as true for task 8
+
+            NSupport.開工作XML至數據集();
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(3, NVar.DATASET_TASK.Tables[0].Rows.Count);
+        }
+
+        [Fact]
+        public void PadFile_FillsTheRecordAndFlagsGaps()
+        {
+            DataSet ds = new DataSet();
+            ds.ReadXml(new StringReader(
+                "<XML_DIZ_INFO><MASTER_PAD_VERSION_INFO><MASTER_PAD_VERSION>3.11</MASTER_PAD_VERSION><MASTER_PAD_EDITOR>Editor</MASTER_PAD_EDITOR><MASTER_PAD_INFO>i</MASTER_PAD_INFO></MASTER_PAD_VERSION_INFO>" +
+                "<Company_Info><Company_Name>Orbit Ltd</Company_Name><Country>Malaysia</Country><Company_WebSite_URL>http://www.example.com</Company_WebSite_URL></Company_Info>" +
+                "<Program_Info><Program_Name>Suite</Program_Name><Program_Version>2.1</Program_Version><Program_Release_Month>13</Program_Release_Month><Program_Release_Day>5</Program_Release_Day><Program_Release_Year>2016</Program_Release_Year><Program_Cost_Dollars>0</Program_Cost_Dollars></Program_Info>" +
+                "</XML_DIZ_INFO>"));
+
+            NPAD.讀全PAD數據集(ds);
+
+            Assert.Equal("3.11", NPAD.puPAD.MASTER_PAD_VERSION);
+            Assert.Equal("Orbit Ltd", NPAD.puPAD.Company_Name);
+            Assert.Equal("", NPAD.puPAD.City_Town);
+            Assert.Equal("Suite", NPAD.puPAD.Program_Name);
+            Assert.True(NPAD.puPAD.Error_Date);                       // month 13
+            Assert.True(NPAD.puPAD.Missing_Critical_Information);     // no contact section
+            Assert.False(NVar.DATA_READ);
+            Assert.Contains("Contact Information Incomplete/Error.", NVar.ERROR_MESSAGE);
+        }
+
+        [Fact]
+        public void SystemQueries_AnswerEmptyOffWindows()
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT) return;   // WMI answers there
+            NVar.ERROR_MESSAGE = "";
+            Assert.Equal("", NSystem.取UUID());
+            Assert.Equal("", NSystem.取處理器證());
+            Assert.False(NSystem.查作業系統大或等於(NEnum.OS.WINXP));
+            Assert.Equal("", NVar.ERROR_MESSAGE);
+        }
+
+        [Fact]
+        public void WebAddresses_CutToDomain()
+        {
+            Assert.Equal("example.com", NExtract.取網域_從網址("http://www.example.com/a/b?x=1"));
+            Assert.Equal("example.com", NExtract.取淨網域("https://shop.example.com:8080/cart"));
+        }
+    }
+}
