@@ -51,6 +51,19 @@ Namespace RalleTro
         End Sub
 
         <Fact>
+        Public Sub ReportDateFormat_EachIndexShowsTodayInItsPattern()
+            ' frmOption keeps only the index; the report header dates follow its pattern.
+            Using rfbReportDateFormat As New ReportDateFormatComboBox
+                rfbReportDateFormat.LoadDate()
+                Assert.Equal("d-MMM-yy", rfbReportDateFormat.psDateFormat)
+                For iIndex As Integer = 0 To rfbReportDateFormat.Items.Count - 1
+                    rfbReportDateFormat.SelectedIndex = iIndex
+                    Assert.Equal(Today.ToString(rfbReportDateFormat.psDateFormat), rfbReportDateFormat.Text)
+                Next
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub WebSafeFont_TextIsACssFontFamilyAndTheIndexRestoresIt()
             ' The site builder writes Text into "font-family: ...;" and saves only the index.
             Using wsfWebSafeFont As New WebSafeFont

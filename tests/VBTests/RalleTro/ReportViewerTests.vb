@@ -1,0 +1,55 @@
+Imports RalleTro
+Imports CrystalDecisions.CrystalReports.Engine
+
+Namespace RalleTro
+
+    ''' <summary>
+    ''' ReportViewer as the list forms preview a report: the report, header values, translation
+    ''' and object settings are set, then CrystalReportSetting prepares it for the viewer.
+    ''' </summary>
+    <Collection("RalleTro")>
+    Public Class ReportViewerTests
+
+        Private Class lsCustomerTest : Inherits ReportClass
+            Public Sub New()
+                MyBase.New("Customer Detail", "Customer", "Customer.CustomerName, Customer.CustomerNo")
+            End Sub
+        End Class
+
+        <Fact>
+        Public Sub Preview_SetsLogonHeaderValuesTextAndObjectSettings()
+            Dim rptCustomer As New lsCustomerTest
+            Using rpvViewer As New ReportViewer
+                With rpvViewer
+                    .ServerName = "localhost\NEBULA08"
+                    .Database = "Eagle2"
+                    .UserID = "sa"
+                    .Password = "pw"
+                    .ReportName = rptCustomer
+                    .Company = "Northwind Traders"
+                    .Title = "Customers 2026"
+                    .Language = New Hashtable From {{"txtReportName", "Kundenliste"}}
+                    ' Left|Top|Width|Height|font|size|style|colour|alignment|decimals|visible
+                    .ReportObjectSetting = New Hashtable From {{"infAddress", "0|0|100|200||0|0|||0|False"}}
+                    .CrystalReportSetting()
+                    Assert.Same(rptCustomer, .ReportSource)
+                    ' Each header field infX gets the parameter pfnX with the value set for X.
+                    Assert.Equal("Customers 2026", CType(.ParameterFieldInfo("pfnTitle").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value)
+                    Assert.Equal("Northwind Traders", CType(.ParameterFieldInfo("pfnCompany").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value)
+                End With
+            End Using
+
+            Dim objObjects As ReportObjects = rptCustomer.ReportDefinition.ReportObjects
+            Assert.Equal("Kundenliste", CType(objObjects("txtReportName"), TextObject).Text)
+            Assert.True(objObjects("infAddress").ObjectFormat.EnableSuppress)
+            Assert.False(objObjects("infCompany").ObjectFormat.EnableSuppress)
+            With rptCustomer.Database.Tables("Customer").LogOnInfo.ConnectionInfo
+                Assert.Equal("localhost\NEBULA08", .ServerName)
+                Assert.Equal("Eagle2", .DatabaseName)
+                Assert.Equal("sa", .UserID)
+            End With
+        End Sub
+
+    End Class
+
+End Namespace
