@@ -1766,7 +1766,7 @@ namespace Eagle2CSClass
             if (!string.IsNullOrWhiteSpace(sUUID) || !string.IsNullOrWhiteSpace(sMoBoSerialNumber) || !string.IsNullOrWhiteSpace(sDriveSerialNumber) || !string.IsNullOrWhiteSpace(sCPUName))
             {
                 EVar.selQuery = "SELECT DeviceID FROM Device WHERE UUID=" + NVar.SQL_N + sUUID.Replace("'", "''") + "' AND MoBoSerialNumber=" + NVar.SQL_N + sMoBoSerialNumber.Replace("'", "''") + "' AND DriveSerialNumber=" + NVar.SQL_N + sDriveSerialNumber.Replace("'", "''") + "' AND CPUName=" + NVar.SQL_N + sCPUName.Replace("'", "''") + "' ";
-                return NSQL.取算整數(EVar.selQuery, EVar.sPopTitle);
+                return NSQL.取算整數(EVar.selQuery, EVar.sPopTitle, 0);
             }
             else {
                 System.Windows.Forms.MessageBox.Show("Mandatory Data MUST NOT Blank.", 譯句子(EVar.sPopTitle), System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error);
