@@ -200,22 +200,23 @@ namespace CalvaFen
         }
 
         /// <summary>
-        /// sSQL is the text after SELECT. True when it gives at least one row; bErrorReturnValue
-        /// when the query fails.
+        /// sSQL is the text after SELECT; NVar.SQL_TOP or SQL_LIMIT cut it to one row. True when it
+        /// gives a row; bErrorReturnValue when the query fails.
         /// </summary>
         public static bool 查有無(string sSQL, string sPopTitle, bool bErrorReturnValue = false, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
+            sSQL = "SELECT" + NVar.SQL_TOP + sSQL + NVar.SQL_LIMIT;
             try
             {
                 using (DbConnection cn = 開連接())
-                using (DbCommand cm = 建指令(cn, "SELECT " + sSQL))
+                using (DbCommand cm = 建指令(cn, sSQL))
                 using (DbDataReader dr = cm.ExecuteReader())
                 { return dr.Read(); }
             }
             catch (Exception ex)
             {
                 if (ePopMessage == NEnum.POP.THROW_EX) { throw; }
-                報錯(ex, "SELECT " + sSQL, sPopTitle, ePopMessage);
+                報錯(ex, sSQL, sPopTitle, ePopMessage);
                 return bErrorReturnValue;
             }
         }
