@@ -82,7 +82,7 @@ namespace CrystalDecisions.Windows.Forms
     /// <summary>
     /// Shows a report as plain text: the header lines (title, parameter values) above a table of
     /// its rows, with Print, Export (PDF), Refresh and Close buttons. The report is read again
-    /// after each change of ReportSource, once the calling event has finished, or on RefreshReport.
+    /// after each change of ReportSource (once the calling event has finished) and on RefreshReport.
     /// </summary>
     public class CrystalReportViewer : UserControl
     {
@@ -184,17 +184,26 @@ namespace CrystalDecisions.Windows.Forms
             for (int i = 0; i < grid.Columns.Count; i++) grid.Columns[i].HeaderText = sheet.Captions[i];
         }
 
+        /// <summary>
+        /// The viewer's SelectionFormula replaces the report's; its parameter values (the last of
+        /// each name) fill the parameters the report has no value for.
+        /// </summary>
         private void Apply(ReportDocument report)
         {
             if (!string.IsNullOrEmpty(SelectionFormula)) report.RecordSelectionFormula = SelectionFormula;
             if (ParameterFieldInfo == null) return;
+            var latest = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
             foreach (ParameterField field in ParameterFieldInfo)
             {
                 foreach (ParameterValue value in field.CurrentValues)
                 {
                     var discrete = value as ParameterDiscreteValue;
-                    if (discrete != null) report.SetParameterValue(field.ParameterFieldName, discrete.Value);
+                    if (discrete != null) latest[field.ParameterFieldName] = discrete.Value;
                 }
+            }
+            foreach (var pair in latest)
+            {
+                if (!report.ParameterValues.ContainsKey(pair.Key)) report.SetParameterValue(pair.Key, pair.Value);
             }
         }
 
