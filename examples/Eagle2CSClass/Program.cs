@@ -12,6 +12,7 @@ namespace Eagle2CSClass.Example
     {
         private static int Main(string[] args)
         {
+            NVar.IS_WINFORM = false;    // a console: NSQL leaves a failure in NVar.ERROR_MESSAGE instead of a dialog
             NVar.DATABASE_NAME = "Eagle2";
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
             NVar.CONNECTION_STRING = args.Length > 0 ? args[0]
@@ -31,7 +32,7 @@ namespace Eagle2CSClass.Example
             EMaster.讀客戶(iCustomerID);
             if (!NVar.DATA_READ)
             {
-                Console.WriteLine("Customer " + iCustomerID + " could not be read.");
+                Console.WriteLine("Customer " + iCustomerID + " could not be read. " + NVar.ERROR_MESSAGE);
                 return 1;
             }
             Console.WriteLine("Customer " + iCustomerID + ": " + EVar.psCompanyCode + " " + EVar.psCompanyName + " (" + EVar.psCompanyBranch + ")");
