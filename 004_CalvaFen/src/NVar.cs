@@ -220,7 +220,7 @@ namespace CalvaFen
         public static DataSet DATASET_TASK = new DataSet();
 
         // Task switches that DrabeNix NSupport.讀工作 reads from Bin\Task.xml (TaskID 1 to 10).
-        // The defaults are the values it gives a switch whose TaskSet is empty.
+        // The defaults are the values it gives a switch whose row has no TaskSet.
         public static bool TASK_SERVER_ACTIVE = true;
         public static string TASK_SERVER_ACTIVE_DETAIL = "";
         public static bool TASK_DESIGN_MODE;
