@@ -1502,16 +1502,16 @@ CREATE VIEW vPerson_UserLevel
 AS
 SELECT 
     ISNULL(a2.EmployeeID, 0) AS EmployeeID,
-    ISNULL(a1.OrganizationID, 0) AS OrganizationID,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.PersonID, 0) AS PersonID,
-    ISNULL(a0.AllowRemote, 0) AS AllowRemote,
-    ISNULL(a0.FullName, N'') AS FullName,
-    a0.LastLoginDate AS LastLoginDate,
-    ISNULL(a0.PersonnelDept, 0) AS PersonnelDept,
-    ISNULL(a0.UserName, N'') AS UserName,
-    a0.UserPassword AS UserPassword
-FROM Person a0
-    LEFT JOIN UserLevel a1 ON a1.PersonID = a0.PersonID
+    ISNULL(a1.AllowRemote, 0) AS AllowRemote,
+    ISNULL(a1.FullName, N'') AS FullName,
+    a1.LastLoginDate AS LastLoginDate,
+    ISNULL(a1.PersonnelDept, 0) AS PersonnelDept,
+    ISNULL(a1.UserName, N'') AS UserName,
+    a1.UserPassword AS UserPassword
+FROM UserLevel a0
+    LEFT JOIN Person a1 ON a1.PersonID = a0.PersonID
     LEFT JOIN Employee a2 ON a2.PersonID = a0.PersonID
 GO
 
