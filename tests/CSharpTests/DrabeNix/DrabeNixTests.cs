@@ -85,6 +85,33 @@ namespace CSharpTests.DrabeNix
         }
 
         [Fact]
+        public void PeriodNames_GiveStartAndEndDates()
+        {
+            DateTime yMonth = new DateTime(DateTime.Today.Year, DateTime.Today.Month, 1);
+            Assert.Equal(yMonth, NGet.取時期之開始日("This Month"));
+            Assert.Equal(yMonth.AddMonths(1).AddDays(-1), NGet.取時期之結束日("This Month").Date);
+        }
+
+        [Fact]
+        public void Validation_AcceptsWellFormedAndRejectsMalformed()
+        {
+            Assert.True(NVerify.查電郵址格式("support@example.org"));
+            Assert.False(NVerify.查電郵址格式("support.example.org"));
+            Assert.True(NVerify.查IPv4格式("10.0.0.1"));
+            Assert.False(NVerify.查IPv4格式("10.0.1"));
+        }
+
+        [Fact]
+        public void HashtableAndTextFiles_RoundTrip()
+        {
+            NFile.存散列表至二元檔(dirWeb + "Parameter.bin", NFile.創虛擬散列表(), false);
+            Assert.True(NVar.SUCCESS);
+            Assert.Equal(NFile.創虛擬散列表().Count, NFile.開二元檔至散列表(dirWeb + "Parameter.bin", false).Count);
+            NFile.存字串至文件檔("hello", dirWeb + "Note.txt", false);
+            Assert.Equal("hello", NFile.開文件檔至字串(dirWeb + "Note.txt", NEnum.POP.NONE));
+        }
+
+        [Fact]
         public void WebAddresses_CutToDomain()
         {
             Assert.Equal("example.com", NExtract.取網域_從網址("http://www.example.com/a/b?x=1"));
