@@ -1,0 +1,34 @@
+#!/bin/bash
+# Starts the SQL Server stand-in (stubs/SqlServer, see Program.cs) in the background, idempotently:
+# PostgreSQL 15 first, then the stand-in from its build output; waits until it accepts connections.
+# Builds nothing: build stubs/SqlServer/SqlServer.csproj first. Prints the address and instance.
+set -e
+HERE="$(cd "$(dirname "$0")" && pwd)"
+PORT="${SQLSTANDIN_PORT:-1433}"
+DATA="${SQLSTANDIN_DATA:-/var/lib/sqlserver-standin}"
+export SQLSTANDIN_PORT="$PORT" SQLSTANDIN_DATA="$DATA"
+EXE="${SQLSTANDIN_EXE:-}"
+if [ -z "$EXE" ]; then
+  for c in "$HERE/bin/Release/net48/SqlServerStandIn.exe" "$HERE/bin/Debug/net48/SqlServerStandIn.exe"; do
+    [ -f "$c" ] && { [ -z "$EXE" ] || [ "$c" -nt "$EXE" ]; } && EXE="$c"
+  done
+fi
+[ -n "$EXE" ] || { echo "start.sh: build stubs/SqlServer/SqlServer.csproj first" >&2; exit 1; }
+
+up() { (exec 3<>"/dev/tcp/127.0.0.1/$PORT") 2>/dev/null; }
+
+if ! pg_lsclusters -h 2>/dev/null | grep -q '^15 *main .*online'; then
+  pg_lsclusters -h 2>/dev/null | grep -q '^15 *main' || pg_createcluster 15 main >/dev/null
+  pg_ctlcluster 15 main start
+fi
+for i in $(seq 1 30); do runuser -u postgres -- psql -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
+runuser -u postgres -- psql -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = 'sqlstandin') THEN CREATE ROLE sqlstandin SUPERUSER LOGIN PASSWORD 'sqlstandin'; END IF; END\$\$" >/dev/null
+
+if ! up; then
+  mkdir -p "$DATA"
+  nohup mono "$EXE" >>"$DATA/standin.log" 2>&1 </dev/null &
+  echo $! >"$DATA/standin.pid"
+  for i in $(seq 1 60); do up && break; sleep 0.5; done
+  up || { echo "start.sh: the SQL Server stand-in did not start; see $DATA/standin.log" >&2; tail -5 "$DATA/standin.log" >&2; exit 1; }
+fi
+echo "SQL Server stand-in: 127.0.0.1,$PORT  instance $(hostname | tr a-z A-Z)\\NEBULA08 (log $DATA/standin.log)"
