@@ -18,7 +18,7 @@ namespace CalvaFen {
             Nebula_SQLServer,
             Demo_SQLServer,
             LocalDB,
-            Demo_LocalDB
+            Demo_LocalDB, MySQL, Access
         }
         public enum DB_TYPE {
             SQL_Server, LocalDB, SQLite,

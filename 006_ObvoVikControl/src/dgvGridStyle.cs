@@ -5,6 +5,7 @@ using System.Windows.Forms;
 
 namespace ObvoVikControl
 {
+    using DrabeNix = CalvaFen; // DrabeNix keeps no NVar: the settings it names are CalvaFen.NVar's.
     /// <summary>
     /// Grid that hands out ready-made cell styles. Each Style_ property returns one shared
     /// DataGridViewCellStyle held in a field, never a new one. Every column or cell given the same

@@ -5,6 +5,9 @@ using System.Linq;
 using System.Windows.Forms;
 
 using DrabeNix;
+using NVar = CalvaFen.NVar;
+using NConvert = CalvaFen.NConvert;
+using NEnum = CalvaFen.NEnum;
 
 
 namespace ObvoVikControl

@@ -3,6 +3,7 @@ using System.Windows.Forms;
 
 namespace ObvoVikControl
 {
+    using DrabeNix = CalvaFen; // DrabeNix keeps no NVar: the settings it names are CalvaFen.NVar's.
     public partial class varVariable : Form
     {
         /// <summary>

@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.IO;
 using System.Windows.Forms;
+using CalvaFen;
 using ObvoVikControl;
 using Xunit;
 
@@ -88,7 +89,7 @@ namespace CSharpTests.ObvoVikControl
         {
             string sDataDir = Path.Combine(Path.GetTempPath(), "obvtask_" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Path.Combine(sDataDir, "bin"));
-            string sOldDataDir = DrabeNix.NVar.DIRECTORY_DATA;
+            string sOldDataDir = NVar.DIRECTORY_DATA;
             try
             {
                 DataSet dsTask = new DataSet("Task");
@@ -100,7 +101,7 @@ namespace CSharpTests.ObvoVikControl
                 dtTask.Rows.Add(7, "Back up database", true, "Nightly");
                 dtTask.Rows.Add(9, "Send invoices", false, "");
                 dsTask.WriteXml(Path.Combine(sDataDir, "bin", "Task.xml"), XmlWriteMode.WriteSchema);
-                DrabeNix.NVar.DIRECTORY_DATA = sDataDir + Path.DirectorySeparatorChar;
+                NVar.DIRECTORY_DATA = sDataDir + Path.DirectorySeparatorChar;
 
                 using (Form frmHost = new Form())
                 using (dgvTask dgvTasks = new dgvTask())
@@ -124,7 +125,7 @@ namespace CSharpTests.ObvoVikControl
             }
             finally
             {
-                DrabeNix.NVar.DIRECTORY_DATA = sOldDataDir;
+                NVar.DIRECTORY_DATA = sOldDataDir;
                 Directory.Delete(sDataDir, true);
             }
         }

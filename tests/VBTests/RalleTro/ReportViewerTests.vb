@@ -16,6 +16,15 @@ Namespace RalleTro
             End Sub
         End Class
 
+        Private Shared Function ParameterValue(ByVal rpvViewer As ReportViewer, ByVal sName As String) As Object
+            For Each pfnField As CrystalDecisions.Shared.ParameterField In rpvViewer.ParameterFieldInfo
+                If pfnField.ParameterFieldName = sName Then
+                    Return CType(pfnField.CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value
+                End If
+            Next
+            Return Nothing
+        End Function
+
         <Fact>
         Public Sub Preview_SetsLogonHeaderValuesTextAndObjectSettings()
             Dim rptCustomer As New lsCustomerTest
@@ -34,8 +43,8 @@ Namespace RalleTro
                     .CrystalReportSetting()
                     Assert.Same(rptCustomer, .ReportSource)
                     ' Each header field infX gets the parameter pfnX with the value set for X.
-                    Assert.Equal("Customers 2026", CType(.ParameterFieldInfo("pfnTitle").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value)
-                    Assert.Equal("Northwind Traders", CType(.ParameterFieldInfo("pfnCompany").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value)
+                    Assert.Equal("Customers 2026", ParameterValue(rpvViewer, "pfnTitle"))
+                    Assert.Equal("Northwind Traders", ParameterValue(rpvViewer, "pfnCompany"))
                 End With
             End Using
 
@@ -43,7 +52,7 @@ Namespace RalleTro
             Assert.Equal("Kundenliste", CType(objObjects("txtReportName"), TextObject).Text)
             Assert.True(objObjects("infAddress").ObjectFormat.EnableSuppress)
             Assert.False(objObjects("infCompany").ObjectFormat.EnableSuppress)
-            With rptCustomer.Database.Tables("Customer").LogOnInfo.ConnectionInfo
+            With rptCustomer.Database.Tables(0).LogOnInfo.ConnectionInfo
                 Assert.Equal("localhost\NEBULA08", .ServerName)
                 Assert.Equal("Eagle2", .DatabaseName)
                 Assert.Equal("sa", .UserID)
