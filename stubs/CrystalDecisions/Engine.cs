@@ -162,10 +162,6 @@ namespace CrystalDecisions.CrystalReports.Engine
 
     public class Tables : Collection<Table>
     {
-        public Table this[string name]
-        {
-            get { return this.FirstOrDefault(t => string.Equals(t.Name, name, StringComparison.OrdinalIgnoreCase)); }
-        }
     }
 
     public class Database
@@ -186,7 +182,7 @@ namespace CrystalDecisions.CrystalReports.Engine
     /// sets. Rows are fetched through System.Data.SqlClient when the report is shown, exported or
     /// printed.
     /// </summary>
-    public class ReportDocument : CrystalDecisions.ReportSource.IReportSource, IDisposable
+    public class ReportDocument : CrystalDecisions.ReportSource.IReportSource
     {
         private readonly Dictionary<string, object> parameterValues = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
         private readonly ConnectionInfo logon = new ConnectionInfo();
@@ -283,10 +279,6 @@ namespace CrystalDecisions.CrystalReports.Engine
             Sheet sheet = Sheet.Render(this, null);
             SheetPrinter.Print(sheet.Lines, PrintOptions, nCopies, collated, startPageN, endPageN);
         }
-
-        public void Close() { }
-
-        public void Dispose() { }
     }
 
     /// <summary>A report class: a report whose layout and record source its subclass names.</summary>

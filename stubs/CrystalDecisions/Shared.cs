@@ -6,13 +6,13 @@ using System.Collections.Generic;
 namespace CrystalDecisions.Shared
 {
     public enum Alignment { DefaultAlign, LeftAlign, HorizontalCenterAlign, RightAlign, Justified, Decimal }
-    public enum DayFormat { LeadingZeroNumericDay, NoDay, NumericDay }
-    public enum MonthFormat { LeadingZeroNumericMonth, LongMonth, NoMonth, NumericMonth, ShortMonth }
-    public enum YearFormat { LongYear, NoYear, ShortYear }
-    public enum ExportFormatType { NoFormat, PortableDocFormat }
-    public enum LineStyle { NoLine, SingleLine, DashLine, DotLine, DoubleLine }
-    public enum PaperOrientation { DefaultPaperOrientation, Portrait, Landscape }
-    public enum PaperSize { DefaultPaperSize, PaperA4, PaperA5, PaperLetter }
+    public enum DayFormat { LeadingZeroNumericDay, NoDay }
+    public enum MonthFormat { LeadingZeroNumericMonth, LongMonth, NoMonth }
+    public enum YearFormat { LongYear }
+    public enum ExportFormatType { PortableDocFormat }
+    public enum LineStyle { SingleLine, DashLine, DotLine }
+    public enum PaperOrientation { Portrait, Landscape }
+    public enum PaperSize { PaperA4, PaperA5 }
     public enum ReportObjectKind { TextObject, FieldObject, BlobFieldObject, LineObject, BoxObject, PictureObject }
 
     /// <summary>Server, database and login a table (or the whole report) reads its rows with.</summary>
@@ -50,10 +50,5 @@ namespace CrystalDecisions.Shared
 
     public class ParameterFields : List<ParameterField>
     {
-        /// <summary>The field of that name, or null.</summary>
-        public ParameterField this[string name]
-        {
-            get { return Find(p => string.Equals(p.ParameterFieldName, name, System.StringComparison.OrdinalIgnoreCase)); }
-        }
     }
 }

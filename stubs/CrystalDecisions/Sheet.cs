@@ -109,19 +109,10 @@ namespace CrystalDecisions.CrystalReports.Engine
         {
             var parts = new List<string>();
             if (format.DayFormat == DayFormat.LeadingZeroNumericDay) parts.Add("dd");
-            if (format.DayFormat == DayFormat.NumericDay) parts.Add("d");
-            string month = null;
-            switch (format.MonthFormat)
-            {
-                case MonthFormat.LeadingZeroNumericMonth: month = "MM"; break;
-                case MonthFormat.NumericMonth: month = "M"; break;
-                case MonthFormat.LongMonth: month = "MMMM"; break;
-                case MonthFormat.ShortMonth: month = "MMM"; break;
-            }
-            if (month != null) parts.Add(month);
-            if (format.YearFormat == YearFormat.LongYear) parts.Add("yyyy");
-            if (format.YearFormat == YearFormat.ShortYear) parts.Add("yy");
-            string separator = month != null && month.Length <= 2 ? "/" : " ";
+            if (format.MonthFormat == MonthFormat.LeadingZeroNumericMonth) parts.Add("MM");
+            if (format.MonthFormat == MonthFormat.LongMonth) parts.Add("MMMM");
+            parts.Add("yyyy");
+            string separator = format.MonthFormat == MonthFormat.LeadingZeroNumericMonth ? "/" : " ";
             return date.ToString(string.Join(separator, parts), CultureInfo.InvariantCulture);
         }
 
