@@ -31,8 +31,8 @@ namespace CrystalDecisions.CrystalReports.Engine
 
         /// <summary>
         /// Report header: txtReportName (the title) and one field infX per parameter X, showing
-        /// pfnX. Page header: a caption lblF per column. Detail: a field fieF per column (imgF for
-        /// an image column).
+        /// pfnX. Page header: a caption lblF per column over the line linPageHeader. Detail: a field
+        /// fieF per column (imgF for an image column).
         /// </summary>
         public static ReportDefinition Build(string title, string fields, string parameters)
         {
@@ -51,6 +51,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             }
             header.Height = top;
 
+            def.Add(def.Sections[PageHeader], new LineObject("linPageHeader") { Top = 260, Width = 9000, Height = 0 });
             var used = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
             int left = 0;
             foreach (string f in Split(fields))

@@ -17,6 +17,8 @@ namespace CrystalDecisions.CrystalReports.Engine
         public readonly List<string> Captions = new List<string>();
         public readonly List<string[]> Rows = new List<string[]>();
         public readonly List<string> FooterLines = new List<string>();
+        /// <summary>Whether a visible line object of the page header rules off the captions.</summary>
+        public bool Rule;
 
         /// <summary>
         /// Renders the report: visible text and field objects of the report and page headers line
@@ -53,6 +55,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             }
             if (detail == null || detail.SectionFormat.EnableSuppress) return sheet;
 
+            sheet.Rule = pageHeader != null && !pageHeader.SectionFormat.EnableSuppress && pageHeader.ReportObjects.Any(o => o is LineObject && Visible(o));
             List<ReportObject> all = ReportData.Columns(report);
             List<ReportObject> columns = detail.ReportObjects.Where(o => Visible(o) && all.Contains(o)).OrderBy(o => o.Left).ToList();
             foreach (ReportObject column in columns)
@@ -131,7 +134,7 @@ namespace CrystalDecisions.CrystalReports.Engine
                     }
                     lines.Add("");
                     lines.Add(Join(Captions.ToArray(), widths));
-                    lines.Add(Join(widths.Select(w => new string('-', w)).ToArray(), widths));
+                    if (Rule) lines.Add(Join(widths.Select(w => new string('-', w)).ToArray(), widths));
                     lines.AddRange(Rows.Select(r => Join(r, widths)));
                 }
                 if (FooterLines.Count > 0)
