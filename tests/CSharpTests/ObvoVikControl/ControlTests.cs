@@ -73,7 +73,6 @@ namespace CSharpTests.ObvoVikControl
                 Assert.True(nudAmount.IsOverflow);
                 Assert.True(nudAmount.IsError);
                 Assert.Equal(System.Drawing.Color.Orange, nudAmount.BackColor);
-
             }
         }
 
