@@ -76,7 +76,7 @@ FROM Account a0
     LEFT JOIN Bank a2 ON a2.CompanyID = a0.CompanyID
     LEFT JOIN Supplier a3 ON a3.CompanyID = a0.CompanyID
     LEFT JOIN Customer a4 ON a4.CompanyID = a0.CompanyID
-    LEFT JOIN Organization a5 ON a5.OrganizationID = a0.OrganizationID
+    LEFT JOIN Organization a5 ON a5.CompanyID = a0.CompanyID
     LEFT JOIN Currency a6 ON a6.CurrencyID = a0.CurrencyID
     LEFT JOIN AccountType a7 ON a7.AccountTypeID = a0.AccountTypeID
 GO
@@ -179,7 +179,7 @@ FROM Company a0
     LEFT JOIN Bank a1 ON a1.CompanyID = a0.CompanyID
     LEFT JOIN Supplier a2 ON a2.CompanyID = a0.CompanyID
     LEFT JOIN Customer a3 ON a3.CompanyID = a0.CompanyID
-    LEFT JOIN Organization a4 ON a4.OrganizationID = a1.OrganizationID
+    LEFT JOIN Organization a4 ON a4.CompanyID = a0.CompanyID
 GO
 
 CREATE VIEW vCompany_Communication
@@ -266,8 +266,8 @@ SELECT DISTINCT
     ISNULL(a3.CountryName, N'') AS CountryName,
     a0.DisconEmployee AS DisconEmployee
 FROM Employee a0
-    LEFT JOIN Organization a1 ON a1.OrganizationID = a0.OrganizationID
-    LEFT JOIN Currency a2 ON a2.CurrencyID = a1.CurrencyID
+    LEFT JOIN Person a1 ON a1.PersonID = a0.PersonID
+    LEFT JOIN Communication a2 ON a2.CommunicationID = a1.CommunicationID
     LEFT JOIN Country a3 ON a3.CountryID = a2.CountryID
 GO
 
@@ -1065,7 +1065,7 @@ FROM MaterialBuy a0
     LEFT JOIN Currency a4 ON a4.CurrencyID = a1.CurrencyID
     LEFT JOIN Unit a5 ON a5.UnitID = a3.UnitID
     LEFT JOIN Payment a6 ON a6.PaymentID = a1.PaymentID
-    LEFT JOIN Organization a7 ON a7.OrganizationID = a1.OrganizationID
+    LEFT JOIN Supplier a7 ON a7.SupplierID = a1.SupplierID
     LEFT JOIN Company a8 ON a8.CompanyID = a7.CompanyID
 GO
 
@@ -1175,7 +1175,7 @@ FROM MaterialReceive a0
     LEFT JOIN PurchaseOrderInstruction a4 ON a4.PurchaseInstID = a1.PurchaseInstID
     LEFT JOIN MaterialReceiveInstruction a5 ON a5.ReceiveInstID = a0.ReceiveInstID
     LEFT JOIN Quotation a6 ON a6.QuoteID = a3.QuoteID
-    LEFT JOIN Organization a7 ON a7.OrganizationID = a2.OrganizationID
+    LEFT JOIN Supplier a7 ON a7.SupplierID = a2.SupplierID
     LEFT JOIN Company a8 ON a8.CompanyID = a7.CompanyID
     LEFT JOIN Material a9 ON a9.MaterialID = a3.MaterialID
     LEFT JOIN Item a10 ON a10.ItemID = a9.ItemID
@@ -1257,51 +1257,50 @@ AS
 SELECT 
     ISNULL(a1.CostID, 0) AS CostID,
     ISNULL(a1.QuoteID, 0) AS QuoteID,
-    ISNULL(a3.CategoryID, 0) AS CategoryID,
+    ISNULL(a2.CategoryID, 0) AS CategoryID,
     ISNULL(a0.MaterialID, 0) AS MaterialID,
-    ISNULL(a4.SupplierID, 0) AS SupplierID,
+    ISNULL(a3.SupplierID, 0) AS SupplierID,
     ISNULL(a1.CurrencyID, 0) AS CurrencyID,
-    ISNULL(a2.EmployeeID, 0) AS EmployeeID,
+    ISNULL(a3.EmployeeID, 0) AS EmployeeID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
-    ISNULL(a4.PaymentID, 0) AS PaymentID,
-    ISNULL(a4.ShipID, 0) AS ShipID,
-    ISNULL(a5.Symbol, N'') AS Symbol,
+    ISNULL(a3.PaymentID, 0) AS PaymentID,
+    ISNULL(a3.ShipID, 0) AS ShipID,
+    ISNULL(a4.Symbol, N'') AS Symbol,
     ISNULL(a1.Cost, 0) AS Cost,
     ISNULL(a1.MaterialCharge, 0) AS MaterialCharge,
     ISNULL(a1.MaterialFee, 0) AS MaterialFee,
-    ISNULL(a4.QuoteTax, 0) AS QuoteTax,
-    ISNULL(a4.QuoteGST, 0) AS QuoteGST,
+    ISNULL(a3.QuoteTax, 0) AS QuoteTax,
+    ISNULL(a3.QuoteGST, 0) AS QuoteGST,
     ISNULL(a1.MaterialMOQ, 0) AS MaterialMOQ,
     ISNULL(a1.MaterialTolerance, 0) AS MaterialTolerance,
-    ISNULL(a5.CurrencyName, N'') AS CurrencyName,
-    ISNULL(a4.QuoteNo, N'') AS QuoteNo,
-    a4.QuoteDate AS QuoteDate,
-    a4.QuoteWETill AS QuoteWETill,
-    ISNULL(a7.CompanyCode, N'') AS SupplierCode,
-    ISNULL(ISNULL(a7.CompanyName, N'') + N'(' + ISNULL(a7.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(ISNULL(a3.ItemName, N'') + N' ' + ISNULL(a3.ItemNo, N''), N'') AS MaterialNameNo,
-    ISNULL(a3.ItemBarCode, N'') AS ItemBarCode,
-    ISNULL(a8.PaymentMode, N'') AS PaymentMode,
-    ISNULL(a9.ShipMethod, N'') AS ShipMethod,
+    ISNULL(a4.CurrencyName, N'') AS CurrencyName,
+    ISNULL(a3.QuoteNo, N'') AS QuoteNo,
+    a3.QuoteDate AS QuoteDate,
+    a3.QuoteWETill AS QuoteWETill,
+    ISNULL(a6.CompanyCode, N'') AS SupplierCode,
+    ISNULL(ISNULL(a6.CompanyName, N'') + N'(' + ISNULL(a6.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(ISNULL(a2.ItemName, N'') + N' ' + ISNULL(a2.ItemNo, N''), N'') AS MaterialNameNo,
+    ISNULL(a2.ItemBarCode, N'') AS ItemBarCode,
+    ISNULL(a7.PaymentMode, N'') AS PaymentMode,
+    ISNULL(a8.ShipMethod, N'') AS ShipMethod,
     ISNULL(a1.ShipIn, 0) AS ShipIn,
     ISNULL((SELECT sum(w.MaterialIn - w.MaterialOut) FROM Warehouse w WHERE w.MaterialID = a0.MaterialID), 0) AS MaterialStock,
-    ISNULL(a10.UnitSign, N'') AS UnitSign,
-    ISNULL(a4.QuoteRemark, N'') AS QuoteRemark,
+    ISNULL(a9.UnitSign, N'') AS UnitSign,
+    ISNULL(a3.QuoteRemark, N'') AS QuoteRemark,
     ISNULL(a1.CostNote, N'') AS CostNote,
     ISNULL(a0.DisconMaterial, 0) AS DisconMaterial,
-    ISNULL(a3.IntangibleItem, 0) AS IntangibleItem,
-    ISNULL(a7.FieldID, 0) AS FieldID
+    ISNULL(a2.IntangibleItem, 0) AS IntangibleItem,
+    ISNULL(a6.FieldID, 0) AS FieldID
 FROM Material a0
     LEFT JOIN UnitCost a1 ON a1.MaterialID = a0.MaterialID
-    LEFT JOIN Warehouse a2 ON a2.MaterialID = a0.MaterialID
-    LEFT JOIN Item a3 ON a3.ItemID = a0.ItemID
-    LEFT JOIN Quotation a4 ON a4.QuoteID = a1.QuoteID
-    LEFT JOIN Currency a5 ON a5.CurrencyID = a1.CurrencyID
-    LEFT JOIN Organization a6 ON a6.OrganizationID = a0.OrganizationID
-    LEFT JOIN Company a7 ON a7.CompanyID = a6.CompanyID
-    LEFT JOIN Payment a8 ON a8.PaymentID = a4.PaymentID
-    LEFT JOIN Ship a9 ON a9.ShipID = a4.ShipID
-    LEFT JOIN Unit a10 ON a10.UnitID = a3.UnitID
+    LEFT JOIN Item a2 ON a2.ItemID = a0.ItemID
+    LEFT JOIN Quotation a3 ON a3.QuoteID = a1.QuoteID
+    LEFT JOIN Currency a4 ON a4.CurrencyID = a1.CurrencyID
+    LEFT JOIN Supplier a5 ON a5.SupplierID = a3.SupplierID
+    LEFT JOIN Company a6 ON a6.CompanyID = a5.CompanyID
+    LEFT JOIN Payment a7 ON a7.PaymentID = a3.PaymentID
+    LEFT JOIN Ship a8 ON a8.ShipID = a3.ShipID
+    LEFT JOIN Unit a9 ON a9.UnitID = a2.UnitID
 GO
 
 CREATE VIEW vMaterial_Item
@@ -1690,46 +1689,45 @@ SELECT
     ISNULL(a1.PriceID, 0) AS PriceID,
     ISNULL(a1.OfferID, 0) AS OfferID,
     ISNULL(a0.ProductID, 0) AS ProductID,
-    ISNULL(a3.CustomerID, 0) AS CustomerID,
+    ISNULL(a2.CustomerID, 0) AS CustomerID,
     ISNULL(a1.CurrencyID, 0) AS CurrencyID,
-    ISNULL(a4.CategoryID, 0) AS CategoryID,
+    ISNULL(a3.CategoryID, 0) AS CategoryID,
     ISNULL(a2.EmployeeID, 0) AS EmployeeID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
-    ISNULL(a3.PaymentID, 0) AS PaymentID,
-    ISNULL(a3.ShipID, 0) AS ShipID,
-    ISNULL(a5.Symbol, N'') AS Symbol,
+    ISNULL(a2.PaymentID, 0) AS PaymentID,
+    ISNULL(a2.ShipID, 0) AS ShipID,
+    ISNULL(a4.Symbol, N'') AS Symbol,
     ISNULL(a1.Price, 0) AS Price,
     ISNULL(a1.ProductCharge, 0) AS ProductCharge,
     ISNULL(a1.ProductFee, 0) AS ProductFee,
     ISNULL(a1.ProductMOQ, 0) AS ProductMOQ,
     ISNULL(a1.ProductTolerance, 0) AS ProductTolerance,
-    ISNULL(a5.CurrencyName, N'') AS CurrencyName,
-    ISNULL(a3.OfferNo, N'') AS OfferNo,
-    a3.OfferDate AS OfferDate,
-    a3.OfferWETill AS OfferWETill,
-    ISNULL(a7.CompanyCode, N'') AS CustomerCode,
-    ISNULL(ISNULL(a7.CompanyName, N'') + N'(' + ISNULL(a7.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(ISNULL(a4.ItemName, N'') + N' ' + ISNULL(a4.ItemNo, N''), N'') AS ProductNameNo,
-    ISNULL(a4.ItemBarCode, N'') AS ItemBarCode,
+    ISNULL(a4.CurrencyName, N'') AS CurrencyName,
+    ISNULL(a2.OfferNo, N'') AS OfferNo,
+    a2.OfferDate AS OfferDate,
+    a2.OfferWETill AS OfferWETill,
+    ISNULL(a6.CompanyCode, N'') AS CustomerCode,
+    ISNULL(ISNULL(a6.CompanyName, N'') + N'(' + ISNULL(a6.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(ISNULL(a3.ItemName, N'') + N' ' + ISNULL(a3.ItemNo, N''), N'') AS ProductNameNo,
+    ISNULL(a3.ItemBarCode, N'') AS ItemBarCode,
     ISNULL((SELECT sum(ps.ProductIn - ps.ProductOut) FROM ProductStore ps WHERE ps.ProductID = a0.ProductID), 0) AS ProductStock,
     ISNULL(a0.ProduceTime, 0) AS ProduceTime,
     ISNULL(a1.DeliveryIn, 0) AS DeliveryIn,
-    ISNULL(a8.UnitSign, N'') AS UnitSign,
-    ISNULL(a3.OfferTax, 0) AS OfferTax,
-    ISNULL(a3.OfferGST, 0) AS OfferGST,
+    ISNULL(a7.UnitSign, N'') AS UnitSign,
+    ISNULL(a2.OfferTax, 0) AS OfferTax,
+    ISNULL(a2.OfferGST, 0) AS OfferGST,
     ISNULL(a1.PriceNote, N'') AS PriceNote,
     ISNULL(a0.DisconProduct, 0) AS DisconProduct,
-    ISNULL(a4.IntangibleItem, 0) AS IntangibleItem,
-    ISNULL(a7.FieldID, 0) AS FieldID
+    ISNULL(a3.IntangibleItem, 0) AS IntangibleItem,
+    ISNULL(a6.FieldID, 0) AS FieldID
 FROM Product a0
     LEFT JOIN UnitPrice a1 ON a1.ProductID = a0.ProductID
-    LEFT JOIN ProductStore a2 ON a2.ProductID = a0.ProductID
-    LEFT JOIN Offer a3 ON a3.OfferID = a1.OfferID
-    LEFT JOIN Item a4 ON a4.ItemID = a0.ItemID
-    LEFT JOIN Currency a5 ON a5.CurrencyID = a1.CurrencyID
-    LEFT JOIN Organization a6 ON a6.OrganizationID = a0.OrganizationID
-    LEFT JOIN Company a7 ON a7.CompanyID = a6.CompanyID
-    LEFT JOIN Unit a8 ON a8.UnitID = a4.UnitID
+    LEFT JOIN Offer a2 ON a2.OfferID = a1.OfferID
+    LEFT JOIN Item a3 ON a3.ItemID = a0.ItemID
+    LEFT JOIN Currency a4 ON a4.CurrencyID = a1.CurrencyID
+    LEFT JOIN Customer a5 ON a5.CustomerID = a2.CustomerID
+    LEFT JOIN Company a6 ON a6.CompanyID = a5.CompanyID
+    LEFT JOIN Unit a7 ON a7.UnitID = a3.UnitID
 GO
 
 CREATE VIEW vPurchaseOrderInstruction_BillPaymentDone
@@ -1809,7 +1807,7 @@ FROM PurchaseOrder a0
     LEFT JOIN Material a3 ON a3.MaterialID = a1.MaterialID
     LEFT JOIN Item a4 ON a4.ItemID = a3.ItemID
     LEFT JOIN Quotation a5 ON a5.QuoteID = a1.QuoteID
-    LEFT JOIN Organization a6 ON a6.OrganizationID = a2.OrganizationID
+    LEFT JOIN Supplier a6 ON a6.SupplierID = a2.SupplierID
     LEFT JOIN Company a7 ON a7.CompanyID = a6.CompanyID
     LEFT JOIN Unit a8 ON a8.UnitID = a4.UnitID
     LEFT JOIN Currency a9 ON a9.CurrencyID = a1.CurrencyID
@@ -2034,7 +2032,7 @@ SELECT
     ISNULL(a3.FieldID, 0) AS FieldID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM SupplierBillInstruction a0
-    LEFT JOIN Organization a1 ON a1.OrganizationID = a0.OrganizationID
+    LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Currency a2 ON a2.CurrencyID = a1.CurrencyID
     LEFT JOIN Company a3 ON a3.CompanyID = a1.CompanyID
 GO
@@ -2091,7 +2089,7 @@ FROM SupplierBill a0
     LEFT JOIN UnitCost a7 ON a7.CostID = a2.CostID
     LEFT JOIN Currency a8 ON a8.CurrencyID = a7.CurrencyID
     LEFT JOIN Quotation a9 ON a9.QuoteID = a7.QuoteID
-    LEFT JOIN Organization a10 ON a10.OrganizationID = a3.OrganizationID
+    LEFT JOIN Supplier a10 ON a10.SupplierID = a3.SupplierID
     LEFT JOIN Company a11 ON a11.CompanyID = a10.CompanyID
     LEFT JOIN Material a12 ON a12.MaterialID = a7.MaterialID
     LEFT JOIN Item a13 ON a13.ItemID = a12.ItemID
@@ -2352,19 +2350,19 @@ SELECT
     ISNULL(a0.VoucherID, 0) AS VoucherID,
     ISNULL(a0.VoucherPerID, 0) AS VoucherPerID,
     ISNULL(a1.CompanyID, 0) AS CompanyID,
-    ISNULL(a3.CurrencyID, 0) AS CurrencyID,
+    ISNULL(a5.CurrencyID, 0) AS CurrencyID,
     ISNULL(a1.PersonID, 0) AS PersonID,
     ISNULL(a2.BankID, 0) AS BankID,
     ISNULL(a3.SupplierID, 0) AS SupplierID,
     ISNULL(a4.CustomerID, 0) AS CustomerID,
     ISNULL(a0.EmployeeID, 0) AS EmployeeID,
-    ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(ISNULL(a6.CompanyName, N'') + N'(' + ISNULL(a6.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     a1.TransactDate AS TransactDate,
     a0.VoucherDate AS VoucherDate,
     ISNULL(a1.TransactNo, N'') AS TransactNo,
     ISNULL(a0.VoucherNo, N'') AS VoucherNo,
     ISNULL(a1.TransactDescription, N'') AS TransactDescription,
-    ISNULL(a6.Symbol, N'') AS Symbol,
+    ISNULL(a7.Symbol, N'') AS Symbol,
     ISNULL(a1.TransactDebit, 0) AS TransactDebit,
     ISNULL(a1.TransactCredit, 0) AS TransactCredit,
     ISNULL(a0.VoucherAttention, N'') AS VoucherAttention,
@@ -2375,9 +2373,9 @@ SELECT
     ISNULL(a1.Contra, 0) AS Contra,
     ISNULL(a0.IsReceipt, 0) AS IsReceipt,
     ISNULL(a0.VoucherPrint, 0) AS VoucherPrint,
-    ISNULL(a5.DisconCompany, 0) AS DisconCompany,
-    ISNULL(a7.DisconPerson, 0) AS DisconPerson,
-    ISNULL(a8.OrganizationID, 0) AS AccountOrgID,
+    ISNULL(a6.DisconCompany, 0) AS DisconCompany,
+    ISNULL(a8.DisconPerson, 0) AS DisconPerson,
+    ISNULL(a5.OrganizationID, 0) AS AccountOrgID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.OrganizationID, 0) AS VoucherOrgID
 FROM Voucher a0
@@ -2385,10 +2383,10 @@ FROM Voucher a0
     LEFT JOIN Bank a2 ON a2.CompanyID = a1.CompanyID
     LEFT JOIN Supplier a3 ON a3.CompanyID = a1.CompanyID
     LEFT JOIN Customer a4 ON a4.CompanyID = a1.CompanyID
-    LEFT JOIN Company a5 ON a5.CompanyID = a1.CompanyID
-    LEFT JOIN Currency a6 ON a6.CurrencyID = a3.CurrencyID
-    LEFT JOIN Person a7 ON a7.PersonID = a1.PersonID
-    LEFT JOIN Account a8 ON a8.AccountID = a1.AccountID
+    LEFT JOIN Account a5 ON a5.AccountID = a1.AccountID
+    LEFT JOIN Company a6 ON a6.CompanyID = a1.CompanyID
+    LEFT JOIN Currency a7 ON a7.CurrencyID = a5.CurrencyID
+    LEFT JOIN Person a8 ON a8.PersonID = a1.PersonID
 GO
 
 CREATE VIEW vWarehouse
