@@ -194,14 +194,15 @@ SELECT
     ISNULL(ISNULL(a0.CompanyName, N'') + N'(' + ISNULL(a0.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a0.CompanyBranch, N'') AS CompanyBranch,
     ISNULL(a0.CompanyName, N'') AS CompanyName,
+    ISNULL(a6.FieldName, N'') AS FieldName,
     ISNULL(a0.RegistrationNo, N'') AS RegistrationNo,
     ISNULL(a0.CompanyCode, N'') AS CompanyCode,
     ISNULL(a0.CompanyNote, N'') AS CompanyNote,
     ISNULL(a1.Place, N'') AS Place,
     ISNULL(a1.PostalCode, N'') AS PostalCode,
-    ISNULL(a6.CityName, N'') AS CityName,
-    ISNULL(a7.StateName, N'') AS StateName,
-    ISNULL(a8.CountryName, N'') AS CountryName,
+    ISNULL(a7.CityName, N'') AS CityName,
+    ISNULL(a8.StateName, N'') AS StateName,
+    ISNULL(a9.CountryName, N'') AS CountryName,
     ISNULL(a1.PhoneNo, N'') AS PhoneNo,
     ISNULL(a1.FaxNo, N'') AS FaxNo,
     ISNULL(a1.Email, N'') AS Email,
@@ -228,9 +229,10 @@ FROM Company a0
     LEFT JOIN Supplier a3 ON a3.CompanyID = a0.CompanyID
     LEFT JOIN Customer a4 ON a4.CompanyID = a0.CompanyID
     LEFT JOIN Organization a5 ON a5.CompanyID = a0.CompanyID
-    LEFT JOIN City a6 ON a6.CityID = a1.CityID
-    LEFT JOIN State a7 ON a7.StateID = a1.StateID
-    LEFT JOIN Country a8 ON a8.CountryID = a1.CountryID
+    LEFT JOIN Field a6 ON a6.FieldID = a0.FieldID
+    LEFT JOIN City a7 ON a7.CityID = a1.CityID
+    LEFT JOIN State a8 ON a8.StateID = a1.StateID
+    LEFT JOIN Country a9 ON a9.CountryID = a1.CountryID
 GO
 
 CREATE VIEW vCountryWithCompany
@@ -923,6 +925,35 @@ FROM HelpTip a0
     LEFT JOIN Form a1 ON a1.FormID = a0.FormID
 GO
 
+CREATE VIEW vIncharge_Person
+AS
+SELECT 
+    ISNULL(a0.InchargeID, 0) AS InchargeID,
+    ISNULL(a0.PersonID, 0) AS PersonID,
+    ISNULL(a0.CompanyID, 0) AS CompanyID,
+    ISNULL(a0.DepartmentID, 0) AS DepartmentID,
+    ISNULL(a0.TitleID, 0) AS TitleID,
+    ISNULL(a1.FullName, N'') AS FullName,
+    ISNULL(a1.IdentityNo, N'') AS IdentityNo,
+    ISNULL(a6.DepartmentName, N'') AS DepartmentName,
+    ISNULL(a7.TitleName, N'') AS TitleName,
+    ISNULL(a0.InchargeNote, N'') AS InchargeNote,
+    ISNULL(a1.DisconPerson, 0) AS DisconPerson,
+    a2.OrganizationID AS BankOrgID,
+    a4.OrganizationID AS CustomerOrgID,
+    a5.OrganizationID AS OrganizationOrgID,
+    a3.SupplierID AS SupplierID,
+    a3.OrganizationID AS SupplierOrgID
+FROM Incharge a0
+    LEFT JOIN Person a1 ON a1.PersonID = a0.PersonID
+    LEFT JOIN Bank a2 ON a2.CompanyID = a0.CompanyID
+    LEFT JOIN Supplier a3 ON a3.CompanyID = a0.CompanyID
+    LEFT JOIN Customer a4 ON a4.CompanyID = a0.CompanyID
+    LEFT JOIN Organization a5 ON a5.CompanyID = a0.CompanyID
+    LEFT JOIN Department a6 ON a6.DepartmentID = a0.DepartmentID
+    LEFT JOIN JobTitle a7 ON a7.TitleID = a0.TitleID
+GO
+
 CREATE VIEW vInstalment_Transact
 AS
 SELECT 
@@ -1428,24 +1459,41 @@ GO
 CREATE VIEW vPerson_Communication
 AS
 SELECT 
-    a4.OrganizationID AS BankOrgID,
+    ISNULL(a0.PersonID, 0) AS PersonID,
     ISNULL(a0.CommunicationID, 0) AS CommunicationID,
-    ISNULL(a2.CompanyID, 0) AS CompanyID,
+    ISNULL(a0.SaluteID, 0) AS SaluteID,
+    ISNULL(a0.GenderID, 0) AS GenderID,
+    ISNULL(a1.CityID, 0) AS CityID,
+    ISNULL(a1.StateID, 0) AS StateID,
     ISNULL(a1.CountryID, 0) AS CountryID,
+    ISNULL(a0.FullName, N'') AS FullName,
+    ISNULL(ISNULL(a0.FullName, N'') + N' (' + ISNULL(a0.IdentityNo, N'') + N')', N'') AS FullNameIdentity,
+    ISNULL(a0.GivenName, N'') AS GivenName,
+    ISNULL(a0.Surname, N'') AS Surname,
+    ISNULL(a0.IdentityNo, N'') AS IdentityNo,
+    ISNULL(a0.UserName, N'') AS UserName,
+    ISNULL(a1.Place, N'') AS Place,
+    ISNULL(a1.PostalCode, N'') AS PostalCode,
+    ISNULL(a7.CityName, N'') AS CityName,
+    ISNULL(a8.StateName, N'') AS StateName,
+    ISNULL(a9.CountryName, N'') AS CountryName,
+    ISNULL(a1.PhoneNo, N'') AS PhoneNo,
+    ISNULL(a1.FaxNo, N'') AS FaxNo,
+    ISNULL(a1.Email, N'') AS Email,
+    ISNULL(a1.HandPhone, N'') AS HandPhone,
+    ISNULL(a1.WebSite, N'') AS WebSite,
+    ISNULL(a0.PersonNote, N'') AS PersonNote,
+    ISNULL(a1.MailAddress, N'') AS MailAddress,
+    ISNULL(a1.AddressFormat, 0) AS AddressFormat,
+    ISNULL(a0.DisconPerson, 0) AS DisconPerson,
+    a4.BankID AS BankID,
+    a4.OrganizationID AS BankOrgID,
+    ISNULL(a2.CompanyID, 0) AS CompanyID,
+    a6.CustomerID AS CustomerID,
     a6.OrganizationID AS CustomerOrgID,
     a3.OrganizationID AS EmployeeOrgID,
-    ISNULL(a0.GenderID, 0) AS GenderID,
-    ISNULL(a0.PersonID, 0) AS PersonID,
-    ISNULL(a0.SaluteID, 0) AS SaluteID,
-    a5.OrganizationID AS SupplierOrgID,
-    ISNULL(a0.DisconPerson, 0) AS DisconPerson,
-    ISNULL(a1.Email, N'') AS Email,
-    ISNULL(a0.FullName, N'') AS FullName,
-    ISNULL(a0.GivenName, N'') AS GivenName,
-    ISNULL(a0.IdentityNo, N'') AS IdentityNo,
-    ISNULL(a1.MailAddress, N'') AS MailAddress,
-    ISNULL(a0.PersonNote, N'') AS PersonNote,
-    ISNULL(a0.Surname, N'') AS Surname
+    a5.SupplierID AS SupplierID,
+    a5.OrganizationID AS SupplierOrgID
 FROM Person a0
     LEFT JOIN Communication a1 ON a1.CommunicationID = a0.CommunicationID
     LEFT JOIN Incharge a2 ON a2.PersonID = a0.PersonID
@@ -1453,31 +1501,39 @@ FROM Person a0
     LEFT JOIN Bank a4 ON a4.CompanyID = a2.CompanyID
     LEFT JOIN Supplier a5 ON a5.CompanyID = a2.CompanyID
     LEFT JOIN Customer a6 ON a6.CompanyID = a2.CompanyID
+    LEFT JOIN City a7 ON a7.CityID = a1.CityID
+    LEFT JOIN State a8 ON a8.StateID = a1.StateID
+    LEFT JOIN Country a9 ON a9.CountryID = a1.CountryID
 GO
 
 CREATE VIEW vPerson_Incharge_Employee
 AS
 SELECT 
+    ISNULL(a0.PersonID, 0) AS PersonID,
+    ISNULL(a0.FullName, N'') AS FullName,
+    ISNULL(a0.IdentityNo, N'') AS IdentityNo,
+    ISNULL(a0.UserName, N'') AS UserName,
+    ISNULL(a0.PersonnelDept, 0) AS PersonnelDept,
+    ISNULL(a0.DisconPerson, 0) AS DisconPerson,
     a3.BankID AS BankID,
     a3.OrganizationID AS BankOrgID,
     CASE WHEN a3.BankID IS NOT NULL THEN a1.PersonID END AS BankPerID,
     a5.CustomerID AS CustomerID,
     a5.OrganizationID AS CustomerOrgID,
     CASE WHEN a5.CustomerID IS NOT NULL THEN a1.PersonID END AS CustomerPerID,
+    ISNULL(ISNULL(a1.DepartmentID, (SELECT max(jp.DepartmentID) FROM JobPosition jp WHERE jp.EmployeeID = a2.EmployeeID AND jp.OldPosition = 0)), 0) AS DepartmentID,
     a2.OrganizationID AS EmployeeOrgID,
     a2.PersonID AS EmployeePerID,
     a1.CompanyID AS InchargeComID,
     a6.CompanyID AS OrganizationComID,
-    ISNULL(a0.PersonID, 0) AS PersonID,
     a4.SupplierID AS SupplierID,
     a4.OrganizationID AS SupplierOrgID,
     CASE WHEN a4.SupplierID IS NOT NULL THEN a1.PersonID END AS SupplierPerID,
+    ISNULL(ISNULL(a1.TitleID, (SELECT max(jp.TitleID) FROM JobPosition jp WHERE jp.EmployeeID = a2.EmployeeID AND jp.OldPosition = 0)), 0) AS TitleID,
     a3.DisconBank AS DisconBank,
     a5.DisconCustomer AS DisconCustomer,
     a2.DisconEmployee AS DisconEmployee,
-    ISNULL(a0.DisconPerson, 0) AS DisconPerson,
     a4.DisconSupplier AS DisconSupplier,
-    ISNULL(a0.FullName, N'') AS FullName,
     ISNULL(ISNULL(a0.FullName, N'') + N' (' + ISNULL(a0.IdentityNo, N'') + N')', N'') AS FullNameIdentity,
     ISNULL(ISNULL(a0.FullName, N'') + N' ' + ISNULL(a7.SaluteName, N''), N'') AS FullNameSalute,
     ISNULL(a0.GivenName, N'') AS GivenName,
@@ -2272,24 +2328,43 @@ GO
 CREATE VIEW vSupplier_Communication
 AS
 SELECT 
-    ISNULL(a1.CommunicationID, 0) AS CommunicationID,
+    ISNULL(a0.SupplierID, 0) AS SupplierID,
     ISNULL(a0.CompanyID, 0) AS CompanyID,
-    ISNULL(a0.CurrencyID, 0) AS CurrencyID,
     ISNULL(a1.FieldID, 0) AS FieldID,
-    ISNULL(a0.OrganizationID, 0) AS OrganizationID,
+    ISNULL(a2.CityID, 0) AS CityID,
+    ISNULL(a2.StateID, 0) AS StateID,
+    ISNULL(a2.CountryID, 0) AS CountryID,
+    ISNULL(a1.CommunicationID, 0) AS CommunicationID,
+    ISNULL(a0.CurrencyID, 0) AS CurrencyID,
     ISNULL(a0.PaymentID, 0) AS PaymentID,
-    a0.SupplierID AS SupplierID,
+    ISNULL(ISNULL(a1.CompanyName, N'') + N'(' + ISNULL(a1.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a1.CompanyName, N'') AS CompanyName,
     ISNULL(a1.CompanyBranch, N'') AS CompanyBranch,
     ISNULL(a1.CompanyCode, N'') AS CompanyCode,
-    ISNULL(a1.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a1.CompanyName, N'') + N'(' + ISNULL(a1.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    a0.DisconSupplier AS DisconSupplier,
+    ISNULL(a1.RegistrationNo, N'') AS RegistrationNo,
+    ISNULL(a2.Place, N'') AS Place,
+    ISNULL(a2.PostalCode, N'') AS PostalCode,
+    ISNULL(a3.CityName, N'') AS CityName,
+    ISNULL(a4.StateName, N'') AS StateName,
+    ISNULL(a5.CountryName, N'') AS CountryName,
+    ISNULL(a2.PhoneNo, N'') AS PhoneNo,
+    ISNULL(a2.FaxNo, N'') AS FaxNo,
     ISNULL(a2.Email, N'') AS Email,
+    ISNULL(a2.HandPhone, N'') AS HandPhone,
+    ISNULL(a2.WebSite, N'') AS WebSite,
+    ISNULL(a1.CompanyNote, N'') AS CompanyNote,
+    ISNULL(a0.SupplierNote, N'') AS SupplierNote,
     ISNULL(a2.MailAddress, N'') AS MailAddress,
-    ISNULL(a0.SupplierNote, N'') AS SupplierNote
+    ISNULL(a2.AddressFormat, 0) AS AddressFormat,
+    ISNULL(a1.DisconCompany, 0) AS DisconCompany,
+    ISNULL(a0.DisconSupplier, 0) AS DisconSupplier,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Supplier a0
     LEFT JOIN Company a1 ON a1.CompanyID = a0.CompanyID
     LEFT JOIN Communication a2 ON a2.CommunicationID = a1.CommunicationID
+    LEFT JOIN City a3 ON a3.CityID = a2.CityID
+    LEFT JOIN State a4 ON a4.StateID = a2.StateID
+    LEFT JOIN Country a5 ON a5.CountryID = a2.CountryID
 GO
 
 CREATE VIEW vTitleWithEmployee
