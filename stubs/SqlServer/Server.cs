@@ -69,7 +69,7 @@ namespace SqlServerStandIn
                         Run(m, Compat); m.ReloadTypes();
                         Run(m, "CREATE TABLE _standin_databases (name citext PRIMARY KEY, filename text, dbid serial);" +
                                "CREATE TABLE _standin_logins (name citext PRIMARY KEY, password text, sysadmin boolean, defdb text);" +
-                               "INSERT INTO _standin_logins VALUES ('sa', NULL, true, 'master'), ('BS2LoginUser', NULL, false, 'master');");
+                               "INSERT INTO _standin_logins VALUES ('sa', NULL, true, 'master');");
                         Run(m, "INSERT INTO _standin_databases (name, filename) VALUES ('master', @p0)", Path.Combine(DataDir, "master.mdf"));
                     }
                 }
@@ -192,8 +192,9 @@ namespace SqlServerStandIn
             {
                 if (fromFile != null && new FileInfo(fromFile).Length > 0)
                 {
+                    using (var c = Open(pgDb)) Run(c, CastFix);
                     Tool("pg_restore", "--no-owner --no-privileges --exit-on-error -d " + pgDb + " \"" + fromFile + "\"");
-                    using (var c = Open(pgDb)) { Run(c, CastFix); c.ReloadTypes(); }
+                    using (var c = Open(pgDb)) c.ReloadTypes();
                 }
                 else using (var c = Open(pgDb)) { Run(c, Compat); c.ReloadTypes(); }
             }
@@ -296,6 +297,7 @@ namespace SqlServerStandIn
                 CreatePg(tmp, file);
                 DropPg(pg);
                 using (var c = Open("postgres")) Run(c, "ALTER DATABASE \"" + tmp + "\" RENAME TO \"" + pg + "\"");
+                using (var c = Open(pg)) c.ReloadTypes();
                 if (e == null) AddDbEntry(name, Path.Combine(DataDir, name + ".mdf"));
                 ForgetNames(name);
             }
@@ -316,6 +318,9 @@ CREATE OPERATOR = (LEFTARG = integer, RIGHTARG = boolean, FUNCTION = _ib_eq, COM
 CREATE OPERATOR <> (LEFTARG = integer, RIGHTARG = boolean, FUNCTION = _ib_ne, COMMUTATOR = <>, NEGATOR = =);
 CREATE FUNCTION _tcat(text, text) RETURNS citext LANGUAGE sql IMMUTABLE AS 'SELECT ($1 || $2)::citext';
 CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = _tcat);
+CREATE FUNCTION _isnull(anycompatible, anycompatible) RETURNS anycompatible LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
+CREATE FUNCTION _isnull(boolean, integer) RETURNS boolean LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2 <> 0)';
+CREATE FUNCTION _isnull(integer, boolean) RETURNS integer LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2::int)';
 CREATE FUNCTION len(text) RETURNS integer LANGUAGE sql IMMUTABLE AS 'SELECT length(rtrim($1))';
 CREATE FUNCTION getdate() RETURNS timestamp LANGUAGE sql STABLE AS 'SELECT localtimestamp(3)';
 CREATE FUNCTION charindex(text, text) RETURNS integer LANGUAGE sql IMMUTABLE AS 'SELECT strpos($2, $1)';

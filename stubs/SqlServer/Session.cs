@@ -139,9 +139,12 @@ namespace SqlServerStandIn
             int off = SkipHeaders(d);
             string sql = Encoding.Unicode.GetString(d, off, d.Length - off);
             var sc = new Scope();
-            try { foreach (var b in TSql.SplitGo(sql)) RunBatch(b, sc); }
-            catch (TdsError e) { Error(e, 0xFD); }
-            catch (Exception e) when (!(e is IOException)) { Log("batch failed: " + e + "\n    in: " + sql); Error(new TdsError(50000, e.Message), 0xFD); }
+            foreach (var b in TSql.SplitGo(sql))
+            {
+                try { RunBatch(b, sc); }
+                catch (TdsError e) { Error(e, 0xFD); }
+                catch (Exception e) when (!(e is IOException)) { Log("batch failed: " + e + "\n    in: " + b); Error(new TdsError(50000, e.Message), 0xFD); }
+            }
             tw.FinishBatch();
         }
 

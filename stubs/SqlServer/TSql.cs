@@ -316,7 +316,7 @@ namespace SqlServerStandIn
                     }
                     if (next != null && next.IsOp("("))
                     {
-                        if (u == "ISNULL") { emit("coalesce"); continue; }
+                        if (u == "ISNULL") { emit("_isnull"); continue; }
                         if (u == "CHAR" && !(prev != null && (prev.Is("AS") || prev.K == TK.Word && !IsExprKeyword(prev) || prev.K == TK.QIdent))) { emit("chr"); continue; }
                         if (u == "NCHAR" && !(prev != null && (prev.Is("AS") || prev.K == TK.Word && !IsExprKeyword(prev) || prev.K == TK.QIdent))) { emit("chr"); continue; }
                         if (DatePartFns.Contains(u) && i + 3 < t.Count && t[i + 2].K == TK.Word && t[i + 3].IsOp(","))
