@@ -747,13 +747,14 @@ namespace SqlServerStandIn
         void SendResult(NpgsqlDataReader r, List<Tok> t, Dictionary<string, string> map)
         {
             int n = r.FieldCount;
+            var unnamed = TSql.UnnamedColumns(t);
             var local = new Dictionary<string, string>();
             foreach (var nm in TSql.Names(t)) { var l = nm.ToLowerInvariant(); if (!local.ContainsKey(l)) local[l] = nm; }
             var names = new string[n]; var clr = new Type[n];
             for (int i = 0; i < n; i++)
             {
                 string pn = r.GetName(i); string m;
-                names[i] = pn == "?column?" ? "" : map.TryGetValue(pn, out m) ? m : local.TryGetValue(pn, out m) ? m : pn;
+                names[i] = pn == "?column?" || (unnamed != null && unnamed.Contains(i)) ? "" : map.TryGetValue(pn, out m) ? m : local.TryGetValue(pn, out m) ? m : pn;
                 clr[i] = r.GetFieldType(i);
             }
             var rows = new List<object[]>();

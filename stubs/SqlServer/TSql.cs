@@ -279,6 +279,7 @@ namespace SqlServerStandIn
                             depth--; emit(")"); continue;
                         }
                         if (k.T == ";") continue;
+                        if (k.T == "," && alterTable && depth == 0 && t.Take(i).Any(x => x.Is("ADD"))) { emit(","); emit("ADD"); continue; }
                         emit(k.T); continue;
                 }
                 // words and quoted identifiers
@@ -401,6 +402,37 @@ namespace SqlServerStandIn
             if (nameIdx <= 0) return false;
             var p = t[nameIdx - 1];
             return p.IsOp("(") || p.IsOp(",") || p.Is("ADD") || p.Is("COLUMN");
+        }
+
+        // Positions of SELECT-list items without a name (SQL Server names them ""); null when "*" makes positions unknown.
+        public static HashSet<int> UnnamedColumns(List<Tok> t)
+        {
+            if (t.Count < 2 || !t[0].Is("SELECT")) return null;
+            int p = 1;
+            if (t[p].Is("DISTINCT") || t[p].Is("ALL")) p++;
+            if (p < t.Count && t[p].Is("TOP")) { p += t[p + 1].IsOp("(") ? 4 : 2; if (p < t.Count && t[p].Is("PERCENT")) p++; }
+            var res = new HashSet<int>(); var item = new List<Tok>(); int d = 0, idx = 0;
+            for (; p <= t.Count; p++)
+            {
+                var k = p < t.Count ? t[p] : null;
+                bool end = k == null || (d == 0 && (k.Is("FROM") || k.Is("WHERE") || k.Is("ORDER") || k.Is("GROUP") || k.Is("UNION") || k.Is("INTO") || k.IsOp(";")));
+                if (end || (d == 0 && k.IsOp(",")))
+                {
+                    if (item.Count == 0) return null;
+                    if (item.Any(x => x.IsOp("*")) && (item.Count == 1 || item[item.Count - 2].IsOp("."))) return null;
+                    var last = item[item.Count - 1]; var prev = item.Count > 1 ? item[item.Count - 2] : null;
+                    bool named = (last.K == TK.Word || last.K == TK.QIdent) && (prev == null || prev.IsOp(".") || prev.Is("AS") || prev.IsOp(")") || prev.K == TK.Word || prev.K == TK.QIdent || prev.K == TK.Str || prev.K == TK.Num)
+                        && !(last.Is("NULL") && prev == null) && !last.Is("END");
+                    if (last.K == TK.Str && prev != null && prev.Is("AS")) named = true;
+                    if (!named) res.Add(idx);
+                    idx++; item.Clear();
+                    if (end) break;
+                    continue;
+                }
+                if (k.IsOp("(")) d++; else if (k.IsOp(")")) d--;
+                item.Add(k);
+            }
+            return res;
         }
 
         static readonly HashSet<string> NotNames = new HashSet<string>(StringComparer.OrdinalIgnoreCase) {
