@@ -1389,13 +1389,92 @@ GO
 
 CREATE VIEW vOrganizationWithPerson
 AS
-SELECT DISTINCT 
-    ISNULL(a0.OrganizationID, 0) AS OrganizationID,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N' (' + ISNULL(a2.RegistrationNo, N'') + N')', N'') AS CompanyNameRegistration
-FROM UserLevel a0
-    LEFT JOIN Organization a1 ON a1.OrganizationID = a0.OrganizationID
-    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
+SELECT
+    o.OrganizationID AS OrganizationID,
+    ISNULL(c.CompanyName, N'') + N'(' + ISNULL(c.CompanyBranch, N'') + N')' AS CompanyNameBranch,
+    ISNULL(c.CompanyName, N'') + N' (' + ISNULL(c.RegistrationNo, N'') + N')' AS CompanyNameRegistration,
+    ISNULL(o.DisconOrganization, 0) AS DisconOrganization,
+    CAST(NULL AS int) AS EmployeePerID,
+    CAST(NULL AS int) AS BankPerID,
+    CAST(NULL AS int) AS SupplierPerID,
+    CAST(NULL AS int) AS CustomerPerID,
+    CAST(NULL AS bit) AS DisconEmployee,
+    CAST(NULL AS bit) AS DisconBank,
+    CAST(NULL AS bit) AS DisconSupplier,
+    CAST(NULL AS bit) AS DisconCustomer
+FROM Organization o
+    LEFT JOIN Company c ON c.CompanyID = o.CompanyID
+UNION ALL
+SELECT
+    o.OrganizationID AS OrganizationID,
+    ISNULL(c.CompanyName, N'') + N'(' + ISNULL(c.CompanyBranch, N'') + N')' AS CompanyNameBranch,
+    ISNULL(c.CompanyName, N'') + N' (' + ISNULL(c.RegistrationNo, N'') + N')' AS CompanyNameRegistration,
+    ISNULL(o.DisconOrganization, 0) AS DisconOrganization,
+    i.PersonID AS EmployeePerID,
+    CAST(NULL AS int) AS BankPerID,
+    CAST(NULL AS int) AS SupplierPerID,
+    CAST(NULL AS int) AS CustomerPerID,
+    i.DisconEmployee AS DisconEmployee,
+    CAST(NULL AS bit) AS DisconBank,
+    CAST(NULL AS bit) AS DisconSupplier,
+    CAST(NULL AS bit) AS DisconCustomer
+FROM Organization o
+    LEFT JOIN Company c ON c.CompanyID = o.CompanyID
+    INNER JOIN Employee i ON i.OrganizationID = o.OrganizationID
+UNION ALL
+SELECT
+    o.OrganizationID AS OrganizationID,
+    ISNULL(c.CompanyName, N'') + N'(' + ISNULL(c.CompanyBranch, N'') + N')' AS CompanyNameBranch,
+    ISNULL(c.CompanyName, N'') + N' (' + ISNULL(c.RegistrationNo, N'') + N')' AS CompanyNameRegistration,
+    ISNULL(o.DisconOrganization, 0) AS DisconOrganization,
+    CAST(NULL AS int) AS EmployeePerID,
+    i.PersonID AS BankPerID,
+    CAST(NULL AS int) AS SupplierPerID,
+    CAST(NULL AS int) AS CustomerPerID,
+    CAST(NULL AS bit) AS DisconEmployee,
+    x.DisconBank AS DisconBank,
+    CAST(NULL AS bit) AS DisconSupplier,
+    CAST(NULL AS bit) AS DisconCustomer
+FROM Organization o
+    LEFT JOIN Company c ON c.CompanyID = o.CompanyID
+    INNER JOIN Bank x ON x.OrganizationID = o.OrganizationID
+    INNER JOIN Incharge i ON i.CompanyID = x.CompanyID
+UNION ALL
+SELECT
+    o.OrganizationID AS OrganizationID,
+    ISNULL(c.CompanyName, N'') + N'(' + ISNULL(c.CompanyBranch, N'') + N')' AS CompanyNameBranch,
+    ISNULL(c.CompanyName, N'') + N' (' + ISNULL(c.RegistrationNo, N'') + N')' AS CompanyNameRegistration,
+    ISNULL(o.DisconOrganization, 0) AS DisconOrganization,
+    CAST(NULL AS int) AS EmployeePerID,
+    CAST(NULL AS int) AS BankPerID,
+    i.PersonID AS SupplierPerID,
+    CAST(NULL AS int) AS CustomerPerID,
+    CAST(NULL AS bit) AS DisconEmployee,
+    CAST(NULL AS bit) AS DisconBank,
+    x.DisconSupplier AS DisconSupplier,
+    CAST(NULL AS bit) AS DisconCustomer
+FROM Organization o
+    LEFT JOIN Company c ON c.CompanyID = o.CompanyID
+    INNER JOIN Supplier x ON x.OrganizationID = o.OrganizationID
+    INNER JOIN Incharge i ON i.CompanyID = x.CompanyID
+UNION ALL
+SELECT
+    o.OrganizationID AS OrganizationID,
+    ISNULL(c.CompanyName, N'') + N'(' + ISNULL(c.CompanyBranch, N'') + N')' AS CompanyNameBranch,
+    ISNULL(c.CompanyName, N'') + N' (' + ISNULL(c.RegistrationNo, N'') + N')' AS CompanyNameRegistration,
+    ISNULL(o.DisconOrganization, 0) AS DisconOrganization,
+    CAST(NULL AS int) AS EmployeePerID,
+    CAST(NULL AS int) AS BankPerID,
+    CAST(NULL AS int) AS SupplierPerID,
+    i.PersonID AS CustomerPerID,
+    CAST(NULL AS bit) AS DisconEmployee,
+    CAST(NULL AS bit) AS DisconBank,
+    CAST(NULL AS bit) AS DisconSupplier,
+    x.DisconCustomer AS DisconCustomer
+FROM Organization o
+    LEFT JOIN Company c ON c.CompanyID = o.CompanyID
+    INNER JOIN Customer x ON x.OrganizationID = o.OrganizationID
+    INNER JOIN Incharge i ON i.CompanyID = x.CompanyID
 GO
 
 CREATE VIEW vOrganization_Communication

@@ -103,13 +103,13 @@ namespace CSharpTests.Database
                     string sKind = m.Groups[1].Value, sName = m.Groups[2].Value;
                     try
                     {
-                        if (sKind == "table")
-                            using (var dr = new SqlCommand("SELECT TOP 1 * FROM " + sName, cn).ExecuteReader()) { }
-                        else if (sKind == "procedure")
+                        if (sKind != "view")
                         {
-                            var cmd = new SqlCommand(sName, cn) { CommandType = CommandType.StoredProcedure };
-                            try { cmd.ExecuteNonQuery(); }
-                            catch (SqlException ex) when (ex.Number != 2812 && ex.Message.IndexOf("Could not find", StringComparison.OrdinalIgnoreCase) < 0) { }
+                            var cmd = new SqlCommand("SELECT type FROM sysobjects WHERE name = @name", cn);
+                            cmd.Parameters.AddWithValue("@name", sName);
+                            object oType = cmd.ExecuteScalar();
+                            string sWant = sKind == "table" ? "U" : "P";
+                            if (oType == null || Convert.ToString(oType).Trim() != sWant) faults.Add(sKind + " " + sName + " missing");
                         }
                         else
                         {
