@@ -268,7 +268,7 @@ namespace SqlServerStandIn
             int i = s.IndexOf(a); if (i < 0) return s; int j = s.IndexOf(b, i + 1); return j < 0 ? s : s.Substring(i + 1, j - i - 1);
         }
 
-        TSql.Ctx Ctx(Scope sc) { return new TSql.Ctx { VarLiteral = n => VarLiteral(n, sc), ServerTable = srv.ServerTable, DbName = db }; }
+        TSql.Ctx Ctx(Scope sc) { return new TSql.Ctx { VarLiteral = n => VarLiteral(n, sc), ServerTable = srv.ServerTable, DbName = db, Login = login }; }
 
         string VarLiteral(string n, Scope sc)
         {

@@ -239,7 +239,7 @@ namespace SqlServerStandIn
         {
             public Func<string, string> VarLiteral;        // @name -> SQL literal
             public Func<string, string> ServerTable;       // sysdatabases etc. -> derived table SQL (or null)
-            public string DbName;
+            public string DbName, Login;
             public bool Ddl;
         }
 
@@ -323,6 +323,8 @@ namespace SqlServerStandIn
                         if (DatePartFns.Contains(u) && i + 3 < t.Count && t[i + 2].K == TK.Word && t[i + 3].IsOp(","))
                         { emit(u.ToLowerInvariant()); emit("("); emit(Quote(t[i + 2].T.ToLowerInvariant())); i += 2; depth++; continue; }
                         if (u == "DB_NAME" && i + 2 < t.Count && t[i + 2].IsOp(")")) { emit(Quote(ctx.DbName) + "::citext"); i += 2; continue; }
+                        if ((u == "SUSER_SNAME" || u == "SUSER_NAME" || u == "USER_NAME" || u == "HOST_NAME" || u == "APP_NAME") && i + 2 < t.Count && t[i + 2].IsOp(")"))
+                        { emit(Quote(u == "USER_NAME" ? "dbo" : u == "HOST_NAME" ? Environment.MachineName : u == "APP_NAME" ? "" : ctx.Login) + "::citext"); i += 2; continue; }
                         if (u == "GETDATE" || u == "CURRENT_TIMESTAMP") { emit("getdate"); continue; }
                         if (u == "NEWID") { emit("gen_random_uuid"); continue; }
                     }

@@ -2,6 +2,7 @@
 # Starts the SQL Server stand-in (stubs/SqlServer, see Program.cs) in the background, idempotently:
 # PostgreSQL 15 first, then the stand-in from its build output; waits until it accepts connections.
 # Builds nothing: build stubs/SqlServer/SqlServer.csproj first. Prints the address and instance.
+# "start.sh --restart" stops a running stand-in (the one this script started) first.
 set -e
 HERE="$(cd "$(dirname "$0")" && pwd)"
 PORT="${SQLSTANDIN_PORT:-1433}"
@@ -23,6 +24,11 @@ if ! pg_lsclusters -h 2>/dev/null | grep -q '^15 *main .*online'; then
 fi
 for i in $(seq 1 30); do runuser -u postgres -- psql -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
 runuser -u postgres -- psql -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = 'sqlstandin') THEN CREATE ROLE sqlstandin SUPERUSER LOGIN PASSWORD 'sqlstandin'; END IF; END\$\$" >/dev/null
+
+if [ "$1" = "--restart" ] && [ -f "$DATA/standin.pid" ]; then
+  kill "$(cat "$DATA/standin.pid")" 2>/dev/null || true
+  for i in $(seq 1 20); do up || break; sleep 0.5; done
+fi
 
 if ! up; then
   mkdir -p "$DATA"
