@@ -8,7 +8,7 @@ namespace CSharpTests.CalvaFen
 {
     /// <summary>
     /// NSQL's reads and writes as 003 calls them, on SQLite (a file database) and on SQL Server through
-    /// the stand-in (stubs/SqlServer, &lt;computer&gt;\NEBULA08; CALVAFEN_SQLSERVER overrides the connection).
+    /// the stand-in (stubs/SqlServer, &lt;computer&gt;\NEBULA08; EAGLE2_CONNECTION overrides the connection, as in the Eagle2CSClass tests).
     /// </summary>
     [Collection("NVar")]
     public class NSQLTests : IDisposable
@@ -61,7 +61,7 @@ namespace CSharpTests.CalvaFen
             DataSet dsReport = new DataSet();
             NSQL.填數據集(dsReport, "Unit", "SELECT * FROM " + sTable, "Fill");
             Assert.Equal(2, dsReport.Tables["Unit"].Rows.Count);
-            Assert.Equal("([UnitID], [UnitSign], [Rate], [Discon], [RateDate])", NConvert.解縱行為插入字串(NSQL.選資料庫表構造(sTable)));
+            Assert.Equal("([UnitID], [UnitSign], [Rate], [Discon], [RateDate])", NConvert.解縱行為插入字串(NSQL.選資料庫表構造(sTable)), true);
 
             NSQL.寫("UPDATE " + sTable + " SET Rate='3' WHERE UnitID=1", "Correct Unit");
             NSQL.寫("DELETE FROM " + sTable + " WHERE UnitID=2", "Delete Unit");
@@ -82,7 +82,7 @@ namespace CSharpTests.CalvaFen
         {
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
             Assert.Equal(NEnum.DB_TYPE.SQLSERVER, NVar.ENUM_DATABASE_TYPE);
-            NVar.CONNECTION_STRING = Environment.GetEnvironmentVariable("CALVAFEN_SQLSERVER")
+            NVar.CONNECTION_STRING = Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
                 ?? "Server=" + Environment.MachineName + "\\NEBULA08; DataBase =Eagle2; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
             string sTable = "CalvaFenUnit" + Guid.NewGuid().ToString("N").Substring(0, 8);
             try { ReadsAndWrites(sTable); }
