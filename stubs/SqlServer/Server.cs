@@ -162,9 +162,14 @@ namespace SqlServerStandIn
         }
         public void AddNames(string db, NpgsqlConnection c, IEnumerable<string> names)
         {
-            var m = NameMap(db, c);
+            NameMap(db, c);
             var add = new List<string>();
-            lock (sync) foreach (var n in names.Distinct()) { var l = n.ToLowerInvariant(); if (!m.ContainsKey(l) && l != n) { m[l] = n; add.Add(n); } }
+            lock (sync)
+            {
+                var m = new Dictionary<string, string>(nameMaps[db], StringComparer.Ordinal);   // copy on write: readers hold the old one
+                foreach (var n in names.Distinct()) { var l = n.ToLowerInvariant(); if (!m.ContainsKey(l) && l != n) { m[l] = n; add.Add(n); } }
+                nameMaps[db] = m;
+            }
             foreach (var n in add) Run(c, "INSERT INTO _tsql_names VALUES (@p0, @p1) ON CONFLICT DO NOTHING", n.ToLowerInvariant(), n);
         }
         void ForgetNames(string db) { lock (sync) nameMaps.Remove(db); }
