@@ -289,10 +289,10 @@ CREATE TABLE DirectoryContent (
     WebID int NOT NULL PRIMARY KEY,
     DirectoryContentID int NULL DEFAULT 0,
     OrganizationID int NULL DEFAULT 0,
-    WebAddress nvarchar(255) NULL DEFAULT N'',
+    WebAddress nvarchar(max) NULL DEFAULT N'',
     WebCategory nvarchar(255) NULL DEFAULT N'',
     WebCity nvarchar(255) NULL DEFAULT N'',
-    WebDescription nvarchar(255) NULL DEFAULT N'',
+    WebDescription nvarchar(max) NULL DEFAULT N'',
     WebEmail nvarchar(255) NULL DEFAULT N'',
     WebKeyword nvarchar(255) NULL DEFAULT N'',
     WebOwner nvarchar(255) NULL DEFAULT N'',
@@ -301,7 +301,7 @@ CREATE TABLE DirectoryContent (
     WebPostalCode nvarchar(255) NULL DEFAULT N'',
     WebState nvarchar(255) NULL DEFAULT N'',
     WebTitle nvarchar(255) NULL DEFAULT N'',
-    WebURL nvarchar(255) NULL DEFAULT N''
+    WebURL nvarchar(max) NULL DEFAULT N''
 )
 GO
 
@@ -312,7 +312,7 @@ CREATE TABLE DirectoryList (
     DirectoryRemark nvarchar(max) NULL DEFAULT N'',
     DirectoryScore int NULL DEFAULT 0,
     DirectoryTypeID int NULL DEFAULT 0,
-    DirectoryURL nvarchar(255) NULL DEFAULT N'',
+    DirectoryURL nvarchar(max) NULL DEFAULT N'',
     DisconDirectory bit NULL DEFAULT 0,
     DisconDirectoryList bit NULL DEFAULT 0,
     FreeDirectory bit NULL DEFAULT 0,
@@ -423,7 +423,7 @@ CREATE TABLE HelpTip (
     FormID int NULL DEFAULT 0,
     CommonHelp bit NULL DEFAULT 0,
     ControlName nvarchar(255) NULL DEFAULT N'',
-    HelpNote nvarchar(255) NULL DEFAULT N'',
+    HelpNote nvarchar(max) NULL DEFAULT N'',
     HelpTitle nvarchar(255) NULL DEFAULT N'',
     HelpUsed bit NULL DEFAULT 0
 )
@@ -500,7 +500,7 @@ CREATE TABLE Language (
     CommonHelp bit NULL DEFAULT 0,
     ControlName nvarchar(255) NULL DEFAULT N'',
     ControlType nvarchar(255) NULL DEFAULT N'',
-    English nvarchar(255) NULL DEFAULT N'',
+    English nvarchar(max) NULL DEFAULT N'',
     Used bit NULL DEFAULT 0
 )
 GO
@@ -509,7 +509,7 @@ CREATE TABLE MailServer (
     MailServerID int NOT NULL PRIMARY KEY,
     EnableSSL bit NULL DEFAULT 0,
     MailServerName nvarchar(255) NULL DEFAULT N'',
-    MailServerURL nvarchar(255) NULL DEFAULT N'',
+    MailServerURL nvarchar(max) NULL DEFAULT N'',
     PortNo int NULL DEFAULT 0
 )
 GO
@@ -663,7 +663,7 @@ GO
 CREATE TABLE Optional (
     OptionID int NOT NULL PRIMARY KEY,
     OptionKey nvarchar(255) NULL DEFAULT N'',
-    OptionValue nvarchar(255) NULL DEFAULT N'',
+    OptionValue nvarchar(max) NULL DEFAULT N'',
     OrganizationID int NULL DEFAULT 0
 )
 GO
@@ -697,7 +697,7 @@ CREATE TABLE Page (
     PageID int NOT NULL PRIMARY KEY,
     OrganizationID int NULL DEFAULT 0,
     PageKey nvarchar(255) NULL DEFAULT N'',
-    PageValue nvarchar(255) NULL DEFAULT N''
+    PageValue nvarchar(max) NULL DEFAULT N''
 )
 GO
 
@@ -928,10 +928,10 @@ CREATE TABLE Quotation (
     OrganizationID int NULL DEFAULT 0,
     PaymentID int NULL DEFAULT 0,
     QuoteDate datetime NULL,
-    QuoteGST int NULL DEFAULT 0,
+    QuoteGST decimal(18,4) NULL DEFAULT 0,
     QuoteNo nvarchar(255) NULL DEFAULT N'',
     QuoteRemark nvarchar(max) NULL DEFAULT N'',
-    QuoteTax int NULL DEFAULT 0,
+    QuoteTax decimal(18,4) NULL DEFAULT 0,
     QuoteValid int NULL DEFAULT 0,
     QuoteWETill datetime NULL,
     ShipID int NULL DEFAULT 0,
@@ -958,7 +958,7 @@ GO
 CREATE TABLE Remittance (
     RemitID int NOT NULL PRIMARY KEY,
     FromTransactID int NULL DEFAULT 0,
-    RemitNote nvarchar(255) NULL DEFAULT N'',
+    RemitNote nvarchar(max) NULL DEFAULT N'',
     ToTransactID int NULL DEFAULT 0
 )
 GO
@@ -997,7 +997,7 @@ GO
 CREATE TABLE Software (
     SoftwareID int NOT NULL PRIMARY KEY,
     OrganizationID int NULL DEFAULT 0,
-    PADURL nvarchar(255) NULL DEFAULT N'',
+    PADURL nvarchar(max) NULL DEFAULT N'',
     SoftwareBackLink nvarchar(255) NULL DEFAULT N'',
     SoftwareCategory nvarchar(255) NULL DEFAULT N'',
     SoftwareName nvarchar(255) NULL DEFAULT N'',
@@ -1041,7 +1041,7 @@ CREATE TABLE SoftwareSiteList (
     SoftwareSiteName nvarchar(255) NULL DEFAULT N'',
     SoftwareSiteRemark nvarchar(max) NULL DEFAULT N'',
     SoftwareSiteScore int NULL DEFAULT 0,
-    SoftwareSiteURL nvarchar(255) NULL DEFAULT N''
+    SoftwareSiteURL nvarchar(max) NULL DEFAULT N''
 )
 GO
 
@@ -1106,7 +1106,7 @@ CREATE TABLE Transact (
     TransactCredit decimal(18,4) NULL DEFAULT 0,
     TransactDate datetime NULL,
     TransactDebit decimal(18,4) NULL DEFAULT 0,
-    TransactDescription nvarchar(255) NULL DEFAULT N'',
+    TransactDescription nvarchar(max) NULL DEFAULT N'',
     TransactNo nvarchar(255) NULL DEFAULT N'',
     TransactNote nvarchar(max) NULL DEFAULT N''
 )
@@ -1115,9 +1115,9 @@ GO
 CREATE TABLE Translate (
     OrganizationID int NULL DEFAULT 0,
     ControlName nvarchar(255) NULL DEFAULT N'',
-    DefaultText nvarchar(255) NULL DEFAULT N'',
+    DefaultText nvarchar(max) NULL DEFAULT N'',
     ShortForm nvarchar(255) NULL DEFAULT N'',
-    UserText nvarchar(255) NULL DEFAULT N''
+    UserText nvarchar(max) NULL DEFAULT N''
 )
 GO
 
@@ -1136,7 +1136,7 @@ CREATE TABLE UnitCost (
     MaterialCharge decimal(18,4) NULL DEFAULT 0,
     MaterialFee decimal(18,4) NULL DEFAULT 0,
     MaterialID int NULL DEFAULT 0,
-    MaterialMOQ int NULL DEFAULT 0,
+    MaterialMOQ decimal(18,4) NULL DEFAULT 0,
     MaterialTolerance decimal(18,4) NULL DEFAULT 0,
     QuoteID int NULL DEFAULT 0,
     ShipIn int NULL DEFAULT 0
