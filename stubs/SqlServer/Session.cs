@@ -33,7 +33,7 @@ namespace SqlServerStandIn
         readonly Server srv; readonly TcpClient client; TdsStream ts;
         string login, loginDb, db; NpgsqlConnection pg; bool inTran; bool noCount; long rowCount; int spid;
         static int nextSpid = 51;
-        TokenWriter tw; bool inRpc;
+        TokenWriter tw; bool inRpc; List<Tok> curToks;
 
         public Session(Server s, TcpClient c) { srv = s; client = c; spid = System.Threading.Interlocked.Increment(ref nextSpid); }
 
@@ -246,6 +246,7 @@ namespace SqlServerStandIn
         TdsError Map(PostgresException e, string pgSql)
         {
             string m = e.MessageText; string q = Between(m, "\"", "\"");
+            if (curToks != null) q = TSql.Names(curToks).FirstOrDefault(x => x.ToLowerInvariant() == q) ?? q;
             Log("ERROR " + e.SqlState + " " + m + "\n    in: " + pgSql);
             if (inTran) { try { Pg("ROLLBACK"); } catch { } inTran = false; }
             switch (e.SqlState)
@@ -594,6 +595,7 @@ namespace SqlServerStandIn
                     }
                 case "DELETE": t = DeleteJoin(t); break;
             }
+            curToks = t;
             bool ddl = u0 == "CREATE" || u0 == "ALTER";
             string sql = TSql.Rewrite(t, Ctx(sc));
             RunPg(sql, t, sc);

@@ -203,6 +203,42 @@ END");
         }
 
         [Fact]
+        public void DetachedFileAttachesAsAnotherDatabase()
+        {
+            string name = db.Name + "D", copy = db.Name + "Demo";
+            db.Master("CREATE DATABASE " + name);
+            using (var c = new SqlConnection(StandInDatabase.ConnString(name)))
+            {
+                c.Open();
+                new SqlCommand("CREATE TABLE Note (NoteID int PRIMARY KEY, NoteText nvarchar(20)) INSERT INTO Note VALUES (1, N'kept')", c).ExecuteNonQuery();
+            }
+            SqlConnection.ClearAllPools();
+            string file;
+            using (var c = new SqlConnection(StandInDatabase.ConnString("master")))
+            {
+                c.Open();
+                var f = new SqlCommand("SELECT filename FROM sysdatabases WHERE name = @name", c);
+                f.Parameters.AddWithValue("@name", name);
+                file = (string)f.ExecuteScalar();
+                var detach = new SqlCommand("EXEC sp_detach_db @dbname = @DatabaseName", c);
+                detach.Parameters.AddWithValue("@DatabaseName", name);
+                detach.ExecuteNonQuery();
+                Assert.Null(f.ExecuteScalar());
+                var attach = new SqlCommand("EXEC sp_attach_single_file_db @dbname = @DatabaseName, @physname = @DatabaseFile", c);
+                attach.Parameters.AddWithValue("@DatabaseName", copy);
+                attach.Parameters.AddWithValue("@DatabaseFile", file);
+                attach.ExecuteNonQuery();
+            }
+            using (var c = new SqlConnection(StandInDatabase.ConnString(copy)))
+            {
+                c.Open();
+                Assert.Equal("kept", new SqlCommand("SELECT NoteText FROM Note WHERE NoteID = 1", c).ExecuteScalar());
+            }
+            SqlConnection.ClearAllPools();
+            db.Master("DROP DATABASE " + copy);
+        }
+
+        [Fact]
         public void ServerCatalogAndErrorsAreSqlServers()
         {
             using (var c = new SqlConnection(StandInDatabase.ConnString("Master")))
