@@ -728,7 +728,8 @@ CREATE TABLE Person (
     SaluteID int NULL DEFAULT 0,
     Surname nvarchar(255) NULL DEFAULT N'',
     UserName nvarchar(255) NULL DEFAULT N'',
-    UserPassword nvarchar(255) NULL DEFAULT N''
+    UserPassword nvarchar(255) NULL DEFAULT N'',
+    Online bit NULL DEFAULT 0
 )
 GO
 

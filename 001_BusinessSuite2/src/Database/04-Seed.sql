@@ -72,7 +72,7 @@ INSERT INTO Department (DepartmentID, DepartmentIcon, DepartmentName, Department
 INSERT INTO JobTitle (TitleID, TitleName) VALUES (0, N'')
 INSERT INTO JobPosition (PositionID, DepartmentID, EmployeeID, JobDescription, JobPositionID, OldPosition, PositionWEFrom, PositionWETill, TitleID) VALUES (0, 0, 0, N'', 0, 0, '1900-01-01', '1900-01-01', 0)
 INSERT INTO Salute (SaluteID, SaluteName) VALUES (0, N'')
-INSERT INTO Person (PersonID, AllowLogin, AllowRemote, CommunicationID, DisconPerson, FullName, GenderID, GivenName, IdentityNo, LastLoginDate, PersonNote, PersonnelDept, SaluteID, Surname, UserName, UserPassword) VALUES (0, 0, 0, 0, 0, N'', 0, N'', N'', '1900-01-01', N'', 0, 0, N'', N'', N'')
+INSERT INTO Person (PersonID, AllowLogin, AllowRemote, CommunicationID, DisconPerson, FullName, GenderID, GivenName, IdentityNo, LastLoginDate, PersonNote, PersonnelDept, SaluteID, Surname, UserName, UserPassword, Online) VALUES (0, 0, 0, 0, 0, N'', 0, N'', N'', '1900-01-01', N'', 0, 0, N'', N'', N'', 0)
 INSERT INTO Employee (EmployeeID, ContactPerson, DateBirth, DateJoin, DateLeft, DisconEmployee, EmergencyContact, EmployeeNo, EmployeeNote, OrganizationID, PersonID) VALUES (0, N'', '1900-01-01', '1900-01-01', '1900-01-01', 0, N'', N'', N'', 0, 0)
 INSERT INTO Category (CategoryID, CategoryIcon, CategoryName, CategoryNote) VALUES (0, N'', N'', N'')
 INSERT INTO Item (ItemID, Barcode, CategoryID, DisconItem, IntangibleItem, ItemBarCode, ItemCode, ItemFeature, ItemName, ItemNo, ItemNote, ItemSpecification, UnitID) VALUES (0, N'', 0, 0, 0, N'', N'', N'', N'', N'', N'', N'', 0)
