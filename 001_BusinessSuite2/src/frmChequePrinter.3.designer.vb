@@ -4,9 +4,22 @@ Partial Class frmChequePrinter
     Public Sub New()
         MyBase.New()
 
+        ' The helper classes are declared without New in the code pieces; they are made here.
+        clsEagle = New EagleClass
+        clsNebula = New NebulaClassLibrary.NebulaClass
+        clsMDI = New clsMDIClass
+
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
+        ' The handlers below carry no Handles clause; they are wired here with the controls.
+        AddHandler Me.Load, AddressOf frmChequePrinter_Load
+        AddHandler Me.Closing, AddressOf frmChequePrinter_Closing
+        AddHandler cmnChangeLabel.Click, AddressOf cmnChangeLabel_Click
+        AddHandler cmnHelp.Click, AddressOf cmnHelp_Click
+        AddHandler btnPreview.Click, AddressOf btnPreview_Click
+        AddHandler btnPrint.Click, AddressOf btnPrint_Click
+        AddHandler btnExit.Click, AddressOf btnExit_Click
     End Sub
 
     'Form overrides dispose to clean up the component list.

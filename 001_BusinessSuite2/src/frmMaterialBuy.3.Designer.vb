@@ -4,9 +4,38 @@ Partial Class frmMaterialBuy
     Public Sub New()
         MyBase.New()
 
+        ' The helper classes are declared without New in the code pieces; they are made here.
+        clsEagle = New EagleClass
+        clsNebula = New NebulaClassLibrary.NebulaClass
+        clsMDI = New clsMDIClass
+
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
+        ' The handlers below carry no Handles clause; they are wired here with the controls.
+        AddHandler fcbCategoryWithMaterial.SelectedIndexChanged, AddressOf fcbCategoryName_SelectedIndexChanged
+        AddHandler fcbFieldWithSupplier.SelectedIndexChanged, AddressOf fcbFieldName_SelectedIndexChanged
+        AddHandler fcbSupplier.SelectedIndexChanged, AddressOf fcbSupplier_SelectedIndexChanged
+        AddHandler fcbBuyNo.SelectedIndexChanged, AddressOf fcbBuyNo_SelectedIndexChanged
+        AddHandler fcbReceptionOrganization.SelectedIndexChanged, AddressOf fcbReceptionOrganization_SelectedIndexChanged
+        AddHandler fcbSupplier.TextChanged, AddressOf fcbSupplier_TextChanged
+        AddHandler fcbReceptionOrganization.TextChanged, AddressOf fcbReceptionOrganization_TextChanged
+        AddHandler fcbReceptionAttention.TextChanged, AddressOf fcbReceptionAttention_TextChanged
+        AddHandler numBuySurcharge.TextChanged, AddressOf numBuySurcharge_TextChanged
+        AddHandler numBuyQuantity.LostFocus, AddressOf numBuyQuantity_LostFocus
+        AddHandler numBuyCost.LostFocus, AddressOf numBuyCost_LostFocus
+        AddHandler numBuyFee.LostFocus, AddressOf numBuyFee_LostFocus
+        AddHandler numBuyCost.DoubleClick, AddressOf numBuyCost_DoubleClick
+        AddHandler numBuyFee.DoubleClick, AddressOf numBuyFee_DoubleClick
+        AddHandler chkShipToStock.CheckedChanged, AddressOf chkShipToStock_CheckedChanged
+        AddHandler numBuyInstPaid.TextChanged, AddressOf numBuyInstPaid_TextChanged
+        AddHandler cmnChangeLabel.Click, AddressOf cmnChangeLabel_Click
+        AddHandler cmnHelp.Click, AddressOf cmnHelp_Click
+        AddHandler btnAdd.Click, AddressOf btnAdd_Click
+        AddHandler btnCorrect.Click, AddressOf btnCorrect_Click
+        AddHandler btnDelete.Click, AddressOf btnDelete_Click
+        AddHandler btnPay.Click, AddressOf btnPay_Click
+        AddHandler btnExit.Click, AddressOf btnExit_Click
     End Sub
 
     'Form overrides dispose to clean up the component list.
