@@ -720,7 +720,7 @@ namespace SqlServerStandIn
             catch (PostgresException e) { throw Map(e, sql); }
         }
 
-        void RunPg(string sql, List<Tok> t, Scope sc)
+        void RunPg(string sql, List<Tok> t, Scope sc, bool retried = false)
         {
             try
             {
@@ -728,12 +728,13 @@ namespace SqlServerStandIn
                 using (var c = new NpgsqlCommand(sql, Conn()))
                 using (var r = c.ExecuteReader())
                 {
+                    bool results = false;
                     do
                     {
                         if (r.FieldCount == 0) continue;
-                        SendResult(r, t, map);
+                        SendResult(r, t, map); results = true;
                     } while (r.NextResult());
-                    if (r.FieldCount == 0)
+                    if (!results)
                     {
                         string u0 = t[0].U;
                         bool dml = u0 == "INSERT" || u0 == "UPDATE" || u0 == "DELETE";
@@ -743,6 +744,11 @@ namespace SqlServerStandIn
                 }
             }
             catch (PostgresException e) { throw Map(e, sql); }
+            catch (NotSupportedException) when (!retried && t[0].Is("SELECT"))
+            {
+                Conn().ReloadTypes();   // a database made again under the same name has new type numbers
+                RunPg(sql, t, sc, true);
+            }
             catch (NpgsqlException e) { if (pg != null) { try { pg.Dispose(); } catch { } pg = null; } throw new TdsError(50000, e.Message); }
         }
 

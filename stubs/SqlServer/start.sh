@@ -18,12 +18,15 @@ fi
 
 up() { (exec 3<>"/dev/tcp/127.0.0.1/$PORT") 2>/dev/null; }
 
-if ! pg_lsclusters -h 2>/dev/null | grep -q '^15 *main .*online'; then
-  pg_lsclusters -h 2>/dev/null | grep -q '^15 *main' || pg_createcluster 15 main >/dev/null
-  pg_ctlcluster 15 main start
+# PostgreSQL (Debian's postgresql package: 15 on Debian 12): the first cluster, made if there is none.
+if [ -z "$(pg_lsclusters -h 2>/dev/null)" ]; then
+  pg_createcluster "$(ls /usr/lib/postgresql | sort -V | tail -1)" main >/dev/null
 fi
-for i in $(seq 1 30); do runuser -u postgres -- psql -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
-runuser -u postgres -- psql -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = 'sqlstandin') THEN CREATE ROLE sqlstandin SUPERUSER LOGIN PASSWORD 'sqlstandin'; END IF; END\$\$" >/dev/null
+read -r PGVER PGCLUSTER PGPORT PGSTATE _ < <(pg_lsclusters -h | head -1)
+[ "$PGSTATE" = "online" ] || pg_ctlcluster "$PGVER" "$PGCLUSTER" start
+export SQLSTANDIN_PGPORT="${SQLSTANDIN_PGPORT:-$PGPORT}"
+for i in $(seq 1 30); do runuser -u postgres -- psql -p "$PGPORT" -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
+runuser -u postgres -- psql -p "$PGPORT" -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = 'sqlstandin') THEN CREATE ROLE sqlstandin SUPERUSER LOGIN PASSWORD 'sqlstandin'; END IF; END\$\$" >/dev/null
 
 if [ "$1" = "--restart" ] && [ -f "$DATA/standin.pid" ]; then
   kill "$(cat "$DATA/standin.pid")" 2>/dev/null || true
@@ -37,4 +40,4 @@ if ! up; then
   for i in $(seq 1 60); do up && break; sleep 0.5; done
   up || { echo "start.sh: the SQL Server stand-in did not start; see $DATA/standin.log" >&2; tail -5 "$DATA/standin.log" >&2; exit 1; }
 fi
-echo "SQL Server stand-in: 127.0.0.1,$PORT  instance $(hostname | tr a-z A-Z)\\NEBULA08 (log $DATA/standin.log)"
+echo "SQL Server stand-in: 127.0.0.1,$PORT (instance 127.0.0.1\\NEBULA08 or (local); log $DATA/standin.log)"
