@@ -33,7 +33,7 @@ namespace SqlServerStandIn
         readonly Server srv; readonly TcpClient client; TdsStream ts;
         string login, loginDb, db; NpgsqlConnection pg; bool inTran; bool noCount; long rowCount; int spid;
         static int nextSpid = 51;
-        TokenWriter tw; bool inRpc; List<Tok> curToks;
+        TokenWriter tw; bool inRpc; List<Tok> curToks; System.Threading.Timer watcher;
 
         public Session(Server s, TcpClient c) { srv = s; client = c; spid = System.Threading.Interlocked.Increment(ref nextSpid); }
 
@@ -45,6 +45,7 @@ namespace SqlServerStandIn
             {
                 client.NoDelay = true;
                 ts = new TdsStream(client.GetStream());
+                watcher = new System.Threading.Timer(Watch, null, 250, 250);
                 while (true)
                 {
                     var m = ts.Read();
@@ -60,6 +61,7 @@ namespace SqlServerStandIn
                         case 0x0E: tw.Done(0xFD, 0, 0, 0); break;
                         default: tw.Message(true, 4002, 1, 16, "The incoming tabular data stream (TDS) protocol stream is incorrect.", srv.MachineName, "", 0); tw.Done(0xFD, 2, 0, 0); break;
                     }
+                    running = null;
                     ClosePgIfIdle();
                     ts.Write(0x04, tw.ToArray());
                 }
@@ -67,7 +69,7 @@ namespace SqlServerStandIn
             catch (EndOfStreamException) { }
             catch (IOException) { }
             catch (Exception e) { Log("session error: " + e); }
-            finally { try { if (pg != null) pg.Dispose(); } catch { } client.Close(); }
+            finally { if (watcher != null) watcher.Dispose(); try { if (pg != null) pg.Dispose(); } catch { } client.Close(); }
         }
 
         void Reset() { db = loginDb; noCount = false; if (inTran) { try { Pg("ROLLBACK"); } catch { } inTran = false; } }
@@ -143,6 +145,7 @@ namespace SqlServerStandIn
             {
                 try { RunBatch(b, sc); }
                 catch (TdsError e) { Error(e, 0xFD); }
+                catch (OperationCanceledException) { Error(new TdsError(3617, "cancelled"), 0xFD); break; }
                 catch (Exception e) when (!(e is IOException)) { Log("batch failed: " + e + "\n    in: " + b); Error(new TdsError(50000, e.Message), 0xFD); }
             }
             tw.FinishBatch();
@@ -150,6 +153,7 @@ namespace SqlServerStandIn
 
         void Error(TdsError e, byte doneToken)
         {
+            if (e.Number == 3617) { tw.Done(doneToken, 0, 0, 0); return; }   // cancelled by an attention: its own reply acknowledges it
             tw.Message(true, e.Number, 1, e.Class, e.Message, srv.MachineName, "", 1);
             tw.Done(doneToken, 0x03, 0, 0);
         }
@@ -214,6 +218,7 @@ namespace SqlServerStandIn
                 tw.Done(0xFE, 0, 0, 0);
             }
             catch (TdsError e) { Error(e, 0xFE); }
+            catch (OperationCanceledException) { Error(new TdsError(3617, "cancelled"), 0xFE); }
             catch (Exception e) when (!(e is IOException)) { Log("rpc failed: " + e); Error(new TdsError(50000, e.Message), 0xFE); }
             finally { noCount = saveNc; inRpc = false; }
         }
@@ -239,9 +244,18 @@ namespace SqlServerStandIn
             if (pg == null) pg = srv.Open(Server.PgName(db));
             return pg;
         }
+        // The running command; an attention packet arriving meanwhile (or the client going away) cancels it.
+        volatile NpgsqlCommand running;
+        NpgsqlCommand Cmd(string sql) { var c = new NpgsqlCommand(sql, Conn()); running = c; return c; }
+        void Watch(object state)
+        {
+            var c = running;
+            try { if (c != null && (client.Available > 0 || client.Client.Poll(0, SelectMode.SelectRead))) { running = null; c.Cancel(); } } catch { }
+        }
+
         void ClosePgIfIdle() { if (pg != null && !inTran) { pg.Dispose(); pg = null; } }
 
-        void Pg(string sql) { using (var c = new NpgsqlCommand(sql, Conn())) c.ExecuteNonQuery(); }
+        void Pg(string sql) { using (var c = Cmd(sql)) c.ExecuteNonQuery(); }
 
         TdsError Map(PostgresException e, string pgSql)
         {
@@ -259,6 +273,7 @@ namespace SqlServerStandIn
                 case "23502": return new TdsError(515, "Cannot insert the value NULL into column '" + e.ColumnName + "', table '" + e.TableName + "'; column does not allow nulls.");
                 case "22P02": case "22007": case "22008": case "22003": return new TdsError(245, "Conversion failed: " + m);
                 case "22012": return new TdsError(8134, "Divide by zero error encountered.");
+                case "57014": return new TdsError(3617, "Operation cancelled by user.");
                 case "42601": return new TdsError(102, "Incorrect syntax: " + m);
                 case "42883": return new TdsError(195, m);
                 default: return new TdsError(50000, m);
@@ -519,7 +534,7 @@ namespace SqlServerStandIn
         {
             try
             {
-                using (var c = new NpgsqlCommand(sql, Conn()))
+                using (var c = Cmd(sql))
                 using (var r = c.ExecuteReader())
                 {
                     if (!r.Read() || r.FieldCount == 0) return null;
@@ -616,7 +631,7 @@ namespace SqlServerStandIn
 
         int PgExec(string sql, Scope sc)
         {
-            try { using (var c = new NpgsqlCommand(sql, Conn())) return c.ExecuteNonQuery(); }
+            try { using (var c = Cmd(sql)) return c.ExecuteNonQuery(); }
             catch (PostgresException e) { throw Map(e, sql); }
         }
 
@@ -701,7 +716,7 @@ namespace SqlServerStandIn
             string sql = TSql.Rewrite(rest, Ctx(sc));
             try
             {
-                using (var c = new NpgsqlCommand(sql, Conn()))
+                using (var c = Cmd(sql))
                 using (var r = c.ExecuteReader())
                 {
                     int n = 0;
@@ -725,7 +740,7 @@ namespace SqlServerStandIn
             try
             {
                 var map = srv.NameMap(db, Conn());
-                using (var c = new NpgsqlCommand(sql, Conn()))
+                using (var c = Cmd(sql))
                 using (var r = c.ExecuteReader())
                 {
                     bool results = false;
