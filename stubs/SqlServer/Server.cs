@@ -225,6 +225,7 @@ namespace SqlServerStandIn
                 if (dbs.ContainsKey(name)) throw new TdsError(1801, "Database '" + name + "' already exists. Choose a different database name.");
                 file = file ?? Path.Combine(DataDir, name + ".mdf");
                 if (forAttach && !File.Exists(file)) throw new TdsError(5120, "Unable to open the physical file \"" + file + "\". Operating system error 2: \"2(The system cannot find the file specified.)\".");
+                DropPg(PgName(name));   // a PostgreSQL database the server does not list (its list was made anew) is left over
                 CreatePg(PgName(name), forAttach ? file : null);
                 if (!forAttach) TouchFile(file);
                 AddDbEntry(name, file);
