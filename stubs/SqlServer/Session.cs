@@ -126,7 +126,7 @@ namespace SqlServerStandIn
             tw.EnvChange(2, "us_english", "");
             tw.LoginAck("Microsoft SQL Server");
             tw.EnvChange(4, ts.PacketSize.ToString(), "4096");
-            if ((flags3 & 0x10) != 0) tw.W.Write((byte)0xAE); if ((flags3 & 0x10) != 0) tw.W.Write((byte)0xFF);
+            if ((flags3 & 0x10) != 0) { tw.W.Write((byte)0xAE); tw.W.Write((byte)0xFF); }   // FEATUREEXTACK: no feature taken
             tw.Done(0xFD, 0, 0, 0);
         }
 
@@ -587,7 +587,7 @@ namespace SqlServerStandIn
                         if (q + 2 >= t.Count) throw new TdsError(102, "Incorrect syntax near '" + u0 + "'.");
                         string file = Convert.ToString(Eval(new List<Tok> { t[q + 2] }, sc));
                         if (u0 == "BACKUP") srv.Backup(n, file); else { if (pg != null && db.Equals(n, StringComparison.OrdinalIgnoreCase)) throw new TdsError(3101, "Exclusive access could not be obtained because the database is in use."); srv.Restore(n, file); }
-                        tw.Message(false, u0 == "BACKUP" ? 3014 : 3014, 1, 0, u0 + " DATABASE successfully processed.", srv.MachineName, "", 1);
+                        tw.Message(false, 3014, 1, 0, u0 + " DATABASE successfully processed.", srv.MachineName, "", 1);
                         Done(0, 0, false); return;
                     }
                 case "CREATE": case "DROP": case "ALTER":

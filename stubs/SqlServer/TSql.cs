@@ -127,7 +127,6 @@ namespace SqlServerStandIn
             string first = t[p].U;
             bool allowSelect = first == "INSERT", allowSet = first == "UPDATE" || first == "ALTER", allowExec = first == "INSERT";
             bool grant = first == "GRANT" || first == "REVOKE" || first == "DENY";
-            bool tran = (first == "COMMIT" || first == "ROLLBACK");
             res.Add(t[p]); p++;
             int depth = 0, caseDepth = 0;
             while (p < t.Count)
@@ -148,7 +147,6 @@ namespace SqlServerStandIn
                     else if ((u == "EXEC" || u == "EXECUTE") && allowExec) { cont = true; allowSelect = false; allowExec = false; }
                     else if (u == "SET" && allowSet) { cont = true; allowSet = false; }
                     else if (grant && (u == "SELECT" || u == "INSERT" || u == "UPDATE" || u == "DELETE" || u == "EXEC" || u == "EXECUTE")) cont = true;
-                    else if (tran && res.Count == 1 && false) cont = true;
                     if (!cont) break;
                 }
                 else if (k.Is("VALUES") && depth == 0) { allowSelect = false; allowExec = false; }
@@ -348,7 +346,6 @@ namespace SqlServerStandIn
                         int j = i + 1; string tn; var pg = ReadType(t, ref j, out tn); emit("AS"); emit(pg); i = j - 1; continue;
                     }
                     if (u == "SYSNAME") { emit("citext"); continue; }
-                    if (u == "N" && false) continue;
                 }
                 // column type in CREATE TABLE / ALTER TABLE ADD
                 if ((createTable || alterTable) && depth >= (createTable ? 1 : 0) && prev != null && (prev.K == TK.Word || prev.K == TK.QIdent) && !IsExprKeyword(prev)
