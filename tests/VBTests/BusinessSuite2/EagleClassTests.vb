@@ -1,0 +1,84 @@
+Imports BusinessSuite2
+
+Namespace BusinessSuite2
+
+    ''' <summary>
+    ''' The EagleClass rules the editing jobs rest on, against the SQL Server stand-in with the shipped
+    ''' schema (see Db): new IDs, the "exists" and "used" checks the editors ask before adding or
+    ''' deleting, and how a stored procedure's return code reaches the caller through 資料庫回覆.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class EagleClassTests
+
+        <Fact>
+        Public Sub NextID_IsTheHighestPlusOne_AndAddTakesIt()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim iNext As Integer = clsEagle.取下證(EagleClass.eTable.STATE)
+            Assert.True(iNext > 0)
+            clsEagle.增州(Db.Unique("State "), EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Assert.Equal(iNext, clsEagle.piStateID)
+            Assert.Equal(iNext + 1, clsEagle.取下證(EagleClass.eTable.STATE))
+        End Sub
+
+        <Fact>
+        Public Sub Exists_ByIDOrByNameOnAnotherRow()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim sState As String = Db.Unique("State ")
+            clsEagle.增州(sState, EagleClass.ePOP.NONE)
+            Dim iStateID As Integer = clsEagle.piStateID
+            Assert.True(clsEagle.查存在(EagleClass.eTable.STATE, iStateID))
+            Assert.False(clsEagle.查存在(EagleClass.eTable.STATE, iStateID + 1000))
+            ' A name counts as taken only on another row: renaming a row to its own name is allowed.
+            Assert.True(clsEagle.查存在(EagleClass.eTable.STATE, 0, sState))
+            Assert.False(clsEagle.查存在(EagleClass.eTable.STATE, iStateID, sState))
+            ' Adding the same name again adds no row and hands back the one there.
+            clsEagle.增州(sState, EagleClass.ePOP.NONE)
+            Assert.Equal(iStateID, clsEagle.piStateID)
+        End Sub
+
+        <Fact>
+        Public Sub Used_OnceAnotherTableRefersToTheRow()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            clsEagle.增州(Db.Unique("State "), EagleClass.ePOP.NONE)
+            Dim iStateID As Integer = clsEagle.piStateID
+            Assert.False(clsEagle.查已使用(EagleClass.eTable.STATE, iStateID))
+            clsEagle.增通訊("1 Harbour Road", "10000", 0, iStateID, 0, "", "", "", "", "", "", 0, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Assert.True(clsEagle.查已使用(EagleClass.eTable.STATE, iStateID))
+        End Sub
+
+        <Fact>
+        Public Sub DatabaseReply_CodeOfTheProcedureDecidesSuccess()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim sNo As String = Db.Unique("D")
+            ' -106 (data error): no supplier. The code is kept and the call fails.
+            clsEagle.新接收差異指示(0, 0, 0, 1, sNo, Date.Today, "", "", "", False, EagleClass.ePOP.NONE)
+            Assert.False(clsEagle.pbSuccess)
+            Assert.Equal(-106, clsEagle.piSQLReturn)
+            ' 0: a new instruction with its new ID.
+            clsEagle.新接收差異指示(1, 0, 0, 1, sNo, Date.Today, "", "", "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Dim iInstID As Integer = clsEagle.piDiscrepancyInstID
+            Assert.True(iInstID > 0)
+            Assert.False(clsEagle.pbExist)
+            ' -100 (exists) on this job is a success that hands back the instruction already there.
+            clsEagle.新接收差異指示(1, 0, 0, 1, sNo, Date.Today, "", "", "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Assert.True(clsEagle.pbExist)
+            Assert.Equal(iInstID, clsEagle.piDiscrepancyInstID)
+        End Sub
+
+        <Fact>
+        Public Sub DatabaseReply_NegativeCodeLeavesSuccessAsItWas()
+            ' Callers clear pbSuccess first; only a code of zero or above sets it.
+            Dim clsEagle As New EagleClass
+            clsEagle.pbSuccess = False
+            clsEagle.資料庫回覆(-103, "Unit", "Delete Unit", EagleClass.ePOP.NONE)
+            Assert.False(clsEagle.pbSuccess)
+            Assert.Equal(-103, clsEagle.piSQLReturn)
+            clsEagle.資料庫回覆(0, "Unit", "Delete Unit", EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+        End Sub
+    End Class
+End Namespace
