@@ -18,11 +18,11 @@ fi
 
 up() { (exec 3<>"/dev/tcp/127.0.0.1/$PORT") 2>/dev/null; }
 
-# PostgreSQL (Debian's postgresql package: 15 on Debian 12): the first cluster, made if there is none.
-if [ -z "$(pg_lsclusters -h 2>/dev/null)" ]; then
+# PostgreSQL (Debian's postgresql package: 15 on Debian 12): the cluster "main", made if there is none.
+if [ -z "$(pg_lsclusters -h 2>/dev/null | awk '$2 == "main"')" ]; then
   pg_createcluster "$(ls /usr/lib/postgresql | sort -V | tail -1)" main >/dev/null
 fi
-read -r PGVER PGCLUSTER PGPORT PGSTATE _ < <(pg_lsclusters -h | head -1)
+read -r PGVER PGCLUSTER PGPORT PGSTATE _ < <(pg_lsclusters -h | awk '$2 == "main"' | sort -V | tail -1)
 [ "$PGSTATE" = "online" ] || pg_ctlcluster "$PGVER" "$PGCLUSTER" start
 export SQLSTANDIN_PGPORT="${SQLSTANDIN_PGPORT:-$PGPORT}"
 for i in $(seq 1 30); do runuser -u postgres -- psql -p "$PGPORT" -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
