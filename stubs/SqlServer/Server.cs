@@ -154,6 +154,7 @@ namespace SqlServerStandIn
                 Dictionary<string, string> m;
                 if (nameMaps.TryGetValue(db, out m)) return m;
                 m = new Dictionary<string, string>(StringComparer.Ordinal);
+                Run(c, InfoSchema);
                 using (var cmd = new NpgsqlCommand("SELECT lname, name FROM _tsql_names", c))
                 using (var r = cmd.ExecuteReader()) while (r.Read()) m[r.GetString(0)] = r.GetString(1);
                 nameMaps[db] = m;
@@ -308,6 +309,32 @@ namespace SqlServerStandIn
                 ForgetNames(name);
             }
         }
+
+        // INFORMATION_SCHEMA as SQL Server shows it (names in their CREATE casing, T-SQL type names); made again
+        // on a database's first use by this process, so databases made by an earlier version get it too.
+        public const string InfoSchema = @"
+CREATE SCHEMA IF NOT EXISTS _tsql_is;
+CREATE OR REPLACE VIEW _tsql_is.columns AS
+ SELECT current_database()::citext AS table_catalog, 'dbo'::citext AS table_schema,
+  coalesce((SELECT n.name FROM _tsql_names n WHERE n.lname = c.table_name::text), c.table_name::text)::citext AS table_name,
+  coalesce((SELECT n.name FROM _tsql_names n WHERE n.lname = c.column_name::text), c.column_name::text)::citext AS column_name,
+  c.ordinal_position::int AS ordinal_position, c.column_default::citext AS column_default,
+  (CASE c.is_nullable WHEN 'YES' THEN 'YES' ELSE 'NO' END)::citext AS is_nullable,
+  (CASE c.udt_name WHEN 'int4' THEN 'int' WHEN 'int2' THEN 'smallint' WHEN 'int8' THEN 'bigint' WHEN 'bool' THEN 'bit'
+   WHEN 'numeric' THEN 'decimal' WHEN 'float8' THEN 'float' WHEN 'float4' THEN 'real' WHEN 'timestamp' THEN 'datetime'
+   WHEN 'citext' THEN 'nvarchar' WHEN 'text' THEN 'nvarchar' WHEN 'varchar' THEN 'nvarchar' WHEN 'bpchar' THEN 'nchar'
+   WHEN 'bytea' THEN 'varbinary' WHEN 'uuid' THEN 'uniqueidentifier' ELSE c.udt_name::text END)::citext AS data_type,
+  (CASE WHEN c.udt_name IN ('citext', 'text') THEN -1 ELSE c.character_maximum_length::int END) AS character_maximum_length,
+  c.numeric_precision::int AS numeric_precision, c.numeric_scale::int AS numeric_scale
+ FROM information_schema.columns c
+ WHERE c.table_schema = 'public' AND c.table_name NOT LIKE '\_tsql%' AND c.table_name NOT IN ('sysusers', 'sysobjects');
+CREATE OR REPLACE VIEW _tsql_is.tables AS
+ SELECT current_database()::citext AS table_catalog, 'dbo'::citext AS table_schema,
+  coalesce((SELECT n.name FROM _tsql_names n WHERE n.lname = t.table_name::text), t.table_name::text)::citext AS table_name,
+  (CASE t.table_type WHEN 'VIEW' THEN 'VIEW' ELSE 'BASE TABLE' END)::citext AS table_type
+ FROM information_schema.tables t
+ WHERE t.table_schema = 'public' AND t.table_name NOT LIKE '\_tsql%' AND t.table_name NOT IN ('sysusers', 'sysobjects');
+";
 
         // Objects every database gets: case-insensitive text, bit as boolean, T-SQL functions and catalog views.
         public const string CastFix = "UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'int4'::regtype AND casttarget = 'bool'::regtype;";

@@ -288,6 +288,7 @@ namespace SqlServerStandIn
                 {
                     string nm = (k.K == TK.QIdent ? k.V : k.T).ToLowerInvariant();
                     if (nm == "dbo") { i++; continue; }
+                    if (nm == "information_schema") { emit("_tsql_is"); continue; }
                     if (i + 2 < t.Count && t[i + 2].IsOp(".")) { i += 2; continue; }          // db..name
                     if (i + 3 < t.Count && (t[i + 2].Is("dbo") || (t[i + 2].K == TK.QIdent && t[i + 2].V.Equals("dbo", StringComparison.OrdinalIgnoreCase))) && t[i + 3].IsOp(".")) { i += 3; continue; }
                     if (nm == "sys" && i + 2 < t.Count && ctx.ServerTable != null)
