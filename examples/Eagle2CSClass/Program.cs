@@ -16,16 +16,21 @@ namespace Eagle2CSClass.Example
             NVar.DATABASE_NAME = "Eagle2";
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
             NVar.CONNECTION_STRING = args.Length > 0 ? args[0]
-                : "Server=" + Environment.MachineName + "\\NEBULA08; DataBase =" + NVar.DATABASE_NAME + "; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
+                : "Server=(local)\\NEBULA08; DataBase =" + NVar.DATABASE_NAME + "; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
             NVar.ORGANIZATION_ID = 1;
 
-            // An existing company is taken as it is (MSG_EXIST), and so is its customer.
-            EMaster.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "03-1234567", "", "", "sales@example.com", "1 Harbour Road, 10000", 0);
-            EMaster.增公司(EVar.piCommunicationID, 0, "EXA", "Example Trading", "Main", "REG-1", "", false, NEnum.POP.MSG_EXIST);
-            int iCustomerID = EShare.取證(EEnum.Table.CUSTOMER, "", "", EVar.piCompanyID, NVar.ORGANIZATION_ID);
+            // A company and customer made by an earlier run are taken as they are.
+            int iCompanyID = EShare.取證(EEnum.Table.COMPANY, "Example Trading", "Main");
+            if (iCompanyID < 0)
+            {
+                EMaster.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "03-1234567", "", "", "sales@example.com", "1 Harbour Road, 10000", 0);
+                EMaster.增公司(EVar.piCommunicationID, 0, "EXA", "Example Trading", "Main", "REG-1", "", false);
+                iCompanyID = EVar.piCompanyID;
+            }
+            int iCustomerID = EShare.取證(EEnum.Table.CUSTOMER, "", "", iCompanyID, NVar.ORGANIZATION_ID);
             if (iCustomerID < 0)
             {
-                EMaster.增客戶(EVar.piCompanyID, 0, 0, "Pays by cheque", false);
+                EMaster.增客戶(iCompanyID, 0, 0, "Pays by cheque", false);
                 iCustomerID = EVar.piCustomerID;
             }
 

@@ -1,29 +1,72 @@
 using System;
+using System.Data.SqlClient;
+using System.IO;
+using System.Linq;
+using System.Text.RegularExpressions;
 using CalvaFen;
 using Eagle2CSClass;
 
 namespace CSharpTests.Eagle2CSClass
 {
     /// <summary>
-    /// Connects the library as a caller does (NVar.讀設資料庫登入, CONNECTION_STRING, ORGANIZATION_ID) to the
-    /// Eagle2 database on the SQL Server stand-in (stubs/SqlServer, <computer>\NEBULA08; EAGLE2_CONNECTION
-    /// overrides), and makes the few rows most jobs start from. Names carry a run stamp, so reruns on the same
-    /// database never meet an "existed" check.
+    /// Installs the shipped schema (001_BusinessSuite2/src/Database/*.sql, as the Database Setup runs them) into a
+    /// database of its own on the SQL Server stand-in (stubs/SqlServer, (local)\NEBULA08 as sa;
+    /// EAGLE2_CONNECTION overrides server and login), connects the library to it as a caller does
+    /// (NVar.讀設資料庫登入, CONNECTION_STRING, ORGANIZATION_ID), and makes the few rows most jobs start from.
+    /// Names carry a run stamp, so no job meets an "existed" check of an earlier test.
     /// </summary>
     internal static class Db
     {
+        private const string DATABASE = "Eagle2CS";
         private static int iSerial;
+        private static bool bInstalled;
         private static readonly string sRun = (DateTime.UtcNow.Ticks / TimeSpan.TicksPerSecond % 1000000).ToString("x5");
+
+        private static string ConnectionString(string sDatabase, bool bPooling = true)
+        {
+            var cs = new SqlConnectionStringBuilder(Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
+                ?? "Server=(local)\\NEBULA08; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ");
+            cs.InitialCatalog = sDatabase;
+            cs.Pooling = bPooling;
+            return cs.ConnectionString;
+        }
 
         internal static void Open()
         {
             NVar.IS_WINFORM = false;    // NSQL then reports a failure in NVar.ERROR_MESSAGE, without a dialog
             NVar.ERROR_MESSAGE = null;
-            NVar.DATABASE_NAME = "Eagle2";
+            NVar.DATABASE_NAME = DATABASE;
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
-            NVar.CONNECTION_STRING = Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
-                ?? "Server=" + Environment.MachineName + "\\NEBULA08; DataBase =Eagle2; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
+            NVar.CONNECTION_STRING = ConnectionString(DATABASE);
             NVar.ORGANIZATION_ID = 1;
+            if (!bInstalled) { Install(); bInstalled = true; }
+        }
+
+        private static void Install()
+        {
+            using (var cn = new SqlConnection(ConnectionString("master", false)))
+            {
+                cn.Open();
+                if (new SqlCommand("SELECT name FROM sysdatabases WHERE name = '" + DATABASE + "'", cn).ExecuteScalar() != null)
+                    new SqlCommand("DROP DATABASE " + DATABASE, cn).ExecuteNonQuery();
+                new SqlCommand("CREATE DATABASE " + DATABASE, cn).ExecuteNonQuery();
+            }
+            var dir = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (!File.Exists(Path.Combine(dir.FullName, "BusinessSuite2.sln"))) dir = dir.Parent;
+            string[] aFile = Directory.GetFiles(Path.Combine(dir.FullName, "001_BusinessSuite2", "src", "Database"), "*.sql");
+            Array.Sort(aFile, StringComparer.Ordinal);
+            using (var cn = new SqlConnection(NVar.CONNECTION_STRING))
+            {
+                cn.Open();
+                foreach (string sFile in aFile)
+                    foreach (string sBatch in Regex.Split(File.ReadAllText(sFile), @"^\s*GO\s*$", RegexOptions.Multiline | RegexOptions.IgnoreCase))
+                    {
+                        if (sBatch.IndexOf("CREATE DATABASE", StringComparison.OrdinalIgnoreCase) >= 0) continue;
+                        if (!sBatch.Split('\n').Any(l => l.Trim().Length > 0 && !l.Trim().StartsWith("--"))) continue;
+                        try { new SqlCommand(sBatch, cn).ExecuteNonQuery(); }
+                        catch (SqlException ex) when (ex.Message.Contains("already exists")) { }
+                    }
+            }
         }
 
         /// <summary>A short text no earlier run has used, e.g. "T3f2a1-4".</summary>
