@@ -47,12 +47,13 @@ namespace CSharpTests.Eagle2CSClass
                 Assert.Equal("Client", ESystem.譯整段句子("Customer"));
                 Assert.Equal("Add Customer", ESystem.譯整段句子("Add Customer"));   // whole sentences only
                 Assert.Equal("New Cl.", ESystem.譯縮寫("Add Customer"));             // blank short form falls back
+                NVar.TRANSLATE_DATATABLE = null;
+                Assert.Equal("Add Customer", ESystem.譯句子("Add Customer"));        // nothing loaded
             }
             finally
             {
                 NVar.TRANSLATE_DATATABLE = keep;
             }
-            Assert.Equal("Add Customer", ESystem.譯句子("Add Customer"));
         }
 
         [Theory]
