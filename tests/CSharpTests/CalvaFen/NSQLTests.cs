@@ -8,7 +8,7 @@ namespace CSharpTests.CalvaFen
 {
     /// <summary>
     /// NSQL's reads and writes as 003 calls them, on SQLite (a file database) and on SQL Server through
-    /// the stand-in (stubs/SqlServer, &lt;computer&gt;\NEBULA08; EAGLE2_CONNECTION overrides the connection, as in the Eagle2CSClass tests).
+    /// the stand-in (stubs/SqlServer, (local)\NEBULA08; EAGLE2_CONNECTION overrides the connection, as in the Eagle2CSClass tests).
     /// </summary>
     [Collection("NVar")]
     public class NSQLTests : IDisposable
@@ -83,7 +83,7 @@ namespace CSharpTests.CalvaFen
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLServer);
             Assert.Equal(NEnum.DB_TYPE.SQLSERVER, NVar.ENUM_DATABASE_TYPE);
             NVar.CONNECTION_STRING = Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
-                ?? "Server=" + Environment.MachineName + "\\NEBULA08; DataBase =Eagle2; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
+                ?? "Server=(local)\\NEBULA08; DataBase =master; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ";
             string sTable = "CalvaFenUnit" + Guid.NewGuid().ToString("N").Substring(0, 8);
             try { ReadsAndWrites(sTable); }
             finally { NSQL.寫("DROP TABLE " + sTable, "Drop", NEnum.POP.NONE); }
