@@ -6,6 +6,12 @@ cd "$(dirname "$0")"
 CONF=${CONFIGURATION:-Release}
 EXE=001_BusinessSuite2/src/bin/$CONF/net48/BusinessSuite2.exe
 [ -f "$EXE" ] || dotnet build BusinessSuite2.sln -c "$CONF" -nologo -v q -clp:ErrorsOnly || exit 1
+if [ -z "${BS2_NETNS:-}" ]; then
+  # Under Mono the computer's own name resolves to its network interface, not to loopback, and the program
+  # connects to <ComputerName>\NEBULA08: the services and the program run in a network namespace of their
+  # own, where only loopback exists.
+  exec unshare -n env BS2_NETNS=1 bash -c 'ip link set lo up && exec bash start.sh "$@"' start.sh "$@"
+fi
 bash stubs/SqlServer/start.sh || exit 1
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then

@@ -6,7 +6,13 @@ set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 CONF=${CONFIGURATION:-Release}
-dotnet build BusinessSuite2.sln -c "$CONF" -nologo -v q -clp:ErrorsOnly || exit 1
+if [ -z "${BS2_NETNS:-}" ]; then
+  dotnet build BusinessSuite2.sln -c "$CONF" -nologo -v q -clp:ErrorsOnly || exit 1
+  # Under Mono the computer's own name resolves to its network interface, not to loopback, and the program
+  # connects to <ComputerName>\NEBULA08: the services and tests run in a network namespace of their own,
+  # where only loopback exists.
+  exec unshare -n env BS2_NETNS=1 bash -c 'ip link set lo up && exec bash tests/run.sh'
+fi
 if [ -f stubs/SqlServer/start.sh ]; then bash stubs/SqlServer/start.sh || exit 1; fi
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :97 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
