@@ -39,7 +39,7 @@ def split_top(s):
 
 decl = {}   # name -> (rank, type); Public beats Private beats a local Dim
 for f in sorted(glob.glob(VB + '/EagleClass*.vb')):
-    for line in open(f, encoding='utf-8-sig'):
+    for line in re.sub(r'\s_[ \t]*\r?\n', ' ', open(f, encoding='utf-8-sig').read()).splitlines():   # join "_" continuations
         m = re.match(r'\s*((?:(?:Public|Private|Friend|Protected|Dim|Shared)\s+)+)(.*)$', line)
         if not m or re.search(r'\b(Sub|Function|Property|Enum|Class|Event|Const|Declare)\b', m.group(2)):
             continue
