@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.IO;
 using CalvaFen;
 using Eagle2CSClass;
 using Xunit;
@@ -116,6 +117,31 @@ namespace CSharpTests.Eagle2CSClass
             }
             finally
             {
+                ESystem.改資料庫版本(int.Parse(a[0]), int.Parse(a[1]), int.Parse(a[2]));
+            }
+        }
+
+        [Fact]
+        public void DbUpdate_To210SetsTheVersionAndLogsIt()
+        {
+            string sKeptDirectory = Environment.CurrentDirectory;
+            string[] a = ESystem.取資料庫版本().Split('.');
+            string sDirectory = Path.Combine(Path.GetTempPath(), Db.Unique("eagle2-setup-"));
+            Directory.CreateDirectory(sDirectory);
+            File.WriteAllText(Path.Combine(sDirectory, "SetupLog.txt"), "Setup");   // the program's own log, read first
+            Environment.CurrentDirectory = sDirectory;
+            try
+            {
+                ESystem.改資料庫版本(2, 0, 2);
+                ESystem.更新資料庫("2.1.0");
+                Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+                Assert.Equal("2.1.0", ESystem.取資料庫版本());
+                Assert.Contains("Update to 2.1.0 : Success", File.ReadAllText("SetupLog.txt"));
+            }
+            finally
+            {
+                Environment.CurrentDirectory = sKeptDirectory;
+                Directory.Delete(sDirectory, true);
                 ESystem.改資料庫版本(int.Parse(a[0]), int.Parse(a[1]), int.Parse(a[2]));
             }
         }
