@@ -1,0 +1,154 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Data.SqlClient
+Imports BusinessSuite2
+
+Namespace FirstRun
+
+    ''' <summary>
+    ''' Answers the program's modal dialogs as a user would while mdiBusinessSuite2 runs: a WinForms
+    ''' timer, ticking inside their message loops, hands each newly opened form to its handler (by form
+    ''' Name) and closes message boxes, keeping their text.
+    ''' </summary>
+    Friend Class DialogDriver
+        Implements IDisposable
+
+        Private WithEvents tmrDriver As New Timer With {.Interval = 200}
+        Private ReadOnly alHandled As New ArrayList
+        Friend ReadOnly Handlers As New Dictionary(Of String, Action(Of Form))
+        Friend ReadOnly Messages As New List(Of String)
+        Friend ReadOnly Opened As New List(Of String)
+
+        Friend Sub New()
+            tmrDriver.Start()
+        End Sub
+
+        Friend Shared Sub Click(ByVal frm As Form, ByVal sButton As String)
+            CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick()
+        End Sub
+
+        Friend Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal sName As String) As T
+            Return CType(frm.Controls.Find(sName, True)(0), T)
+        End Function
+
+        Private Sub tmrDriver_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDriver.Tick
+            Dim alForm As New ArrayList(Application.OpenForms)
+            For Each frm As Form In alForm
+                If frm.Visible And Not alHandled.Contains(frm) Then
+                    If frm.GetType.Name = "MessageBoxForm" Then
+                        alHandled.Add(frm)
+                        Dim fldText As FieldInfo = frm.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                        Messages.Add(frm.Text & ": " & If(fldText Is Nothing, "", CStr(fldText.GetValue(frm))))
+                        frm.Close()
+                        Return
+                    ElseIf Handlers.ContainsKey(frm.Name) Then
+                        alHandled.Add(frm)
+                        Opened.Add(frm.Name)
+                        ' Posted, so that the modal loops the handler starts still get the ticks.
+                        frm.BeginInvoke(Handlers(frm.Name), frm)
+                        Return
+                    End If
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrDriver.Stop()
+            tmrDriver.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A fresh ApplicationData (XDG_CONFIG_HOME) and HOME for one test class, the program folder (the
+    ''' test output, where Database\*.sql is copied) as working directory, and the news page marked as
+    ''' seen so no run opens the vendor's site.
+    ''' </summary>
+    Public Class ProgramHome
+        Implements IDisposable
+
+        Friend ReadOnly dirHome As String = Path.Combine(Path.GetTempPath(), "bs2-firstrun-" & Guid.NewGuid.ToString("N"))
+        Friend ReadOnly dirAppData As String = Path.Combine(dirHome, ".config", "Harbor Lane Works", "Business Suite 2")
+        Private ReadOnly sOldHome As String = Environment.GetEnvironmentVariable("HOME")
+        Private ReadOnly sOldXdg As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Private ReadOnly dirOldCurrent As String = Directory.GetCurrentDirectory
+
+        Public Sub New()
+            Directory.CreateDirectory(dirAppData)
+            Environment.SetEnvironmentVariable("HOME", dirHome)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(dirHome, ".config"))
+            File.WriteAllText(Path.Combine(dirAppData, "FirstRunProgram.txt"), Today.ToString("yyy-MM-dd"))
+            Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+        End Sub
+
+        ''' <summary>Starts the program as its start form is started, answering dialogs with the given handlers.</summary>
+        Friend Function Start(ByVal drv As DialogDriver) As mdiBusinessSuite2
+            Dim mdi As New mdiBusinessSuite2
+            mdi.Show()
+            Application.DoEvents()
+            Return mdi
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Directory.SetCurrentDirectory(dirOldCurrent)
+            Environment.SetEnvironmentVariable("HOME", sOldHome)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sOldXdg)
+            Try
+                Directory.Delete(dirHome, True)
+            Catch ex As IOException
+            End Try
+        End Sub
+    End Class
+
+    <Collection("FirstRun")>
+    Public Class FirstRunTests
+        Implements IClassFixture(Of ProgramHome)
+
+        Private ReadOnly home As ProgramHome
+
+        Public Sub New(ByVal fixture As ProgramHome)
+            home = fixture
+        End Sub
+
+        Private Shared Function Scalar(ByVal sUser As String, ByVal sPassword As String, ByVal sSQL As String) As Object
+            Using cn As New SqlConnection("Server=" & SystemInformation.ComputerName & "\NEBULA08; DataBase =Eagle2; User ID=" & sUser & "; Password=" & sPassword & "; Pooling=false")
+                cn.Open()
+                Return New SqlCommand(sSQL, cn).ExecuteScalar()
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' No Config.bin: Load builds the default configuration, opens Database Setup, whose Setup
+        ''' installs the shipped database, logins and user and records them, then the login form.
+        ''' </summary>
+        <Fact>
+        Public Sub FirstRun_SetsUpDatabaseAndConfigThenOpensLogin()
+            Using drv As New DialogDriver
+                drv.Handlers("frmDatabaseSetup") = Sub(frm)
+                                                       If DialogDriver.Find(Of Button)(frm, "btnSetup").Enabled Then DialogDriver.Click(frm, "btnSetup")
+                                                       DialogDriver.Click(frm, "btnCancel")
+                                                   End Sub
+                drv.Handlers("frmLogin") = Sub(frm) DialogDriver.Click(frm, "btnCancel")
+
+                Using mdi As mdiBusinessSuite2 = home.Start(drv)
+                    Assert.True(String.Join(",", drv.Opened) = "frmDatabaseSetup,frmLogin", String.Join(",", drv.Opened) & " / " & String.Join(" | ", drv.Messages))
+                    ' Setup is offered only for what is missing: on a new instance it installs and reports success.
+                    Assert.DoesNotContain(drv.Messages, Function(m) m.Contains("fail") OrElse m.Contains("NOT") OrElse m.Contains("incomplete"))
+                    mdi.Close()
+                End Using
+            End Using
+
+            Dim htConfig As Hashtable = New NebulaClassLibrary.NebulaClass().開二元檔至散列表(Path.Combine(home.dirAppData, "Config.bin"), False)
+            For Each sKey As String In New String() {"Database Engine Installed", "Login Setup", "Database Attached", "User Setup"}
+                Assert.True(CBool(htConfig(sKey)), sKey)
+            Next
+            Assert.False(CBool(htConfig("Client")))
+            Assert.Equal("Basic", CStr(htConfig("Edition")))
+            Assert.Equal("Trial", CStr(htConfig("License")))
+            Assert.Equal(Today.AddDays(30), CDate(htConfig("Trial Expiry")))
+            ' The program's own login reads the installed database.
+            Assert.Equal(202, CInt(Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT TOP 1 Major * 100 + Minor * 10 + Build FROM DBVersion")))
+        End Sub
+
+    End Class
+
+End Namespace
