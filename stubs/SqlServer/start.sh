@@ -26,7 +26,11 @@ read -r PGVER PGCLUSTER PGPORT PGSTATE _ < <(pg_lsclusters -h | awk '$2 == "main
 [ "$PGSTATE" = "online" ] || pg_ctlcluster "$PGVER" "$PGCLUSTER" start
 export SQLSTANDIN_PGPORT="${SQLSTANDIN_PGPORT:-$PGPORT}"
 for i in $(seq 1 30); do runuser -u postgres -- psql -p "$PGPORT" -qAtc 'SELECT 1' >/dev/null 2>&1 && break; sleep 1; done
-runuser -u postgres -- psql -p "$PGPORT" -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = 'sqlstandin') THEN CREATE ROLE sqlstandin SUPERUSER LOGIN PASSWORD 'sqlstandin'; END IF; END\$\$" >/dev/null
+# The stand-in reaches PostgreSQL over its Unix socket as the user it runs as (peer login), so that it works
+# from any network namespace (tests/run.sh and start.sh run in one of their own).
+PGROLE="${SQLSTANDIN_PGUSER:-$(id -un)}"
+export SQLSTANDIN_PGHOST="${SQLSTANDIN_PGHOST:-/var/run/postgresql}" SQLSTANDIN_PGUSER="$PGROLE"
+runuser -u postgres -- psql -p "$PGPORT" -qAtc "DO \$\$BEGIN IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = '$PGROLE') THEN CREATE ROLE \"$PGROLE\" SUPERUSER LOGIN; END IF; END\$\$" >/dev/null
 
 if [ "$1" = "--restart" ] && [ -f "$DATA/standin.pid" ]; then
   kill "$(cat "$DATA/standin.pid")" 2>/dev/null || true
