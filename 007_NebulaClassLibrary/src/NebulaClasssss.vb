@@ -151,6 +151,8 @@ Partial Public Class NebulaClass
         Dim sUUID As String = ""
         ' Systems older than Windows Me return "" without querying WMI.
         If 查作業系統大或等於(eOS.WINME) = False Then
+            ' Without WMI (Mono on Linux) the machine id stands for the product UUID.
+            If Environment.OSVersion.Platform = PlatformID.Unix AndAlso File.Exists("/etc/machine-id") Then sUUID = File.ReadAllText("/etc/machine-id").Trim
             Return sUUID
         Else
             Try

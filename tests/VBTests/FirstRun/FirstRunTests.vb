@@ -80,8 +80,33 @@ Namespace FirstRun
             Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
         End Sub
 
+        Friend FirstRunOpened As String
+        Friend ReadOnly FirstRunMessages As New List(Of String)
+        Private bFirstRun As Boolean
+
+        ''' <summary>
+        ''' The first start (no Config.bin yet), once per class: Load builds the default configuration and
+        ''' opens Database Setup, whose Setup is clicked; the login form that follows is cancelled.
+        ''' </summary>
+        Friend Sub EnsureFirstRun()
+            If bFirstRun Then Return
+            bFirstRun = True
+            Using drv As New DialogDriver
+                drv.Handlers("frmDatabaseSetup") = Sub(frm)
+                                                       If DialogDriver.Find(Of Button)(frm, "btnSetup").Enabled Then DialogDriver.Click(frm, "btnSetup")
+                                                       DialogDriver.Click(frm, "btnCancel")
+                                                   End Sub
+                drv.Handlers("frmLogin") = Sub(frm) DialogDriver.Click(frm, "btnCancel")
+                Using mdi As mdiBusinessSuite2 = Start()
+                    mdi.Close()
+                End Using
+                FirstRunOpened = String.Join(",", drv.Opened)
+                FirstRunMessages.AddRange(drv.Messages)
+            End Using
+        End Sub
+
         ''' <summary>Starts the program as its start form is started, answering dialogs with the given handlers.</summary>
-        Friend Function Start(ByVal drv As DialogDriver) As mdiBusinessSuite2
+        Friend Function Start() As mdiBusinessSuite2
             Dim mdi As New mdiBusinessSuite2
             mdi.Show()
             Application.DoEvents()
@@ -122,20 +147,10 @@ Namespace FirstRun
         ''' </summary>
         <Fact>
         Public Sub FirstRun_SetsUpDatabaseAndConfigThenOpensLogin()
-            Using drv As New DialogDriver
-                drv.Handlers("frmDatabaseSetup") = Sub(frm)
-                                                       If DialogDriver.Find(Of Button)(frm, "btnSetup").Enabled Then DialogDriver.Click(frm, "btnSetup")
-                                                       DialogDriver.Click(frm, "btnCancel")
-                                                   End Sub
-                drv.Handlers("frmLogin") = Sub(frm) DialogDriver.Click(frm, "btnCancel")
-
-                Using mdi As mdiBusinessSuite2 = home.Start(drv)
-                    Assert.True(String.Join(",", drv.Opened) = "frmDatabaseSetup,frmLogin", String.Join(",", drv.Opened) & " / " & String.Join(" | ", drv.Messages))
-                    ' Setup is offered only for what is missing: on a new instance it installs and reports success.
-                    Assert.DoesNotContain(drv.Messages, Function(m) m.Contains("fail") OrElse m.Contains("NOT") OrElse m.Contains("incomplete"))
-                    mdi.Close()
-                End Using
-            End Using
+            home.EnsureFirstRun()
+            Assert.True(home.FirstRunOpened = "frmDatabaseSetup,frmLogin", home.FirstRunOpened & " / " & String.Join(" | ", home.FirstRunMessages))
+            ' Setup is offered only for what is missing: on a new instance it installs and reports success.
+            Assert.DoesNotContain(home.FirstRunMessages, Function(m) m.Contains("fail") OrElse m.Contains("NOT") OrElse m.Contains("incomplete"))
 
             Dim htConfig As Hashtable = New NebulaClassLibrary.NebulaClass().開二元檔至散列表(Path.Combine(home.dirAppData, "Config.bin"), False)
             For Each sKey As String In New String() {"Database Engine Installed", "Login Setup", "Database Attached", "User Setup"}
@@ -147,6 +162,91 @@ Namespace FirstRun
             Assert.Equal(Today.AddDays(30), CDate(htConfig("Trial Expiry")))
             ' The program's own login reads the installed database.
             Assert.Equal(202, CInt(Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT TOP 1 Major * 100 + Minor * 10 + Build FROM DBVersion")))
+        End Sub
+
+        Private Shared Function VisibleMenus(ByVal mnuParent As Menu) As String
+            Dim sMenus As String = ""
+            For Each mit As MenuItem In mnuParent.MenuItems
+                If mit.Visible Then sMenus &= mit.Text & "(" & VisibleMenus(mit) & ") "
+            Next
+            Return sMenus
+        End Function
+
+        Private Shared Function MenuItemByText(ByVal mnuParent As Menu, ByVal sText As String) As MenuItem
+            For Each mit As MenuItem In mnuParent.MenuItems
+                If mit.Text = sText Then Return mit
+                Dim mitChild As MenuItem = MenuItemByText(mit, sText)
+                If mitChild IsNot Nothing Then Return mitChild
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>
+        ''' Second start: Config.bin is read back and the login form opens. The local administrator
+        ''' gets the Employee Editor; the first employee is made with a user name and levels (the
+        ''' calls the Employee and User editors make); after Logout that user logs in, remembered,
+        ''' and gets the menus of the levels named from the Form table. The next start fills the
+        ''' login form from Parameter.bin.
+        ''' </summary>
+        <Fact>
+        Public Sub Login_LocalAdminThenEmployeeUser_ShowsLevelMenusAndIsRemembered()
+            home.EnsureFirstRun()
+            Dim sRun As String = (DateTime.UtcNow.Ticks \ TimeSpan.TicksPerSecond Mod 1000000).ToString("x5")
+            Dim sUserName As String = "ada" & sRun
+            Dim sAdminMenus As String = "", sUserMenus As String = ""
+
+            Using drv As New DialogDriver
+                Dim iLogin As Integer
+                drv.Handlers("frmLogin") = Sub(frm)
+                                               iLogin += 1
+                                               If iLogin = 1 Then
+                                                   DialogDriver.Find(Of CheckBox)(frm, "chkLocalAdminLogin").Checked = True
+                                               Else
+                                                   DialogDriver.Find(Of TextBox)(frm, "txtUserName").Text = sUserName
+                                                   DialogDriver.Find(Of TextBox)(frm, "txtPassword").Text = "pw-" & sRun
+                                                   DialogDriver.Find(Of CheckBox)(frm, "chkRememberMe").Checked = True
+                                               End If
+                                               DialogDriver.Click(frm, "btnLogin")
+                                           End Sub
+                Using mdi As mdiBusinessSuite2 = home.Start()
+                    Assert.True(drv.Opened.Count = 1, String.Join(",", drv.Opened) & " / " & String.Join(" | ", drv.Messages))
+                    sAdminMenus = VisibleMenus(mdi.Menu)
+
+                    Dim clsEagle As New EagleClass
+                    With clsEagle
+                        .ServerName = mdiBusinessSuite2.SERVER_NAME
+                        .Database = mdiBusinessSuite2.DATABASE
+                        .UserID = mdiBusinessSuite2.USER_ID
+                        .Password = mdiBusinessSuite2.PASSWORD
+                        .增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "", "", "", "", "1 Harbour Road", 0, EagleClass.ePOP.NONE)
+                        .增人物(.piCommunicationID, 0, 0, "Ada " & sRun, "Ada", sRun, "ID" & sRun, "", False, EagleClass.ePOP.NONE)
+                        Dim iPersonID As Integer = .piPersonID
+                        .增員工(iPersonID, 0, "E" & sRun, #1/1/1990#, Today, #1/1/1900#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
+                        .改人物_用戶名密碼(iPersonID, sUserName, "pw-" & sRun, True, False, EagleClass.ePOP.NONE)
+                        .維用戶權限(iPersonID, 0, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+                    End With
+
+                    MenuItemByText(mdi.Menu, "Logout").PerformClick()
+                    Assert.True(drv.Opened.Count = 2, String.Join(" | ", drv.Messages))
+                    ' The Form table's menu text names the user's items.
+                    sUserMenus = VisibleMenus(mdi.Menu)
+                    mdi.Close()
+                End Using
+            End Using
+            Assert.True(sAdminMenus.Contains("Master Data(Employee"), sAdminMenus)
+            Assert.True(sUserMenus.Contains("Master Data(") And sUserMenus.Contains("Administration("), sUserMenus)
+
+            Dim sFilled As String = ""
+            Using drv As New DialogDriver
+                drv.Handlers("frmLogin") = Sub(frm)
+                                               sFilled = DialogDriver.Find(Of TextBox)(frm, "txtUserName").Text
+                                               DialogDriver.Click(frm, "btnCancel")
+                                           End Sub
+                Using mdi As mdiBusinessSuite2 = home.Start()
+                    mdi.Close()
+                End Using
+            End Using
+            Assert.Equal(sUserName, sFilled)
         End Sub
 
     End Class
