@@ -37,6 +37,11 @@ if [ "$1" = "--restart" ] && [ -f "$DATA/standin.pid" ]; then
   for i in $(seq 1 20); do up || break; sleep 0.5; done
 fi
 
+# The installed instance where the program looks for it (Program Files is "" under Mono and MONO_IOMAP=all maps
+# the backslashes): its sqlservr.exe only marks the engine NEBULA08 as installed.
+BINN="/Microsoft SQL Server/MSSQL10_50.NEBULA08/MSSQL/Binn"
+[ -f "$BINN/sqlservr.exe" ] || { mkdir -p "$BINN" && echo "SQL Server stand-in (stubs/SqlServer): instance NEBULA08" >"$BINN/sqlservr.exe"; }
+
 if ! up; then
   mkdir -p "$DATA"
   nohup mono "$EXE" >>"$DATA/standin.log" 2>&1 </dev/null &
