@@ -460,9 +460,8 @@ Public Class frmEmployee
         ' Runs even before loading ends and while sbrToText_EmployeeGrid, batReset or an import
         ' fill the fields. Every birth date change proposes a leaving date 55 years later on the
         ' same day and month, and 29 February becomes 28 February when the target year has no leap
-        ' day. The result must stay within the picker's MinDate and MaxDate, otherwise assigning
-        ' Value throws ArgumentOutOfRangeException.
-        Me.dteDateLeft.Value = DateAdd(DateInterval.Year, 55, Me.dteDateBirth.Value.Date)
+        ' day. A date past the picker's MaxDate (a birth date after 2023) is held at MaxDate.
+        Me.dteDateLeft.Value = If(DateAdd(DateInterval.Year, 55, Me.dteDateBirth.Value.Date) > Me.dteDateLeft.MaxDate, Me.dteDateLeft.MaxDate, DateAdd(DateInterval.Year, 55, Me.dteDateBirth.Value.Date))
         If Me.bNotInitialize And Me.bReset = False And Me.bToTextSub = False Then
             Me.bDataChanged = True
             Me.sbrDataGuard() 'reload Button enable and disable status

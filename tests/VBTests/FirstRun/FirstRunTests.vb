@@ -41,7 +41,7 @@ Namespace FirstRun
                         Messages.Add(frm.Text & ": " & If(fldText Is Nothing, "", CStr(fldText.GetValue(frm))))
                         frm.Close()
                         Return
-                    ElseIf Handlers.ContainsKey(frm.Name) Then
+                    ElseIf Handlers.ContainsKey(frm.Name) AndAlso frm.IsHandleCreated Then
                         alHandled.Add(frm)
                         Opened.Add(frm.Name)
                         ' Posted, so that the modal loops the handler starts still get the ticks.
@@ -183,10 +183,10 @@ Namespace FirstRun
 
         ''' <summary>
         ''' Second start: Config.bin is read back and the login form opens. The local administrator
-        ''' gets the Employee Editor; the first employee is made with a user name and levels (the
-        ''' calls the Employee and User editors make); after Logout that user logs in, remembered,
-        ''' and gets the menus of the levels named from the Form table. The next start fills the
-        ''' login form from Parameter.bin.
+        ''' gets the Employee Editor and makes the first employee with it (on a new database); the
+        ''' User Editor's calls give the employee a user name and levels; after Logout that user logs
+        ''' in, remembered, and gets the menus of the levels named from the Form table. The next
+        ''' start fills the login form from Parameter.bin.
         ''' </summary>
         <Fact>
         Public Sub Login_LocalAdminThenEmployeeUser_ShowsLevelMenusAndIsRemembered()
@@ -218,13 +218,28 @@ Namespace FirstRun
                         .Database = mdiBusinessSuite2.DATABASE
                         .UserID = mdiBusinessSuite2.USER_ID
                         .Password = mdiBusinessSuite2.PASSWORD
-                        .增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "", "", "", "", "1 Harbour Road", 0, EagleClass.ePOP.NONE)
-                        .增人物(.piCommunicationID, 0, 0, "Ada " & sRun, "Ada", sRun, "ID" & sRun, "", False, EagleClass.ePOP.NONE)
-                        Dim iPersonID As Integer = .piPersonID
-                        .增員工(iPersonID, 0, "E" & sRun, #1/1/1990#, Today, #1/1/1900#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
-                        .改人物_用戶名密碼(iPersonID, sUserName, "pw-" & sRun, True, False, EagleClass.ePOP.NONE)
-                        .維用戶權限(iPersonID, 0, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+                        ' Administration ▸ Initialize's call: the first Employee No.
+                        .維自動號碼(0, "Employee No", "E0001", 1, 4, EagleClass.ePOP.NONE)
                     End With
+
+                    ' The Employee Editor makes the first employee.
+                    MenuItemByText(mdi.Menu, "Employee").PerformClick()
+                    Dim frmEmployee As Form = mdi.MdiChildren.First(Function(f) f.Name = "frmEmployee")
+                    DialogDriver.Click(frmEmployee, "btnNext")
+                    DialogDriver.Find(Of TextBox)(frmEmployee, "txtFullName").Text = "Ada " & sRun
+                    DialogDriver.Find(Of TextBox)(frmEmployee, "txtIdentityNo").Text = "ID" & sRun
+                    DialogDriver.Find(Of TextBox)(frmEmployee, "txtPlace").Text = "1 Harbour Road"
+                    DialogDriver.Find(Of DateTimePicker)(frmEmployee, "dteDateBirth").Value = #1/1/1990#
+                    DialogDriver.Find(Of DateTimePicker)(frmEmployee, "dteDateLeft").Value = #12/31/2050#
+                    DialogDriver.Click(frmEmployee, "btnAdd")
+                    DialogDriver.Click(frmEmployee, "btnExit")
+                    Dim oPersonID As Object = Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT max(e.PersonID) FROM Employee e INNER JOIN Person p ON p.PersonID = e.PersonID WHERE p.IdentityNo = 'ID" & sRun & "'")
+                    Dim iPersonID As Integer = If(IsDBNull(oPersonID), 0, CInt(oPersonID))
+                    Assert.True(iPersonID > 0, String.Join(" | ", drv.Messages))
+
+                    ' The User Editor's calls: user name, password and levels.
+                    clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "pw-" & sRun, True, False, EagleClass.ePOP.NONE)
+                    clsEagle.維用戶權限(iPersonID, 0, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
 
                     MenuItemByText(mdi.Menu, "Logout").PerformClick()
                     Assert.True(drv.Opened.Count = 2, String.Join(" | ", drv.Messages))
