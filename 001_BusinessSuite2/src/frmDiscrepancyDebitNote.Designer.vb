@@ -98,6 +98,8 @@ Partial Class frmDiscrepancyDebitNote
         Me.fcbSupplierWithDiscrepancy.Mandatory = False
         Me.fcbSupplierWithDiscrepancy.MaxDropDownItems = 20
         Me.fcbSupplierWithDiscrepancy.Word = Nothing
+        Me.fcbSupplierWithDiscrepancy.DisplayMember = "CompanyNameBranch"
+        Me.fcbSupplierWithDiscrepancy.ValueMember = "SupplierID"
         Me.fcbSupplierWithDiscrepancy.Location = New System.Drawing.Point(8, 24)
         Me.fcbSupplierWithDiscrepancy.Name = "fcbSupplierWithDiscrepancy"
         Me.fcbSupplierWithDiscrepancy.Size = New System.Drawing.Size(488, 21)
@@ -116,6 +118,8 @@ Partial Class frmDiscrepancyDebitNote
         Me.fcbDebitNo.Mandatory = False
         Me.fcbDebitNo.MaxDropDownItems = 20
         Me.fcbDebitNo.Word = Nothing
+        Me.fcbDebitNo.DisplayMember = "DebitNo"
+        Me.fcbDebitNo.ValueMember = "BillInstID"
         Me.fcbDebitNo.Location = New System.Drawing.Point(8, 64)
         Me.fcbDebitNo.Name = "fcbDebitNo"
         Me.fcbDebitNo.Size = New System.Drawing.Size(240, 21)
@@ -164,6 +168,8 @@ Partial Class frmDiscrepancyDebitNote
         Me.fcbPaymentMode.Mandatory = False
         Me.fcbPaymentMode.MaxDropDownItems = 20
         Me.fcbPaymentMode.Word = Nothing
+        Me.fcbPaymentMode.DisplayMember = "PaymentMode"
+        Me.fcbPaymentMode.ValueMember = "PaymentID"
         Me.fcbPaymentMode.Location = New System.Drawing.Point(8, 104)
         Me.fcbPaymentMode.Name = "fcbPaymentMode"
         Me.fcbPaymentMode.Size = New System.Drawing.Size(240, 21)

@@ -88,6 +88,8 @@ Partial Class frmDiscrepancyDispose
         Me.fcbSupplierWithDiscrepancy.Mandatory = False
         Me.fcbSupplierWithDiscrepancy.MaxDropDownItems = 20
         Me.fcbSupplierWithDiscrepancy.Word = Nothing
+        Me.fcbSupplierWithDiscrepancy.DisplayMember = "CompanyNameBranch"
+        Me.fcbSupplierWithDiscrepancy.ValueMember = "SupplierID"
         Me.fcbSupplierWithDiscrepancy.Location = New System.Drawing.Point(8, 24)
         Me.fcbSupplierWithDiscrepancy.Name = "fcbSupplierWithDiscrepancy"
         Me.fcbSupplierWithDiscrepancy.Size = New System.Drawing.Size(488, 21)
@@ -106,6 +108,8 @@ Partial Class frmDiscrepancyDispose
         Me.fcbDisposeNo.Mandatory = False
         Me.fcbDisposeNo.MaxDropDownItems = 20
         Me.fcbDisposeNo.Word = Nothing
+        Me.fcbDisposeNo.DisplayMember = "DisposeNo"
+        Me.fcbDisposeNo.ValueMember = "DisposeInstID"
         Me.fcbDisposeNo.Location = New System.Drawing.Point(8, 64)
         Me.fcbDisposeNo.Name = "fcbDisposeNo"
         Me.fcbDisposeNo.Size = New System.Drawing.Size(240, 21)

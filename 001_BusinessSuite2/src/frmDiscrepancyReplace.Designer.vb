@@ -90,6 +90,8 @@ Partial Class frmDiscrepancyReplace
         Me.fcbSupplierWithDiscrepancy.Mandatory = False
         Me.fcbSupplierWithDiscrepancy.MaxDropDownItems = 20
         Me.fcbSupplierWithDiscrepancy.Word = Nothing
+        Me.fcbSupplierWithDiscrepancy.DisplayMember = "CompanyNameBranch"
+        Me.fcbSupplierWithDiscrepancy.ValueMember = "SupplierID"
         Me.fcbSupplierWithDiscrepancy.Location = New System.Drawing.Point(8, 24)
         Me.fcbSupplierWithDiscrepancy.Name = "fcbSupplierWithDiscrepancy"
         Me.fcbSupplierWithDiscrepancy.Size = New System.Drawing.Size(488, 21)
@@ -108,6 +110,8 @@ Partial Class frmDiscrepancyReplace
         Me.fcbReplaceNo.Mandatory = False
         Me.fcbReplaceNo.MaxDropDownItems = 20
         Me.fcbReplaceNo.Word = Nothing
+        Me.fcbReplaceNo.DisplayMember = "ReplaceNo"
+        Me.fcbReplaceNo.ValueMember = "ReplaceInstID"
         Me.fcbReplaceNo.Location = New System.Drawing.Point(8, 64)
         Me.fcbReplaceNo.Name = "fcbReplaceNo"
         Me.fcbReplaceNo.Size = New System.Drawing.Size(240, 21)

@@ -100,6 +100,8 @@ Partial Class frmDiscrepancyReturn
         Me.fcbSupplierWithDiscrepancy.Mandatory = False
         Me.fcbSupplierWithDiscrepancy.MaxDropDownItems = 20
         Me.fcbSupplierWithDiscrepancy.Word = Nothing
+        Me.fcbSupplierWithDiscrepancy.DisplayMember = "CompanyNameBranch"
+        Me.fcbSupplierWithDiscrepancy.ValueMember = "SupplierID"
         Me.fcbSupplierWithDiscrepancy.Location = New System.Drawing.Point(8, 24)
         Me.fcbSupplierWithDiscrepancy.Name = "fcbSupplierWithDiscrepancy"
         Me.fcbSupplierWithDiscrepancy.Size = New System.Drawing.Size(488, 21)
@@ -118,6 +120,8 @@ Partial Class frmDiscrepancyReturn
         Me.fcbReturnNo.Mandatory = False
         Me.fcbReturnNo.MaxDropDownItems = 20
         Me.fcbReturnNo.Word = Nothing
+        Me.fcbReturnNo.DisplayMember = "ReturnNo"
+        Me.fcbReturnNo.ValueMember = "ReturnInstID"
         Me.fcbReturnNo.Location = New System.Drawing.Point(8, 64)
         Me.fcbReturnNo.Name = "fcbReturnNo"
         Me.fcbReturnNo.Size = New System.Drawing.Size(240, 21)
@@ -151,6 +155,8 @@ Partial Class frmDiscrepancyReturn
         Me.fcbShipMethod.Mandatory = False
         Me.fcbShipMethod.MaxDropDownItems = 20
         Me.fcbShipMethod.Word = Nothing
+        Me.fcbShipMethod.DisplayMember = "ShipMethod"
+        Me.fcbShipMethod.ValueMember = "ShipID"
         Me.fcbShipMethod.Location = New System.Drawing.Point(8, 104)
         Me.fcbShipMethod.Name = "fcbShipMethod"
         Me.fcbShipMethod.Size = New System.Drawing.Size(240, 21)

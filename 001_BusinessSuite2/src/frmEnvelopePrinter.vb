@@ -112,7 +112,8 @@ Public Class frmEnvelopePrinter
                     txtAttention.Text = fcbAddressee.Text
                     txtAddress.Text = clsEagle.取字串_依證(EagleClass.eTable.PERSON, CInt(fcbAddressee.SelectedValue), EagleClass.eGetString.MAIL_ADDRESS)
                 Else
-                    txtCompany.Text = fcbAddressee.Text
+                    ' A company without branch is listed as "Name()"; the envelope shows the name alone.
+                    txtCompany.Text = fcbAddressee.Text.Replace("()", "").Trim
                     txtAttention.ResetText()
                     txtAddress.Text = clsEagle.取字串_依證(EagleClass.eTable.COMPANY, CInt(fcbAddressee.SelectedValue), EagleClass.eGetString.MAIL_ADDRESS)
                 End If
@@ -185,11 +186,15 @@ Public Class frmEnvelopePrinter
     Private Sub batReload_fcbAddressee()
         With fcbAddressee
             If sGroup = "radPerson" Then
+                .DisplayMember = "FullName"
+                .ValueMember = "PersonID"
                 .DisplayField = FieldComboBox.eField.Person
                 .濾PersonGroup = FieldComboBox.eCompanyGroup.All
                 .FindByMasterORGANIZATION_IDs = mdiBusinessSuite2.ORGANIZATION_ID
                 .DisplayField = FieldComboBox.eField.Person
             Else
+                .DisplayMember = "CompanyNameBranch"
+                .ValueMember = "CompanyID"
                 .DisplayField = FieldComboBox.eField.Company
                 Select Case sGroup
                     Case "radBank" : .FindByCompanyGroup = FieldComboBox.eCompanyGroup.Bank

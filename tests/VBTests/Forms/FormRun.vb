@@ -15,13 +15,16 @@ Namespace Forms
 
         Friend Function Eagle() As EagleClass
             Dim clsEagle As EagleClass = Global.VBTests.BusinessSuite2.Db.NewEagle()
-            mdiBusinessSuite2.SERVER_NAME = Environment.MachineName & "\NEBULA08"
+            ' The same server the test database is on (Db: EAGLE2_CONNECTION, else <computer>\NEBULA08).
+            Dim sConnection As String = Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
+            mdiBusinessSuite2.SERVER_NAME = If(sConnection Is Nothing, Environment.MachineName & "\NEBULA08", New SqlConnectionStringBuilder(sConnection).DataSource)
             mdiBusinessSuite2.DATABASE = Global.VBTests.BusinessSuite2.Db.DATABASE
             mdiBusinessSuite2.USER_ID = "sa"
             mdiBusinessSuite2.PASSWORD = mdiBusinessSuite2.SA_PASSWORD
             mdiBusinessSuite2.LOCAL_ADMIN = False
             mdiBusinessSuite2.ORGANIZATION_ID = ORG
             mdiBusinessSuite2.DATA_PERIOD = "This Year"
+            mdiBusinessSuite2.TRANSLATE_DATASET = clsEagle.選翻譯(ORG)
             Dim sDir As String = Path.Combine(Path.GetTempPath(), "bs2forms") & Path.DirectorySeparatorChar
             Directory.CreateDirectory(sDir)
             mdiBusinessSuite2.DOCUMENT_DIRECTORY = sDir
@@ -63,7 +66,7 @@ Namespace Forms
 
         ''' <summary>A company (with its address) of the given name; returns its CompanyID.</summary>
         Friend Function NewCompany(ByVal clsEagle As EagleClass, ByVal sName As String) As Integer
-            clsEagle.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "", "", "", "", "", 0, EagleClass.ePOP.NONE)
+            clsEagle.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "", "", "", "", "1 Harbour Road" & vbCrLf & "10000", 0, EagleClass.ePOP.NONE)
             clsEagle.增公司(clsEagle.piCommunicationID, 0, "", sName, "", "", "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "company " & sName)
             Return clsEagle.piCompanyID
@@ -81,8 +84,12 @@ Namespace Forms
         ''' </summary>
         Friend Function NewDiscrepancy(ByVal clsEagle As EagleClass, ByVal iSupplierID As Integer, ByVal dQuantity As Decimal,
                                        ByVal bToReturn As Boolean, ByVal bToDispose As Boolean, ByVal bToDebit As Boolean, ByVal bToReplace As Boolean) As Integer
+            ' The purchase order the goods came on (its organization pays the bill).
+            Dim iPurchaseInstID As Integer = CInt(Scalar("SELECT ISNULL(max(PurchaseInstID), 0) + 1 FROM PurchaseOrderInstruction"))
+            Scalar("INSERT INTO PurchaseOrderInstruction (PurchaseInstID, SupplierID, OrganizationID, BillOrgID, ShipOrgID, PurchaseNo, PurchaseDate) VALUES (" &
+                   iPurchaseInstID & ", " & iSupplierID & ", " & ORG & ", " & ORG & ", " & ORG & ", N'PO" & iPurchaseInstID & "', '" & Date.Today.ToString("yyyy-MM-dd") & "')")
             Dim iPurchaseID As Integer = CInt(Scalar("SELECT ISNULL(max(PurchaseID), 0) + 1 FROM PurchaseOrder"))
-            Scalar("INSERT INTO PurchaseOrder (PurchaseID, PurchaseInstID, CostID) VALUES (" & iPurchaseID & ", 0, 0)")
+            Scalar("INSERT INTO PurchaseOrder (PurchaseID, PurchaseInstID, CostID) VALUES (" & iPurchaseID & ", " & iPurchaseInstID & ", 0)")
             clsEagle.新接收差異指示(iSupplierID, 0, 0, ORG, Global.VBTests.BusinessSuite2.Db.Unique("D"), Date.Today, "", "", "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "discrepancy")
             clsEagle.增接收差異(clsEagle.piDiscrepancyInstID, 0, iPurchaseID, dQuantity, "", False, bToReturn, bToDispose, bToDebit, bToReplace, EagleClass.ePOP.NONE)

@@ -14,8 +14,8 @@ Namespace Forms
         Public Sub Envelope_TakesTheSuppliersAddress_AndPreviewsTheChosenSize()
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Supplier ")
-            FormRun.NewSupplier(clsEagle, sName)
-            Dim iCompanyID As Integer = clsEagle.piCompanyID
+            Dim iCompanyID As Integer = FormRun.NewCompany(clsEagle, sName)
+            clsEagle.增供應商(iCompanyID, 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
 
             Using frm As frmEnvelopePrinter = FormRun.Open(Of frmEnvelopePrinter)()
                 Assert.False(FormRun.Find(Of Button)(frm, "btnPreview").Enabled)

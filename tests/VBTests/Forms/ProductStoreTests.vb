@@ -10,7 +10,7 @@ Namespace Forms
         Public Sub AddIn_ThenOut_MovesTheProductStock()
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Product ")
-            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
             clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
             Dim iProductID As Integer = clsEagle.piProductID
             Assert.True(iProductID > 0)
