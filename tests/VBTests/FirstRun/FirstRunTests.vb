@@ -193,7 +193,7 @@ Namespace FirstRun
             home.EnsureFirstRun()
             Dim sRun As String = (DateTime.UtcNow.Ticks \ TimeSpan.TicksPerSecond Mod 1000000).ToString("x5")
             Dim sUserName As String = "ada" & sRun
-            Dim sAdminMenus As String = "", sUserMenus As String = ""
+            Dim sAdminMenus As String = "", sUserMenus As String = "", sPassword As String = ""
 
             Using drv As New DialogDriver
                 Dim iLogin As Integer
@@ -203,7 +203,7 @@ Namespace FirstRun
                                                    DialogDriver.Find(Of CheckBox)(frm, "chkLocalAdminLogin").Checked = True
                                                Else
                                                    DialogDriver.Find(Of TextBox)(frm, "txtUserName").Text = sUserName
-                                                   DialogDriver.Find(Of TextBox)(frm, "txtPassword").Text = "pw-" & sRun
+                                                   DialogDriver.Find(Of TextBox)(frm, "txtPassword").Text = sPassword
                                                    DialogDriver.Find(Of CheckBox)(frm, "chkRememberMe").Checked = True
                                                End If
                                                DialogDriver.Click(frm, "btnLogin")
@@ -237,9 +237,23 @@ Namespace FirstRun
                     Dim iPersonID As Integer = If(IsDBNull(oPersonID), 0, CInt(oPersonID))
                     Assert.True(iPersonID > 0, String.Join(" | ", drv.Messages))
 
-                    ' The User Editor's calls: user name, password and levels.
-                    clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "pw-" & sRun, True, False, EagleClass.ePOP.NONE)
-                    clsEagle.維用戶權限(iPersonID, 0, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+                    ' The User Editor gives the employee a user name and levels; it reports a temporary password.
+                    MenuItemByText(mdi.Menu, "User").PerformClick()
+                    Dim frmUser As Form = mdi.MdiChildren.First(Function(f) f.Name = "frmUser")
+                    Dim grdUser As UserGrid = DialogDriver.Find(Of UserGrid)(frmUser, "grdUser")
+                    For iRow As Integer = 0 To grdUser.RowCount - 1
+                        grdUser.CurrentRowIndex = iRow
+                        If grdUser.piPersonID = iPersonID Then Exit For
+                    Next
+                    Assert.Equal(iPersonID, grdUser.piPersonID)
+                    DialogDriver.Find(Of TextBox)(frmUser, "txtLoginUserName").Text = sUserName
+                    For Each sLevel As String In New String() {"ualPurchasing", "ualInvoicing", "ualInventory", "ualProductSale", "ualFinanceTool", "ualContact"}
+                        DialogDriver.Find(Of ComboBox)(frmUser, sLevel).SelectedValue = 5
+                    Next
+                    DialogDriver.Click(frmUser, "btnUpdate")
+                    DialogDriver.Click(frmUser, "btnExit")
+                    Dim sUpdated As String = drv.Messages.Last(Function(m) m.Contains("Temporary password is '"))
+                    sPassword = sUpdated.Split("'"c)(3)
 
                     MenuItemByText(mdi.Menu, "Logout").PerformClick()
                     Assert.True(drv.Opened.Count = 2, String.Join(" | ", drv.Messages))
