@@ -241,12 +241,13 @@ Namespace FirstRun
                     MenuItemByText(mdi.Menu, "User").PerformClick()
                     Dim frmUser As Form = mdi.MdiChildren.First(Function(f) f.Name = "frmUser")
                     Dim grdUser As UserGrid = DialogDriver.Find(Of UserGrid)(frmUser, "grdUser")
-                    For iRow As Integer = 0 To grdUser.RowCount - 1
-                        grdUser.CurrentRowIndex = iRow
-                        If grdUser.piPersonID = iPersonID Then Exit For
-                    Next
+                    ' Newest person first, then a click on the grid picks that row.
+                    grdUser.SortBy = UserGrid.eSortOrder.PersonID_DESC
+                    grdUser.LoadUser()
+                    GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grdUser, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
                     Assert.Equal(iPersonID, grdUser.piPersonID)
                     DialogDriver.Find(Of TextBox)(frmUser, "txtLoginUserName").Text = sUserName
+                    DialogDriver.Find(Of CheckBox)(frmUser, "chkPersonnelDept").Checked = True
                     For Each sLevel As String In New String() {"ualPurchasing", "ualInvoicing", "ualInventory", "ualProductSale", "ualFinanceTool", "ualContact"}
                         DialogDriver.Find(Of ComboBox)(frmUser, sLevel).SelectedValue = 5
                     Next
@@ -255,15 +256,21 @@ Namespace FirstRun
                     Dim sUpdated As String = drv.Messages.Last(Function(m) m.Contains("Temporary password is '"))
                     sPassword = sUpdated.Split("'"c)(3)
 
-                    MenuItemByText(mdi.Menu, "Logout").PerformClick()
-                    Assert.True(drv.Opened.Count = 2, String.Join(" | ", drv.Messages))
-                    ' The Form table's menu text names the user's items.
-                    sUserMenus = VisibleMenus(mdi.Menu)
+                    ' A label changed for the organization (Change Label's call) names the menu too.
+                    clsEagle.維翻譯(0, "FirstRun" & sRun, "Employee", "Staff " & sRun, "", EagleClass.ePOP.NONE)
+                    Try
+                        MenuItemByText(mdi.Menu, "Logout").PerformClick()
+                        Assert.True(drv.Opened.Count = 2, String.Join(" | ", drv.Messages))
+                        ' The Form table's menu text names the user's items, then the Translate table's.
+                        sUserMenus = VisibleMenus(mdi.Menu)
+                    Finally
+                        clsEagle.刪翻譯(0, "FirstRun" & sRun, EagleClass.ePOP.NONE)
+                    End Try
                     mdi.Close()
                 End Using
             End Using
             Assert.True(sAdminMenus.Contains("Master Data(Employee"), sAdminMenus)
-            Assert.True(sUserMenus.Contains("Master Data(") And sUserMenus.Contains("Administration("), sUserMenus)
+            Assert.True(sUserMenus.Contains("Master Data(") And sUserMenus.Contains("Staff " & sRun & "()") And sUserMenus.Contains("Administration("), sUserMenus)
 
             Dim sFilled As String = ""
             Using drv As New DialogDriver
