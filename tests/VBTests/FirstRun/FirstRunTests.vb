@@ -105,7 +105,7 @@ Namespace FirstRun
             End Using
         End Sub
 
-        ''' <summary>Starts the program as its start form is started, answering dialogs with the given handlers.</summary>
+        ''' <summary>Starts the program as its start form is started; a DialogDriver answers its dialogs.</summary>
         Friend Function Start() As mdiBusinessSuite2
             Dim mdi As New mdiBusinessSuite2
             mdi.Show()
@@ -134,10 +134,12 @@ Namespace FirstRun
             home = fixture
         End Sub
 
-        Private Shared Function Scalar(ByVal sUser As String, ByVal sPassword As String, ByVal sSQL As String) As Object
+        Private Shared Function Scalar(ByVal sUser As String, ByVal sPassword As String, ByVal sSQL As String, Optional ByVal sValue As String = "") As Object
             Using cn As New SqlConnection("Server=" & SystemInformation.ComputerName & "\NEBULA08; DataBase =Eagle2; User ID=" & sUser & "; Password=" & sPassword & "; Pooling=false")
                 cn.Open()
-                Return New SqlCommand(sSQL, cn).ExecuteScalar()
+                Dim cmd As New SqlCommand(sSQL, cn)
+                cmd.Parameters.AddWithValue("@Value", sValue)
+                Return cmd.ExecuteScalar()
             End Using
         End Function
 
@@ -233,7 +235,7 @@ Namespace FirstRun
                     DialogDriver.Find(Of DateTimePicker)(frmEmployee, "dteDateLeft").Value = #12/31/2050#
                     DialogDriver.Click(frmEmployee, "btnAdd")
                     DialogDriver.Click(frmEmployee, "btnExit")
-                    Dim oPersonID As Object = Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT max(e.PersonID) FROM Employee e INNER JOIN Person p ON p.PersonID = e.PersonID WHERE p.IdentityNo = 'ID" & sRun & "'")
+                    Dim oPersonID As Object = Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT max(e.PersonID) FROM Employee e INNER JOIN Person p ON p.PersonID = e.PersonID WHERE p.IdentityNo = @Value", "ID" & sRun)
                     Dim iPersonID As Integer = If(IsDBNull(oPersonID), 0, CInt(oPersonID))
                     Assert.True(iPersonID > 0, String.Join(" | ", drv.Messages))
 
