@@ -453,6 +453,8 @@ namespace CalvaFen
                     }
                     return "";
                 }
+                finally
+                { if (sr != null) sr.Close(); }
             }
             else
             { switch (ePopMessage)
