@@ -1121,7 +1121,8 @@ SELECT
     a0.SupplierID AS SupplierID,
     ISNULL(a1.BillDone, 0) AS BillDone,
     a0.DisposeDate AS DisposeDate,
-    ISNULL(a0.DisposeNo, N'') AS DisposeNo
+    ISNULL(a0.DisposeNo, N'') AS DisposeNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialDisposeInstruction a0
     LEFT JOIN MaterialReceive a1 ON a1.DisposeInstID = a0.DisposeInstID
 GO
@@ -1265,7 +1266,8 @@ SELECT
     a0.SupplierID AS SupplierID,
     ISNULL(a1.BillDone, 0) AS BillDone,
     a0.ReplaceDate AS ReplaceDate,
-    ISNULL(a0.ReplaceNo, N'') AS ReplaceNo
+    ISNULL(a0.ReplaceNo, N'') AS ReplaceNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialReplaceInstruction a0
     LEFT JOIN MaterialReceive a1 ON a1.ReplaceInstID = a0.ReplaceInstID
 GO
@@ -1278,7 +1280,8 @@ SELECT
     ISNULL(a1.BillDone, 0) AS BillDone,
     a0.ReturnDate AS ReturnDate,
     ISNULL(a0.ReturnInstPrint, 0) AS ReturnInstPrint,
-    ISNULL(a0.ReturnNo, N'') AS ReturnNo
+    ISNULL(a0.ReturnNo, N'') AS ReturnNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialReturnInstruction a0
     LEFT JOIN MaterialReceive a1 ON a1.ReturnInstID = a0.ReturnInstID
 GO
@@ -2270,7 +2273,8 @@ SELECT DISTINCT
     ISNULL(a2.ToDebit, 0) AS ToDebit,
     ISNULL(a2.ToDispose, 0) AS ToDispose,
     ISNULL(a2.ToReplace, 0) AS ToReplace,
-    ISNULL(a2.ToReturn, 0) AS ToReturn
+    ISNULL(a2.ToReturn, 0) AS ToReturn,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM ReceiveDiscrepancyInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN MaterialReceive a2 ON a2.DiscrepancyInstID = a0.DiscrepancyInstID
