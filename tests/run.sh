@@ -25,7 +25,7 @@ mkdir -p tests/results
 rc=0
 for t in CSharpTests VBTests; do
   dll="tests/$t/bin/$CONF/net48/$t.dll"
-  mono "$RUNNER" "$dll" -noshadow -parallel none -xml "tests/results/$t.xml" || rc=1
+  timeout 1800 mono "$RUNNER" "$dll" -noshadow -parallel none -xml "tests/results/$t.xml" || rc=1
 done
 python3 - <<'PY'
 import glob, xml.etree.ElementTree as ET
