@@ -28,7 +28,7 @@ Partial Public Class frmCustomerOrder
         With nudOrderDiscount
             ' The lock options are kept in fields so sbrApplyConfig can apply the same state
             ' again. For that reason sbrApplyOption must run before sbrApplyConfig in Load.
-            bOrderDiscountEnabled = Not clsEagle.取選擇值("chkLockDiscount", ORGANIZATION_ID)
+            bOrderDiscountEnabled = Not CBool(clsEagle.取選擇值("chkLockDiscount", ORGANIZATION_ID))
             .Enabled = bOrderDiscountEnabled
             cOrderDiscount = clsEagle.取選擇值("nudDiscount", ORGANIZATION_ID)
             .Value = cOrderDiscount
@@ -45,7 +45,7 @@ Partial Public Class frmCustomerOrder
             .Text = Format(CDec(IIf(clsEagle.取選擇值("numFee", ORGANIZATION_ID) = "", "0", clsEagle.取選擇值("numFee", ORGANIZATION_ID))), FORMAT_CURRENCY)
         End With
         With nudOrderCharge
-            bOrderChargeEnabled = Not clsEagle.取選擇值("chkLockCharge", ORGANIZATION_ID)
+            bOrderChargeEnabled = Not CBool(clsEagle.取選擇值("chkLockCharge", ORGANIZATION_ID))
             .Enabled = bOrderChargeEnabled
             .Value = clsEagle.取選擇值("nudCharge", ORGANIZATION_ID)
             .Increment = clsEagle.取選擇值("nudChargeStep", ORGANIZATION_ID)

@@ -8,7 +8,8 @@ AS
 SELECT DISTINCT 
     ISNULL(a0.AccountTypeID, 0) AS AccountTypeID,
     ISNULL(a1.AccountTypeName, N'') AS AccountTypeName,
-    ISNULL(a0.DisconAccount, 0) AS DisconAccount
+    ISNULL(a0.DisconAccount, 0) AS DisconAccount,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Account a0
     LEFT JOIN AccountType a1 ON a1.AccountTypeID = a0.AccountTypeID
 GO
@@ -86,7 +87,8 @@ AS
 SELECT 
     ISNULL(a1.TransactID, 0) AS TransactID,
     a1.TransactDate AS TransactDate,
-    ISNULL(a1.TransactDescription, N'') AS TransactDescription
+    ISNULL(a1.TransactDescription, N'') AS TransactDescription,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Account a0
     LEFT JOIN Transact a1 ON a1.AccountID = a0.AccountID
 GO
@@ -558,7 +560,8 @@ SELECT DISTINCT
     a0.CollectionDone AS CollectionDone,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    a0.InvoiceInstPrint AS InvoiceInstPrint
+    a0.InvoiceInstPrint AS InvoiceInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM CustomerInvoiceInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -1756,12 +1759,13 @@ SELECT
     ISNULL((SELECT min(pc.MaterialID) FROM ProductContent pc WHERE pc.ProductID = ps.ProductID), 0) AS MaterialID,
     ISNULL(i.ItemName, N'') + N' ' + ISNULL(i.ItemNo, N'') AS ProductNameNo,
     ISNULL(sum(ps.ProductIn - ps.ProductOut), 0) AS ProductStock,
-    ISNULL(u.UnitSign, N'') AS UnitSign
+    ISNULL(u.UnitSign, N'') AS UnitSign,
+    ISNULL(p.DisconProduct, 0) AS DisconProduct
 FROM ProductStore ps
     LEFT JOIN Product p ON p.ProductID = ps.ProductID
     LEFT JOIN Item i ON i.ItemID = p.ItemID
     LEFT JOIN Unit u ON u.UnitID = i.UnitID
-GROUP BY ps.ProductID, ps.OrganizationID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign
+GROUP BY ps.ProductID, ps.OrganizationID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign, p.DisconProduct
 GO
 
 CREATE VIEW vProduct_Content_Material
@@ -2243,7 +2247,8 @@ SELECT DISTINCT
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a0.DebitInstPrint, 0) AS DebitInstPrint,
-    ISNULL(a0.DebitNo, N'') AS DebitNo
+    ISNULL(a0.DebitNo, N'') AS DebitNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM SupplierBillInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2323,7 +2328,8 @@ SELECT DISTINCT
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN MaterialReceiveInstruction mri ON mri.ReceiveInstID = mr.ReceiveInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND mri.InstBillDone = 1) THEN 1 ELSE 0 END AS bit) AS InstBillDone,
     ISNULL(a0.PurchaseInstClear, 0) AS PurchaseInstClear,
-    ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint
+    ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM PurchaseOrderInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2384,7 +2390,8 @@ SELECT DISTINCT
     a0.SupplierID AS SupplierID,
     a4.BillPaymentDone AS BillPaymentDone,
     ISNULL(a5.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialReceiveInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN MaterialReceive a2 ON a2.ReceiveInstID = a0.ReceiveInstID
@@ -2580,10 +2587,11 @@ SELECT
     ISNULL((SELECT min(p.ProductID) FROM Product p WHERE p.ItemID = m.ItemID), 0) AS ProductID,
     ISNULL(i.ItemName, N'') + N' ' + ISNULL(i.ItemNo, N'') AS MaterialNameNo,
     ISNULL(sum(w.MaterialIn - w.MaterialOut), 0) AS MaterialStock,
-    ISNULL(u.UnitSign, N'') AS UnitSign
+    ISNULL(u.UnitSign, N'') AS UnitSign,
+    ISNULL(m.DisconMaterial, 0) AS DisconMaterial
 FROM Warehouse w
     LEFT JOIN Material m ON m.MaterialID = w.MaterialID
     LEFT JOIN Item i ON i.ItemID = m.ItemID
     LEFT JOIN Unit u ON u.UnitID = i.UnitID
-GROUP BY w.MaterialID, w.OrganizationID, m.ItemID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign
+GROUP BY w.MaterialID, w.OrganizationID, m.ItemID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign, m.DisconMaterial
 GO
