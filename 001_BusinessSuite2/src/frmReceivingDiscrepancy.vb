@@ -52,7 +52,7 @@ Partial Public Class frmReceivingDiscrepancy
             .Password = MDI.PASSWORD
             .APPLICATION_DATA_DIRECTORY = MDI.APPLICATION_DATA_DIRECTORY
             .Translate = MDI.TRANSLATE_DATASET
-            bDateMustSequent = .取選擇值("chkDateMustSequent", MDI.ORGANIZATION_ID)
+            bDateMustSequent = .取選擇值("chkInventoryDateMustSequent", MDI.ORGANIZATION_ID)
         End With
 
         With clsMDI

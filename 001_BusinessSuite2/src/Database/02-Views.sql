@@ -379,7 +379,8 @@ SELECT
     a3.CustomerID AS CustomerID,
     ISNULL(a13.FieldID, 0) AS FieldID,
     ISNULL(a3.PaymentID, 0) AS PaymentID,
-    ISNULL(a5.InvoiceInstPrint, 0) AS InvoicePrint
+    ISNULL(a5.InvoiceInstPrint, 0) AS InvoicePrint,
+    ISNULL(a0.InvoiceInstID, 0) AS InvoiceInstID
 FROM CustomerInvoice a0
     LEFT JOIN DeliveryOrder a1 ON a1.DeliveryID = a0.DeliveryID
     LEFT JOIN CustomerOrder a2 ON a2.OrderID = a1.OrderID
@@ -417,7 +418,8 @@ SELECT
     CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS InvoiceInstPrint,
     a0.OrderDate AS OrderDate,
     ISNULL(a0.OrderInstClear, 0) AS OrderInstClear,
-    ISNULL(a0.OrderNo, N'') AS OrderNo
+    ISNULL(a0.OrderNo, N'') AS OrderNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM CustomerOrderInstruction a0
 GO
 
@@ -429,7 +431,8 @@ SELECT
     CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID INNER JOIN CustomerInvoiceInstruction cii ON cii.InvoiceInstID = ci.InvoiceInstID WHERE co.OrderInstID = a0.OrderInstID AND cii.InvoiceInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS InvoiceInstPrint,
     ISNULL(a0.OrderInstClear, 0) AS OrderInstClear,
     ISNULL(a0.OrderInstPrint, 0) AS OrderInstPrint,
-    ISNULL(a0.OrderNo, N'') AS OrderNo
+    ISNULL(a0.OrderNo, N'') AS OrderNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM CustomerOrderInstruction a0
 GO
 
@@ -543,7 +546,8 @@ SELECT DISTINCT
     a4.CollectionDone AS CollectionDone,
     ISNULL(a5.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a5.CompanyName, N'') + N'(' + ISNULL(a5.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
-    a0.DeliveryInstPrint AS DeliveryInstPrint
+    a0.DeliveryInstPrint AS DeliveryInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM DeliveryOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN DeliveryOrder a2 ON a2.DeliveryInstID = a0.DeliveryInstID
@@ -590,7 +594,8 @@ SELECT DISTINCT
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     a0.OfferDate AS OfferDate,
     a0.OfferWETill AS OfferWETill,
-    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM UnitPrice up INNER JOIN CustomerOrder co ON co.PriceID = up.PriceID INNER JOIN CustomerOrderInstruction coi ON coi.OrderInstID = co.OrderInstID WHERE up.OfferID = a0.OfferID AND coi.OrderInstClear = 1) THEN 1 ELSE 0 END AS bit), 0) AS OrderInstClear
+    ISNULL(CAST(CASE WHEN EXISTS (SELECT * FROM UnitPrice up INNER JOIN CustomerOrder co ON co.PriceID = up.PriceID INNER JOIN CustomerOrderInstruction coi ON coi.OrderInstID = co.OrderInstID WHERE up.OfferID = a0.OfferID AND coi.OrderInstClear = 1) THEN 1 ELSE 0 END AS bit), 0) AS OrderInstClear,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Offer a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -619,7 +624,8 @@ SELECT DISTINCT
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     CAST(CASE WHEN EXISTS (SELECT * FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN DeliveryOrderInstruction di ON di.DeliveryInstID = d.DeliveryInstID WHERE co.OrderInstID = a0.OrderInstID AND di.DeliveryInstPrint = 1) THEN 1 ELSE 0 END AS bit) AS DeliveryInstPrint,
-    ISNULL(a0.OrderInstClear, 0) AS OrderInstClear
+    ISNULL(a0.OrderInstClear, 0) AS OrderInstClear,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM CustomerOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -694,7 +700,8 @@ SELECT DISTINCT
     ISNULL(a0.DeliveryNo, N'') AS DeliveryNo,
     ISNULL(a0.InstInvoiceDone, 0) AS InstInvoiceDone,
     ISNULL(a3.InvoiceAfterInstClear, 0) AS InvoiceAfterInstClear,
-    ISNULL(a3.OrderInstClear, 0) AS OrderInstClear
+    ISNULL(a3.OrderInstClear, 0) AS OrderInstClear,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM DeliveryOrderInstruction a0
     LEFT JOIN DeliveryOrder a1 ON a1.DeliveryInstID = a0.DeliveryInstID
     LEFT JOIN CustomerOrder a2 ON a2.OrderID = a1.OrderID
@@ -1880,7 +1887,8 @@ SELECT
     CAST(CASE WHEN EXISTS (SELECT * FROM MaterialReceive mr INNER JOIN PurchaseOrder po ON po.PurchaseID = mr.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID INNER JOIN SupplierBillInstruction sbi ON sbi.BillInstID = sb.BillInstID WHERE po.PurchaseInstID = a0.PurchaseInstID AND sbi.BillPaymentDone = 1) THEN 1 ELSE 0 END AS bit) AS BillPaymentDone,
     ISNULL(a0.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint,
-    ISNULL(a0.PurchaseNo, N'') AS PurchaseNo
+    ISNULL(a0.PurchaseNo, N'') AS PurchaseNo,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM PurchaseOrderInstruction a0
 GO
 
@@ -2016,7 +2024,8 @@ SELECT
     ISNULL(a1.ToDebit, 0) AS ToDebit,
     ISNULL(a1.ToDispose, 0) AS ToDispose,
     ISNULL(a1.ToReplace, 0) AS ToReplace,
-    ISNULL(a1.ToReturn, 0) AS ToReturn
+    ISNULL(a1.ToReturn, 0) AS ToReturn,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM ReceiveDiscrepancyInstruction a0
     LEFT JOIN MaterialReceive a1 ON a1.DiscrepancyInstID = a0.DiscrepancyInstID
 GO
@@ -2359,7 +2368,8 @@ SELECT DISTINCT
     ISNULL(a4.PurchaseInstClear, 0) AS PurchaseInstClear,
     ISNULL(a4.PurchaseInstPrint, 0) AS PurchaseInstPrint,
     a0.QuoteDate AS QuoteDate,
-    a0.QuoteWETill AS QuoteWETill
+    a0.QuoteWETill AS QuoteWETill,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Quotation a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN UnitCost a2 ON a2.QuoteID = a0.QuoteID
