@@ -25,7 +25,8 @@ SELECT DISTINCT
     ISNULL(ISNULL(a1.AccountName, N'') + N' (' + ISNULL(a1.AccountNo, N'') + N')', N'') AS AccountNameNo,
     ISNULL(ISNULL(a2.CompanyCode, N'') + N' ' + ISNULL(a1.AccountName, N'') + N' (' + ISNULL(a1.AccountNo, N'') + N')', N'') AS CompanyCodeAccountNameNo,
     ISNULL(ISNULL(a2.CompanyCode, N'') + N' ' + ISNULL(a1.AccountNo, N''), N'') AS CompanyCodeAccountNo,
-    ISNULL(a1.DisconAccount, 0) AS DisconAccount
+    ISNULL(a1.DisconAccount, 0) AS DisconAccount,
+    ISNULL(a1.OrganizationID, 0) AS OrganizationID
 FROM Transact a0
     LEFT JOIN Account a1 ON a1.AccountID = a0.AccountID
     LEFT JOIN Company a2 ON a2.CompanyID = a0.CompanyID
@@ -268,7 +269,8 @@ AS
 SELECT DISTINCT 
     ISNULL(a2.CountryID, 0) AS CountryID,
     ISNULL(a3.CountryName, N'') AS CountryName,
-    a0.DisconEmployee AS DisconEmployee
+    a0.DisconEmployee AS DisconEmployee,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Employee a0
     LEFT JOIN Person a1 ON a1.PersonID = a0.PersonID
     LEFT JOIN Communication a2 ON a2.CommunicationID = a1.CommunicationID
@@ -531,7 +533,8 @@ SELECT DISTINCT
     ISNULL(a3.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     a0.DeliveryInstPrint AS DeliveryInstPrint,
-    ISNULL(a2.InvoiceDone, 0) AS InvoiceDone
+    ISNULL(a2.InvoiceDone, 0) AS InvoiceDone,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM DeliveryOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN DeliveryOrder a2 ON a2.DeliveryInstID = a0.DeliveryInstID
@@ -579,7 +582,8 @@ SELECT DISTINCT
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     a0.OfferDate AS OfferDate,
-    a0.OfferWETill AS OfferWETill
+    a0.OfferWETill AS OfferWETill,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Offer a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -609,7 +613,8 @@ SELECT DISTINCT
     ISNULL(a3.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a2.OrderClear, 0) AS OrderClear,
-    ISNULL(a0.OrderInstPrint, 0) AS OrderInstPrint
+    ISNULL(a0.OrderInstPrint, 0) AS OrderInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM CustomerOrderInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN CustomerOrder a2 ON a2.OrderInstID = a0.OrderInstID
@@ -639,7 +644,8 @@ SELECT DISTINCT
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a0.SaleCollectionDone, 0) AS SaleCollectionDone,
-    ISNULL(a0.SaleInstPrint, 0) AS SaleInstPrint
+    ISNULL(a0.SaleInstPrint, 0) AS SaleInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM ProductSaleInstruction a0
     LEFT JOIN Customer a1 ON a1.CustomerID = a0.CustomerID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2270,7 +2276,8 @@ SELECT DISTINCT
     a0.SupplierID AS SupplierID,
     ISNULL(a0.BuyPaymentDone, 0) AS BuyPaymentDone,
     ISNULL(a2.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialBuyInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2321,7 +2328,8 @@ SELECT DISTINCT
     ISNULL(a3.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a2.PurchaseClear, 0) AS PurchaseClear,
-    ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint
+    ISNULL(a0.PurchaseInstPrint, 0) AS PurchaseInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM PurchaseOrderInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN PurchaseOrder a2 ON a2.PurchaseInstID = a0.PurchaseInstID
@@ -2352,7 +2360,8 @@ SELECT DISTINCT
     ISNULL(a2.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a2.CompanyName, N'') + N'(' + ISNULL(a2.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     a0.QuoteDate AS QuoteDate,
-    a0.QuoteWETill AS QuoteWETill
+    a0.QuoteWETill AS QuoteWETill,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM Quotation a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
@@ -2386,7 +2395,8 @@ SELECT DISTINCT
     a0.SupplierID AS SupplierID,
     ISNULL(a2.BillDone, 0) AS BillDone,
     ISNULL(a3.CompanyName, N'') AS CompanyName,
-    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch
+    ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialReceiveInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN MaterialReceive a2 ON a2.ReceiveInstID = a0.ReceiveInstID
