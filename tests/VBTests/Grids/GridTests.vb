@@ -1,0 +1,222 @@
+Imports BusinessSuite2
+Imports VBTests.Forms
+
+Namespace Grids
+
+    ''' <summary>
+    ''' The master grids as their forms set them up (ShowColumn, FindBy, SortBy, then LoadX) on rows
+    ''' added through EagleClass to the shipped schema: RowCount counts the rows the FindBy filters
+    ''' select, and TransferToVariable hands the picked row's values to the ps/pi fields the editors read.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class GridTests
+
+        ''' <summary>Hosts a grid on a shown form, as the editors hold theirs.</summary>
+        Private Shared Function Host(ByVal grd As DataGrid) As Form
+            Dim frm As New Form With {.Width = 900, .Height = 500}
+            grd.Width = 860
+            frm.Controls.Add(grd)
+            frm.Show()
+            Application.DoEvents()
+            Return frm
+        End Function
+
+        ''' <summary>The values of one column in the rows the grid holds.</summary>
+        Private Shared Function Column(ByVal grd As DataGrid, ByVal sColumn As String) As List(Of Object)
+            Return CType(grd.DataSource, DataView).Cast(Of DataRowView)().Select(Function(r) r(sColumn)).ToList()
+        End Function
+
+        Private Shared Function NewCommunication(ByVal clsEagle As EagleClass, ByVal iCountryID As Integer) As Integer
+            clsEagle.增通訊("7 Quay Street", "20500", 0, 0, iCountryID, "www.example.org", "555-0100", "555-0101", "555-0102", "desk@example.org", "7 Quay Street" & vbCrLf & "20500", 1, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "communication")
+            Return clsEagle.piCommunicationID
+        End Function
+
+        <Fact>
+        Public Sub SupplierAndCompanyGrids_LoadTheOrganizationsSuppliers_AndTransferThePickedRow()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            clsEagle.增國家(Global.VBTests.BusinessSuite2.Db.Unique("Country "), EagleClass.ePOP.NONE)
+            Dim iCountryID As Integer = clsEagle.piCountryID
+            ' A discontinued supplier first, then the one the grids list newest first.
+            clsEagle.增供應商(FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier ")), 0, FormRun.ORG, 0, "", True, EagleClass.ePOP.NONE)
+            Dim iDisconID As Integer = clsEagle.piSupplierID
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Supplier ")
+            clsEagle.增公司(NewCommunication(clsEagle, iCountryID), 0, "C" & sName.GetHashCode, sName, "North", "R-77", "Company note", False, EagleClass.ePOP.NONE)
+            Dim iCompanyID As Integer = clsEagle.piCompanyID
+            clsEagle.增供應商(iCompanyID, 0, FormRun.ORG, 0, "Supplier note", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "supplier")
+            Dim iSupplierID As Integer = clsEagle.piSupplierID
+
+            ' frmSupplier: the organization's suppliers; the Query's Show Discon picks the discontinued ones.
+            Dim grdSupplier As New SupplierGrid
+            Using frm As Form = Host(grdSupplier)
+                With grdSupplier
+                    .ShowColumn = SupplierGrid.eGridStyle.Particular_Auto
+                    .FindByORGANIZATION_ID = FormRun.ORG
+                    .FindByDisconSupplier = SupplierGrid.eBoolean.No
+                    .SortBy = SupplierGrid.eSortOrder.SupplierID
+                    .LoadSupplier()
+                    Assert.Equal(CInt(FormRun.Scalar("SELECT count(*) FROM Supplier WHERE OrganizationID = " & FormRun.ORG & " AND DisconSupplier = 0 AND SupplierID > 0")), .RowCount)
+                    Assert.DoesNotContain(CObj(iDisconID), Column(grdSupplier, "SupplierID"))
+                    ' The search box narrows the loaded rows; the first row left is the one picked.
+                    .ViewByCompanyNameBranch = sName
+                    Assert.Equal(1, .VisibleRowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iSupplierID, .piSupplierID)
+                    Assert.Equal(iCompanyID, .piCompanyID)
+                    Assert.Equal(iCountryID, .piCountryID)
+                    Assert.Equal(sName, .psCompanyName)
+                    Assert.Equal("North", .psCompanyBranch)
+                    Assert.Equal("R-77", .psRegistrationNo)
+                    Assert.Equal("7 Quay Street", .ptPlace)
+                    Assert.Equal("20500", .psPostalCode)
+                    Assert.Equal("555-0100", .psPhoneNo)
+                    Assert.Equal("555-0102", .psFaxNo)
+                    Assert.Equal("desk@example.org", .psEmail)
+                    Assert.Equal("Supplier note", .ptSupplierNote)
+                    Assert.Equal(1, .piAddressFormat)
+                    Assert.False(.pbDisconSupplier)
+
+                    .FindByDisconSupplier = SupplierGrid.eBoolean.Yes
+                    .SortBy = SupplierGrid.eSortOrder.SupplierID_DESC
+                    .LoadSupplier()
+                    Assert.Contains(CObj(iDisconID), Column(grdSupplier, "SupplierID"))
+                    Assert.DoesNotContain(CObj(iSupplierID), Column(grdSupplier, "SupplierID"))
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.True(.pbDisconSupplier)
+                End With
+                frm.Close()
+            End Using
+
+            ' frmCompany with the Supplier group: the companies the organization's suppliers are.
+            Dim grdCompany As New CompanyGrid
+            Using frm As Form = Host(grdCompany)
+                With grdCompany
+                    .ShowColumn = CompanyGrid.eGridStyle.Particular_Auto
+                    .FindByMasterORGANIZATION_IDs = FormRun.ORG
+                    .FindByCompanyGroup = CompanyGrid.eCompanyGroup.Supplier
+                    .SortBy = CompanyGrid.eSortOrder.CompanyID_DESC
+                    .LoadCompany()
+                    Assert.Equal(CInt(FormRun.Scalar("SELECT count(DISTINCT CompanyID) FROM Supplier WHERE OrganizationID = " & FormRun.ORG & " AND CompanyID > 0")), .RowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iCompanyID, .piCompanyID)
+                    Assert.Equal(sName & "(North)", .psCompanyNameBranch)
+                    Assert.Equal(sName, .psCompanyName)
+                    Assert.Equal("North", .psCompanyBranch)
+                    Assert.Equal("C" & sName.GetHashCode, .psCompanyCode)
+                    Assert.Equal(iCountryID, .piCountryID)
+                    Assert.StartsWith("Country ", .psCountryName)
+                    Assert.Equal("www.example.org", .psWebSite)
+                    Assert.Equal("555-0101", .psHandPhone)
+                    Assert.Equal("Company note", .ptCompanyNote)
+                    Assert.Equal("7 Quay Street" & vbCrLf & "20500", .ptMailAddress)
+                End With
+                frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub PersonEmployeeAndUserGrids_FindThePerson_AndTransferThePickedRow()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sFullName As String = Global.VBTests.BusinessSuite2.Db.Unique("Grace ")
+            clsEagle.增人物(NewCommunication(clsEagle, 0), 0, 0, sFullName, "Grace", "Hopper", "ID" & sFullName, "Person note", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "person")
+            Dim iPersonID As Integer = clsEagle.piPersonID
+
+            ' frmPerson: persons of the organization (or of none), newest first.
+            Dim grdPerson As New PersonGrid
+            Using frm As Form = Host(grdPerson)
+                With grdPerson
+                    .ShowColumn = PersonGrid.eGridStyle.Particular_Auto
+                    .FindByMasterORGANIZATION_IDs = FormRun.ORG
+                    .FindByDisconPerson = PersonGrid.eBoolean.No
+                    .SortBy = PersonGrid.eSortOrder.PersonID_DESC
+                    .LoadPerson()
+                    Assert.True(.RowCount >= 1)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iPersonID, .piPersonID)
+                    Assert.Equal(sFullName, .psFullName)
+                    Assert.Equal("Grace", .psGivenName)
+                    Assert.Equal("Hopper", .psSurname)
+                    Assert.Equal("ID" & sFullName, .psIdentityNo)
+                    Assert.Equal("", .psUserName)
+                    Assert.Equal("7 Quay Street", .ptPlace)
+                    Assert.Equal("desk@example.org", .psEmail)
+                    Assert.Equal("Person note", .ptPersonNote)
+                End With
+                frm.Close()
+            End Using
+
+            ' The Employee Editor makes the person an employee; frmEmployeeQuery finds it by name.
+            ' The editor saves a photo and signature always (its blank placeholder when there is none).
+            Dim gPhoto() As Byte = {137, 80, 78, 71}
+            clsEagle.增員工(iPersonID, FormRun.ORG, "E" & sFullName, #3/4/1990#, #1/5/2026#, #12/31/2050#, "Alan", "Ada", "Employee note", False, gPhoto, gPhoto, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "employee")
+            Dim iEmployeeID As Integer = clsEagle.piEmployeeID
+            Dim grdEmployee As New EmployeeGrid
+            Using frm As Form = Host(grdEmployee)
+                With grdEmployee
+                    .ShowColumn = EmployeeGrid.eGridStyle.Particular_Auto
+                    .SortBy = EmployeeGrid.eSortOrder.EmployeeNo
+                    .FindByORGANIZATION_ID = FormRun.ORG
+                    .FindByFullName = sFullName
+                    .FindByDisconEmployee = EmployeeGrid.eBoolean.No
+                    .LoadEmployee()
+                    Assert.Equal(1, .RowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iEmployeeID, .piEmployeeID)
+                    Assert.Equal(iPersonID, .piPersonID)
+                    Assert.Equal(sFullName, .psFullName)
+                    Assert.Equal("E" & sFullName, .psEmployeeNo)
+                    Assert.Equal("ID" & sFullName, .psIdentityNo)
+                    Assert.Equal(#3/4/1990#, .pyDateBirth)
+                    Assert.Equal(#1/5/2026#, .pyDateJoin)
+                    ' A serving employee has no leaving date: the grid hands out 31 Dec 2078.
+                    Assert.Equal(#12/31/2078#, .pyDateLeft)
+                    Assert.Equal("7 Quay Street", .ptPlace)
+                    Assert.Equal("555-0100", .psPhoneNo)
+                    Assert.Equal("Alan", .psEmergencyContact)
+                    Assert.Equal("Ada", .psContactPerson)
+                    Assert.Equal("Employee note", .ptEmployeeNote)
+                    Assert.Equal("Person note", .ptPersonNote)
+                    Assert.Equal("", .psUserName)
+                    Assert.False(.pbDisconEmployee)
+                    Assert.Equal(gPhoto, .pgEmployeePhoto)
+
+                    .FindByDisconEmployee = EmployeeGrid.eBoolean.Yes
+                    .LoadEmployee()
+                    Assert.Equal(0, .RowCount)
+                End With
+                frm.Close()
+            End Using
+
+            ' frmUser: the organization's employees, newest first.
+            Dim grdUser As New UserGrid
+            Using frm As Form = Host(grdUser)
+                With grdUser
+                    .ShowColumn = UserGrid.eGridStyle.User_Auto
+                    .FindByMasterORGANIZATION_IDs = FormRun.ORG
+                    .FindByMasterCompanyID = 0
+                    .FindByDisconPerson = UserGrid.eBoolean.No
+                    ' frmUser's load checks the Organization group.
+                    .濾CompanyGroup = UserGrid.eCompanyGroup.Organization
+                    .SortBy = UserGrid.eSortOrder.PersonID_DESC
+                    .LoadUser()
+                    ' As frmUser reads it after a load: the first row is current.
+                    .TransferToVariable()
+                    Assert.Equal(iPersonID, .piPersonID)
+                    Assert.Equal(sFullName, .psFullName)
+                    Assert.Equal("ID" & sFullName, .psIdentityNo)
+                    Assert.Equal("", .psUserName)
+                    Assert.False(.pbPersonnelDept)
+                End With
+                frm.Close()
+            End Using
+        End Sub
+    End Class
+End Namespace
