@@ -2428,7 +2428,8 @@ SELECT DISTINCT
     ISNULL(a3.CompanyName, N'') AS CompanyName,
     ISNULL(ISNULL(a3.CompanyName, N'') + N'(' + ISNULL(a3.CompanyBranch, N'') + N')', N'') AS CompanyNameBranch,
     ISNULL(a2.DiscrepancyClear, 0) AS DiscrepancyClear,
-    ISNULL(a0.ReturnInstPrint, 0) AS ReturnInstPrint
+    ISNULL(a0.ReturnInstPrint, 0) AS ReturnInstPrint,
+    ISNULL(a0.OrganizationID, 0) AS OrganizationID
 FROM MaterialReturnInstruction a0
     LEFT JOIN Supplier a1 ON a1.SupplierID = a0.SupplierID
     LEFT JOIN MaterialReceive a2 ON a2.ReturnInstID = a0.ReturnInstID
@@ -2482,7 +2483,8 @@ AS
 SELECT DISTINCT 
     ISNULL(a0.TitleID, 0) AS TitleID,
     a2.DisconEmployee AS DisconEmployee,
-    ISNULL(a1.TitleName, N'') AS TitleName
+    ISNULL(a1.TitleName, N'') AS TitleName,
+    ISNULL(a2.OrganizationID, 0) AS OrganizationID
 FROM JobPosition a0
     LEFT JOIN JobTitle a1 ON a1.TitleID = a0.TitleID
     LEFT JOIN Employee a2 ON a2.EmployeeID = a0.EmployeeID
