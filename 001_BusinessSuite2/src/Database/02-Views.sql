@@ -1171,13 +1171,13 @@ SELECT
     ISNULL(a0.DiscrepancyInstID, 0) AS DiscrepancyInstID,
     ISNULL(a0.PurchaseID, 0) AS PurchaseID,
     ISNULL(a1.PurchaseInstID, 0) AS PurchaseInstID,
-    ISNULL(a2.SupplierID, 0) AS SupplierID,
+    ISNULL(ISNULL(a4.SupplierID, a2.SupplierID), 0) AS SupplierID,
     ISNULL(a3.MaterialID, 0) AS MaterialID,
     ISNULL(a3.CurrencyID, 0) AS CurrencyID,
     ISNULL(a3.QuoteID, 0) AS QuoteID,
     ISNULL(a4.PaymentID, 0) AS PaymentID,
-    ISNULL(a2.EmployeeID, 0) AS EmployeeID,
-    ISNULL(a2.OrganizationID, 0) AS OrganizationID,
+    ISNULL(CASE WHEN a0.ReceiveInstID > 0 THEN a5.EmployeeID ELSE a2.EmployeeID END, 0) AS EmployeeID,
+    ISNULL(CASE WHEN a0.ReceiveInstID > 0 THEN a5.OrganizationID ELSE a2.OrganizationID END, 0) AS OrganizationID,
     ISNULL(a5.ReceiveNo, N'') AS ReceiveNo,
     a5.ReceiveDate AS ReceiveDate,
     ISNULL(a2.DiscrepancyNo, N'') AS DiscrepancyNo,
@@ -1223,7 +1223,7 @@ FROM MaterialReceive a0
     LEFT JOIN PurchaseOrderInstruction a4 ON a4.PurchaseInstID = a1.PurchaseInstID
     LEFT JOIN MaterialReceiveInstruction a5 ON a5.ReceiveInstID = a0.ReceiveInstID
     LEFT JOIN Quotation a6 ON a6.QuoteID = a3.QuoteID
-    LEFT JOIN Supplier a7 ON a7.SupplierID = a2.SupplierID
+    LEFT JOIN Supplier a7 ON a7.SupplierID = ISNULL(a4.SupplierID, a2.SupplierID)
     LEFT JOIN Company a8 ON a8.CompanyID = a7.CompanyID
     LEFT JOIN Material a9 ON a9.MaterialID = a3.MaterialID
     LEFT JOIN Item a10 ON a10.ItemID = a9.ItemID

@@ -57,7 +57,7 @@ INSERT INTO SoftwareCategory (SoftwareCategoryID, SoftwareCategoryName) VALUES (
 GO
 
 -- Record 0 rows.
-INSERT INTO Organization (OrganizationID, AccreditorHeight, AccreditorWidth, ArtisticNameHeight, ArtisticNameWidth, CertificationBodyHeight, CertificationBodyWidth, CompanyID, CurrencyID, DisconOrganization, LocationContact, LogoHeight, LogoWidth, OrganizationNote, TradeMarkHeight, TradeMarkWidth) VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, N'', 0, 0, N'', 0, 0)
+INSERT INTO Organization (OrganizationID, AccreditorHeight, AccreditorWidth, ArtisticNameHeight, ArtisticNameWidth, CertificationBodyHeight, CertificationBodyWidth, CompanyID, CurrencyID, DisconOrganization, LocationContact, LogoHeight, LogoWidth, OrganizationNote, TradeMarkHeight, TradeMarkWidth, Logo, ArtisticName, Accreditor, CertificationBody, TradeMark) VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, N'', 0, 0, N'', 0, 0, CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)))
 INSERT INTO Company (CompanyID, CommunicationID, CompanyBranch, CompanyCode, CompanyName, CompanyNote, DisconCompany, FieldID, RegistrationNo) VALUES (0, 0, N'', N'', N'Head Office', N'', 0, 0, N'')
 INSERT INTO Communication (CommunicationID, AddressFormat, CityID, CountryID, Email, FaxNo, HandPhone, MailAddress, PhoneNo, Place, PostalCode, StateID, WebSite) VALUES (0, 0, 0, 0, N'', N'', N'', N'', N'', N'', N'', 0, N'')
 INSERT INTO Country (CountryID, CountryName) VALUES (0, N'')
