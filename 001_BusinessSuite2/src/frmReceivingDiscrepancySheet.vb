@@ -582,6 +582,12 @@ Public Class frmReceivingDiscrepancySheet
             ' Reached only when printing or exporting returned without an exception.
             rbPrinted = True
 
+            ' Marked before the reload below, which clears the pick and sFieldComboBoxName.
+            Select Case sFieldComboBoxName
+                Case "fcbReturnNo" : clsEagle.標材料差異退還指示已列印(fcbReturnNo.SelectedValue, True)
+                Case "fcbDebitNo" : clsEagle.標材料差異索款指示已列印(fcbDebitNo.SelectedValue, True)
+            End Select
+
             ' After output, the discrepancy list is reloaded and cleared, and sbrResetText empties
             ' sFieldComboBoxName. sbrDataGuard then keeps Preview and Print disabled until another
             ' document is picked.
@@ -591,11 +597,6 @@ Public Class frmReceivingDiscrepancySheet
                 .SelectedValue = 0
                 sbrResetText()
             End With
-
-            Select Case sFieldComboBoxName
-                Case "fcbReturnNo" : clsEagle.標材料差異退還指示已列印(fcbReturnNo.SelectedValue, True)
-                Case "fcbDebitNo" : clsEagle.標材料差異索款指示已列印(fcbDebitNo.SelectedValue, True)
-            End Select
 
             ' Marks the current document printed, so sbrDataGuard keeps Preview and Print disabled
             ' until another one is picked.

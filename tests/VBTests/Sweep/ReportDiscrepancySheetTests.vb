@@ -1,0 +1,43 @@
+Imports BusinessSuite2
+
+Namespace Sweep
+
+    ''' <summary>
+    ''' Receiving Discrepancy Sheet: a goods return exported to PDF is marked printed (so Reprint
+    ''' Discrepancy Return lists it), as the sheet marks its document after the output.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class ReportDiscrepancySheetTests
+
+        <Fact>
+        Public Sub ReturnExportedToPdf_IsMarkedPrinted()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim iSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim iReceiveID As Integer = Global.VBTests.Forms.FormRun.NewDiscrepancy(clsEagle, iSupplierID, 2D, True, False, False, False)
+            clsEagle.新材料退還指示(iSupplierID, 0, 0, Global.VBTests.Forms.FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("R"), Date.Today, 0, "", "Supplier", "", "", EagleClass.ePOP.NONE)
+            Dim iReturnInstID As Integer = clsEagle.piReturnInstID
+            clsEagle.增材料退還(iReturnInstID, CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT DiscrepancyInstID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 0,
+                               CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT PurchaseID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 2D, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "return line")
+
+            Using driver As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As New frmReceivingDiscrepancySheet
+                Try
+                    frm.Show()
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbReturnNo").SelectedValue = iReturnInstID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+                Assert.True(driver.Messages.Any(Function(s) s.Contains(".pdf")), String.Join(" | ", driver.Messages))
+            End Using
+            Assert.True(CBool(Global.VBTests.Forms.FormRun.Scalar("SELECT ReturnInstPrint FROM MaterialReturnInstruction WHERE ReturnInstID = " & iReturnInstID)))
+        End Sub
+    End Class
+End Namespace
