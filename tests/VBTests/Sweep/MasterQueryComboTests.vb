@@ -1,0 +1,48 @@
+Imports BusinessSuite2
+
+Namespace Sweep
+
+    ''' <summary>
+    ''' The supplier/customer combo boxes of the Query forms list only the masters with documents of
+    ''' the working organization (their views carry OrganizationID): opening the form shows no error
+    ''' and the master of a new document of the organization is offered.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class MasterQueryComboTests
+
+        <Theory>
+        <InlineData("frmPurchaseOrderQuery", "fcbSupplierWithPurchase", "PurchaseOrderInstruction", "PurchaseInstID", "SupplierID")>
+        <InlineData("frmMaterialReceiveQuery", "fcbSupplierWithReceive", "MaterialReceiveInstruction", "ReceiveInstID", "SupplierID")>
+        <InlineData("frmMaterialBuyQuery", "fcbSupplierWithBuy", "MaterialBuyInstruction", "BuyInstID", "SupplierID")>
+        <InlineData("frmCustomerOrderQuery", "fcbCustomerWithOrder", "CustomerOrderInstruction", "OrderInstID", "CustomerID")>
+        <InlineData("frmDeliveryOrderQuery", "fcbCustomerWithDelivery", "DeliveryOrderInstruction", "DeliveryInstID", "CustomerID")>
+        <InlineData("frmProductSaleQuery", "fcbCustomerWithSale", "ProductSaleInstruction", "SaleInstID", "CustomerID")>
+        Public Sub Query_OffersTheMasterOfADocumentOfTheOrganization(ByVal sForm As String, ByVal sCombo As String, ByVal sTable As String, ByVal sKey As String, ByVal sMaster As String)
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Q")
+            Dim iMasterID As Integer
+            If sMaster = "SupplierID" Then
+                iMasterID = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, sName)
+            Else
+                clsEagle.增客戶(Global.VBTests.Forms.FormRun.NewCompany(clsEagle, sName), 0, Global.VBTests.Forms.FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+                iMasterID = clsEagle.piCustomerID
+            End If
+            Global.VBTests.Forms.FormRun.Scalar("INSERT INTO " & sTable & " (" & sKey & ", " & sMaster & ", OrganizationID) SELECT ISNULL(max(" & sKey & "), 0) + 1, " &
+                                                iMasterID & ", " & Global.VBTests.Forms.FormRun.ORG & " FROM " & sTable)
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2." & sForm)), Form)
+                Try
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim cbo As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, sCombo)
+                    Assert.True(cbo.FindStringExact(sName & "()") >= 0, String.Join(" | ", drv.Messages))
+                    Assert.Empty(drv.Messages)
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+            End Using
+        End Sub
+    End Class
+End Namespace
