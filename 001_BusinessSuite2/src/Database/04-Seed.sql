@@ -80,6 +80,8 @@ INSERT INTO Material (MaterialID, DisconMaterial, ItemID, LeadTime, MaterialNote
 INSERT INTO Product (ProductID, DisconProduct, ItemID, OrganizationID, ProduceTime, ProductNote) VALUES (0, 0, 0, 0, 0, N'')
 INSERT INTO Document (DocumentID, DisconDocument, DocumentName, ReportID) VALUES (0, 0, N'', 0)
 INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (0, N'', N'', 0, 0)
+INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (1, N'prCheque', N'Cheque', 0, 1)
+INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (2, N'prChequeBack', N'Cheque Back', 0, 1)
 INSERT INTO ReportType (ReportTypeID, ReportTypeName) VALUES (0, N'')
 INSERT INTO AccountType (AccountTypeID, AccountTypeName) VALUES (0, N'')
 INSERT INTO Account (AccountID, AccountCode, AccountName, AccountNo, AccountNote, AccountTypeID, ChequeBook, CompanyID, CurrencyID, DisconAccount, DocumentID, OrganizationID, Repay, RepayNote, ReportID) VALUES (0, N'', N'', N'', N'', 0, 0, 0, 0, 0, 0, 0, N'', N'', 0)
