@@ -16,7 +16,7 @@ Partial Public Class frmChequePrinter
     Private iReportID As Integer
     Private iDocumentID As Integer
     Private iLine1Length As Integer
-    Private htReportObjectSetting As Hashtable
+    Private htReportObjectSetting As New Hashtable
     Private sAccountNo As String, sGroup As String
     Private dsModified As DataSet, rwMf As DataRow
     ''' <summary>
