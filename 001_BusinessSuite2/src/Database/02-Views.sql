@@ -1769,7 +1769,7 @@ SELECT
     ps.ProductID AS ProductID,
     ps.OrganizationID AS OrganizationID,
     ISNULL(i.CategoryID, 0) AS CategoryID,
-    ISNULL((SELECT min(pc.MaterialID) FROM ProductContent pc WHERE pc.ProductID = ps.ProductID), 0) AS MaterialID,
+    ISNULL((SELECT min(m.MaterialID) FROM Material m WHERE m.ItemID = p.ItemID), 0) AS MaterialID,
     ISNULL(i.ItemName, N'') + N' ' + ISNULL(i.ItemNo, N'') AS ProductNameNo,
     ISNULL(sum(ps.ProductIn - ps.ProductOut), 0) AS ProductStock,
     ISNULL(u.UnitSign, N'') AS UnitSign,
@@ -1778,7 +1778,7 @@ FROM ProductStore ps
     LEFT JOIN Product p ON p.ProductID = ps.ProductID
     LEFT JOIN Item i ON i.ItemID = p.ItemID
     LEFT JOIN Unit u ON u.UnitID = i.UnitID
-GROUP BY ps.ProductID, ps.OrganizationID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign, p.DisconProduct
+GROUP BY ps.ProductID, ps.OrganizationID, p.ItemID, i.CategoryID, i.ItemName, i.ItemNo, u.UnitSign, p.DisconProduct
 GO
 
 CREATE VIEW vProduct_Content_Material
