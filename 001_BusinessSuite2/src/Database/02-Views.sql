@@ -512,7 +512,8 @@ SELECT
     ISNULL(a5.FieldID, 0) AS FieldID,
     a2.OrganizationID AS ProductStoreOrgID,
     ISNULL(a2.OrderSurcharge, 0) AS OrderSurcharge,
-    ISNULL((a0.OrderPrice + a0.OrderFee) * (1 + a0.OrderCharge) * a0.OrderQuantity * (1 + a3.OfferTax + a3.OfferGST), 0) AS OrderTaxedSum
+    ISNULL((a0.OrderPrice + a0.OrderFee) * (1 + a0.OrderCharge) * a0.OrderQuantity * (1 + a3.OfferTax + a3.OfferGST), 0) AS OrderTaxedSum,
+    ISNULL(a7.CategoryID, 0) AS CategoryID
 FROM CustomerOrder a0
     LEFT JOIN UnitPrice a1 ON a1.PriceID = a0.PriceID
     LEFT JOIN CustomerOrderInstruction a2 ON a2.OrderInstID = a0.OrderInstID
@@ -762,7 +763,8 @@ SELECT
     ISNULL(a8.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a11.FieldID, 0) AS FieldID,
     ISNULL(a0.InvoiceDone, 0) AS DeliveryClear,
-    a2.DeliveryInstPrint AS DeliveryInstPrint
+    a2.DeliveryInstPrint AS DeliveryInstPrint,
+    ISNULL(a8.CategoryID, 0) AS CategoryID
 FROM DeliveryOrder a0
     LEFT JOIN CustomerOrder a1 ON a1.OrderID = a0.OrderID
     LEFT JOIN DeliveryOrderInstruction a2 ON a2.DeliveryInstID = a0.DeliveryInstID
@@ -1104,7 +1106,8 @@ SELECT
     ISNULL(a3.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a0.BuyInstID, 0) AS BuyInstID,
     ISNULL(a8.FieldID, 0) AS FieldID,
-    ISNULL(a1.BuySurcharge, 0) AS BuySurcharge
+    ISNULL(a1.BuySurcharge, 0) AS BuySurcharge,
+    ISNULL(a3.CategoryID, 0) AS CategoryID
 FROM MaterialBuy a0
     LEFT JOIN MaterialBuyInstruction a1 ON a1.BuyInstID = a0.BuyInstID
     LEFT JOIN Material a2 ON a2.MaterialID = a0.MaterialID
@@ -1215,7 +1218,8 @@ SELECT
     ISNULL(a0.ToReplace, 0) AS ToReplace,
     ISNULL(a0.ToDispose, 0) AS ToDispose,
     ISNULL(a4.BillOrgID, 0) AS BillOrgID,
-    ISNULL(a8.FieldID, 0) AS FieldID
+    ISNULL(a8.FieldID, 0) AS FieldID,
+    ISNULL(a10.CategoryID, 0) AS CategoryID
 FROM MaterialReceive a0
     LEFT JOIN PurchaseOrder a1 ON a1.PurchaseID = a0.PurchaseID
     LEFT JOIN ReceiveDiscrepancyInstruction a2 ON a2.DiscrepancyInstID = a0.DiscrepancyInstID
@@ -1727,7 +1731,8 @@ SELECT
     ISNULL(a8.FieldID, 0) AS FieldID,
     ISNULL(a0.SaleInstID, 0) AS SaleInstID,
     ISNULL(a1.SaleCollectionDone, 0) AS SaleCollectionDone,
-    ISNULL(a1.SaleSurcharge, 0) AS SaleSurcharge
+    ISNULL(a1.SaleSurcharge, 0) AS SaleSurcharge,
+    ISNULL(a3.CategoryID, 0) AS CategoryID
 FROM ProductSale a0
     LEFT JOIN ProductSaleInstruction a1 ON a1.SaleInstID = a0.SaleInstID
     LEFT JOIN Product a2 ON a2.ProductID = a0.ProductID
