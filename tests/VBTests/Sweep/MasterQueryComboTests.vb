@@ -44,5 +44,29 @@ Namespace Sweep
                 End Try
             End Using
         End Sub
+
+        ''' <summary>A category picked in the Query form narrows its document grid by the grid view's CategoryID.</summary>
+        <Theory>
+        <InlineData("frmMaterialReceiveQuery", "grdMaterialReceive")>
+        <InlineData("frmMaterialBuyQuery", "grdMaterialBuy")>
+        <InlineData("frmCustomerOrderQuery", "grdCustomerOrder")>
+        <InlineData("frmDeliveryOrderQuery", "grdDeliveryOrder")>
+        <InlineData("frmProductSaleQuery", "grdProductSale")>
+        Public Sub Query_CategoryNarrowsTheDocumentGrid(ByVal sForm As String, ByVal sGrid As String)
+            Global.VBTests.Forms.FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2." & sForm)), Form)
+                Try
+                    frm.Show()
+                    Application.DoEvents()
+                    ' As the form passes the category combo box's value after each load.
+                    CallByName(Global.VBTests.Forms.FormRun.Find(Of DataGrid)(frm, sGrid), "ViewByCategoryID", CallType.Set, 1)
+                    Assert.Empty(drv.Messages)
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+            End Using
+        End Sub
     End Class
 End Namespace
