@@ -1595,7 +1595,8 @@ SELECT
     a6.OrganizationID AS CustomerOrgID,
     a3.OrganizationID AS EmployeeOrgID,
     a5.SupplierID AS SupplierID,
-    a5.OrganizationID AS SupplierOrgID
+    a5.OrganizationID AS SupplierOrgID,
+    a3.EmployeeID AS EmployeeID
 FROM Person a0
     LEFT JOIN Communication a1 ON a1.CommunicationID = a0.CommunicationID
     LEFT JOIN Incharge a2 ON a2.PersonID = a0.PersonID
