@@ -155,7 +155,7 @@ namespace SqlServerStandIn
         {
             if (e.Number == 3617) { tw.Done(doneToken, 0, 0, 0); return; }   // cancelled by an attention: its own reply acknowledges it
             tw.Message(true, e.Number, 1, e.Class, e.Message, srv.MachineName, "", 1);
-            tw.Done(doneToken, 0x03, 0, 0);
+            tw.Done(doneToken, (ushort)(doneToken == 0xFE ? 0x02 : 0x03), 0, 0);   // an RPC's DONEPROC ends its reply: no DONE_MORE
         }
 
         // ---------------- RPC ----------------
