@@ -111,7 +111,7 @@ Public Class frmCurrencyForex
 		With grdForex
 			.FindByCurrencyID = iCurrencyID
 			.LoadCurrencyForex()
-			.CurrentRowIndex = .RowCount - 1
+			If .RowCount > 0 Then .CurrentRowIndex = .RowCount - 1
 		End With
 		' This is set only after both grids are loaded. The handlers ignored the events raised
 		' before this, and sbrDataGuard below now runs.
