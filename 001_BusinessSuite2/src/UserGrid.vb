@@ -160,6 +160,8 @@ Public Class UserGrid
             sAdapter.Fill(dsUser, "dtPerson_User")
             iRowCount = dsUser.Tables("dtPerson_User").Rows.Count
             dvUser = New DataView(dsUser.Tables("dtPerson_User"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvUser.AllowNew = False
             Me.DataSource = dvUser
 
         Catch oError

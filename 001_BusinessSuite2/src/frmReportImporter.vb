@@ -197,7 +197,8 @@ Public Class frmReportImporter
 
                 If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                     pathSourceFile = OpenFileDialog1.FileName
-                    fileDestinationFile = clsNebula.取最後資料(pathSourceFile, "\"c)
+                    ' The file name follows the last "\" or, as Mono's file dialog writes paths, the last "/".
+                    fileDestinationFile = clsNebula.取最後資料(pathSourceFile, "\"c, "/"c)
                     ' Messages show the file name when nothing is selected, and the report's
                     ' display name otherwise.
                     If CStr(fcbReportName.SelectedValue) = "" Then sReportFileOrName = fileDestinationFile Else sReportFileOrName = fcbReportName.Text
@@ -247,7 +248,7 @@ Public Class frmReportImporter
                     If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                         mbrOkCancel = MsgBoxResult.Ok
                         pathRemoveFile = OpenFileDialog1.FileName
-                        fileRemoveFile = clsNebula.取最後資料(pathRemoveFile, "\"c)
+                        fileRemoveFile = clsNebula.取最後資料(pathRemoveFile, "\"c, "/"c)
                         sReportFileOrName = fileRemoveFile
                     Else
                         ' Cancel leaves mbrOkCancel not Ok, so nothing is copied or deleted.
@@ -294,7 +295,7 @@ Public Class frmReportImporter
                     If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                         mbrOkCancel = MsgBoxResult.Ok
                         pathRestoreFile = OpenFileDialog1.FileName
-                        fileRestoreFile = clsNebula.取最後資料(pathRestoreFile, "\"c)
+                        fileRestoreFile = clsNebula.取最後資料(pathRestoreFile, "\"c, "/"c)
                         sReportFileOrName = fileRestoreFile
                     Else
                         mbrOkCancel = MsgBoxResult.Cancel

@@ -513,8 +513,8 @@ Partial Public Class mdiBusinessSuite2
                     .ShowDialog()
 
                     If .rbChanged Then
-                        PASSWORD = .txtNewPassword.Text
-                        clsEagle.Password = PASSWORD
+                        ' Only the person's password changed: PASSWORD stays the password of the program's
+                        ' SQL login (USER_ID), which every later connection uses.
                     End If
                 End With
             Else
