@@ -23,6 +23,9 @@ namespace SqlServerStandIn
         public string MachineName = Environment.MachineName.ToUpperInvariant();
         public string Instance = Env("SQLSTANDIN_INSTANCE", "NEBULA08");
         public int Port = int.Parse(Env("SQLSTANDIN_PORT", "1433"));
+        // Where a database's file goes when CREATE DATABASE or RESTORE names none: the instance's data folder, as SQL Server
+        // keeps it (<Program Files>\Microsoft SQL Server\MSSQL10_50.<instance>\MSSQL\Data\), where Database Management looks for it.
+        public string FileDir => Env("SQLSTANDIN_FILES", Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "/Microsoft SQL Server/MSSQL10_50." + Instance + "/MSSQL/Data");
         readonly object sync = new object();
         readonly Dictionary<string, DbEntry> dbs = new Dictionary<string, DbEntry>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, LoginEntry> logins = new Dictionary<string, LoginEntry>(StringComparer.OrdinalIgnoreCase);
@@ -224,7 +227,7 @@ namespace SqlServerStandIn
             lock (sync)
             {
                 if (dbs.ContainsKey(name)) throw new TdsError(1801, "Database '" + name + "' already exists. Choose a different database name.");
-                file = file ?? Path.Combine(DataDir, name + ".mdf");
+                file = file ?? Path.Combine(FileDir, name + ".mdf");
                 if (forAttach && !File.Exists(file)) throw new TdsError(5120, "Unable to open the physical file \"" + file + "\". Operating system error 2: \"2(The system cannot find the file specified.)\".");
                 DropPg(PgName(name));   // a PostgreSQL database the server does not list (its list was made anew) is left over
                 CreatePg(PgName(name), forAttach ? file : null);
@@ -305,7 +308,7 @@ namespace SqlServerStandIn
                 DropPg(pg);
                 using (var c = Open("postgres")) Run(c, "ALTER DATABASE \"" + tmp + "\" RENAME TO \"" + pg + "\"");
                 using (var c = Open(pg)) c.ReloadTypes();
-                if (e == null) AddDbEntry(name, Path.Combine(DataDir, name + ".mdf"));
+                if (e == null) { TouchFile(Path.Combine(FileDir, name + ".mdf")); AddDbEntry(name, Path.Combine(FileDir, name + ".mdf")); }   // a restored database gets its file
                 ForgetNames(name);
             }
         }

@@ -14,20 +14,26 @@ Namespace Sweep
             Global.VBTests.Forms.FormRun.Eagle()
             Dim sNew As String = Global.VBTests.BusinessSuite2.Db.Unique("pw")
             Dim iPersonID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("INSERT INTO Person (PersonID, FullName, UserPassword) SELECT max(PersonID) + 1, N'Change Password', N'old' FROM Person; SELECT max(PersonID) FROM Person"))
+            Dim iOldPersonID As Integer = mdiBusinessSuite2.LOGIN_PERSON_ID
             mdiBusinessSuite2.LOGIN_PERSON_ID = iPersonID
             Dim sLoginPassword As String = mdiBusinessSuite2.PASSWORD
-            Using drv As New Global.VBTests.FirstRun.DialogDriver
-                drv.Handlers("frmChangePassword") = Sub(frm)
-                                                        Global.VBTests.FirstRun.DialogDriver.Find(Of TextBox)(frm, "txtNewPassword").Text = sNew
-                                                        Global.VBTests.FirstRun.DialogDriver.Find(Of TextBox)(frm, "txtConfirmPassword").Text = sNew
-                                                        Global.VBTests.FirstRun.DialogDriver.Click(frm, "btnOK")
-                                                    End Sub
-                Using mdi As New mdiBusinessSuite2
-                    Dim mit As MenuItem = mdi.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).First(Function(m) m.Text = "Change Password")
-                    mit.PerformClick()
+            Try
+                Using drv As New Global.VBTests.FirstRun.DialogDriver
+                    drv.Handlers("frmChangePassword") = Sub(frm)
+                                                            Global.VBTests.FirstRun.DialogDriver.Find(Of TextBox)(frm, "txtNewPassword").Text = sNew
+                                                            Global.VBTests.FirstRun.DialogDriver.Find(Of TextBox)(frm, "txtConfirmPassword").Text = sNew
+                                                            Global.VBTests.FirstRun.DialogDriver.Click(frm, "btnOK")
+                                                        End Sub
+                    Using mdi As New mdiBusinessSuite2
+                        Dim mit As MenuItem = mdi.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).First(Function(m) m.Text = "Change Password")
+                        mit.PerformClick()
+                    End Using
+                    Assert.True(drv.Messages.Count = 1 AndAlso drv.Messages(0).EndsWith("Password successfully updated."), String.Join(" | ", drv.Messages))
                 End Using
-                Assert.True(drv.Messages.Count = 1 AndAlso drv.Messages(0).EndsWith("Password successfully updated."), String.Join(" | ", drv.Messages))
-            End Using
+            Finally
+                ' No later start of the program may find this person signed in.
+                mdiBusinessSuite2.LOGIN_PERSON_ID = iOldPersonID
+            End Try
             Assert.Equal(sNew, CStr(Global.VBTests.Forms.FormRun.Scalar("SELECT UserPassword FROM Person WHERE PersonID = " & iPersonID)))
             Assert.Equal(sLoginPassword, mdiBusinessSuite2.PASSWORD)
         End Sub
