@@ -231,6 +231,8 @@ Public Class CustomerOrderGrid
             ' properties is not carried over. The vsFilter strings are kept, but they are applied
             ' again only when a View property is next set.
             dvCustomerOrder = New DataView(dsCustomerOrder.Tables("dtCustomerOrder_Price"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvCustomerOrder.AllowNew = False
             Me.DataSource = dvCustomerOrder
         Catch ex As Exception
             ' If the load fails, the table has already been cleared, so the grid still bound to it

@@ -343,6 +343,8 @@ Public Class DeliveryOrderGrid
             ' ViewBy properties is dropped. Set a ViewBy property again after loading to reapply
             ' the stored filters.
             dvDeliveryOrder = New DataView(dsDeliveryOrder.Tables("dtDeliveryOrder_CustomerOrder"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvDeliveryOrder.AllowNew = False
             Me.DataSource = dvDeliveryOrder
         Catch exc As Exception
             ' Errors are shown to the user, not raised, so callers of LoadDeliveryOrder cannot

@@ -546,6 +546,23 @@ Partial Public Class FieldComboBox
         sLastText = Me.Text
     End Sub
 
+    ' A RowFilter change refreshes the items of the same view. The selection stays at the current
+    ' position and no SelectedIndexChanged is raised (Mono's ComboBox drops the selection there and
+    ' raises the event when it puts it back).
+    Private lstItems As IList
+    Private bKeepSelection As Boolean
+    Protected Overrides Sub SetItemsCore(ByVal value As IList)
+        bKeepSelection = value Is lstItems AndAlso Me.DataManager IsNot Nothing
+        lstItems = value
+        MyBase.SetItemsCore(value)
+        If bKeepSelection AndAlso Me.DataManager.Position < Me.Items.Count Then Me.SelectedIndex = Me.DataManager.Position
+        bKeepSelection = False
+    End Sub
+
+    Protected Overrides Sub OnSelectedIndexChanged(ByVal e As System.EventArgs)
+        If Not bKeepSelection Then MyBase.OnSelectedIndexChanged(e)
+    End Sub
+
 #Region " sView "
 
     ''' <summary>

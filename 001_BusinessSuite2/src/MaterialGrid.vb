@@ -115,6 +115,8 @@ Partial Public Class MaterialGrid
             ' The new DataView starts with no RowFilter, so any ViewBy filters are not applied
             ' after a reload until one of the ViewBy properties is set again.
             dvMaterial = New DataView(dsMaterial.Tables("dtMaterial"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvMaterial.AllowNew = False
             Me.DataSource = dvMaterial
 
         Catch eEx As Exception

@@ -149,6 +149,8 @@ Public Class ProductGrid
             ' A new DataView starts with no RowFilter, so any View filters set before this load no
             ' longer apply until a View property is set again.
             dvProduct = New DataView(dsProduct.Tables("dtProduct"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvProduct.AllowNew = False
             Me.DataSource = dvProduct
 
 

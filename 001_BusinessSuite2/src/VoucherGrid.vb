@@ -225,6 +225,8 @@ Partial Public Class VoucherGrid
             ' The table name must match the table style MappingName "dtTransact_Voucher", or the
             ' column styles, their order and their widths are not applied.
             dvVoucher = New DataView(dsVoucher.Tables("dtTransact_Voucher"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvVoucher.AllowNew = False
             Me.DataSource = dvVoucher
         Catch ex
             MsgBox(ex.Message)
