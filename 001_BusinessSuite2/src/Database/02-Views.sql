@@ -2539,7 +2539,7 @@ GO
 CREATE VIEW vTransact_Voucher
 AS
 SELECT 
-    ISNULL(a0.TransactID, 0) AS TransactID,
+    ISNULL(a1.TransactID, 0) AS TransactID,
     ISNULL(a0.VoucherID, 0) AS VoucherID,
     ISNULL(a0.VoucherPerID, 0) AS VoucherPerID,
     ISNULL(a1.CompanyID, 0) AS CompanyID,
@@ -2571,8 +2571,8 @@ SELECT
     ISNULL(a5.OrganizationID, 0) AS AccountOrgID,
     ISNULL(a0.OrganizationID, 0) AS OrganizationID,
     ISNULL(a0.OrganizationID, 0) AS VoucherOrgID
-FROM Voucher a0
-    LEFT JOIN Transact a1 ON a1.TransactID = a0.TransactID
+FROM Transact a1
+    LEFT JOIN Voucher a0 ON a0.TransactID = a1.TransactID
     LEFT JOIN Bank a2 ON a2.CompanyID = a1.CompanyID
     LEFT JOIN Supplier a3 ON a3.CompanyID = a1.CompanyID
     LEFT JOIN Customer a4 ON a4.CompanyID = a1.CompanyID

@@ -14,8 +14,10 @@ Namespace Sweep
         Public Sub Voucher_OfATransactionWithNoVoucher_Opens()
             Global.VBTests.Forms.FormRun.Eagle()
             Dim iTransactID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT ISNULL(max(TransactID), 0) + 1 FROM Transact"))
+            Dim iAccountID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT ISNULL(max(AccountID), 0) + 1 FROM Account"))
+            Global.VBTests.Forms.FormRun.Scalar("INSERT INTO Account (AccountID, OrganizationID, AccountName) VALUES (" & iAccountID & ", " & Global.VBTests.Forms.FormRun.ORG & ", N'Bank')")
             Global.VBTests.Forms.FormRun.Scalar("INSERT INTO Transact (TransactID, AccountID, TransactDate, TransactDebit, TransactCredit, TransactDescription) VALUES (" &
-                                                iTransactID & ", 0, '" & Today.ToString("yyyy-MM-dd") & "', 0, 25, N'Instalment')")
+                                                iTransactID & ", " & iAccountID & ", '" & Today.ToString("yyyy-MM-dd") & "', 0, 25, N'Instalment')")
 
             Using drv As New Global.VBTests.FirstRun.DialogDriver
                 ' As Instalment's Receipt opens it: its voucher grid is empty.
@@ -26,6 +28,8 @@ Namespace Sweep
                     Application.DoEvents()
                     Assert.False(frm.IsDisposed)
                     Assert.Equal("Instalment", Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "dcbTransactionDescription").Text)
+                    ' The transaction's own row (no voucher yet) stays picked, for its first voucher.
+                    Assert.Equal(iTransactID, CInt(Global.VBTests.Forms.FormRun.GetField(frm, "riTransactID")))
                     frm.Close()
                 End Using
                 Assert.Empty(drv.Messages)
