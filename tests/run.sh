@@ -20,8 +20,14 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 1
 fi
 PKGS=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
-RUNNER="$PKGS/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe"
-mkdir -p tests/results
+rm -f tests/results/*.xml
+mkdir -p tests/results/runner
+# When Mono unloads a test domain it finalizes the forms the tests left behind in no set order; a form's
+# finalizer may then meet its owner's disposed font and throw, which would end the runner before it writes
+# its results. The runner's own copy runs with the legacy policy, so such a finalizer's error is only printed.
+cp "$PKGS/xunit.runner.console/2.9.3/tools/net452/"*.* tests/results/runner/
+sed -i 's#<runtime>#<runtime><legacyUnhandledExceptionPolicy enabled="1" />#' tests/results/runner/xunit.console.exe.config
+RUNNER=tests/results/runner/xunit.console.exe
 rc=0
 for t in CSharpTests VBTests; do
   dll="tests/$t/bin/$CONF/net48/$t.dll"
@@ -30,7 +36,10 @@ done
 python3 - <<'PY'
 import glob, xml.etree.ElementTree as ET
 p = f = 0
-for x in glob.glob("tests/results/*.xml"):
+for t in ("CSharpTests", "VBTests"):
+    x = "tests/results/%s.xml" % t
+    if not glob.glob(x):
+        f += 1; print(t + ": no results (the runner ended early)"); continue
     for a in ET.parse(x).getroot().iter("assembly"):
         p += int(a.get("passed", 0)); f += int(a.get("failed", 0)) + int(a.get("errors", 0) or 0)
 print(f"{p} passed, {f} failed")
