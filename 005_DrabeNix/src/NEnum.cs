@@ -103,8 +103,7 @@ namespace DrabeNix
             Demo_SQLServer,
             LocalDB,
             Website_SQLite,
-            MochaHost_SQLite,
-            Access
+            MochaHost_SQLite
         }
 
         public enum UPDATE
