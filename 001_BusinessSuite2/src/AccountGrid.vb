@@ -161,6 +161,7 @@ Public Class AccountGrid
             oAccount = New SqlClient.SqlDataAdapter(sSelectColumns, oConnection)
             ' Fill adds to an existing table, so the old rows are cleared first. The table keeps
             ' its name "dtAccount", which is what the table style in ShowColumn maps to.
+            Me.DataSource = Nothing
             dsAccount.Clear()
             oAccount.Fill(dsAccount, "dtAccount")
 
@@ -327,6 +328,7 @@ Public Class AccountGrid
         ' vsFilterCompanyID is always set and opens the expression, and the other two are empty or
         ' start with " AND ". With no company chosen, rows whose CompanyID is null or 0 stay
         ' hidden because of " CompanyID >0 ".
+        Me.DataSource = Nothing
         dvAccount.RowFilter = vsFilterCompanyID + vsFilterAccountTypeID + vsFilterAccountName
         Me.DataSource = dvAccount
 

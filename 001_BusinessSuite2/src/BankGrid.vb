@@ -198,6 +198,7 @@ Partial Public Class BankGrid
             ' Clearing first keeps rows from piling up, since Fill on an existing table adds the
             ' new rows to those of the previous load. The DataSet instance stays the same, so the
             ' DataSet property keeps returning it.
+            Me.DataSource = Nothing
             dsBank.Clear()
             ' The table name must match the MappingName given to the table style in ShowColumn.
             ' Otherwise the grid falls back to its default columns, and the ordinals in
@@ -355,6 +356,7 @@ Partial Public Class BankGrid
     Private Sub sbrViewBank()
         ' vsFilterFieldID is the only filter term without a leading " AND ", so it must stay
         ' non-empty. ViewByFieldID sets " FieldID >=0 " when asked for no field restriction.
+        Me.DataSource = Nothing
         dvBank.RowFilter = Me.vsFilterFieldID _
                          & Me.vsFilterCountryID _
                          & Me.vsFilterStateID _

@@ -144,6 +144,7 @@ Partial Public Class BillPaymentGrid
         End If
         ' The table is cleared before Fill so repeated loads do not add rows on top of the
         ' previous result.
+        Me.DataSource = Nothing
         dsBillPayment.Clear()
         Try
             SQLdaBillInstruction.Fill(dsBillPayment, "dtSupplierBillInstruction")
@@ -225,6 +226,7 @@ Partial Public Class BillPaymentGrid
     ''' starts with " AND ".
     ''' </summary>
     Private Sub sbrViewBillPayment()
+        Me.DataSource = Nothing
         dvBillPayment.RowFilter = vsFilterBillInstID + vsFilterPaymentPeriod
         Me.DataSource = dvBillPayment
     End Sub

@@ -166,6 +166,7 @@ Public Class CategoryGrid
             Dim daBaseField As New SqlDataAdapter(sSelect, cnBS)
             '-------------------------------------------------------
             '-------------------------------------------------------
+            DataSource = Nothing
             dsCategory.Clear()
             ' The Clear above is needed because Fill appends to an existing dtCategory, which
             ' would duplicate rows on reload. Fill opens and closes the connection itself.

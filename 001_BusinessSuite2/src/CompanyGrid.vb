@@ -227,6 +227,7 @@ Public Class CompanyGrid
             sAdapter = New SqlDataAdapter(sSelectRelatedComponent, sConnection)
             ' Fill appends rows to an existing table, so the table is cleared first to stop a
             ' reload from duplicating rows.
+            Me.DataSource = Nothing
             dsCompany.Clear()
             sAdapter.Fill(dsCompany, "dtCompany_Communication")
             ' Counts every row loaded, not the rows left visible by a ViewBy filter.
@@ -370,6 +371,7 @@ Public Class CompanyGrid
         ' vsFilterFieldID always holds a condition and goes first; the other parts start with "
         ' AND " or are empty. This filters only the rows already loaded and does not query the
         ' database again.
+        Me.DataSource = Nothing
         dvCompany.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch
         Me.DataSource = dvCompany
     End Sub

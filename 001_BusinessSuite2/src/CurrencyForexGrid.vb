@@ -149,6 +149,7 @@ Public Class CurrencyForexGrid
 
         ' Clearing instead of replacing keeps the same DataSet instance that the DataSet property
         ' hands out.
+        DataSource = Nothing
         dsCurrencyForex.Clear()
 
         ' On failure the message is shown and nothing is rethrown. The dataset is already cleared,

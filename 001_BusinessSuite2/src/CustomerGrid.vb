@@ -184,6 +184,7 @@ Public Class CustomerGrid
 
             ' Fill adds to any rows already in the table, so clearing first keeps the table and
             ' RowCount equal to this query's result.
+            DataSource = Nothing
             dsCustomer.Clear()
             adlData.Fill(dsCustomer, "dtCustomer_Communication")
 
@@ -336,6 +337,7 @@ Public Class CustomerGrid
 
         ' vsFilterFieldID is the only part without a leading " AND ". It is set in the constructor
         ' and ViewByFieldID never blanks it, so the expression always starts with a condition.
+        DataSource = Nothing
         dvCustomer.RowFilter = vsFilterFieldID & _
                                 vsFilterCountryID & _
                                 vsFilterStateID & _

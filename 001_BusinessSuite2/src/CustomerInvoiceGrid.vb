@@ -197,6 +197,7 @@ Public Class CustomerInvoiceGrid
 		' Clear empties the existing DataSet rather than replacing it. The reference handed out by
 		' the DataSet property therefore stays current, and a second fill does not append to the
 		' previous rows.
+		Me.DataSource = Nothing
 		dsCustomerInvoice.Clear()
 		Try
 			' This table name must equal the MappingName of the table style built in ShowColumn,
@@ -334,6 +335,7 @@ Public Class CustomerInvoiceGrid
 		' The in-memory filter follows the same pattern. vsFilterInvoiceInstID leads without AND
 		' and is always set, while the rest start with " AND " or are empty. This narrows rows
 		' already loaded and does not go back to the database.
+		Me.DataSource = Nothing
 		dvCustomerInvoice.RowFilter = vsFilterInvoiceInstID + vsFilterDeliveryInstID + vsFilterOrderInstID + vsFilterProductNameNo
 		Me.DataSource = dvCustomerInvoice
 	End Sub

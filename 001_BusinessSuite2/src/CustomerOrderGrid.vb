@@ -218,6 +218,7 @@ Public Class CustomerOrderGrid
         End If
         ' Fill adds rows to an existing table, so the rows are cleared first to make a reload
         ' replace the previous result. The table and its columns remain.
+        Me.DataSource = Nothing
         dsCustomerOrder.Clear()
         Try
             ' The table name must equal the MappingName of the table style built in ShowColumn, or
@@ -335,6 +336,7 @@ Public Class CustomerOrderGrid
         ' The filter runs on rows already in memory and does not reach the database.
         ' vsFilterOrderInstID always leads without AND, and every other fragment starts with AND
         ' or is empty.
+        Me.DataSource = Nothing
         dvCustomerOrder.RowFilter = vsFilterOrderInstID & vsFilterCategoryID _
         & vsFilterProductNameNo & vsFilterOrderNo & vsFilterOfferInstID
         Me.DataSource = dvCustomerOrder

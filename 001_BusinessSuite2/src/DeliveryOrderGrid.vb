@@ -331,6 +331,7 @@ Public Class DeliveryOrderGrid
         SQLDr = New SqlDataAdapter(sSQL, SQLconn)
         ' Clearing keeps the table and its schema but removes old rows. Fill then appends into the
         ' same named table, so without this step rows would pile up across reloads.
+        Me.DataSource = Nothing
         dsDeliveryOrder.Clear()
 
         Try
@@ -543,6 +544,7 @@ Public Class DeliveryOrderGrid
         ' Example: DeliveryInstID left at its default and ProductID 12 give "DeliveryInstID >0
         ' AND ProductID = 12". Unlike the Find criteria, this filters rows already loaded and
         ' takes effect at once, without a query.
+        Me.DataSource = Nothing
         dvDeliveryOrder.RowFilter = vsFilterDeliveryInstID & _
                                     vsFilterOrderInstID & _
                                     vsFilterCategoryID & _

@@ -167,6 +167,7 @@ Public Class DepartmentGrid
             Dim daBaseField As New SqlDataAdapter(sSelect, cnBS)
             '-------------------------------------------------------
             '-------------------------------------------------------
+            DataSource = Nothing
             dsDepartment.Clear()
             ' The Clear above is needed because Fill appends to an existing dtDepartment, which
             ' would duplicate rows on reload. Fill opens and closes the connection itself.

@@ -132,6 +132,7 @@ Public Class DirectoryRecordGrid
                 ' The dataset is emptied before this check, so when the file is missing no rows
                 ' remain while RowCount and the view keep their previous values.
                 If System.IO.File.Exists(_PROGRAM_DIRECTORY & "DirectoryRecord.xml") Then
+                    Me.DataSource = Nothing
                     .ReadXml(_PROGRAM_DIRECTORY & "DirectoryRecord.xml", XmlReadMode.ReadSchema)
                     ' Deleting and accepting leaves an empty table carrying the file's schema,
                     ' ready to receive only the rows that pass the filter.
@@ -198,6 +199,7 @@ Public Class DirectoryRecordGrid
       ssqlAdapter = New SqlClient.SqlDataAdapter(sSQL, cnEagleControl)
         ' Rows are cleared before Fill, so a failed query leaves the table empty and only reports
         ' the message.
+        Me.DataSource = Nothing
         dsDirectoryRecord.Clear()
       ssqlAdapter.Fill(dsDirectoryRecord, "dtDirectoryRecord")
 

@@ -150,6 +150,7 @@ Public Class EmployeeGrid
             ' Fill merges into an existing table, so without Clear each load would add its rows to
             ' the previous ones. If the query fails, the dataset has already been emptied, but
             ' iRowCount keeps its previous value, because the Catch skips the count.
+            Me.DataSource = Nothing
             dsEmployeePosition.Clear()
             sdaEagle.Fill(dsEmployeePosition, "dtEmployee")
             ' This counts every row loaded, not only the rows left visible by a RowFilter.
@@ -417,6 +418,7 @@ Public Class EmployeeGrid
     ''' on.
     ''' </summary>
     Private Sub sbrViewEmployee()
+        Me.DataSource = Nothing
         dvEmployeePosition.RowFilter = vsFilterEmployeeID & vsFilterCountryID _
                                      & vsFilterEmployeeNo & vsFilterFullName
         Me.DataSource = dvEmployeePosition

@@ -166,6 +166,7 @@ Public Class FieldGrid
             Dim daBaseField As New SqlDataAdapter(sSelect, cnBS)
             '-------------------------------------------------------
             '-------------------------------------------------------
+            DataSource = Nothing
             dsField.Clear()
             ' The Clear above is needed because Fill appends to an existing dtField, which would
             ' duplicate rows on reload. Fill opens and closes the connection itself.

@@ -127,6 +127,7 @@ Public Class FormGrid
             Dim da As New SqlClient.SqlDataAdapter(sql, cnnEagleControl)
             ' Clear removes old rows so that Fill does not add to them. The table and its columns
             ' stay.
+            Me.DataSource = Nothing
             Me.dsForm.Clear()
             da.Fill(dsForm, "dtForm")
             ' This counts every fetched row, not the rows left after a RowFilter.
@@ -181,6 +182,7 @@ Public Class FormGrid
     Private Sub sbrViewForm()
         ' vsFilterFormTypeID is never empty, so a name filter starting with AND always has a left
         ' side. For example: " FormTypeID = 3 AND FormName LIKE '%Inv%' ".
+        Me.DataSource = Nothing
         dvForm.RowFilter = Me.vsFilterFormTypeID & Me.vsFilterFormName
         Me.DataSource = dvForm
     End Sub

@@ -159,6 +159,7 @@ Public Class InchargeGrid
 
             sAdapter = New SqlDataAdapter(sSelectRelatedComponent, sConnection)
             ' Fill appends rows to an existing table, so the table is cleared first.
+            Me.DataSource = Nothing
             dsIncharge.Clear()
             sAdapter.Fill(dsIncharge, "dtIncharge_Person")
             iRowCount = dsIncharge.Tables("dtIncharge_Person").Rows.Count

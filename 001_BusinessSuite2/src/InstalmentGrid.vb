@@ -252,6 +252,7 @@ Public Class InstalmentGrid
         ' Clearing removes the old rows before the new fill so that results do not pile up across
         ' loads. If Fill then fails, the message is shown, the cleared rows stay gone and
         ' iRowCount keeps its previous count.
+        Me.DataSource = Nothing
         dsInstalment.Clear()
 
         Try
@@ -360,6 +361,7 @@ Public Class InstalmentGrid
     Private Sub sbrViewInstalment()
         ' The InstalmentID part has no leading AND and must stay first. The description part is
         ' either empty or starts with " AND ".
+        Me.DataSource = Nothing
         dvInstalment.RowFilter = vsFilterInstalmentID & _
             vsFilterTransactDescription
 

@@ -242,6 +242,7 @@ Public Class InvoiceCollectionGrid
 
         ' Clearing first stops Fill from adding the new rows to those from the previous load. The
         ' same DataSet instance is exposed through the DataSet property.
+        DataSource = Nothing
         dsInvoiceCollection.Clear()
         Try
             ' The adapter opens the closed connection itself and closes it again after filling.
@@ -310,6 +311,7 @@ Public Class InvoiceCollectionGrid
     ''' vsFilterInvoiceInstID must come first because it is the only part without a leading AND.
     ''' </summary>
     Private Sub sbrViewInvoiceCollection()
+        DataSource = Nothing
         dvInvoiceCollection.RowFilter = vsFilterInvoiceInstID + vsFilterCollectionPeriod
         DataSource = dvInvoiceCollection
     End Sub

@@ -152,6 +152,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
             sqlItem = sSelect & " ORDER BY " & osSortItem
             adpItem = New SqlClient.SqlDataAdapter(sqlItem, cnnItem)
 
+            Me.DataSource = Nothing
             dsItem.Clear()
             ' Fill opens and closes the connection itself. dsItem is cleared first so a reload
             ' replaces rows instead of adding to them.
@@ -234,6 +235,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
 
     Private Sub sbrViewItem()
         ' vsFilterCategoryID must stay non-empty because the name filters begin with " AND ".
+        Me.DataSource = Nothing
         dvItem.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo
         Me.DataSource = dvItem
     End Sub

@@ -149,6 +149,7 @@ Public Class MaterialBuyGrid
                 oEagleContrDataAdapter.SelectCommand.Parameters.AddWithValue("@BuyNo", fsFindBuyNoValue)
             End If
             ' Fill adds to an existing table, so the rows of the previous load are cleared first.
+            DataSource = Nothing
             dsMaterialBuy.Clear()
             oEagleContrDataAdapter.Fill(dsMaterialBuy, "dtMaterialBuy")
 
@@ -253,6 +254,7 @@ Public Class MaterialBuyGrid
         ' vsFilterBuyInstID leads the expression without AND and must stay non-empty. The other
         ' View filters start with " AND " or are empty. These filters act on rows already loaded
         ' and need no new query.
+        DataSource = Nothing
         dvMaterialBuy.RowFilter = vsFilterBuyInstID & vsFilterSupplierID & vsFilterCategoryID & vsFilterMaterialNameNo
 
         DataSource = dvMaterialBuy

@@ -200,6 +200,7 @@ Partial Public Class MaterialCostGrid
             ' Fill appends to an existing table of the same name, so rows are cleared first. If
             ' the query then fails, the grid still points at the emptied table, and iRowCount
             ' keeps the count from the previous load.
+            Me.DataSource = Nothing
             dsMaterialCost.Clear()
 
             MaterialCostAdapter.Fill(dsMaterialCost, "dtMaterial_Cost_Warehouse")
@@ -332,6 +333,7 @@ Partial Public Class MaterialCostGrid
         ' This filters rows already loaded on the client without querying again.
         ' vsFilterMaterialNameNo starts with AND, so vsFilterCategoryID must always hold a
         ' condition; the constructor and ViewByCategoryID make sure it does.
+        Me.DataSource = Nothing
         dvMaterialCost.RowFilter = vsFilterCategoryID & vsFilterMaterialNameNo
         Me.DataSource = dvMaterialCost
 

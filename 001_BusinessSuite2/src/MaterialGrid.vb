@@ -106,6 +106,7 @@ Partial Public Class MaterialGrid
             ' Fill adds to an existing table, so without Clear the rows from the previous load
             ' would remain. If Fill then fails, the table stays empty and only the message box
             ' reports the error.
+            Me.DataSource = Nothing
             dsMaterial.Clear()
             sEagleAdapter.Fill(dsMaterial, "dtMaterial")
             ' This counts the rows returned by SQL, not the rows left visible after a ViewBy
@@ -205,6 +206,7 @@ Partial Public Class MaterialGrid
         ' vsFilterCategoryID must come first because it has no leading AND, and the other view
         ' fragments all start with " AND ". This filters the already loaded rows only, without
         ' querying the database.
+        Me.DataSource = Nothing
         dvMaterial.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconMaterial
         Me.DataSource = dvMaterial
     End Sub

@@ -302,6 +302,7 @@ Partial Public Class MaterialReceiveGrid
         ' Clear empties the rows but keeps the table, so Fill refills the same table rather than
         ' appending to the old rows. If the fill fails, the message is shown and RowCount keeps
         ' its previous value.
+        Me.DataSource = Nothing
         dsMaterialReceive.Clear()
         Try
             EagleDAd.Fill(dsMaterialReceive, "dtMaterialReceive_PurchaseOrder")
@@ -489,6 +490,7 @@ Partial Public Class MaterialReceiveGrid
     ''' </summary>
     Private Sub sbrViewMaterialReceive()
         'THis is used to Change View without going to database
+        Me.DataSource = Nothing
         dvMaterialReceive.RowFilter = vsFilterReceiveInstID & vsFilterPurchaseInstID _
             & vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo
         Me.DataSource = dvMaterialReceive

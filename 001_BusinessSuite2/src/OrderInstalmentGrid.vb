@@ -146,6 +146,7 @@ Public Class OrderInstalmentGrid
         selSelect = New SqlDataAdapter(ssql, conConnect)
 
         ' Get the Contents
+        Me.DataSource = Nothing
         dsOrderInstalment.Clear()
 
         ' If the query fails, only a message is shown. The dataset has already been cleared, and

@@ -115,6 +115,7 @@ Public Class OrganizationGrid
             aSqlDataAdapter = New SqlDataAdapter(aSqlString, aSqlConnect)
             ' Fill adds rows to an existing table, so without clearing, each reload would keep the
             ' rows of the previous one.
+            Me.DataSource = Nothing
             dsOrganization.Clear()
             aSqlDataAdapter.Fill(dsOrganization, "dtOrganization_Communication")
             ' This counts every fetched row. Later ViewBy filters do not change RowCount.
@@ -301,6 +302,7 @@ Public Class OrganizationGrid
     Private Sub sbrViewOrganization()
         ' The FieldID clause always comes first and is never empty, because the other clauses
         ' begin with " AND ". FieldID 3 and CountryID 7 give "FieldID = 3 AND CountryID = 7".
+        Me.DataSource = Nothing
         dvOrganization.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch
         Me.DataSource = dvOrganization
     End Sub

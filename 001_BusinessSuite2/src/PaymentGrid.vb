@@ -131,6 +131,7 @@ Partial Public Class PaymentGrid
             Dim sSQLStatement As String = "SELECT * FROM Payment WHERE " & fsFindPaymentID & " ORDER BY " & osSortPayment
             Dim dscmdPayment As SqlDataAdapter = New SqlDataAdapter(sSQLStatement, myConnection)
             ' Fill adds to an existing table, so the previous rows are cleared first.
+            Me.DataSource = Nothing
             dsPayment.Clear()
             dscmdPayment.Fill(dsPayment, "dtPayment")
             ' Reached only on a successful fill; an error ends in the message box and callers get

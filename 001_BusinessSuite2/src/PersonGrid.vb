@@ -188,6 +188,7 @@ Public Class PersonGrid
 
             sAdapter = New SqlDataAdapter(sSelectRelatedComponent, sConnection)
             ' Fill appends rows to an existing table, so the table is cleared first.
+            Me.DataSource = Nothing
             dsPerson.Clear()
             sAdapter.Fill(dsPerson, "dtPerson_Communication")
             iRowCount = dsPerson.Tables("dtPerson_Communication").Rows.Count
@@ -273,6 +274,7 @@ Public Class PersonGrid
 
     Private Sub sbrViewPerson()
         ' Filters only the rows already loaded and does not query the database again.
+        Me.DataSource = Nothing
         dvPerson.RowFilter = vsFilterPersonID & vsFilterCountryID & vsFilterFullName
         Me.DataSource = dvPerson
     End Sub

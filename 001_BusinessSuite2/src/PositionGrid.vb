@@ -168,6 +168,7 @@ Partial Public Class PositionGrid
 
             ' Fill adds to the rows already in the table, so the old rows are cleared first to
             ' stop them piling up on each reload.
+            Me.DataSource = Nothing
             dsPosition.Clear()
             Sqldar.Fill(dsPosition, "dtJobPosition_Employee")
 
@@ -232,6 +233,7 @@ Partial Public Class PositionGrid
     End Sub
 
     Private Sub sbrViewPosition()
+        Me.DataSource = Nothing
         dvPosition.RowFilter = vsFilterPositionID & vsFilterDepartmentID & vsFilterTitleID
         Me.DataSource = dvPosition
     End Sub

@@ -103,6 +103,7 @@ Public Class ProductContentGrid
 
 			sqlAdapter = New SqlDataAdapter(sSelect, sqlConnect)
 			' Fill adds to rows already in the table, so the previous result is cleared first.
+			Me.DataSource = Nothing
 			dsProductContent.Clear()
 			' This table name must match the MappingName in ShowColumn, or the table style is not
 			' applied and the column indexes no longer hold.

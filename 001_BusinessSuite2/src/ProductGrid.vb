@@ -139,6 +139,7 @@ Public Class ProductGrid
 
             ' Clearing before Fill stops rows from piling up across loads, and the DataSet
             ' property keeps returning the same instance.
+            Me.DataSource = Nothing
             dsProduct.Clear()
             ' The table name "dtProduct" must match the MappingName in ShowColumn, or the column
             ' layout is not applied.
@@ -241,6 +242,7 @@ Public Class ProductGrid
     Private Sub sbrViewProduct()
         ' Filters the rows already loaded; the database is not queried again. The category part
         ' always comes first, so the expression never starts with AND.
+        Me.DataSource = Nothing
         dvProduct.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconProduct
         Me.DataSource = dvProduct
     End Sub

@@ -221,6 +221,7 @@ Public Class ProductPriceGrid
             oDataAdapter = New SqlDataAdapter(sSQLstring, oSQLconnect)
             '-----------------------------
 
+            Me.DataSource = Nothing
             dsProductPrice.Clear()
 
             ' This table name must match the table style MappingName set in ShowColumn, or the
@@ -351,6 +352,7 @@ Public Class ProductPriceGrid
     End Sub
 
     Private Sub sbrViewProductPrice()
+        Me.DataSource = Nothing
         dvProductPrice.RowFilter = vsFilterCategoryID & vsFilterProductNameNo
         Me.DataSource = dvProductPrice
     End Sub

@@ -178,6 +178,7 @@ Public Class ProductSaleGrid
 
             ' Clearing first makes Fill replace the rows instead of appending to them. The same
             ' DataSet instance is kept across loads.
+            Me.DataSource = Nothing
             dsProductSale.Clear()
             ' The table name "dtProductSale" is matched by the style's MappingName in ShowColumn.
             dbdaProductSale.Fill(dsProductSale, "dtProductSale")
@@ -292,6 +293,7 @@ Public Class ProductSaleGrid
     ''' or begin with " AND ".
     ''' </summary>
     Private Sub sbrViewProductSale()
+        Me.DataSource = Nothing
         dvProductSale.RowFilter = vsFilterSaleInstID _
                                 & vsFilterCustomerID _
                                 & vsFilterCategoryID _

@@ -160,6 +160,7 @@ Partial Public Class ProductStoreGrid
         ' Fill appends to an existing "dtProductStore" table, so clearing first keeps a reload
         ' from duplicating rows. The DataSet property keeps returning this same instance across
         ' loads.
+        Me.DataSource = Nothing
         dsProductStore.Clear()
 
         Try
@@ -226,6 +227,7 @@ Partial Public Class ProductStoreGrid
         ' vsFilterCategoryID is the only fragment without a leading AND. It is always non-empty
         ' because the constructor and ViewByCategoryID both set it, so the " AND ..." fragments
         ' after it still form a valid expression.
+        Me.DataSource = Nothing
         dvProductStore.RowFilter = vsFilterCategoryID _
                                  & vsFilterProductID _
                                  & vsFilterProductNameNo _

@@ -76,6 +76,7 @@ Public Class ProductStoreStockGrid
         dscmd = New SqlDataAdapter(SQLCommand, Conn)
         ' Clear keeps the table but drops its rows. Without it, Fill would append a second copy on
         ' every reload.
+        Me.DataSource = Nothing
         dsProductStore.Clear()
         Try
             dscmd.Fill(dsProductStore, "dtProductStore_Stock")
@@ -133,6 +134,7 @@ Public Class ProductStoreStockGrid
     Private Sub sbrViewProductStore()
         ' The category fragment has no leading AND and must stay first. The constructor gives it a
         ' default, so the expression stays valid before any ViewBy setter runs.
+        Me.DataSource = Nothing
         dvProductStore.RowFilter = vsFilterCategoryID & vsFilterProductID & vsFilterProductNameNo & fsViewDisconProduct
         Me.DataSource = dvProductStore
     End Sub

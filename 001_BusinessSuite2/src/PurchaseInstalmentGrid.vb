@@ -136,6 +136,7 @@ Public Class PurchaseInstalmentGrid
 
         Dim adptr As New SqlDataAdapter(sSQLstring, oEagleConnection)
         ' Clearing first makes a reload replace the rows instead of appending to them.
+        Me.DataSource = Nothing
         dsPurchaseInstalment.Clear()
 
         Try

@@ -141,6 +141,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
 
         ' Clear removes the rows but keeps the dtPurchaseOrder_Cost table and its columns, so Fill
         ' below refills the same table. The DataSet property keeps returning the same instance.
+        Me.DataSource = Nothing
         dsPurchaseOrder.Clear()
 
         Try
@@ -249,6 +250,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     ''' must lead because it has no AND.
     ''' </summary>
     Private Sub sbrViewPurchaseOrder()
+        Me.DataSource = Nothing
         dvPurchaseOrder.RowFilter = vsFilterPurchaseInstID & vsFilterCategoryID & vsFilterMaterialNameNo & vsFilterPurchaseNo
         Me.DataSource = dvPurchaseOrder
     End Sub

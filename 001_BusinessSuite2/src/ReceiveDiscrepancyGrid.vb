@@ -233,6 +233,7 @@ Public Class ReceiveDiscrepancyGrid
         ' DataSet object itself is kept, so a reference obtained from the DataSet property sees
         ' the refill. If Fill throws, the error text goes to a message box, the table stays empty,
         ' and iRowCount and the bound view are not updated.
+        Me.DataSource = Nothing
         dsReceiveDiscrepancy.Clear()
         Try
             oEagleAdapter.Fill(dsReceiveDiscrepancy, "dtReceiveDiscrepancy_PurchaseOrder")
@@ -380,6 +381,7 @@ Public Class ReceiveDiscrepancyGrid
         ' vsFilterDiscrepancyInstID leads and is never empty, so the other fragments begin with "
         ' AND " or are empty. This RowFilter works on rows already loaded, without a server query.
         ' It can only narrow what the last load fetched.
+        Me.DataSource = Nothing
         dvReceiveDiscrepancy.RowFilter = vsFilterDiscrepancyInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID & vsFilterMaterialID
         Me.DataSource = dvReceiveDiscrepancy
     End Sub

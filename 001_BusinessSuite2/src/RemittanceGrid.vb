@@ -223,6 +223,7 @@ Public Class RemittanceGrid
         Dim adapter As New System.Data.SqlClient.SqlDataAdapter(sCommand, oConnection)
         ' Fill adds to an existing table, so the old rows are removed first. The table and its
         ' name stay, keeping the table style mapping valid.
+        Me.DataSource = Nothing
         dsRemittance.Clear() 'clear dataset
         'fill table dtRemittance in dataset
         Try

@@ -224,6 +224,7 @@ Public Class ReportSettingGrid
         End If
         ' Fill adds rows to an existing table, so the previous result is cleared first to keep
         ' rows from piling up across reloads.
+        DataSource = Nothing
         dsPrintSetting.Clear()
 
         Try
@@ -367,6 +368,7 @@ Public Class ReportSettingGrid
     End Sub
 
     Private Sub sbrViewPrintSetting()
+        DataSource = Nothing
         dvPrintSetting.RowFilter = vsFilterObjectType & vsFilterReportObject
         DataSource = dvPrintSetting
 

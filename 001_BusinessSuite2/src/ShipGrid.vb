@@ -122,6 +122,7 @@ Partial Public Class ShipGrid
             Dim sSQLStatement As String = "SELECT * FROM Ship WHERE " & fsFindShipID & " ORDER BY " & osSortShip
             Dim dscmdShip As SqlDataAdapter = New SqlDataAdapter(sSQLStatement, myConnection)
             ' Fill adds to an existing table, so the previous rows are cleared first.
+            Me.DataSource = Nothing
             dsShip.Clear()
             dscmdShip.Fill(dsShip, "dtShip")
             ' Reached only on a successful fill; errors end in the message box and callers get no

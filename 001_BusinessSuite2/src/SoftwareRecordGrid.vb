@@ -130,6 +130,7 @@ Public Class SoftwareRecordGrid
                 ' The path is built by plain concatenation, so PROGRAM_DIRECTORY must end with a
                 ' directory separator.
                 If System.IO.File.Exists(_PROGRAM_DIRECTORY & "SoftwareRecord.xml") Then
+                    Me.DataSource = Nothing
                     .ReadXml(_PROGRAM_DIRECTORY & "SoftwareRecord.xml", XmlReadMode.ReadSchema)
 
                     ' This first read only brings in the schema. Every row is then deleted and
@@ -195,6 +196,7 @@ Public Class SoftwareRecordGrid
 
                 ' Fill adds to any rows already in the table, so it is cleared first to keep only
                 ' this load's rows.
+                Me.DataSource = Nothing
                 dsSoftwareRecord.Clear()
                 oAdapterEagleControl.Fill(dsSoftwareRecord, "dtSoftwareRecord")
 
@@ -295,6 +297,7 @@ Public Class SoftwareRecordGrid
 
     Private Sub sbrViewSoftwareRecord()
         ' This filters only rows already loaded, with no database or file read.
+        Me.DataSource = Nothing
         dvSoftwareRecord.RowFilter = vsFilterSoftwareVersion
         Me.DataSource = dvSoftwareRecord
     End Sub

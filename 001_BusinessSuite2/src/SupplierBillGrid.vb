@@ -129,6 +129,7 @@ Partial Public Class SupplierBillGrid
 
 		' Clear keeps the table schema but drops its rows. Without it, Fill would append to the
 		' rows of the previous load.
+		Me.DataSource = Nothing
 		dsSupplierBill.Clear()
 		Try
 			sdaEagleControlDB.Fill(dsSupplierBill, "dtSupplierBill_MaterialReceive")
@@ -286,6 +287,7 @@ Partial Public Class SupplierBillGrid
 		' The filter opens with vsFilterBillInstID, which is never empty, so the other fragments
 		' can begin with " AND". These filters act only on rows already loaded and apply at once.
 		' Find properties and SortBy take effect only at the next LoadSupplierBill.
+		Me.DataSource = Nothing
 		dvSupplierBill.RowFilter = vsFilterBillInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID &
 		vsFilterMaterialID & vsFilterPaymentPeriod
 		Me.DataSource = dvSupplierBill

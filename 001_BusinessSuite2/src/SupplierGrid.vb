@@ -190,6 +190,7 @@ Public Class SupplierGrid
 
             sAdapter = New SqlDataAdapter(sSelectRelatedComponent, sConnection)
             ' Fill appends rows to an existing table, so the table is cleared first.
+            Me.DataSource = Nothing
             dsSupplier.Clear()
             sAdapter.Fill(dsSupplier, "dtSupplier_Communication")
             iRowCount = dsSupplier.Tables("dtSupplier_Communication").Rows.Count
@@ -281,6 +282,7 @@ Public Class SupplierGrid
 
     Private Sub sbrViewSupplier()
         ' Filters only the rows already loaded and does not query the database again.
+        Me.DataSource = Nothing
         dvSupplier.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterCompanyNameBranch
         Me.DataSource = dvSupplier
     End Sub

@@ -156,6 +156,7 @@ Public Class UserGrid
 
             sAdapter = New SqlDataAdapter(sSelectRelatedComponent, sConnection)
             ' Fill appends rows to an existing table, so the table is cleared first.
+            Me.DataSource = Nothing
             dsUser.Clear()
             sAdapter.Fill(dsUser, "dtPerson_User")
             iRowCount = dsUser.Tables("dtPerson_User").Rows.Count

@@ -212,6 +212,7 @@ Partial Public Class VoucherGrid
         da = New SqlDataAdapter(sSQLstring, conn)
 
         ' Clear the DataSet 
+        Me.DataSource = Nothing
         dsVoucher.Clear()
 
         ' The DataSet is emptied before filling, so a reload replaces the rows instead of

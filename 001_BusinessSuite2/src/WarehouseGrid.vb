@@ -136,6 +136,7 @@ Public Class WarehouseGrid
         mySqlAdapter = New SqlClient.SqlDataAdapter(sbcCommand, myConnection)
 
         'clear the Warehouse data set
+        Me.DataSource = Nothing
         dsWarehouse.Clear()
 
         Try
@@ -193,6 +194,7 @@ Public Class WarehouseGrid
 
     Private Sub sbrViewWarehouse()
         ' Filters run on the loaded rows only, with no database round trip.
+        Me.DataSource = Nothing
         dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & vsFilterWarehouseReference
         Me.DataSource = dvWarehouse
     End Sub

@@ -117,6 +117,7 @@ Public Class WarehouseStockGrid
         Dim sdaOrder As New SqlClient.SqlDataAdapter(sSQLEagleControl, conEagleControl)
         ' Fill adds to an existing table, so it is cleared first to stop rows from building up
         ' over reloads.
+        DataSource = Nothing
         dsWarehouse.Clear()
         Try
             sdaOrder.Fill(dsWarehouse, "dtWarehouse_Stock")
@@ -167,6 +168,7 @@ Public Class WarehouseStockGrid
     Private Sub sbrViewWarehouse()
         ' The same rule applies here: vsFilterCategoryID is always set and has no AND, and every
         ' later part starts with AND.
+        DataSource = Nothing
         dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & fsViewDisconMaterial
         DataSource = dvWarehouse
     End Sub
