@@ -246,7 +246,7 @@ namespace CalvaFen
         {NVar.sPopTitle = "Log Error To File";
             StreamWriter sw = null;
             try
-            { 檢增文件夾(NVar.DIRECTORY_APPLICATION_DATA + @"Error\", true);
+            { 檢增文件夾(NVar.DIRECTORY_APPLICATION_DATA + "Error", true);
                 // One error log file is kept per month, named ErrorLog plus the year and month in
                 // the same UTC+8 time.
                 sw = System.IO.File.AppendText(NVar.DIRECTORY_APPLICATION_DATA + @"Error\ErrorLog" + DateTime.UtcNow.AddHours(8).ToString("yyyMM") + ".txt");

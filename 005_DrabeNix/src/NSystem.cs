@@ -543,6 +543,21 @@ namespace DrabeNix
                   hashSystem.Add("Env_UserDomainName", Environment.UserDomainName.ToString());
                   hashSystem.Add("Env_UserName", Environment.UserName.ToString());
 
+                  // Without WMI (Mono on Linux) every listed key is "", and the machine id stands for
+                  // the product UUID.
+                  if (Environment.OSVersion.Platform == PlatformID.Unix)
+                  {
+                        string[][] strAll = { strBios, strOS, strCS, strCSP, strCPU, strMoBo, strDrive };
+                        string[] strPrefix = { "Bios_", "OS_", "CS_", "CSP_", "CPU_", "MoBo_", "Drive_" };
+                        for (j = 0; j < strAll.Length; j++)
+                        {
+                              foreach (string item in strAll[j]) hashSystem.Add(strPrefix[j] + item, "");
+                        }
+                        if (System.IO.File.Exists("/etc/machine-id")) hashSystem["CSP_UUID"] = System.IO.File.ReadAllText("/etc/machine-id").Trim();
+                        hashSystem.Add("SystemRead", "True");
+                        return hashSystem;
+                  }
+
                   //Bios：
                   foreach (ManagementObject objbios in objBios.Get())
                   {
