@@ -31,6 +31,10 @@ namespace SqlServerStandIn
         readonly Dictionary<string, LoginEntry> logins = new Dictionary<string, LoginEntry>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, Dictionary<string, string>> nameMaps = new Dictionary<string, Dictionary<string, string>>(StringComparer.OrdinalIgnoreCase);
 
+        // A Windows program names files with backslashes (the program's own MONO_IOMAP maps them where it runs); the
+        // stand-in's files and tools take them with slashes.
+        static string Local(string file) { return file == null ? null : file.Replace('\\', '/'); }
+
         public static string Env(string n, string d) { var v = Environment.GetEnvironmentVariable(n); return string.IsNullOrEmpty(v) ? d : v; }
 
         public static string PgName(string db)
@@ -73,12 +77,13 @@ namespace SqlServerStandIn
                         Run(m, "CREATE TABLE _standin_databases (name citext PRIMARY KEY, filename text, dbid serial);" +
                                "CREATE TABLE _standin_logins (name citext PRIMARY KEY, password text, sysadmin boolean, defdb text);" +
                                "INSERT INTO _standin_logins VALUES ('sa', NULL, true, 'master');");
-                        Run(m, "INSERT INTO _standin_databases (name, filename) VALUES ('master', @p0)", Path.Combine(DataDir, "master.mdf"));
+                        Run(m, "INSERT INTO _standin_databases (name, filename) VALUES ('master', NULL)");
                     }
                 }
             }
             using (var m = Open("sqlsrv_master"))
             {
+                Run(m, "UPDATE _standin_databases SET filename = @p0 WHERE name = 'master'", Path.Combine(FileDir, "master.mdf"));   // master's file lies in the instance's data folder
                 using (var cmd = new NpgsqlCommand("SELECT name::text, filename, dbid FROM _standin_databases ORDER BY dbid", m))
                 using (var r = cmd.ExecuteReader())
                     while (r.Read()) dbs[r.GetString(0)] = new DbEntry { Name = r.GetString(0), FileName = r.IsDBNull(1) ? null : r.GetString(1), Id = r.GetInt32(2) };
@@ -86,7 +91,7 @@ namespace SqlServerStandIn
                 using (var r = cmd.ExecuteReader())
                     while (r.Read()) logins[r.GetString(0)] = new LoginEntry { Name = r.GetString(0), Password = r.IsDBNull(1) ? null : r.GetString(1), SysAdmin = r.GetBoolean(2), DefDb = r.IsDBNull(3) ? null : r.GetString(3) };
             }
-            TouchFile(Path.Combine(DataDir, "master.mdf"));
+            TouchFile(Path.Combine(FileDir, "master.mdf"));
         }
 
         void Master(string sql, params object[] args) { using (var m = Open("sqlsrv_master")) Run(m, sql, args); }
@@ -136,7 +141,7 @@ namespace SqlServerStandIn
                 {
                     case "sysdatabases": case "sys.sysdatabases": case "sys.databases":
                         sb.Append("(SELECT v.name, v.dbid, v.dbid AS database_id, v.filename, v.filename AS physical_name, 0 AS status, 0 AS state FROM (VALUES ");
-                        sb.Append(string.Join(", ", dbs.Values.OrderBy(d => d.Id).Select(d => "(" + TSql.Quote(d.Name) + "::citext, " + d.Id + ", " + TSql.Quote(d.FileName ?? "") + "::citext)")));
+                        sb.Append(string.Join(", ", dbs.Values.OrderBy(d => d.Id).Select(d => "(" + TSql.Quote(d.Name) + "::citext, " + d.Id + ", " + TSql.Quote((d.FileName ?? "").Replace('/', '\\')) + "::citext)")));
                         sb.Append(") AS v(name, dbid, filename))");
                         return sb.ToString();
                     case "syslogins": case "sys.syslogins": case "sys.sql_logins": case "sys.server_principals":
@@ -227,7 +232,7 @@ namespace SqlServerStandIn
             lock (sync)
             {
                 if (dbs.ContainsKey(name)) throw new TdsError(1801, "Database '" + name + "' already exists. Choose a different database name.");
-                file = file ?? Path.Combine(FileDir, name + ".mdf");
+                file = Local(file) ?? Path.Combine(FileDir, name + ".mdf");
                 if (forAttach && !File.Exists(file)) throw new TdsError(5120, "Unable to open the physical file \"" + file + "\". Operating system error 2: \"2(The system cannot find the file specified.)\".");
                 DropPg(PgName(name));   // a PostgreSQL database the server does not list (its list was made anew) is left over
                 CreatePg(PgName(name), forAttach ? file : null);
@@ -286,7 +291,7 @@ namespace SqlServerStandIn
         {
             lock (sync)
             {
-                DbEntry e;
+                DbEntry e; file = Local(file);
                 if (!dbs.TryGetValue(name, out e)) throw new TdsError(911, "Database '" + name + "' does not exist. Make sure that the name is entered correctly.");
                 try { var d = Path.GetDirectoryName(file); if (!string.IsNullOrEmpty(d)) Directory.CreateDirectory(d); } catch { }
                 Tool("pg_dump", "-Fc -f \"" + file + "\" " + PgName(e.Name));
@@ -297,6 +302,7 @@ namespace SqlServerStandIn
         {
             lock (sync)
             {
+                file = Local(file);
                 if (!File.Exists(file)) throw new TdsError(3201, "Cannot open backup device '" + file + "'. Operating system error 2(The system cannot find the file specified.).");
                 if (name.Equals("master", StringComparison.OrdinalIgnoreCase)) throw new TdsError(3108, "Cannot do this to the master database.");
                 DbEntry e; dbs.TryGetValue(name, out e);

@@ -20,7 +20,7 @@ Namespace BusinessSuite2
         Private ReadOnly sRun As String = (DateTime.UtcNow.Ticks \ TimeSpan.TicksPerSecond Mod 1000000).ToString("x5")
 
         ''' <summary>The program's own server name, or the one EAGLE2_CONNECTION names (as in the C# tests).</summary>
-        Private ReadOnly Property ServerName As String
+        Friend ReadOnly Property ServerName As String
             Get
                 Dim sConnection As String = Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
                 If sConnection Is Nothing Then Return Environment.MachineName & "\NEBULA08"

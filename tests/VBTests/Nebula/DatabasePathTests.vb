@@ -1,0 +1,24 @@
+Imports System.IO
+Imports NebulaClassLibrary
+Imports BusinessSuite2
+
+Namespace Nebula
+
+    ''' <summary>
+    ''' The database folder NebulaClass reads from the server (master's file, cut at its last "\"),
+    ''' through the SQL Server stand-in.
+    ''' </summary>
+    Public Class DatabasePathTests
+
+        <Fact>
+        Public Sub DatabaseFolder_IsTheInstancesDataFolder()
+            Global.VBTests.BusinessSuite2.Db.NewEagle()
+            Dim clsNebula As New NebulaClass With {.IsWinForm = False}
+            Dim dirData As String = clsNebula.取資料庫路徑(Global.VBTests.BusinessSuite2.Db.ServerName, "sa", mdiBusinessSuite2.SA_PASSWORD)
+            ' The folder Database Management keeps the .mdf files in (Program Files is "" under Mono),
+            ' holding the file of the database the tests made.
+            Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & "\Microsoft SQL Server\MSSQL10_50.NEBULA08\MSSQL\Data\", dirData)
+            Assert.True(File.Exists(dirData & Global.VBTests.BusinessSuite2.Db.DATABASE & ".mdf"))
+        End Sub
+    End Class
+End Namespace
