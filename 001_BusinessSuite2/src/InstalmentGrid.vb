@@ -266,6 +266,8 @@ Public Class InstalmentGrid
             ' properties is not carried over. It is applied again only when one of those
             ' properties is set.
             dvInstalment = New DataView(dsInstalment.Tables("dtInstalment_Transact"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvInstalment.AllowNew = False
 
             Me.DataSource = dvInstalment
 

@@ -157,6 +157,8 @@ Public Class OrderInstalmentGrid
             ' Create the DataView object.
             iRowCount = dsOrderInstalment.Tables("dtCustomerOrder_Instalment").Rows.Count
             dvOrderInstalment = New DataView(dsOrderInstalment.Tables("dtCustomerOrder_Instalment"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvOrderInstalment.AllowNew = False
 
             ' Bind the DataGrid object to the DataView object.
             Me.DataSource = dvOrderInstalment

@@ -177,6 +177,8 @@ Partial Public Class PositionGrid
             ' A new DataView starts with no RowFilter, so any ViewBy filter set before this load
             ' no longer applies until a ViewBy property is set again.
             dvPosition = New DataView(dsPosition.Tables("dtJobPosition_Employee"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvPosition.AllowNew = False
 
             ' The table name given to Fill must match the table style MappingName set in
             ' ShowColumn, or the grid ignores the column layout.

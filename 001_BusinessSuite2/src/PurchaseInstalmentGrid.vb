@@ -147,6 +147,8 @@ Public Class PurchaseInstalmentGrid
             ' A new view is bound on every load, so the grid always shows the latest table
             ' contents.
             dvPurchaseInstalment = New DataView(dsPurchaseInstalment.Tables("dtPurchaseOrder_Instalment"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvPurchaseInstalment.AllowNew = False
 
             Me.DataSource = dvPurchaseInstalment
 

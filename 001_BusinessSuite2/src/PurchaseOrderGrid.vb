@@ -153,6 +153,8 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
             ' effect until a View property is set again. They are still held in the vs strings,
             ' and any View property reapplies all of them.
             dvPurchaseOrder = New DataView(dsPurchaseOrder.Tables("dtPurchaseOrder_Cost"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvPurchaseOrder.AllowNew = False
             Me.DataSource = dvPurchaseOrder
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -232,6 +232,8 @@ Public Class RemittanceGrid
             ' from the previous load.
             iRowCount = dsRemittance.Tables("dtRemittance_Transact").Rows.Count
             dvRemittance = New DataView(dsRemittance.Tables("dtRemittance_Transact"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvRemittance.AllowNew = False
             Me.DataSource = dvRemittance
         Catch ex As Exception
             MsgBox(ex.Message)
