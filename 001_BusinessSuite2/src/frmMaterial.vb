@@ -444,7 +444,7 @@ Public Class frmMaterial
         txtItemFeature.ResetText()
         txtItemSpecification.ResetText()
         txtMaterialNote.ResetText()
-        nudLeadTime.Text = 0
+        nudLeadTime.Value = 0
 
         fcbCategoryName.ResetBox()
         dcbMaterialName.ResetBox()

@@ -744,11 +744,11 @@ Public Class frmMaterialQuote
         iCostID = 0
         sQuoteNo = ""
         dteQuoteDate.Value = Today
-        nudQuoteValid.Text = 0
+        nudQuoteValid.Value = 0
         dteQuoteWETill.Value = #12/31/2078#
 
-        nudQuoteTax.Text = 0
-        nudQuoteGST.Text = 0
+        nudQuoteTax.Value = 0
+        nudQuoteGST.Value = 0
         txtSearchMaterialNameNo.ResetText()
         txtQuoteRemark.ResetText()
         fcbCategoryWithMaterial.ResetBox()
@@ -1256,9 +1256,9 @@ Public Class frmMaterialQuote
             iCostID = 0
             numMOQ.Text = Format(1, mdiBusinessSuite2.FORMAT_MATERIAL_QUANTITY)
             numCost.Text = Format(0, mdiBusinessSuite2.FORMAT_UNIT_COST)
-            nudMaterialCharge.Text = 0
+            nudMaterialCharge.Value = 0
             numMaterialFee.Text = Format(0, mdiBusinessSuite2.FORMAT_CURRENCY)
-            nudMaterialTolerance.Text = 0
+            nudMaterialTolerance.Value = 0
             ' Resets the cost fields to defaults (MOQ 1, cost 0), then copies in only the first
             ' cost row for the selected material. When no row matches, bMaterialInQuote stays
             ' False, and the caller fills numCost from clsEagle.算平均成本.

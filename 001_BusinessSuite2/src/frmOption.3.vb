@@ -296,8 +296,8 @@ Partial Public Class frmOption
         Else
             ' Turning the charge off zeroes value and step and locks it before the controls are
             ' disabled below.
-            nudCharge.Text = 0
-            nudChargeStep.Text = 0
+            nudCharge.Value = 0
+            nudChargeStep.Value = 0
             chkLockCharge.Checked = True
         End If
 
@@ -322,8 +322,8 @@ Partial Public Class frmOption
         If chkOfferTax.Checked = True Then
             Call sbrApplyPercentDecimal(nudPercentDecimal.Value)
         Else
-            nudTax.Text = 0
-            nudTaxStep.Text = 0
+            nudTax.Value = 0
+            nudTaxStep.Value = 0
             chkLockTax.Checked = True
         End If
 
@@ -346,8 +346,8 @@ Partial Public Class frmOption
         If chkOfferGST.Checked = True Then
             Call sbrApplyPercentDecimal(nudPercentDecimal.Value)
         Else
-            nudGST.Text = 0
-            nudGSTStep.Text = 0
+            nudGST.Value = 0
+            nudGSTStep.Value = 0
             chkLockGST.Checked = True
         End If
 
@@ -370,8 +370,8 @@ Partial Public Class frmOption
         If chkOrderDiscount.Checked = True Then
             Call sbrApplyPercentDecimal(nudPercentDecimal.Value)
         Else
-            nudDiscount.Text = 0
-            nudDiscountStep.Text = 0
+            nudDiscount.Value = 0
+            nudDiscountStep.Value = 0
             chkLockDiscount.Checked = True
         End If
 

@@ -244,8 +244,8 @@ Public Class frmPayment
           iPaymentID = -1
 
           numPaymentFee.Text = Format(0, FORMAT_CURRENCY)
-          nudPaymentTerm.Text = 0
-          nudPaymentCharge.Text = 0
+          nudPaymentTerm.Value = 0
+          nudPaymentCharge.Value = 0
 
           txtPaymentMode.ResetText()
           txtPaymentNote.ResetText()

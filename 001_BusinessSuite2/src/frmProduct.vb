@@ -495,7 +495,7 @@ Public Class frmProduct
         Me.txtItemFeature.ResetText()
         Me.txtItemSpecification.ResetText()
         Me.txtProductNote.ResetText()
-        Me.nudProduceTime.Text = 0
+        Me.nudProduceTime.Value = 0
         Me.fcbCategoryName.ResetBox()
         Me.dcbProductName.ResetBox()
         Me.dcbProductNo.ResetBox()

@@ -391,7 +391,7 @@ Partial Public Class frmProductOffer
         ' same date when valid days is zero.
         dteOfferWETill.Value = #12/31/2078#
         yOfferWETill = #12/31/2078#
-        nudOfferValid.Text = 0
+        nudOfferValid.Value = 0
 
         With nudOfferTax
             .Text = 0

@@ -370,7 +370,7 @@ Partial Public Class frmProductOffer
             nudProductCharge.Text = 0
             nudProductCharge.Value = 0
             numProductFee.Text = Format(0, mdiBusinessSuite2.FORMAT_UNIT_PRICE)
-            nudProductTolerance.Text = 0
+            nudProductTolerance.Value = 0
             numMOQ.Text = Format(1, mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
 
             If grdProductPrice.RowCount > 0 Then

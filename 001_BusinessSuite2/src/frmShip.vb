@@ -217,7 +217,7 @@ Public Class frmShip
         iShipID = -1
         ' Switch to text
         numShipFee.Text = Format(0, mdiBusinessSuite2.FORMAT_CURRENCY)
-        nudShipCharge.Text = CStr(0)
+        nudShipCharge.Value = 0
         txtShipMethod.ResetText()
         txtShipNote.ResetText()
         ' Clearing the fields is not an unsaved change.
