@@ -263,13 +263,18 @@ Public Class frmGroupEmail
         ' The text box content, including any manual edits, goes into the URI as is. To puts the
         ' list in the mailto path, while CC and BCC leave To empty and pass the list as a query
         ' value.
-        If radTo.Checked Then
-            Process.Start("mailto:" & txtEmailAddress.Text)
-        ElseIf radCC.Checked Then
-            Process.Start("mailto:?cc=" & txtEmailAddress.Text)
-        Else
-            Process.Start("mailto:?bcc=" & txtEmailAddress.Text)
-        End If
+        Try
+            If radTo.Checked Then
+                Process.Start("mailto:" & txtEmailAddress.Text)
+            ElseIf radCC.Checked Then
+                Process.Start("mailto:?cc=" & txtEmailAddress.Text)
+            Else
+                Process.Start("mailto:?bcc=" & txtEmailAddress.Text)
+            End If
+        Catch ex As Exception
+            ' Where no mail program is registered, the error is shown and the form stays open.
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
