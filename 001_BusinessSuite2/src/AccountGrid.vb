@@ -171,6 +171,8 @@ Public Class AccountGrid
             ' Each load builds a new DataView, so the RowFilter set by the ViewBy properties is
             ' not carried over. The full loaded list shows until one of them is set again.
             dvAccount = New DataView(dsAccount.Tables("dtAccount"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvAccount.AllowNew = False
             Me.DataSource = dvAccount
         Catch er As Exception
             ' A failed query is shown in a message box and not rethrown, so callers of LoadAccount

@@ -208,6 +208,8 @@ Partial Public Class BankGrid
             Me.iRowCount = dsBank.Tables("dtBank_Communication").Rows.Count
             '### Load DataView 
             dvBank = New DataView(dsBank.Tables("dtBank_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvBank.AllowNew = False
             Me.DataSource = dvBank
 
         Catch ex As Exception

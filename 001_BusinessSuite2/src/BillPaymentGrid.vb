@@ -153,6 +153,8 @@ Partial Public Class BillPaymentGrid
             ' A new DataView replaces the old one, so any RowFilter set through the ViewBy*
             ' properties is dropped. Rows stay unfiltered until a ViewBy* setter runs again.
             dvBillPayment = New DataView(dsBillPayment.Tables("dtSupplierBillInstruction"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvBillPayment.AllowNew = False
             Me.DataSource = dvBillPayment
 
         Catch ex As Exception

@@ -175,6 +175,8 @@ Public Class CategoryGrid
             '-------------------------------------------------------
             '-------------------------------------------------------
             dvCategory = New DataView(dsCategory.Tables("dtCategory"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvCategory.AllowNew = False
             ' The table name dtCategory must match the MappingName set in ShowColumn, or the grid
             ' shows its default columns.
             DataSource = dvCategory

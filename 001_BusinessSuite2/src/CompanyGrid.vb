@@ -235,6 +235,8 @@ Public Class CompanyGrid
             ' A new view drops any RowFilter set earlier. After a reload the grid is unfiltered
             ' until a ViewBy property is set again, even though the filter strings are kept.
             dvCompany = New DataView(dsCompany.Tables("dtCompany_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvCompany.AllowNew = False
             Me.DataSource = dvCompany
 
         Catch oError

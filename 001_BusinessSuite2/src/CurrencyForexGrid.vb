@@ -158,6 +158,8 @@ Public Class CurrencyForexGrid
             oDBAdapter.Fill(dsCurrencyForex, "dtCurrency_Forex")
             iRowCount = dsCurrencyForex.Tables("dtCurrency_Forex").Rows.Count
             dvCurrencyForex = New DataView(dsCurrencyForex.Tables("dtCurrency_Forex"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvCurrencyForex.AllowNew = False
 
             DataSource = dvCurrencyForex
 

@@ -194,6 +194,8 @@ Public Class CustomerGrid
             ' The new view carries no RowFilter, so filters set earlier through the ViewBy
             ' properties don't apply after a reload until one of those setters runs again.
             dvCustomer = New DataView(dsCustomer.Tables("dtCustomer_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvCustomer.AllowNew = False
 
 
             DataSource = dvCustomer

@@ -206,6 +206,8 @@ Public Class CustomerInvoiceGrid
 			daCustomerInvoice.Fill(dsCustomerInvoice, "dtCustomerInvoice_Delivery")
 			iRowCount = dsCustomerInvoice.Tables("dtCustomerInvoice_Delivery").Rows.Count
 			dvCustomerInvoice = New DataView(dsCustomerInvoice.Tables("dtCustomerInvoice_Delivery"))
+			' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+			dvCustomerInvoice.AllowNew = False
 
 
 			' The DataView is recreated on every load, so the grid has to be rebound each time.

@@ -176,6 +176,8 @@ Public Class DepartmentGrid
             '-------------------------------------------------------
             '-------------------------------------------------------
             dvDepartment = New DataView(dsDepartment.Tables("dtDepartment"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvDepartment.AllowNew = False
             ' The table name dtDepartment must match the MappingName set in ShowColumn, or the
             ' grid shows its default columns.
             DataSource = dvDepartment

@@ -158,6 +158,8 @@ Public Class EmployeeGrid
             ' A new DataView starts with no RowFilter. After a reload the vsFilter strings are
             ' kept but not applied until one of the ViewBy properties is set again.
             dvEmployeePosition = New DataView(dsEmployeePosition.Tables("dtEmployee"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvEmployeePosition.AllowNew = False
             Me.DataSource = dvEmployeePosition
         Catch ex As Exception
             MsgBox(ex.Message)

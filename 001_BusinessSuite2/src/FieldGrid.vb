@@ -175,6 +175,8 @@ Public Class FieldGrid
             '-------------------------------------------------------
             '-------------------------------------------------------
             dvField = New DataView(dsField.Tables("dtField"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvField.AllowNew = False
             ' The table name dtField must match the MappingName set in ShowColumn, or the grid
             ' shows its default columns.
             DataSource = dvField

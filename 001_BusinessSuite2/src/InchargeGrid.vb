@@ -164,6 +164,8 @@ Public Class InchargeGrid
             sAdapter.Fill(dsIncharge, "dtIncharge_Person")
             iRowCount = dsIncharge.Tables("dtIncharge_Person").Rows.Count
             dvIncharge = New DataView(dsIncharge.Tables("dtIncharge_Person"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvIncharge.AllowNew = False
             Me.DataSource = dvIncharge
 
         Catch oError

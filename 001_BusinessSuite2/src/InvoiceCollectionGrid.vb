@@ -254,6 +254,8 @@ Public Class InvoiceCollectionGrid
             ' This is a new view, so any RowFilter set through the View properties is dropped on
             ' every reload. It is not reapplied until one of those properties is set again.
             dvInvoiceCollection = New DataView(dsInvoiceCollection.Tables("dtCustomerInvoiceInstruction"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvInvoiceCollection.AllowNew = False
             DataSource = dvInvoiceCollection
 
         Catch ex As Exception

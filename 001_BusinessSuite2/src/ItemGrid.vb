@@ -161,6 +161,8 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
             ' A new DataView carries no RowFilter, so any ViewBy filter set before this load is
             ' dropped until a ViewBy property is set again.
             dvItem = New DataView(dsItem.Tables("dtItem"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvItem.AllowNew = False
             Me.DataSource = dvItem
         Catch ex As Exception
             ' Errors end here as a message box. No exception leaves the method.

@@ -159,6 +159,8 @@ Public Class MaterialBuyGrid
             ' A new DataView starts without a RowFilter. View filters stored earlier take effect
             ' again only when a View property is next set.
             dvMaterialBuy = New DataView(dsMaterialBuy.Tables("dtMaterialBuy"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvMaterialBuy.AllowNew = False
             DataSource = dvMaterialBuy
 
         Catch ex

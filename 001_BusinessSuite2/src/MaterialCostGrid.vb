@@ -210,6 +210,8 @@ Partial Public Class MaterialCostGrid
             ' Each load builds a fresh DataView with no RowFilter, so ViewByCategoryID and
             ' ViewByMaterialNameNo must be set again after LoadMaterialCost.
             dvMaterialCost = New DataView(dsMaterialCost.Tables("dtMaterial_Cost_Warehouse"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvMaterialCost.AllowNew = False
 
             Me.DataSource = dvMaterialCost
 

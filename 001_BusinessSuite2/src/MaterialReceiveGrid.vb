@@ -312,6 +312,8 @@ Partial Public Class MaterialReceiveGrid
             ' is not carried over. The vs filter strings stay stored and are applied again the
             ' next time any ViewBy property is set.
             dvMaterialReceive = New DataView(dsMaterialReceive.Tables("dtMaterialReceive_PurchaseOrder"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvMaterialReceive.AllowNew = False
             Me.DataSource = dvMaterialReceive
             'iRowCount is required to store the rows retrieved
 

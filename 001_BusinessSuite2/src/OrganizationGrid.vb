@@ -123,6 +123,8 @@ Public Class OrganizationGrid
             ' A new view starts with no RowFilter. The stored ViewBy clauses apply again only when
             ' one of the ViewBy properties is next set.
             dvOrganization = New DataView(dsOrganization.Tables("dtOrganization_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvOrganization.AllowNew = False
             Me.DataSource = dvOrganization
 
         Catch ex As Exception

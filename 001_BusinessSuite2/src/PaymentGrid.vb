@@ -140,6 +140,8 @@ Partial Public Class PaymentGrid
             ' The table name dtPayment must equal the MappingName set in ShowColumn for that
             ' column layout to apply.
             dvPayment = New DataView(dsPayment.Tables("dtPayment"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvPayment.AllowNew = False
             Me.DataSource = dvPayment
 
         Catch exp As Exception

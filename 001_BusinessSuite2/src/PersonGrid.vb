@@ -193,6 +193,8 @@ Public Class PersonGrid
             sAdapter.Fill(dsPerson, "dtPerson_Communication")
             iRowCount = dsPerson.Tables("dtPerson_Communication").Rows.Count
             dvPerson = New DataView(dsPerson.Tables("dtPerson_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvPerson.AllowNew = False
             Me.DataSource = dvPerson
 
         Catch oError

@@ -113,6 +113,8 @@ Public Class ProductContentGrid
 			iRowCount = dsProductContent.Tables("dtProduct_Content_Material").Rows.Count
 
 			dvProductContent = New DataView(dsProductContent.Tables("dtProduct_Content_Material"))
+			' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+			dvProductContent.AllowNew = False
 			Me.DataSource = dvProductContent
 		Catch ex
 			MsgBox(ex.Message)

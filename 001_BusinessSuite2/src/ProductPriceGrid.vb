@@ -234,6 +234,8 @@ Public Class ProductPriceGrid
             ' Each load makes a new DataView with no RowFilter. Stored View filters are not
             ' applied to the fresh rows until a View setter runs again.
             dvProductPrice = New DataView(dsProductPrice.Tables("dtProduct_Price_Store"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvProductPrice.AllowNew = False
             Me.DataSource = dvProductPrice
 
         Catch oExcept As Exception

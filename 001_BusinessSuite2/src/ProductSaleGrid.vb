@@ -187,6 +187,8 @@ Public Class ProductSaleGrid
             ' A new view replaces the old one without a RowFilter, so View filters set before this
             ' load are not applied until a View property is set again.
             dvProductSale = New DataView(dsProductSale.Tables("dtProductSale"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvProductSale.AllowNew = False
 
             Me.DataSource = dvProductSale
 

@@ -171,6 +171,8 @@ Partial Public Class ProductStoreGrid
             ' Each load creates a new view with no RowFilter. Any ViewBy filter set before
             ' LoadProductStore is dropped, so it has to be set again after loading.
             dvProductStore = New DataView(dsProductStore.Tables("dtProductStore"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvProductStore.AllowNew = False
             Me.DataSource = dvProductStore
         Catch ex As Exception
             MsgBox(ex.Message)

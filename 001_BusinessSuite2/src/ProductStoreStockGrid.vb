@@ -85,6 +85,8 @@ Public Class ProductStoreStockGrid
             ' Each load builds a new view with no RowFilter, so earlier ViewBy filters are dropped
             ' until a setter runs again.
             dvProductStore = New DataView(dsProductStore.Tables("dtProductStore_Stock"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvProductStore.AllowNew = False
             Me.DataSource = dvProductStore
         Catch ex As Exception
             MsgBox(ex.Message)

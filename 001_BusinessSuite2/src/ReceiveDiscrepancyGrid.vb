@@ -243,6 +243,8 @@ Public Class ReceiveDiscrepancyGrid
             ' previous view does not carry over. It is applied again only when a View property is
             ' set.
             dvReceiveDiscrepancy = New DataView(dsReceiveDiscrepancy.Tables("dtReceiveDiscrepancy_PurchaseOrder"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvReceiveDiscrepancy.AllowNew = False
             Me.DataSource = dvReceiveDiscrepancy
         Catch excpErrorObject As Exception
             MsgBox(excpErrorObject.Message)

@@ -130,6 +130,8 @@ Partial Public Class ShipGrid
             iRowCount = dsShip.Tables("dtShip").Rows.Count
             ' dtShip must equal the MappingName set in ShowColumn for that column layout to apply.
             dvShip = New DataView(dsShip.Tables("dtShip"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvShip.AllowNew = False
             Me.DataSource = dvShip
 
         Catch exp As Exception

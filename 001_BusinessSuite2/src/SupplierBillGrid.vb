@@ -140,6 +140,8 @@ Partial Public Class SupplierBillGrid
 			' Each load makes a new DataView with no RowFilter. View filters set before a reload
 			' stay in their fields but are not applied until a View property is set again.
 			dvSupplierBill = New DataView(dsSupplierBill.Tables("dtSupplierBill_MaterialReceive"))
+			' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+			dvSupplierBill.AllowNew = False
 			Me.DataSource = dvSupplierBill
 
 		Catch exp

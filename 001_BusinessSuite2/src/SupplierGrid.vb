@@ -195,6 +195,8 @@ Public Class SupplierGrid
             sAdapter.Fill(dsSupplier, "dtSupplier_Communication")
             iRowCount = dsSupplier.Tables("dtSupplier_Communication").Rows.Count
             dvSupplier = New DataView(dsSupplier.Tables("dtSupplier_Communication"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvSupplier.AllowNew = False
             Me.DataSource = dvSupplier
 
         Catch oError

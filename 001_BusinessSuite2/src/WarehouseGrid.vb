@@ -148,6 +148,8 @@ Public Class WarehouseGrid
             ' A new DataView starts with no RowFilter, so ViewBy filters set before this load no
             ' longer apply until a ViewBy property is set again.
             dvWarehouse = New DataView(dsWarehouse.Tables("dtWarehouse"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvWarehouse.AllowNew = False
             Me.DataSource = dvWarehouse
         Catch errError As System.Exception
             MsgBox(errError.Message)

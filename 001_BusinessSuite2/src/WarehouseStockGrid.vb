@@ -126,6 +126,8 @@ Public Class WarehouseStockGrid
             ' A new view is made on each load, so any RowFilter set before is dropped until a
             ' ViewBy property is set again.
             dvWarehouse = New DataView(dsWarehouse.Tables("dtWarehouse_Stock"))
+            ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
+            dvWarehouse.AllowNew = False
             DataSource = dvWarehouse
         Catch ex As Exception
             MsgBox(ex.Message)
