@@ -15,7 +15,7 @@ Partial Public Class mdiBusinessSuite2
 	''' and sets visibility again, so the last call wins.
 	''' </summary>
 	Private Sub sbrManageMenuByName(ByVal sFormFile As String, ByVal sMenuText As String)
-        ' Apart from the four flag-driven entries, every branch sets Visible to True. So this
+        ' Apart from the five flag-driven entries, every branch sets Visible to True. So this
         ' method never hides one of those other items. Any hiding they need has to happen
         ' elsewhere, and an item whose screen is never passed in keeps whatever visibility it
         ' already had.
@@ -390,8 +390,8 @@ Partial Public Class mdiBusinessSuite2
                 mitReprintVoucher.Visible = True
 
             ' The administration screens below are shown to anyone whose screen name is passed in,
-            ' except "frmOrganization". Any rights check for the rest must happen before this
-            ' call.
+            ' except "frmOrganization" and "frmUpdateUserLicense" (an administrator on a paid licence,
+            ' as sbrLoginStandardMenu). Any rights check for the rest must happen before this call.
             Case "frmInitialize"
                 mitInitialize.Text = sMenuText
                 mitInitialize.Visible = True
@@ -410,7 +410,7 @@ Partial Public Class mdiBusinessSuite2
                 mitOrganization.Visible = LOCAL_ADMIN
             Case "frmUpdateUserLicense"
                 mitUpdateUserLicense.Text = sMenuText
-                mitUpdateUserLicense.Visible = True
+                mitUpdateUserLicense.Visible = LOCAL_ADMIN And CStr(CONFIG_HASHTABLE.Item("License")) = "Paid"
             Case "frmUser"
                 mitUser.Text = sMenuText
                 mitUser.Visible = True

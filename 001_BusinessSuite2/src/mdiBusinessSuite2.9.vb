@@ -127,6 +127,7 @@ Partial Public Class mdiBusinessSuite2
             rmnMasterData.Visible = False
             rmnProcessRecord.Visible = False
             rmnPrint.Visible = False
+            rmnSheet.Visible = False
             rmnList.Visible = False
             rmnReprint.Visible = False
             ' Without a Trial or Paid licence, this overrides the per-module pass and leaves
@@ -161,6 +162,7 @@ Partial Public Class mdiBusinessSuite2
                     If (RIGHT_PURCHASING >= 3) And (EMPLOYEE_ID > 0) Then
                         rmnMasterData.Visible = True
                         rmnProcessRecord.Visible = True
+                        rmnSheet.Visible = True
                     End If
 
                     If (RIGHT_PURCHASING >= 4) And (EMPLOYEE_ID > 0) Then
@@ -189,6 +191,7 @@ Partial Public Class mdiBusinessSuite2
                     If (RIGHT_INVOICING >= 3) And (EMPLOYEE_ID > 0) Then
                         rmnMasterData.Visible = True
                         rmnProcessRecord.Visible = True
+                        rmnSheet.Visible = True
                         ' The sale item needs at least purchasing level 1. The product-sale block
                         ' sets it by the same rule, so whichever runs last agrees.
                         If RIGHT_PURCHASING >= 1 Then : mlnSale.Visible = True
@@ -245,6 +248,7 @@ Partial Public Class mdiBusinessSuite2
                     If (RIGHT_PRODUCT_SALE >= 3) And (EMPLOYEE_ID > 0) Then
                         rmnMasterData.Visible = True
                         rmnProcessRecord.Visible = True
+                        rmnSheet.Visible = True
                         If RIGHT_PURCHASING >= 1 Then : mlnSale.Visible = True
                         Else : mlnSale.Visible = False
                         End If
