@@ -917,6 +917,9 @@ Public Class frmVoucher
 
                 If .piVoucherPerID > 0 Then
                     chkIndividual.Checked = True
+                    ' The person may have been chosen under another Receive from than the row's company,
+                    ' so the list is loaded as for no company (every person).
+                    fcbFullName.FindByMasterCompanyID = 0 : fcbFullName.DisplayField = FieldComboBox.eField.PersonForAllOrganization : fcbFullName.LoadDataSet()
                 Else
                     chkIndividual.Checked = False
                 End If
