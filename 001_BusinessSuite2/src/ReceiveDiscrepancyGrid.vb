@@ -74,6 +74,8 @@ Public Class ReceiveDiscrepancyGrid
     Private fsFindPurchaseNo As String
     Private fsFindPurchaseID As String
     Private fsFindSupplierID As String
+    Private fsFindFieldID As String
+    Private iFindFieldID As Integer
     Private fsFindMaterialID As String
     Private fsFindORGANIZATION_ID As String
     Private fsFindBillOrgID As String
@@ -210,6 +212,7 @@ Public Class ReceiveDiscrepancyGrid
                         & fsFindPurchaseNo _
                         & fsFindPurchaseID _
                         & fsFindSupplierID _
+                        & fsFindFieldID _
                         & fsFindMaterialID _
                         & fsFindORGANIZATION_ID _
                         & fsFindBillOrgID _
@@ -229,6 +232,7 @@ Public Class ReceiveDiscrepancyGrid
         ' The connection is passed in closed, so the adapter opens it for Fill and closes it again
         ' afterwards.
         oEagleAdapter = New SqlClient.SqlDataAdapter(sEagleCommand, oEagleConnection)
+        If fsFindFieldID <> "" Then oEagleAdapter.SelectCommand.Parameters.AddWithValue("@FieldID", iFindFieldID)
         ' Clearing first stops Fill from merging the new rows into the previous result. The
         ' DataSet object itself is kept, so a reference obtained from the DataSet property sees
         ' the refill. If Fill throws, the error text goes to a message box, the table stays empty,
@@ -524,6 +528,13 @@ Public Class ReceiveDiscrepancyGrid
         End Set
     End Property
 
+    ''' <summary>The supplier's field: 0 adds no condition.</summary>
+    Public WriteOnly Property FindByFieldID() As Integer
+        Set(ByVal Value As Integer)
+            iFindFieldID = Value
+            If Value = 0 Then fsFindFieldID = "" Else fsFindFieldID = " AND FieldID = @FieldID"
+        End Set
+    End Property
 
     Public WriteOnly Property FindByMaterialID() As Integer
         Set(ByVal Value As Integer)

@@ -236,6 +236,7 @@ Public Class frmReceivingDiscrepancyQuery
         With grdReceiveDiscrepancy
             .FindFromDiscrepancyDate = dteDiscrepancyDateFrom.Value.Date
             .FindTillDiscrepancyDate = dteDiscrepancyDateTill.Value.Date
+            .FindByFieldID = CInt(fcbFieldWithSupplier.SelectedValue)
             ' All Supplier lists every supplier; with neither field nor supplier chosen, nothing.
             If chkAllSupplier.Checked = True Then
                 .FindBySupplierID = 0

@@ -2097,7 +2097,8 @@ SELECT
     ISNULL(a0.ToReturn, 0) AS ToReturn,
     ISNULL(a0.ToReplace, 0) AS ToReplace,
     ISNULL(a0.ToDispose, 0) AS ToDispose,
-    ISNULL(a9.BillOrgID, 0) AS BillOrgID
+    ISNULL(a9.BillOrgID, 0) AS BillOrgID,
+    ISNULL(a12.FieldID, 0) AS FieldID
 FROM MaterialReceive a0
     LEFT JOIN ReceiveDiscrepancyInstruction a1 ON a1.DiscrepancyInstID = a0.DiscrepancyInstID
     LEFT JOIN PurchaseOrder a2 ON a2.PurchaseID = a0.PurchaseID
