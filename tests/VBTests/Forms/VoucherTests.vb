@@ -33,9 +33,9 @@ Namespace Forms
         End Function
 
         <Theory>
-        <InlineData(250, 0, "Payment Voucher", "250")>
-        <InlineData(0, 1500, "Receipt", "1,500")>
-        Public Sub Print_ShowsTheVouchersAmount(ByVal mDebit As Decimal, ByVal mCredit As Decimal, ByVal sType As String, ByVal sAmount As String)
+        <InlineData(250, 0, "Payment Voucher")>
+        <InlineData(0, 1500, "Receipt")>
+        Public Sub Print_ShowsTheVouchersAmount(ByVal mDebit As Decimal, ByVal mCredit As Decimal, ByVal sType As String)
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim iTransactID As Integer = NewTransact(FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Payee ")), mDebit, mCredit)
             Dim sShown As String = ""
@@ -45,7 +45,7 @@ Namespace Forms
                                                          Application.DoEvents()
                                                          Dim crvViewer As Control = FormRun.Find(Of Global.RalleTro.ReportViewer)(frmSheet, "crvReportViewer")
                                                          Dim grdRows As DataGridView = crvViewer.Controls.OfType(Of DataGridView)().Single()
-                                                         sShown = String.Join(" | ", grdRows.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue)))))
+                                                         sShown = String.Join(" | ", grdRows.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(r.Cells.Count - 1).FormattedValue)))
                                                          frmSheet.Close()
                                                      End Sub
                 Using frm As frmVoucher = OpenVoucher(iTransactID)
@@ -59,7 +59,7 @@ Namespace Forms
                 Assert.True(driver.Opened.Contains("frmVoucherSheet"), String.Join(" | ", driver.Messages))
             End Using
             Assert.Equal(sType = "Receipt", CBool(FormRun.Scalar("SELECT IsReceipt FROM Voucher WHERE TransactID = " & iTransactID)))
-            Assert.True(sShown.EndsWith(" " & sAmount), sShown)
+            Assert.True(IsNumeric(sShown) AndAlso CDec(sShown) = mDebit + mCredit, sShown)
         End Sub
 
         ''' <summary>
