@@ -13,6 +13,7 @@ Public Class frmDiscrepancyDebitNote
     Private iSupplierID, iMaterialID As Integer
     Private iDiscrepancyInstID, iReceiveInstID, iPurchaseID, iReceiveID, iItemID As Integer
     Private dItemQuantity As Decimal
+    Private mReceiveDiscountSum As Decimal
     Private bShipToStock, bItemShipToStock As Boolean
     Private sFirstNo As String
     Private iPrefixLen, iDigitLen, iCountAdd As Integer
@@ -304,8 +305,11 @@ Public Class frmDiscrepancyDebitNote
     ''' </summary>
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         With clsEagle
-            .增供應商帳單_標材料接收_已帳單及處理(CInt(fcbDebitNo.SelectedValue), iReceiveID, 0, txtDebitNote.Text, EagleClass.ePOP.ALL)
+            ' The amount debited is the size of the line's item nett (a shortage's is negative),
+            ' as Supplier Bill takes a receipt's nett for its bill row.
+            .增供應商帳單_標材料接收_已帳單及處理(CInt(fcbDebitNo.SelectedValue), iReceiveID, Math.Abs(mReceiveDiscountSum), txtDebitNote.Text, EagleClass.ePOP.ALL)
             If .pbSuccess Then
+                batCalculateUpdate_BillInstAmount()
                 batVerifyClear(iDiscrepancyInstID, iReceiveInstID, iPurchaseID)
                 batReload_grdReceiveDiscrepancy()
                 batReload_grdItem()
@@ -336,6 +340,7 @@ Public Class frmDiscrepancyDebitNote
             With clsEagle
                 .刪供應商帳單_標材料接收_已帳單及處理(iItemID, EagleClass.ePOP.ALL)
                 If .pbSuccess Then
+                    batCalculateUpdate_BillInstAmount()
                     batVerifyClear(iDisInstID, iRecInstID, iPurID)
                     batReload_grdReceiveDiscrepancy()
                     batReload_grdItem()
@@ -371,6 +376,15 @@ Public Class frmDiscrepancyDebitNote
         End With
     End Sub
 
+    ''' <summary>
+    ''' The note's amount is the sum of its lines, stored as Supplier Bill stores a bill's total.
+    ''' </summary>
+    Private Sub batCalculateUpdate_BillInstAmount()
+        With clsEagle
+            .更供應商帳單指示總額_驗已付款(CInt(fcbDebitNo.SelectedValue), .算供應商帳單指示_稅後小總額(CInt(fcbDebitNo.SelectedValue)), EagleClass.ePOP.ALL)
+        End With
+    End Sub
+
     Private Sub sbrToText_ReceiveDiscrepancyGrid()
         bToTextSub = True
         With grdReceiveDiscrepancy
@@ -382,6 +396,7 @@ Public Class frmDiscrepancyDebitNote
             iReceiveID = .piReceiveID
             iMaterialID = .piMaterialID
             bShipToStock = .pbShipToStock
+            mReceiveDiscountSum = .pmReceiveDiscountSum
         End With
         bToTextSub = False
     End Sub

@@ -306,8 +306,8 @@ Public Class frmDiscrepancyDispose
         With clsEagle
             .增材料破棄(CInt(fcbDisposeNo.SelectedValue), iDiscrepancyInstID, iReceiveInstID, iPurchaseID, CDec(numDisposeQuantity.Text), txtDisposeNote.Text, bShipToStock, EagleClass.ePOP.ALL)
             If .pbSuccess Then
-                ' A disposal of goods taken into stock takes them out again.
-                If bShipToStock Then .增材料倉庫(iMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, dteDisposeDate.Value.Date, 0, CDec(numDisposeQuantity.Text), fcbDisposeNo.Text, .譯句子("Discrepancy Dispose"), EagleClass.ePOP.ALL)
+                ' An excess never entered stock (Receiving Discrepancy books only a shortage), so
+                ' its disposal leaves stock as it is.
                 batVerifyClear(iDiscrepancyInstID, iReceiveInstID, iPurchaseID)
                 batReload_grdReceiveDiscrepancy()
                 batReload_grdItem()
@@ -321,14 +321,6 @@ Public Class frmDiscrepancyDispose
         With clsEagle
             .改材料破棄(iItemID, grdDisposeItem.piDiscrepancyInstID, grdDisposeItem.piReceiveInstID, grdDisposeItem.piPurchaseID, CDec(numDisposeQuantity.Text), txtDisposeNote.Text, EagleClass.ePOP.ALL)
             If .pbSuccess Then
-                ' Stock follows the change of quantity.
-                If bItemShipToStock And CDec(numDisposeQuantity.Text) <> dItemQuantity Then
-                    If CDec(numDisposeQuantity.Text) > dItemQuantity = False Then
-                        .增材料倉庫(grdDisposeItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, Math.Abs(CDec(numDisposeQuantity.Text) - dItemQuantity), 0, grdDisposeItem.psDisposeNo, .譯句子("Discrepancy Dispose Amend"), EagleClass.ePOP.ALL)
-                    Else
-                        .增材料倉庫(grdDisposeItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, 0, Math.Abs(CDec(numDisposeQuantity.Text) - dItemQuantity), grdDisposeItem.psDisposeNo, .譯句子("Discrepancy Dispose Amend"), EagleClass.ePOP.ALL)
-                    End If
-                End If
                 batVerifyClear(grdDisposeItem.piDiscrepancyInstID, grdDisposeItem.piReceiveInstID, grdDisposeItem.piPurchaseID)
                 batReload_grdReceiveDiscrepancy()
                 batReload_grdItem()
@@ -347,8 +339,6 @@ Public Class frmDiscrepancyDispose
             With clsEagle
                 .刪材料接收(iItemID, EagleClass.ePOP.ALL)
                 If .pbSuccess Then
-                    ' The stock entry of the item is reversed.
-                    If bItemShipToStock Then .增材料倉庫(grdDisposeItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, dItemQuantity, 0, grdDisposeItem.psDisposeNo, .譯句子("Discrepancy Dispose Cancel"), EagleClass.ePOP.ALL)
                     batVerifyClear(iDisInstID, iRecInstID, iPurID)
                     batReload_grdReceiveDiscrepancy()
                     batReload_grdItem()

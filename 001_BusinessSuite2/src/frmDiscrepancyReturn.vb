@@ -317,8 +317,8 @@ Public Class frmDiscrepancyReturn
         With clsEagle
             .增材料退還(CInt(fcbReturnNo.SelectedValue), iDiscrepancyInstID, iReceiveInstID, iPurchaseID, CDec(numReturnQuantity.Text), txtReturnNote.Text, bShipToStock, EagleClass.ePOP.ALL)
             If .pbSuccess Then
-                ' A return of goods taken into stock takes them out again.
-                If bShipToStock Then .增材料倉庫(iMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, dteReturnDate.Value.Date, 0, CDec(numReturnQuantity.Text), fcbReturnNo.Text, .譯句子("Discrepancy Return"), EagleClass.ePOP.ALL)
+                ' An excess never entered stock (Receiving Discrepancy books only a shortage), so
+                ' its return leaves stock as it is.
                 batVerifyClear(iDiscrepancyInstID, iReceiveInstID, iPurchaseID)
                 batReload_grdReceiveDiscrepancy()
                 batReload_grdItem()
@@ -332,14 +332,6 @@ Public Class frmDiscrepancyReturn
         With clsEagle
             .改材料退還(iItemID, grdReturnItem.piDiscrepancyInstID, grdReturnItem.piReceiveInstID, grdReturnItem.piPurchaseID, CDec(numReturnQuantity.Text), txtReturnNote.Text, EagleClass.ePOP.ALL)
             If .pbSuccess Then
-                ' Stock follows the change of quantity.
-                If bItemShipToStock And CDec(numReturnQuantity.Text) <> dItemQuantity Then
-                    If CDec(numReturnQuantity.Text) > dItemQuantity = False Then
-                        .增材料倉庫(grdReturnItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, Math.Abs(CDec(numReturnQuantity.Text) - dItemQuantity), 0, grdReturnItem.psReturnNo, .譯句子("Discrepancy Return Amend"), EagleClass.ePOP.ALL)
-                    Else
-                        .增材料倉庫(grdReturnItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, 0, Math.Abs(CDec(numReturnQuantity.Text) - dItemQuantity), grdReturnItem.psReturnNo, .譯句子("Discrepancy Return Amend"), EagleClass.ePOP.ALL)
-                    End If
-                End If
                 batVerifyClear(grdReturnItem.piDiscrepancyInstID, grdReturnItem.piReceiveInstID, grdReturnItem.piPurchaseID)
                 batReload_grdReceiveDiscrepancy()
                 batReload_grdItem()
@@ -358,8 +350,6 @@ Public Class frmDiscrepancyReturn
             With clsEagle
                 .刪材料接收(iItemID, EagleClass.ePOP.ALL)
                 If .pbSuccess Then
-                    ' The stock entry of the item is reversed.
-                    If bItemShipToStock Then .增材料倉庫(grdReturnItem.piMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, Today, dItemQuantity, 0, grdReturnItem.psReturnNo, .譯句子("Discrepancy Return Cancel"), EagleClass.ePOP.ALL)
                     batVerifyClear(iDisInstID, iRecInstID, iPurID)
                     batReload_grdReceiveDiscrepancy()
                     batReload_grdItem()

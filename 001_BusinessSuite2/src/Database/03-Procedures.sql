@@ -231,10 +231,12 @@ END
 GO
 
 -- The procedures below belong to the same discrepancy module (dispose, return, replace, debit note, delivery
--- variance, credit correction). EagleClass.30.vb - .33.vb, .42.vb and .43.vb call them; no screen reaches them yet.
+-- variance, credit correction). EagleClass.30.vb - .33.vb, .42.vb and .43.vb call them; the four discrepancy screens
+-- reach those of dispose, return, replace and debit note.
 -- A settling row (dispose / return / replace) is a MaterialReceive row carrying the instruction's ID next to the
 -- DiscrepancyInstID, ReceiveInstID and PurchaseID of the discrepancy line it settles; its quantity counts against
--- that line's quantity (either sign).
+-- that line's quantity (either sign). Goods returned or disposed are not billed: their rows are written BillDone = 1,
+-- as a debited line's row is, so Supplier Bill's Add By PO / By DO leaves them out.
 
 CREATE PROCEDURE MaterialReceive_CalculateDiscrepancyClear
     @DiscrepancyInstID int,
@@ -361,13 +363,6 @@ BEGIN
         RETURN -110
     IF @ReceiveQuantity IS NULL OR @ReceiveQuantity = 0
         RETURN -106
-    IF EXISTS (SELECT * FROM MaterialReceive WHERE DisposeInstID = @DisposeInstID AND DiscrepancyInstID = @DiscrepancyInstID
-               AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID)
-    BEGIN
-        SELECT @ReceiveID = max(ReceiveID) FROM MaterialReceive WHERE DisposeInstID = @DisposeInstID AND DiscrepancyInstID = @DiscrepancyInstID
-            AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
-        RETURN -100
-    END
     SELECT @Discrepancy = ISNULL(sum(ReceiveQuantity), 0) FROM MaterialReceive WHERE DiscrepancyInstID = @DiscrepancyInstID
         AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID AND ToDispose = 1 AND ReturnInstID = 0 AND DisposeInstID = 0 AND ReplaceInstID = 0
     SELECT @Settled = ISNULL(sum(ReceiveQuantity), 0) + @ReceiveQuantity FROM MaterialReceive WHERE DisposeInstID <> 0
@@ -378,11 +373,19 @@ BEGIN
         SET @Settled = 0 - @Settled
     IF @Settled > @Discrepancy
         RETURN -104
+    -- The line already under this instruction takes the quantity; -100 names that row, done as 0 is.
+    SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) FROM MaterialReceive WHERE DisposeInstID = @DisposeInstID AND DiscrepancyInstID = @DiscrepancyInstID
+        AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
+    IF @ReceiveID > 0
+    BEGIN
+        UPDATE MaterialReceive SET ReceiveQuantity = ReceiveQuantity + @ReceiveQuantity WHERE ReceiveID = @ReceiveID
+        RETURN -100
+    END
     SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) + 1 FROM MaterialReceive
     INSERT INTO MaterialReceive (ReceiveID, ReceiveInstID, PurchaseID, DiscrepancyInstID, ReturnInstID, DisposeInstID, ReplaceInstID,
         ReceiveQuantity, ReceiveNote, ShipToStock, ToDebit, ToReturn, ToDispose, ToReplace, BillDone, DiscrepancyClear)
     VALUES (@ReceiveID, @ReceiveInstID, @PurchaseID, @DiscrepancyInstID, 0, @DisposeInstID, 0,
-        @ReceiveQuantity, @ReceiveNote, @ShipToStock, 0, 0, 0, 0, 0, 0)
+        @ReceiveQuantity, @ReceiveNote, @ShipToStock, 0, 0, 0, 0, 1, 0)
     RETURN 0
 END
 GO
@@ -528,20 +531,14 @@ BEGIN
     SET @ReceiveID = 0
     IF NOT EXISTS (SELECT * FROM MaterialReturnInstruction WHERE ReturnInstID = @ReturnInstID AND ReturnInstID > 0)
         RETURN -101
-    IF EXISTS (SELECT * FROM MaterialReturnInstruction WHERE ReturnInstID = @ReturnInstID AND ReturnInstClear = 1)
+    -- A return note takes lines until it is printed, as a purchase order does.
+    IF EXISTS (SELECT * FROM MaterialReturnInstruction WHERE ReturnInstID = @ReturnInstID AND ReturnInstPrint = 1)
         RETURN -108
     IF NOT EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID = @DiscrepancyInstID AND ReceiveInstID = @ReceiveInstID
                    AND PurchaseID = @PurchaseID AND ToReturn = 1 AND DiscrepancyInstID > 0)
         RETURN -110
     IF @ReceiveQuantity IS NULL OR @ReceiveQuantity = 0
         RETURN -106
-    IF EXISTS (SELECT * FROM MaterialReceive WHERE ReturnInstID = @ReturnInstID AND DiscrepancyInstID = @DiscrepancyInstID
-               AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID)
-    BEGIN
-        SELECT @ReceiveID = max(ReceiveID) FROM MaterialReceive WHERE ReturnInstID = @ReturnInstID AND DiscrepancyInstID = @DiscrepancyInstID
-            AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
-        RETURN -100
-    END
     SELECT @Discrepancy = ISNULL(sum(ReceiveQuantity), 0) FROM MaterialReceive WHERE DiscrepancyInstID = @DiscrepancyInstID
         AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID AND ToReturn = 1 AND ReturnInstID = 0 AND DisposeInstID = 0 AND ReplaceInstID = 0
     SELECT @Settled = ISNULL(sum(ReceiveQuantity), 0) + @ReceiveQuantity FROM MaterialReceive WHERE ReturnInstID <> 0
@@ -552,11 +549,19 @@ BEGIN
         SET @Settled = 0 - @Settled
     IF @Settled > @Discrepancy
         RETURN -104
+    -- The line already under this instruction takes the quantity; -100 names that row, done as 0 is.
+    SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) FROM MaterialReceive WHERE ReturnInstID = @ReturnInstID AND DiscrepancyInstID = @DiscrepancyInstID
+        AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
+    IF @ReceiveID > 0
+    BEGIN
+        UPDATE MaterialReceive SET ReceiveQuantity = ReceiveQuantity + @ReceiveQuantity WHERE ReceiveID = @ReceiveID
+        RETURN -100
+    END
     SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) + 1 FROM MaterialReceive
     INSERT INTO MaterialReceive (ReceiveID, ReceiveInstID, PurchaseID, DiscrepancyInstID, ReturnInstID, DisposeInstID, ReplaceInstID,
         ReceiveQuantity, ReceiveNote, ShipToStock, ToDebit, ToReturn, ToDispose, ToReplace, BillDone, DiscrepancyClear)
     VALUES (@ReceiveID, @ReceiveInstID, @PurchaseID, @DiscrepancyInstID, @ReturnInstID, 0, 0,
-        @ReceiveQuantity, @ReceiveNote, @ShipToStock, 0, 0, 0, 0, 0, 0)
+        @ReceiveQuantity, @ReceiveNote, @ShipToStock, 0, 0, 0, 0, 1, 0)
     RETURN 0
 END
 GO
@@ -694,13 +699,6 @@ BEGIN
         RETURN -110
     IF @ReceiveQuantity IS NULL OR @ReceiveQuantity = 0
         RETURN -106
-    IF EXISTS (SELECT * FROM MaterialReceive WHERE ReplaceInstID = @ReplaceInstID AND DiscrepancyInstID = @DiscrepancyInstID
-               AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID)
-    BEGIN
-        SELECT @ReceiveID = max(ReceiveID) FROM MaterialReceive WHERE ReplaceInstID = @ReplaceInstID AND DiscrepancyInstID = @DiscrepancyInstID
-            AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
-        RETURN -100
-    END
     SELECT @Discrepancy = ISNULL(sum(ReceiveQuantity), 0) FROM MaterialReceive WHERE DiscrepancyInstID = @DiscrepancyInstID
         AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID AND ToReplace = 1 AND ReturnInstID = 0 AND DisposeInstID = 0 AND ReplaceInstID = 0
     SELECT @Settled = ISNULL(sum(ReceiveQuantity), 0) + @ReceiveQuantity FROM MaterialReceive WHERE ReplaceInstID <> 0
@@ -711,6 +709,14 @@ BEGIN
         SET @Settled = 0 - @Settled
     IF @Settled > @Discrepancy
         RETURN -104
+    -- The line already under this instruction takes the quantity; -100 names that row, done as 0 is.
+    SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) FROM MaterialReceive WHERE ReplaceInstID = @ReplaceInstID AND DiscrepancyInstID = @DiscrepancyInstID
+        AND ReceiveInstID = @ReceiveInstID AND PurchaseID = @PurchaseID
+    IF @ReceiveID > 0
+    BEGIN
+        UPDATE MaterialReceive SET ReceiveQuantity = ReceiveQuantity + @ReceiveQuantity WHERE ReceiveID = @ReceiveID
+        RETURN -100
+    END
     SELECT @ReceiveID = ISNULL(max(ReceiveID), 0) + 1 FROM MaterialReceive
     INSERT INTO MaterialReceive (ReceiveID, ReceiveInstID, PurchaseID, DiscrepancyInstID, ReturnInstID, DisposeInstID, ReplaceInstID,
         ReceiveQuantity, ReceiveNote, ShipToStock, ToDebit, ToReturn, ToDispose, ToReplace, BillDone, DiscrepancyClear)
