@@ -58,7 +58,7 @@ GO
 
 -- Record 0 rows.
 INSERT INTO Organization (OrganizationID, AccreditorHeight, AccreditorWidth, ArtisticNameHeight, ArtisticNameWidth, CertificationBodyHeight, CertificationBodyWidth, CompanyID, CurrencyID, DisconOrganization, LocationContact, LogoHeight, LogoWidth, OrganizationNote, TradeMarkHeight, TradeMarkWidth, Logo, ArtisticName, Accreditor, CertificationBody, TradeMark) VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, N'', 0, 0, N'', 0, 0, CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)), CAST('' AS varbinary(max)))
-INSERT INTO Company (CompanyID, CommunicationID, CompanyBranch, CompanyCode, CompanyName, CompanyNote, DisconCompany, FieldID, RegistrationNo) VALUES (0, 0, N'', N'', N'Head Office', N'', 0, 0, N'')
+INSERT INTO Company (CompanyID, CommunicationID, CompanyBranch, CompanyCode, CompanyName, CompanyNote, DisconCompany, FieldID, RegistrationNo) VALUES (0, 0, N'', N'', N'', N'', 0, 0, N'')
 INSERT INTO Communication (CommunicationID, AddressFormat, CityID, CountryID, Email, FaxNo, HandPhone, MailAddress, PhoneNo, Place, PostalCode, StateID, WebSite) VALUES (0, 0, 0, 0, N'', N'', N'', N'', N'', N'', N'', 0, N'')
 INSERT INTO Country (CountryID, CountryName) VALUES (0, N'')
 INSERT INTO State (StateID, StateName) VALUES (0, N'')
@@ -78,7 +78,7 @@ INSERT INTO Category (CategoryID, CategoryIcon, CategoryName, CategoryNote) VALU
 INSERT INTO Item (ItemID, Barcode, CategoryID, DisconItem, IntangibleItem, ItemBarCode, ItemCode, ItemFeature, ItemName, ItemNo, ItemNote, ItemSpecification, UnitID) VALUES (0, N'', 0, 0, 0, N'', N'', N'', N'', N'', N'', N'', 0)
 INSERT INTO Material (MaterialID, DisconMaterial, ItemID, LeadTime, MaterialNote, OrganizationID) VALUES (0, 0, 0, 0, N'', 0)
 INSERT INTO Product (ProductID, DisconProduct, ItemID, OrganizationID, ProduceTime, ProductNote) VALUES (0, 0, 0, 0, 0, N'')
-INSERT INTO Document (DocumentID, DisconDocument, DocumentName, ReportID) VALUES (0, 0, N'', 0)
+INSERT INTO Document (DocumentID, DisconDocument, DocumentName, ReportID, DocumentImageFront, DocumentImageBack) VALUES (0, 0, N'', 0, CAST('' AS varbinary(max)), CAST('' AS varbinary(max)))
 INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (0, N'', N'', 0, 0)
 INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (1, N'prCheque', N'Cheque', 1, 1)
 INSERT INTO Report (ReportID, ReportFile, ReportName, ReportTypeID, ShowReport) VALUES (2, N'prChequeBack', N'Cheque Back', 1, 1)
@@ -92,8 +92,8 @@ INSERT INTO Transact (TransactID, AccountID, ChequeOut, CompanyID, Contra, Emplo
 INSERT INTO Supplier (SupplierID, CompanyID, CurrencyID, DisconSupplier, OrganizationID, PaymentID, SupplierNote) VALUES (0, 0, 0, 0, 0, 0, N'')
 INSERT INTO Customer (CustomerID, CompanyID, CurrencyID, CustomerNote, DisconCustomer, OrganizationID, PaymentID) VALUES (0, 0, 0, N'', 0, 0, 0)
 INSERT INTO Form (FormID, Contact, FinanceTool, FormFile, FormName, FormType, FormTypeID, HideMenu, Inventory, Invoicing, IsGlobal, MenuText, ProductSale, Purchasing) VALUES (0, 0, 0, N'', N'', N'', 0, 0, 0, 0, 0, N'', 0, 0)
-INSERT INTO Offer (OfferID, CustomerID, EmployeeID, OfferAttention, OfferDate, OfferGST, OfferNo, OfferPerID, OfferRemark, OfferTax, OfferValid, OfferWETill, OrganizationID, PaymentID, ShipID) VALUES (0, 0, 0, N'', '1900-01-01', 0, N'', 0, N'', 0, 0, '1900-01-01', 0, 0, 0)
-INSERT INTO Quotation (QuoteID, EmployeeID, OrganizationID, PaymentID, QuoteDate, QuoteGST, QuoteNo, QuoteRemark, QuoteTax, QuoteValid, QuoteWETill, ShipID, SupplierID) VALUES (0, 0, 0, 0, '1900-01-01', 0, N'', N'', 0, 0, '1900-01-01', 0, 0)
+INSERT INTO Offer (OfferID, CustomerID, EmployeeID, OfferAttention, OfferDate, OfferGST, OfferNo, OfferPerID, OfferRemark, OfferTax, OfferValid, OfferWETill, OrganizationID, PaymentID, ShipID) VALUES (0, 0, 0, N'', '1900-01-01', 0, N'', 0, N'', 0, 0, '2078-12-31', 0, 0, 0)
+INSERT INTO Quotation (QuoteID, EmployeeID, OrganizationID, PaymentID, QuoteDate, QuoteGST, QuoteNo, QuoteRemark, QuoteTax, QuoteValid, QuoteWETill, ShipID, SupplierID) VALUES (0, 0, 0, 0, '1900-01-01', 0, N'', N'', 0, 0, '2078-12-31', 0, 0)
 INSERT INTO Voucher (VoucherID, EmployeeID, IsReceipt, OrganizationID, TransactID, VoucherAddress, VoucherAttention, VoucherDate, VoucherNo, VoucherNote, VoucherPerID, VoucherPrint, VoucherTo) VALUES (0, 0, 0, 0, 0, N'', N'', '1900-01-01', N'', N'', 0, 0, N'')
 INSERT INTO CustomerOrderInstruction (OrderInstID, CustomerID, DeliveryAddress, DeliveryAttention, DeliveryCusID, DeliveryPerID, DeliveryTo, EmployeeID, InvoiceAddress, InvoiceAfterInstClear, InvoiceAttention, InvoiceCusID, InvoicePerID, InvoiceTo, OrderAttention, OrderDate, OrderDiscount, OrderInstAmount, OrderInstClear, OrderInstDeposit, OrderInstPrint, OrderNo, OrderPerID, OrderRemark, OrderSurcharge, OrganizationID, PaymentID, ShipID) VALUES (0, 0, N'', N'', 0, 0, N'', 0, N'', 0, N'', 0, 0, N'', N'', '1900-01-01', 0, 0, 0, 0, 0, N'', 0, N'', 0, 0, 0, 0)
 INSERT INTO PurchaseOrderInstruction (PurchaseInstID, BillAddress, BillAfterInstClear, BillAttention, BillOrgID, BillPerID, BillTo, EmployeeID, OrganizationID, PaymentID, PurchaseAttention, PurchaseDate, PurchaseDiscount, PurchaseInstAmount, PurchaseInstClear, PurchaseInstDeposit, PurchaseInstPrint, PurchaseNo, PurchasePerID, PurchaseRemark, PurchaseSurcharge, ReceptionAttention, ShipAddress, ShipAttention, ShipID, ShipOrgID, ShipPerID, ShipTo, SupplierID) VALUES (0, N'', 0, N'', 0, 0, N'', 0, 0, 0, N'', '1900-01-01', 0, 0, 0, 0, 0, N'', 0, N'', 0, N'', N'', N'', 0, 0, 0, N'', 0)
@@ -107,6 +107,10 @@ INSERT INTO ReceiveDiscrepancyInstruction (DiscrepancyInstID, DiscrepancyAttenti
 INSERT INTO MaterialReturnInstruction (ReturnInstID, EmployeeID, OrganizationID, ReturnAddress, ReturnAttention, ReturnDate, ReturnInstClear, ReturnInstPrint, ReturnNo, ReturnPerID, ReturnRemark, ReturnTo, ShipID, SupplierID) VALUES (0, 0, 0, N'', N'', '1900-01-01', 0, 0, N'', 0, N'', N'', 0, 0)
 INSERT INTO MaterialDisposeInstruction (DisposeInstID, DisposeDate, DisposeInstClear, DisposeNo, DisposeRemark, EmployeeID, OrganizationID, SupplierID) VALUES (0, '1900-01-01', 0, N'', N'', 0, 0, 0)
 INSERT INTO MaterialReplaceInstruction (ReplaceInstID, EmployeeID, OrganizationID, ReplaceDate, ReplaceInstClear, ReplaceRemark, SupplierID, ReplaceNo) VALUES (0, 0, 0, '1900-01-01', 0, N'', 0, N'')
+-- Head office's date format as Administration > Option saves it (frmOption.4.vb): the program's own "MMM d, yy"
+-- (mdiBusinessSuite2.2.vb FORMAT_DATE, item 3 of the format box), read at login before Option is first saved.
+INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (1, N'dfbDateFormat|Index', N'3', 0)
+INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (2, N'dfbDateFormat', N'MMM d, yy', 0)
 GO
 
 -- Forms: one row per screen the main menu names (mdiBusinessSuite2.10.vb sbrManageMenuByName, keyed by FormFile).

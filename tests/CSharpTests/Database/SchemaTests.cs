@@ -18,7 +18,7 @@ namespace CSharpTests.Database
     /// </summary>
     public class SchemaTests
     {
-        private const string TEST_DATABASE = "Eagle2Schema";
+        internal const string TEST_DATABASE = "Eagle2Schema";
 
         private static string Root()
         {
@@ -28,7 +28,7 @@ namespace CSharpTests.Database
             return dir.FullName;
         }
 
-        private static string ConnectionString(string sDatabase)
+        internal static string ConnectionString(string sDatabase)
         {
             var cs = new SqlConnectionStringBuilder(Environment.GetEnvironmentVariable("EAGLE2_CONNECTION")
                 ?? "Server=" + Environment.MachineName + "\\NEBULA08; User ID=sa; Password=" + NVar.SA_PASSWORD + "; ");
@@ -41,7 +41,7 @@ namespace CSharpTests.Database
         private static bool bInstalled;
 
         /// <summary>A fresh database holding 01-Tables, 02-Views, 03-Procedures and 04-Seed, as the Database Setup runs them.</summary>
-        private static void Install()
+        internal static void Install()
         {
             lock (oLock)
             {

@@ -57,8 +57,8 @@ Namespace Sweep
                 Using frm As frmDeliveryOrder = Global.VBTests.Forms.FormRun.Open(Of frmDeliveryOrder)()
                     Dim fcbCustomer As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbCustomerWithOrderUnPrint")
                     Dim grdCustomerOrder As DataGrid = Global.VBTests.Forms.FormRun.Find(Of DataGrid)(frm, "grdCustomerOrder")
-                    ' The customer sorts first; after Next (no customer) it is picked again.
-                    Assert.Equal(0, fcbCustomer.FindStringExact(sName & "()"))
+                    ' The customer sorts first, after the blank "none" row; after Next (no customer) it is picked again.
+                    Assert.Equal(1, fcbCustomer.FindStringExact(sName & "()"))
                     Global.VBTests.Forms.FormRun.Click(frm, "btnNext")
                     fcbCustomer.SelectedValue = iCustomerID
                     Application.DoEvents()

@@ -1,0 +1,50 @@
+Imports BusinessSuite2
+
+Namespace Forms
+
+    ''' <summary>
+    ''' Customer Invoice New for a customer whose name sorts before any other: the new invoice's
+    ''' "invoice to" (FieldComboBox.Word) must not drop the chosen customer, nor its delivery lines.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class CustomerInvoiceTests
+
+        <Fact>
+        Public Sub New_KeepsACustomerNamedAcmeAndItsDeliveryLines()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Acme")
+            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iCustomerID As Integer = clsEagle.piCustomerID
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
+            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
+            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
+                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
+            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
+            Dim iOrderID As Integer = clsEagle.piOrderID
+            ' Delivered and printed, as Delivery Order leaves it ready to invoice.
+            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Dim iDeliveryInstID As Integer = clsEagle.piDeliveryInstID
+            clsEagle.增產品交貨(iDeliveryInstID, iOrderID, 10D, "", False, EagleClass.ePOP.NONE)
+            clsEagle.更產品交貨指示_已列印(iDeliveryInstID, True, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "delivery order")
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Using frm As frmCustomerInvoice = FormRun.Open(Of frmCustomerInvoice)()
+                    Dim fcbCustomer As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbCustomerWithDeliveryUnCollect")
+                    Dim grdDeliveryOrder As DataGrid = FormRun.Find(Of DataGrid)(frm, "grdDeliveryOrder")
+                    fcbCustomer.SelectedValue = iCustomerID
+                    Application.DoEvents()
+                    Assert.Equal(1, grdDeliveryOrder.VisibleRowCount)
+                    FormRun.Click(frm, "btnNew")
+                    Assert.Equal(sName & "()", fcbCustomer.Text)
+                    Assert.Equal(iCustomerID, CInt(fcbCustomer.SelectedValue))
+                    Assert.Equal(1, grdDeliveryOrder.VisibleRowCount)
+                    Assert.Empty(drv.Messages)
+                End Using
+            End Using
+            Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM CustomerInvoiceInstruction WHERE CustomerID = " & iCustomerID)))
+        End Sub
+    End Class
+End Namespace
