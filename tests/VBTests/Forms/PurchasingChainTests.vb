@@ -196,22 +196,31 @@ Namespace Forms
             End Using
         End Sub
 
+        ''' <summary>
+        ''' The receive and bill forms open on the supplier list's row 0 (no supplier), so the PO and DO lists,
+        ''' filtered by the supplier chosen, fill once the user chooses one; a supplier shown without being
+        ''' chosen (one named before row 0) left them empty.
+        ''' </summary>
         <Fact>
         Public Sub PickLists_OfferTheOpenPurchaseOrder_AndTheUnbilledReceipt()
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Using driver As New Global.VBTests.FirstRun.DialogDriver
-                Dim iSupplierID As Integer = FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+                Dim iSupplierID As Integer = FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Aaa "))
                 Dim iPurchaseID, iReceiveID, iOpenPurchaseID As Integer
                 Dim iReceiveInstID As Integer = NewReceipt(clsEagle, iSupplierID, NewPurchaseOrder(clsEagle, iSupplierID, iPurchaseID), iPurchaseID, iReceiveID)
                 Dim iOpenPurchaseInstID As Integer = NewPurchaseOrder(clsEagle, iSupplierID, iOpenPurchaseID)
                 Using frm As frmMaterialReceive = FormRun.Open(Of frmMaterialReceive)()
-                    FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithPurchaseUnBill").SelectedValue = iSupplierID
+                    Dim fcbSupplier As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithPurchaseUnBill")
+                    Assert.Equal(0, CInt(fcbSupplier.SelectedValue))
+                    fcbSupplier.SelectedValue = iSupplierID
                     Application.DoEvents()
                     Assert.True(Listed(FormRun.Find(Of ComboBox)(frm, "fcbPurchaseNo"), "PurchaseInstID", iOpenPurchaseInstID), "PO No")
                     frm.Close()
                 End Using
                 Using frm As frmSupplierBill = FormRun.Open(Of frmSupplierBill)()
-                    FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithReceiveUnPaid").SelectedValue = iSupplierID
+                    Dim fcbSupplier As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithReceiveUnPaid")
+                    Assert.Equal(0, CInt(fcbSupplier.SelectedValue))
+                    fcbSupplier.SelectedValue = iSupplierID
                     Application.DoEvents()
                     Assert.True(Listed(FormRun.Find(Of ComboBox)(frm, "fcbReceiveNoToBill"), "ReceiveInstID", iReceiveInstID), "Supplier DO No")
                     frm.Close()
