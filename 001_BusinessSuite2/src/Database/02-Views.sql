@@ -19,7 +19,7 @@ AS
 SELECT DISTINCT 
     ISNULL(a0.AccountID, 0) AS AccountID,
     ISNULL(a1.AccountTypeID, 0) AS AccountTypeID,
-    ISNULL(a0.CompanyID, 0) AS CompanyID,
+    ISNULL(a1.CompanyID, 0) AS CompanyID,
     ISNULL(a1.ReportID, 0) AS ReportID,
     ISNULL(ISNULL(a1.AccountCode, N'') + N' ' + ISNULL(a1.AccountNo, N''), N'') AS AccountCodeNo,
     ISNULL(ISNULL(a1.AccountName, N'') + N' (' + ISNULL(a1.AccountNo, N'') + N')', N'') AS AccountNameNo,
@@ -29,7 +29,7 @@ SELECT DISTINCT
     ISNULL(a1.OrganizationID, 0) AS OrganizationID
 FROM Transact a0
     LEFT JOIN Account a1 ON a1.AccountID = a0.AccountID
-    LEFT JOIN Company a2 ON a2.CompanyID = a0.CompanyID
+    LEFT JOIN Company a2 ON a2.CompanyID = a1.CompanyID
 GO
 
 CREATE VIEW vAccount_Company
@@ -442,7 +442,7 @@ CREATE VIEW vCustomerOrder_Instalment
 AS
 SELECT 
     ISNULL(a0.OrderInstID, 0) AS OrderInstID,
-    ISNULL(a0.InvoiceInstID, 0) AS InvoiceInstID,
+    ISNULL(a6.InvoiceInstID, ISNULL(a0.InvoiceInstID, 0)) AS InvoiceInstID,
     ISNULL(a1.AccountID, 0) AS AccountID,
     ISNULL(a2.CurrencyID, 0) AS CurrencyID,
     ISNULL(a3.OrderNo, N'') AS OrderNo,
@@ -461,7 +461,8 @@ FROM Instalment a0
     LEFT JOIN Account a2 ON a2.AccountID = a1.AccountID
     LEFT JOIN CustomerOrderInstruction a3 ON a3.OrderInstID = a0.OrderInstID
     LEFT JOIN Currency a4 ON a4.CurrencyID = a2.CurrencyID
-    LEFT JOIN CustomerInvoiceInstruction a5 ON a5.InvoiceInstID = a0.InvoiceInstID
+    LEFT JOIN (SELECT DISTINCT co.OrderInstID, ci.InvoiceInstID FROM CustomerOrder co INNER JOIN DeliveryOrder d ON d.OrderID = co.OrderID INNER JOIN CustomerInvoice ci ON ci.DeliveryID = d.DeliveryID) a6 ON a6.OrderInstID = a0.OrderInstID AND a0.InvoiceInstID = 0
+    LEFT JOIN CustomerInvoiceInstruction a5 ON a5.InvoiceInstID = ISNULL(a6.InvoiceInstID, a0.InvoiceInstID)
 WHERE a0.OrderInstID > 0
 GO
 
@@ -1002,8 +1003,8 @@ SELECT
     ISNULL(a8.Symbol, N'') AS ToSymbol,
     ISNULL(a6.InvoicePerID, 0) AS InvoicePerID,
     ISNULL(a6.InvoiceAttention, N'') AS InvoiceAttention,
-    ISNULL(a1.SystemCredit, 0) AS SystemCredit,
-    ISNULL(a1.TransactCredit, 0) AS TransactCredit,
+    ISNULL(a2.SystemCredit, 0) AS SystemCredit,
+    ISNULL(a2.TransactCredit, 0) AS TransactCredit,
     ISNULL(a1.TransactNote, N'') AS FromTransactNote,
     ISNULL(a2.TransactNote, N'') AS ToTransactNote,
     ISNULL(a3.AccountNo, N'') AS FromAccountNo,
@@ -1796,12 +1797,12 @@ SELECT
     ISNULL(a0.ItemID, 0) AS ProductItemID,
     ISNULL(a2.ItemID, 0) AS MaterialItemID,
     ISNULL(ISNULL(a3.ItemName, N'') + N' ' + ISNULL(a3.ItemNo, N''), N'') AS ProductNameNo,
-    ISNULL(ISNULL(a3.ItemName, N'') + N' ' + ISNULL(a3.ItemNo, N''), N'') AS MaterialNameNo,
+    ISNULL(ISNULL(a5.ItemName, N'') + N' ' + ISNULL(a5.ItemNo, N''), N'') AS MaterialNameNo,
     ISNULL(a1.MaterialVolume, 0) AS MaterialVolume,
     ISNULL(a4.UnitSign, N'') AS PrdUnit,
-    ISNULL(a4.UnitSign, N'') AS MatUnit,
-    ISNULL(a3.ItemFeature, N'') AS MaterialFeature,
-    ISNULL(a3.ItemSpecification, N'') AS MaterialSpecification,
+    ISNULL(a6.UnitSign, N'') AS MatUnit,
+    ISNULL(a5.ItemFeature, N'') AS MaterialFeature,
+    ISNULL(a5.ItemSpecification, N'') AS MaterialSpecification,
     ISNULL(a3.ItemFeature, N'') AS ProductFeature,
     ISNULL(a3.ItemSpecification, N'') AS ProductSpecification,
     ISNULL(a0.ProductNote, N'') AS ProductNote,
@@ -1814,6 +1815,8 @@ FROM Product a0
     LEFT JOIN Material a2 ON a2.MaterialID = a1.MaterialID
     LEFT JOIN Item a3 ON a3.ItemID = a0.ItemID
     LEFT JOIN Unit a4 ON a4.UnitID = a3.UnitID
+    LEFT JOIN Item a5 ON a5.ItemID = a2.ItemID
+    LEFT JOIN Unit a6 ON a6.UnitID = a5.UnitID
 GO
 
 CREATE VIEW vProduct_Item
@@ -1979,7 +1982,7 @@ CREATE VIEW vPurchaseOrder_Instalment
 AS
 SELECT 
     ISNULL(a0.PurchaseInstID, 0) AS PurchaseInstID,
-    ISNULL(a0.BillInstID, 0) AS BillInstID,
+    ISNULL(a6.BillInstID, ISNULL(a0.BillInstID, 0)) AS BillInstID,
     ISNULL(a1.AccountID, 0) AS AccountID,
     ISNULL(a2.CurrencyID, 0) AS CurrencyID,
     ISNULL(a3.PurchaseNo, N'') AS PurchaseNo,
@@ -1998,7 +2001,8 @@ FROM Instalment a0
     LEFT JOIN Account a2 ON a2.AccountID = a1.AccountID
     LEFT JOIN PurchaseOrderInstruction a3 ON a3.PurchaseInstID = a0.PurchaseInstID
     LEFT JOIN Currency a4 ON a4.CurrencyID = a2.CurrencyID
-    LEFT JOIN SupplierBillInstruction a5 ON a5.BillInstID = a0.BillInstID
+    LEFT JOIN (SELECT DISTINCT po.PurchaseInstID, sb.BillInstID FROM PurchaseOrder po INNER JOIN MaterialReceive mr ON mr.PurchaseID = po.PurchaseID INNER JOIN SupplierBill sb ON sb.ReceiveID = mr.ReceiveID) a6 ON a6.PurchaseInstID = a0.PurchaseInstID AND a0.BillInstID = 0
+    LEFT JOIN SupplierBillInstruction a5 ON a5.BillInstID = ISNULL(a6.BillInstID, a0.BillInstID)
 WHERE a0.PurchaseInstID > 0
 GO
 
@@ -2500,8 +2504,8 @@ GO
 CREATE VIEW vTransact_Remittance
 AS
 SELECT 
-    ISNULL(a0.RemitID, 0) AS RemitID,
-    ISNULL(a0.FromTransactID, 0) AS FromTransactID,
+    a0.RemitID AS RemitID,
+    ISNULL(a1.TransactID, 0) AS FromTransactID,
     ISNULL(a1.AccountID, 0) AS FromAccountID,
     ISNULL(a1.PersonID, 0) AS PersonID,
     ISNULL(a2.CompanyID, 0) AS ToComID,
@@ -2528,8 +2532,8 @@ SELECT
     ISNULL(a0.RemitNote, N'') AS RemitNote,
     ISNULL(a1.ChequeOut, 0) AS ChequeOut,
     ISNULL(a1.Contra, 0) AS Contra
-FROM Remittance a0
-    LEFT JOIN Transact a1 ON a1.TransactID = a0.FromTransactID
+FROM Transact a1
+    LEFT JOIN Remittance a0 ON a0.FromTransactID = a1.TransactID
     LEFT JOIN Transact a2 ON a2.TransactID = a0.ToTransactID
     LEFT JOIN Account a3 ON a3.AccountID = a1.AccountID
     LEFT JOIN Account a4 ON a4.AccountID = a2.AccountID
