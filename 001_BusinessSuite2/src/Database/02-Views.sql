@@ -1347,7 +1347,7 @@ SELECT
     ISNULL(a2.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a6.FieldID, 0) AS FieldID
 FROM Material a0
-    LEFT JOIN UnitCost a1 ON a1.MaterialID = a0.MaterialID
+    INNER JOIN UnitCost a1 ON a1.MaterialID = a0.MaterialID
     LEFT JOIN Item a2 ON a2.ItemID = a0.ItemID
     LEFT JOIN Quotation a3 ON a3.QuoteID = a1.QuoteID
     LEFT JOIN Currency a4 ON a4.CurrencyID = a1.CurrencyID
@@ -1885,7 +1885,7 @@ SELECT
     ISNULL(a3.IntangibleItem, 0) AS IntangibleItem,
     ISNULL(a6.FieldID, 0) AS FieldID
 FROM Product a0
-    LEFT JOIN UnitPrice a1 ON a1.ProductID = a0.ProductID
+    INNER JOIN UnitPrice a1 ON a1.ProductID = a0.ProductID
     LEFT JOIN Offer a2 ON a2.OfferID = a1.OfferID
     LEFT JOIN Item a3 ON a3.ItemID = a0.ItemID
     LEFT JOIN Currency a4 ON a4.CurrencyID = a1.CurrencyID
