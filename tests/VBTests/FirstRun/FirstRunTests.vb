@@ -166,7 +166,7 @@ Namespace FirstRun
             Assert.Equal(202, CInt(Scalar(mdiBusinessSuite2.USER_ID, mdiBusinessSuite2.PASSWORD, "SELECT TOP 1 Major * 100 + Minor * 10 + Build FROM DBVersion")))
         End Sub
 
-        Private Shared Function VisibleMenus(ByVal mnuParent As Menu) As String
+        Friend Shared Function VisibleMenus(ByVal mnuParent As Menu) As String
             Dim sMenus As String = ""
             For Each mit As MenuItem In mnuParent.MenuItems
                 If mit.Visible Then sMenus &= mit.Text & "(" & VisibleMenus(mit) & ") "

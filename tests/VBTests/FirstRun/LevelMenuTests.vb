@@ -57,18 +57,10 @@ Namespace FirstRun
                                            End Sub
                 Using mdi As mdiBusinessSuite2 = home.Start()
                     Assert.True(drv.Opened.Count = 1 And drv.Messages.Count = 0, String.Join(",", drv.Opened) & " / " & String.Join(" | ", drv.Messages))
-                    sMenus = VisibleMenus(mdi.Menu)
+                    sMenus = FirstRunTests.VisibleMenus(mdi.Menu)
                     mdi.Close()
                 End Using
             End Using
-            Return sMenus
-        End Function
-
-        Private Shared Function VisibleMenus(ByVal mnuParent As Menu) As String
-            Dim sMenus As String = ""
-            For Each mit As MenuItem In mnuParent.MenuItems
-                If mit.Visible And mit.Text <> "-" Then sMenus &= mit.Text & "(" & VisibleMenus(mit) & ") "
-            Next
             Return sMenus
         End Function
 
