@@ -1395,8 +1395,7 @@ namespace Eagle2CSClass
         }
 
         /// <summary>
-        /// The ORGANIZATION_ID parameter is not used. Lookups and writes use NVar.ORGANIZATION_ID.
-        /// The row key is ControlName within that organisation, and an existing row keeps its
+        /// The row key is ControlName within ORGANIZATION_ID, and an existing row keeps its
         /// DefaultText.
         /// </summary>
         public static void 維翻譯(int ORGANIZATION_ID, string sControlName, string sDefaultText, string sUserText, string sShortForm, NEnum.POP ePopMessage = NEnum.POP.無)
@@ -1409,10 +1408,10 @@ namespace Eagle2CSClass
             {
 
                 StringBuilder SQLstring = new StringBuilder();
-                if (EShare.查存在(EEnum.Table.TRANSLATE, 0, sControlName, "", NVar.ORGANIZATION_ID) == false)
+                if (EShare.查存在(EEnum.Table.TRANSLATE, 0, sControlName, "", ORGANIZATION_ID) == false)
                 {
                     SQLstring.Append("INSERT INTO Translate (OrganizationID, ControlName, DefaultText, UserText, ShortForm) VALUES ");
-                    SQLstring.Append("('" + NVar.ORGANIZATION_ID.ToString() + "', ");
+                    SQLstring.Append("('" + ORGANIZATION_ID.ToString() + "', ");
                     SQLstring.Append(NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "', ");
                     SQLstring.Append(NVar.SQL_N + sDefaultText.Replace("'", "''").Trim() + "', ");
                     SQLstring.Append(NVar.SQL_N + sUserText.Replace("'", "''").Trim() + "', ");
@@ -1423,7 +1422,7 @@ namespace Eagle2CSClass
                     SQLstring.Append("UPDATE Translate SET ");
                     SQLstring.Append("UserText=" + NVar.SQL_N + sUserText.Replace("'", "''").Trim() + "', ");
                     SQLstring.Append("ShortForm=" + NVar.SQL_N + sShortForm.Replace("'", "''").Trim() + "' ");
-                    SQLstring.Append("WHERE ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' AND OrganizationID=" + NVar.ORGANIZATION_ID.ToString());
+                    SQLstring.Append("WHERE ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' AND OrganizationID=" + ORGANIZATION_ID.ToString());
                 }
                 NSQL.寫(Convert.ToString(SQLstring), EVar.sPopTitle, ePopMessage);
             }
@@ -1494,7 +1493,7 @@ namespace Eagle2CSClass
 
             NVar.DATA_READ = false;
 
-            EVar.selQuery = "SELECT DefaultText, UserText, ShortForm FROM Translate WHERE OrganizationID=" + NVar.ORGANIZATION_ID.ToString() + " AND ControlName='" + sControlName.Replace("'", "''").Trim() + "' ";
+            EVar.selQuery = "SELECT DefaultText, UserText, ShortForm FROM Translate WHERE OrganizationID=" + ORGANIZATION_ID.ToString() + " AND ControlName='" + sControlName.Replace("'", "''").Trim() + "' ";
             DataRow drTmp = NSQL.讀數據行(EVar.selQuery, 譯句子(EVar.sPopTitle));
             if (NVar.SUCCESS == true)
             {

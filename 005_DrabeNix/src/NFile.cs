@@ -91,7 +91,7 @@ namespace DrabeNix
             {
                 if (NVar.IS_WINFORM)
                 {
-                    檢增文件夾(NVar.DIRECTORY_APPLICATION_DATA + @"Error\");
+                    檢增文件夾(NVar.DIRECTORY_APPLICATION_DATA + "Error");
                     streamWriter = System.IO.File.AppendText(NVar.DIRECTORY_APPLICATION_DATA + @"Error\ErrorLog" + DateTime.UtcNow.AddHours(8).ToString("yyyMM") + ".txt");
                 }
                 else //WEB PAGE

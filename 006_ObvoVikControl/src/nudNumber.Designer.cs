@@ -22,7 +22,7 @@ namespace ObvoVikControl
             // 
             // nudNumber
             // 
-            this.ValueChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
+            this.TextChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
             this.EnabledChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
             ((System.ComponentModel.ISupportInitialize)(this)).EndInit();
             this.ResumeLayout(false);

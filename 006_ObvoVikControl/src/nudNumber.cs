@@ -130,7 +130,7 @@ namespace ObvoVikControl
         public bool AllowZero
         {
             get { return _AllowZero; }
-            // This value is read only on the next ValueChanged or EnabledChanged. Setting it does
+            // This value is read only on the next TextChanged or EnabledChanged. Setting it does
             // not recolour the box or recompute IsError.
             set { _AllowZero = value; }
         }
@@ -169,8 +169,8 @@ namespace ObvoVikControl
         #region Event
         #region Form_EnabledChanged()
         /// <summary>
-        /// The designer wires this to both ValueChanged and EnabledChanged, so the flags refresh on
-        /// every value change, not only when Enabled flips. A disabled box gets the Control colour
+        /// The designer wires this to both TextChanged and EnabledChanged, so the flags refresh on
+        /// every text change, not only when Enabled flips. A disabled box gets the Control colour
         /// and its flags but no error colour.
         /// </summary>
         private void NumberBox_EnabledChanged(object sender, EventArgs e)

@@ -168,11 +168,11 @@ Partial Public Class NebulaClass
                     Case Is < 10000000 '(约等于5+9996+999+9，9接近10，9996接近10000，999接近1000）
                         Return Format((tickEnd - tickStart).Milliseconds, "n" & iDecimalPoint.ToString) & " ms"
                     Case Is < 10000000000 '(约等于5+9996000+999000+9000，9000接近10000，则9996000与5相当于9996000000,可接近10000000000）
-                        Return Format((tickEnd - tickStart).Seconds, "n" & iDecimalPoint.ToString) & " sec"
+                        Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerSecond, "n" & iDecimalPoint.ToString) & " sec"
                     Case Is < 600000000000 '(约等于5+9996000+999000+9000+59，59+1.，则59与10，不足10则60，10000的59倍的10则10的60倍=600000000000）
-                        Return Format((tickEnd - tickStart).Minutes, "n" & iDecimalPoint.ToString) & " mins"
+                        Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerMinute, "n" & iDecimalPoint.ToString) & " mins"
                     Case Is < 36000000000000 '(600的60倍，则600事可接近36000，36000的10000倍）
-                        Return Format((tickEnd - tickStart).Hours, "n" & iDecimalPoint.ToString) & " hrs"
+                        Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerHour, "n" & iDecimalPoint.ToString) & " hrs"
                     Case Else
                         Return Format((tickEnd - tickStart).Days, "n" & iDecimalPoint.ToString) & " days"
                 End Select

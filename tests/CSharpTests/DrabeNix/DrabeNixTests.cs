@@ -112,6 +112,19 @@ namespace CSharpTests.DrabeNix
         }
 
         [Fact]
+        public void ErrorLog_IsWrittenInTheErrorFolder()
+        {
+            // A WinForms caller that sets no application data folder logs under the working folder.
+            string dirKept = Environment.CurrentDirectory;
+            Environment.CurrentDirectory = dirWeb;
+            NVar.IS_WINFORM = true;
+            NFile.加程式錯誤至文件檔("frmTest", "Disk full", "");
+            NVar.IS_WINFORM = false;
+            Environment.CurrentDirectory = dirKept;
+            Assert.Contains(" | frmTest | Disk full", File.ReadAllText(Assert.Single(Directory.GetFiles(dirWeb + "Error", "ErrorLog*.txt"))));
+        }
+
+        [Fact]
         public void WebAddresses_CutToDomain()
         {
             Assert.Equal("example.com", NExtract.取網域_從網址("http://www.example.com/a/b?x=1"));

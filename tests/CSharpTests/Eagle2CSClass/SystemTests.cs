@@ -85,6 +85,18 @@ namespace CSharpTests.Eagle2CSClass
         }
 
         [Fact]
+        public void Translation_IsKeptForTheOrganizationGiven()
+        {
+            string sControlName = Db.Unique("lblTerms");
+            ESystem.維翻譯(NVar.ORGANIZATION_ID + 1, sControlName, "Terms", "Conditions", "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            ESystem.讀翻譯(NVar.ORGANIZATION_ID, sControlName);
+            Assert.False(NVar.DATA_READ);
+            ESystem.讀翻譯(NVar.ORGANIZATION_ID + 1, sControlName);
+            Assert.Equal("Conditions", EVar.psUserText);
+        }
+
+        [Fact]
         public void Device_TrialExpiresUnlessTheDateIsAfterToday()
         {
             string sUUID = Db.Unique("uuid-");

@@ -76,6 +76,24 @@ namespace CSharpTests.ObvoVikControl
             }
         }
 
+        [Fact]
+        public void NumberBox_JudgesAValueSetByCode()
+        {
+            using (nudNumber nudAmount = new nudNumber())
+            {
+                nudAmount.DecimalPlaces = 2;
+                nudAmount.AllowZero = false;
+                nudAmount.Value = 12.5m;
+                Assert.True(nudAmount.NotZero);
+                Assert.True(nudAmount.NotError);
+                Assert.Equal(System.Drawing.SystemColors.Window, nudAmount.BackColor);
+
+                nudAmount.Value = 0;
+                Assert.True(nudAmount.IsError);
+                Assert.Equal(System.Drawing.Color.LightPink, nudAmount.BackColor);
+            }
+        }
+
         private static void Judge(nudNumber nudBox, string sText)
         {
             nudBox.Text = sText;

@@ -61,6 +61,13 @@ Namespace Nebula
         End Sub
 
         <Fact>
+        Public Sub TimeDifference_IsTheWholeSpanInTheUnitPicked()
+            Dim yStart As New Date(2026, 1, 1)
+            Assert.Equal("120 mins", clsNebula.算時間差字串(yStart, yStart.AddHours(2)))
+            Assert.Equal("72 hrs", clsNebula.算時間差字串(yStart, yStart.AddDays(3)))
+        End Sub
+
+        <Fact>
         Public Sub ReportDate_IsTheCrystalDateLiteral()
             Assert.Equal("(2014, 5, 24)", clsNebula.翻為報告日期(New Date(2014, 5, 24)))
         End Sub
