@@ -8,8 +8,17 @@ Public Class NumberUpDown
 
     Sub New()
         InitializeComponent()
+        ' Mono lays the text box over the buttons unless it is in front of them.
+        Controls.OfType(Of TextBox).Single.BringToFront()
         Me.TextAlign = HorizontalAlignment.Right
         ThousandsSeparator = True
+    End Sub
+
+    ' Mono leaves ChangingText set when the new text equals the old, so the user's next edit
+    ' never reaches Value; .NET clears it after each update.
+    Protected Overrides Sub UpdateEditText()
+        MyBase.UpdateEditText()
+        ChangingText = False
     End Sub
 
     ''' <summary>

@@ -92,7 +92,8 @@ Namespace RalleTro
                 ' A disabled box is grey and a disallowed zero is now an error.
                 Assert.True(nudQuantity.IsError)
                 Assert.Equal(SystemColors.Control, nudQuantity.BackColor)
-                nudQuantity.Text = "12"
+                ' Typed: setting Text would bring it into range.
+                nudQuantity.Controls.OfType(Of TextBox).Single.Text = "12"
                 nudQuantity.Enabled = True
                 Assert.True(nudQuantity.IsOverflow)
                 Assert.True(nudQuantity.IsError)
@@ -102,6 +103,22 @@ Namespace RalleTro
                 nudQuantity.Enabled = True
                 Assert.True(nudQuantity.NotError)
                 Assert.Equal(SystemColors.Window, nudQuantity.BackColor)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub NumberUpDown_ShowsItsTextBesideTheButtonsAndTakesADigitTypedOverIt()
+            Using frmHost As New Form, nudDays As New NumberUpDown
+                frmHost.Controls.Add(nudDays)
+                frmHost.Show()
+                Dim txtEntry As TextBox = nudDays.Controls.OfType(Of TextBox).Single()
+                For Each ctlButtons As Control In nudDays.Controls
+                    Assert.True(ctlButtons Is txtEntry OrElse txtEntry.Right <= ctlButtons.Left)
+                Next
+                ' The user selects the 0 and types 7.
+                txtEntry.SelectAll()
+                txtEntry.SelectedText = "7"
+                Assert.Equal(7D, nudDays.Value)
             End Using
         End Sub
 
