@@ -47,7 +47,7 @@ Public Class shPaymentVoucher
     Inherits ReportClass
 
     Public Sub New()
-        MyBase.New("Payment Voucher", VoucherFrom, "Voucher.VoucherNo, Voucher.VoucherDate, Voucher.VoucherTo, Transact.TransactDescription, Transact.TransactDebit")
+        MyBase.New("Payment Voucher", VoucherFrom, "Voucher.VoucherNo, Voucher.VoucherDate, Voucher.VoucherTo, Voucher.VoucherAttention, Transact.TransactDescription, Transact.TransactDebit")
     End Sub
 End Class
 
@@ -55,6 +55,6 @@ Public Class shReceipt
     Inherits ReportClass
 
     Public Sub New()
-        MyBase.New("Receipt", VoucherFrom, "Voucher.VoucherNo, Voucher.VoucherDate, Voucher.VoucherTo, Transact.TransactDescription, Transact.TransactCredit")
+        MyBase.New("Receipt", VoucherFrom, "Voucher.VoucherNo, Voucher.VoucherDate, Voucher.VoucherTo, Voucher.VoucherAttention, Transact.TransactDescription, Transact.TransactCredit")
     End Sub
 End Class

@@ -62,6 +62,37 @@ Namespace Forms
             Assert.True(IsNumeric(sShown) AndAlso CDec(sShown) = mDebit + mCredit, sShown)
         End Sub
 
+        ''' <summary>A receipt for an individual (Voucher To is blank for a person) names the person on its sheet.</summary>
+        <Fact>
+        Public Sub Print_NamesTheReceiptsPerson()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Receipt Person ")
+            Dim iTransactID As Integer = NewTransact(FormRun.NewCompany(clsEagle, "Payer " & sName), 0, 1500)
+            clsEagle.增人物(0, 0, 0, sName, "", "", "", "", False, EagleClass.ePOP.NONE)
+            Dim sShown As String = ""
+            Using driver As New Global.VBTests.FirstRun.DialogDriver
+                driver.Handlers("frmVoucherSheet") = Sub(frmSheet)
+                                                         Global.VBTests.FirstRun.DialogDriver.Click(frmSheet, "btnPreview")
+                                                         Application.DoEvents()
+                                                         Dim grdRows As DataGridView = FormRun.Find(Of Global.RalleTro.ReportViewer)(frmSheet, "crvReportViewer").Controls.OfType(Of DataGridView)().Single()
+                                                         sShown = String.Join(" | ", grdRows.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue)))
+                                                         frmSheet.Close()
+                                                     End Sub
+                Using frm As frmVoucher = OpenVoucher(iTransactID)
+                    FormRun.Find(Of ComboBox)(frm, "fcbVoucherTo").SelectedValue = 0
+                    FormRun.Find(Of CheckBox)(frm, "chkIndividual").Checked = True
+                    FormRun.Find(Of ComboBox)(frm, "fcbFullName").SelectedValue = clsEagle.piPersonID
+                    FormRun.Click(frm, "btnAdd")
+                    frm.Close()
+                End Using
+                Using frm As frmVoucher = OpenVoucher(iTransactID)
+                    FormRun.Click(frm, "btnPrint")
+                    frm.Close()
+                End Using
+            End Using
+            Assert.Contains(sName, sShown)
+        End Sub
+
         ''' <summary>
         ''' A receipt from a company saved for an individual chosen under Receive from's entry of no company
         ''' (every person, here one not in charge at the payer).
