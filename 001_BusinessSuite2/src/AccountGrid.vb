@@ -330,6 +330,7 @@ Public Class AccountGrid
         ' vsFilterCompanyID is always set and opens the expression, and the other two are empty or
         ' start with " AND ". With no company chosen, rows whose CompanyID is null or 0 stay
         ' hidden because of " CompanyID >0 ".
+        If dvAccount.RowFilter = vsFilterCompanyID + vsFilterAccountTypeID + vsFilterAccountName AndAlso Me.DataSource Is dvAccount Then Exit Sub
         Me.DataSource = Nothing
         dvAccount.RowFilter = vsFilterCompanyID + vsFilterAccountTypeID + vsFilterAccountName
         Me.DataSource = dvAccount

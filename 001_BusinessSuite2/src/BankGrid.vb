@@ -358,6 +358,7 @@ Partial Public Class BankGrid
     Private Sub sbrViewBank()
         ' vsFilterFieldID is the only filter term without a leading " AND ", so it must stay
         ' non-empty. ViewByFieldID sets " FieldID >=0 " when asked for no field restriction.
+        If dvBank.RowFilter = Me.vsFilterFieldID & Me.vsFilterCountryID & Me.vsFilterStateID & Me.vsFilterCompanyNameBranch AndAlso Me.DataSource Is dvBank Then Exit Sub
         Me.DataSource = Nothing
         dvBank.RowFilter = Me.vsFilterFieldID _
                          & Me.vsFilterCountryID _

@@ -228,6 +228,7 @@ Partial Public Class BillPaymentGrid
     ''' starts with " AND ".
     ''' </summary>
     Private Sub sbrViewBillPayment()
+        If dvBillPayment.RowFilter = vsFilterBillInstID + vsFilterPaymentPeriod AndAlso Me.DataSource Is dvBillPayment Then Exit Sub
         Me.DataSource = Nothing
         dvBillPayment.RowFilter = vsFilterBillInstID + vsFilterPaymentPeriod
         Me.DataSource = dvBillPayment

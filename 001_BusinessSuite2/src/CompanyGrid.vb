@@ -373,6 +373,7 @@ Public Class CompanyGrid
         ' vsFilterFieldID always holds a condition and goes first; the other parts start with "
         ' AND " or are empty. This filters only the rows already loaded and does not query the
         ' database again.
+        If dvCompany.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch AndAlso Me.DataSource Is dvCompany Then Exit Sub
         Me.DataSource = Nothing
         dvCompany.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch
         Me.DataSource = dvCompany

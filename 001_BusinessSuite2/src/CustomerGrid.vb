@@ -339,6 +339,7 @@ Public Class CustomerGrid
 
         ' vsFilterFieldID is the only part without a leading " AND ". It is set in the constructor
         ' and ViewByFieldID never blanks it, so the expression always starts with a condition.
+        If dvCustomer.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch AndAlso DataSource Is dvCustomer Then Exit Sub
         DataSource = Nothing
         dvCustomer.RowFilter = vsFilterFieldID & _
                                 vsFilterCountryID & _

@@ -337,6 +337,7 @@ Public Class CustomerInvoiceGrid
 		' The in-memory filter follows the same pattern. vsFilterInvoiceInstID leads without AND
 		' and is always set, while the rest start with " AND " or are empty. This narrows rows
 		' already loaded and does not go back to the database.
+		If dvCustomerInvoice.RowFilter = vsFilterInvoiceInstID + vsFilterDeliveryInstID + vsFilterOrderInstID + vsFilterProductNameNo AndAlso Me.DataSource Is dvCustomerInvoice Then Exit Sub
 		Me.DataSource = Nothing
 		dvCustomerInvoice.RowFilter = vsFilterInvoiceInstID + vsFilterDeliveryInstID + vsFilterOrderInstID + vsFilterProductNameNo
 		Me.DataSource = dvCustomerInvoice

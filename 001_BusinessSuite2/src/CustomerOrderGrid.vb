@@ -336,6 +336,7 @@ Public Class CustomerOrderGrid
         ' The filter runs on rows already in memory and does not reach the database.
         ' vsFilterOrderInstID always leads without AND, and every other fragment starts with AND
         ' or is empty.
+        If dvCustomerOrder.RowFilter = vsFilterOrderInstID & vsFilterCategoryID & vsFilterProductNameNo & vsFilterOrderNo & vsFilterOfferInstID AndAlso Me.DataSource Is dvCustomerOrder Then Exit Sub
         Me.DataSource = Nothing
         dvCustomerOrder.RowFilter = vsFilterOrderInstID & vsFilterCategoryID _
         & vsFilterProductNameNo & vsFilterOrderNo & vsFilterOfferInstID

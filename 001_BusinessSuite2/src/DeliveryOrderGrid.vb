@@ -544,6 +544,7 @@ Public Class DeliveryOrderGrid
         ' Example: DeliveryInstID left at its default and ProductID 12 give "DeliveryInstID >0
         ' AND ProductID = 12". Unlike the Find criteria, this filters rows already loaded and
         ' takes effect at once, without a query.
+        If dvDeliveryOrder.RowFilter = vsFilterDeliveryInstID & vsFilterOrderInstID & vsFilterCategoryID & vsFilterProductID & vsFilterProductNameNo AndAlso Me.DataSource Is dvDeliveryOrder Then Exit Sub
         Me.DataSource = Nothing
         dvDeliveryOrder.RowFilter = vsFilterDeliveryInstID & _
                                     vsFilterOrderInstID & _

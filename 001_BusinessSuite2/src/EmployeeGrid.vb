@@ -420,6 +420,7 @@ Public Class EmployeeGrid
     ''' on.
     ''' </summary>
     Private Sub sbrViewEmployee()
+        If dvEmployeePosition.RowFilter = vsFilterEmployeeID & vsFilterCountryID & vsFilterEmployeeNo & vsFilterFullName AndAlso Me.DataSource Is dvEmployeePosition Then Exit Sub
         Me.DataSource = Nothing
         dvEmployeePosition.RowFilter = vsFilterEmployeeID & vsFilterCountryID _
                                      & vsFilterEmployeeNo & vsFilterFullName

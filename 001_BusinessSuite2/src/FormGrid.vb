@@ -182,6 +182,7 @@ Public Class FormGrid
     Private Sub sbrViewForm()
         ' vsFilterFormTypeID is never empty, so a name filter starting with AND always has a left
         ' side. For example: " FormTypeID = 3 AND FormName LIKE '%Inv%' ".
+        If dvForm.RowFilter = Me.vsFilterFormTypeID & Me.vsFilterFormName AndAlso Me.DataSource Is dvForm Then Exit Sub
         Me.DataSource = Nothing
         dvForm.RowFilter = Me.vsFilterFormTypeID & Me.vsFilterFormName
         Me.DataSource = dvForm

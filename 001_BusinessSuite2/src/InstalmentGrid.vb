@@ -363,6 +363,7 @@ Public Class InstalmentGrid
     Private Sub sbrViewInstalment()
         ' The InstalmentID part has no leading AND and must stay first. The description part is
         ' either empty or starts with " AND ".
+        If dvInstalment.RowFilter = vsFilterInstalmentID & vsFilterTransactDescription AndAlso Me.DataSource Is dvInstalment Then Exit Sub
         Me.DataSource = Nothing
         dvInstalment.RowFilter = vsFilterInstalmentID & _
             vsFilterTransactDescription

@@ -313,6 +313,7 @@ Public Class InvoiceCollectionGrid
     ''' vsFilterInvoiceInstID must come first because it is the only part without a leading AND.
     ''' </summary>
     Private Sub sbrViewInvoiceCollection()
+        If dvInvoiceCollection.RowFilter = vsFilterInvoiceInstID + vsFilterCollectionPeriod AndAlso DataSource Is dvInvoiceCollection Then Exit Sub
         DataSource = Nothing
         dvInvoiceCollection.RowFilter = vsFilterInvoiceInstID + vsFilterCollectionPeriod
         DataSource = dvInvoiceCollection

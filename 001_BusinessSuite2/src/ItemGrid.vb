@@ -237,6 +237,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
 
     Private Sub sbrViewItem()
         ' vsFilterCategoryID must stay non-empty because the name filters begin with " AND ".
+        If dvItem.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo AndAlso Me.DataSource Is dvItem Then Exit Sub
         Me.DataSource = Nothing
         dvItem.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo
         Me.DataSource = dvItem

@@ -256,6 +256,7 @@ Public Class MaterialBuyGrid
         ' vsFilterBuyInstID leads the expression without AND and must stay non-empty. The other
         ' View filters start with " AND " or are empty. These filters act on rows already loaded
         ' and need no new query.
+        If dvMaterialBuy.RowFilter = vsFilterBuyInstID & vsFilterSupplierID & vsFilterCategoryID & vsFilterMaterialNameNo AndAlso DataSource Is dvMaterialBuy Then Exit Sub
         DataSource = Nothing
         dvMaterialBuy.RowFilter = vsFilterBuyInstID & vsFilterSupplierID & vsFilterCategoryID & vsFilterMaterialNameNo
 

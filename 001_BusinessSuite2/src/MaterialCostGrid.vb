@@ -335,6 +335,7 @@ Partial Public Class MaterialCostGrid
         ' This filters rows already loaded on the client without querying again.
         ' vsFilterMaterialNameNo starts with AND, so vsFilterCategoryID must always hold a
         ' condition; the constructor and ViewByCategoryID make sure it does.
+        If dvMaterialCost.RowFilter = vsFilterCategoryID & vsFilterMaterialNameNo AndAlso Me.DataSource Is dvMaterialCost Then Exit Sub
         Me.DataSource = Nothing
         dvMaterialCost.RowFilter = vsFilterCategoryID & vsFilterMaterialNameNo
         Me.DataSource = dvMaterialCost

@@ -206,6 +206,7 @@ Partial Public Class MaterialGrid
         ' vsFilterCategoryID must come first because it has no leading AND, and the other view
         ' fragments all start with " AND ". This filters the already loaded rows only, without
         ' querying the database.
+        If dvMaterial.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconMaterial AndAlso Me.DataSource Is dvMaterial Then Exit Sub
         Me.DataSource = Nothing
         dvMaterial.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconMaterial
         Me.DataSource = dvMaterial

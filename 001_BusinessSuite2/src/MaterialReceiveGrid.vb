@@ -492,6 +492,7 @@ Partial Public Class MaterialReceiveGrid
     ''' </summary>
     Private Sub sbrViewMaterialReceive()
         'THis is used to Change View without going to database
+        If dvMaterialReceive.RowFilter = vsFilterReceiveInstID & vsFilterPurchaseInstID & vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo AndAlso Me.DataSource Is dvMaterialReceive Then Exit Sub
         Me.DataSource = Nothing
         dvMaterialReceive.RowFilter = vsFilterReceiveInstID & vsFilterPurchaseInstID _
             & vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo

@@ -304,6 +304,7 @@ Public Class OrganizationGrid
     Private Sub sbrViewOrganization()
         ' The FieldID clause always comes first and is never empty, because the other clauses
         ' begin with " AND ". FieldID 3 and CountryID 7 give "FieldID = 3 AND CountryID = 7".
+        If dvOrganization.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch AndAlso Me.DataSource Is dvOrganization Then Exit Sub
         Me.DataSource = Nothing
         dvOrganization.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterStateID & vsFilterCompanyNameBranch
         Me.DataSource = dvOrganization

@@ -276,6 +276,7 @@ Public Class PersonGrid
 
     Private Sub sbrViewPerson()
         ' Filters only the rows already loaded and does not query the database again.
+        If dvPerson.RowFilter = vsFilterPersonID & vsFilterCountryID & vsFilterFullName AndAlso Me.DataSource Is dvPerson Then Exit Sub
         Me.DataSource = Nothing
         dvPerson.RowFilter = vsFilterPersonID & vsFilterCountryID & vsFilterFullName
         Me.DataSource = dvPerson

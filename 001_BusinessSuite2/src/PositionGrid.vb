@@ -235,6 +235,7 @@ Partial Public Class PositionGrid
     End Sub
 
     Private Sub sbrViewPosition()
+        If dvPosition.RowFilter = vsFilterPositionID & vsFilterDepartmentID & vsFilterTitleID AndAlso Me.DataSource Is dvPosition Then Exit Sub
         Me.DataSource = Nothing
         dvPosition.RowFilter = vsFilterPositionID & vsFilterDepartmentID & vsFilterTitleID
         Me.DataSource = dvPosition

@@ -242,6 +242,7 @@ Public Class ProductGrid
     Private Sub sbrViewProduct()
         ' Filters the rows already loaded; the database is not queried again. The category part
         ' always comes first, so the expression never starts with AND.
+        If dvProduct.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconProduct AndAlso Me.DataSource Is dvProduct Then Exit Sub
         Me.DataSource = Nothing
         dvProduct.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconProduct
         Me.DataSource = dvProduct

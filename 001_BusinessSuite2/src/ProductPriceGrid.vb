@@ -354,6 +354,7 @@ Public Class ProductPriceGrid
     End Sub
 
     Private Sub sbrViewProductPrice()
+        If dvProductPrice.RowFilter = vsFilterCategoryID & vsFilterProductNameNo AndAlso Me.DataSource Is dvProductPrice Then Exit Sub
         Me.DataSource = Nothing
         dvProductPrice.RowFilter = vsFilterCategoryID & vsFilterProductNameNo
         Me.DataSource = dvProductPrice

@@ -295,6 +295,7 @@ Public Class ProductSaleGrid
     ''' or begin with " AND ".
     ''' </summary>
     Private Sub sbrViewProductSale()
+        If dvProductSale.RowFilter = vsFilterSaleInstID & vsFilterCustomerID & vsFilterCategoryID & vsFilterProductNameNo AndAlso Me.DataSource Is dvProductSale Then Exit Sub
         Me.DataSource = Nothing
         dvProductSale.RowFilter = vsFilterSaleInstID _
                                 & vsFilterCustomerID _

@@ -229,6 +229,7 @@ Partial Public Class ProductStoreGrid
         ' vsFilterCategoryID is the only fragment without a leading AND. It is always non-empty
         ' because the constructor and ViewByCategoryID both set it, so the " AND ..." fragments
         ' after it still form a valid expression.
+        If dvProductStore.RowFilter = vsFilterCategoryID & vsFilterProductID & vsFilterProductNameNo & vsFilterProductStoreReference AndAlso Me.DataSource Is dvProductStore Then Exit Sub
         Me.DataSource = Nothing
         dvProductStore.RowFilter = vsFilterCategoryID _
                                  & vsFilterProductID _

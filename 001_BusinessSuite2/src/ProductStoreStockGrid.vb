@@ -136,6 +136,7 @@ Public Class ProductStoreStockGrid
     Private Sub sbrViewProductStore()
         ' The category fragment has no leading AND and must stay first. The constructor gives it a
         ' default, so the expression stays valid before any ViewBy setter runs.
+        If dvProductStore.RowFilter = vsFilterCategoryID & vsFilterProductID & vsFilterProductNameNo & fsViewDisconProduct AndAlso Me.DataSource Is dvProductStore Then Exit Sub
         Me.DataSource = Nothing
         dvProductStore.RowFilter = vsFilterCategoryID & vsFilterProductID & vsFilterProductNameNo & fsViewDisconProduct
         Me.DataSource = dvProductStore

@@ -252,6 +252,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     ''' must lead because it has no AND.
     ''' </summary>
     Private Sub sbrViewPurchaseOrder()
+        If dvPurchaseOrder.RowFilter = vsFilterPurchaseInstID & vsFilterCategoryID & vsFilterMaterialNameNo & vsFilterPurchaseNo AndAlso Me.DataSource Is dvPurchaseOrder Then Exit Sub
         Me.DataSource = Nothing
         dvPurchaseOrder.RowFilter = vsFilterPurchaseInstID & vsFilterCategoryID & vsFilterMaterialNameNo & vsFilterPurchaseNo
         Me.DataSource = dvPurchaseOrder

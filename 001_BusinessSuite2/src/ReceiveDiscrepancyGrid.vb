@@ -387,6 +387,7 @@ Public Class ReceiveDiscrepancyGrid
         ' vsFilterDiscrepancyInstID leads and is never empty, so the other fragments begin with "
         ' AND " or are empty. This RowFilter works on rows already loaded, without a server query.
         ' It can only narrow what the last load fetched.
+        If dvReceiveDiscrepancy.RowFilter = vsFilterDiscrepancyInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID & vsFilterMaterialID AndAlso Me.DataSource Is dvReceiveDiscrepancy Then Exit Sub
         Me.DataSource = Nothing
         dvReceiveDiscrepancy.RowFilter = vsFilterDiscrepancyInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID & vsFilterMaterialID
         Me.DataSource = dvReceiveDiscrepancy

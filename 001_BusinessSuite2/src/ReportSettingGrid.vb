@@ -368,6 +368,7 @@ Public Class ReportSettingGrid
     End Sub
 
     Private Sub sbrViewPrintSetting()
+        If dvPrintSetting.RowFilter = vsFilterObjectType & vsFilterReportObject AndAlso DataSource Is dvPrintSetting Then Exit Sub
         DataSource = Nothing
         dvPrintSetting.RowFilter = vsFilterObjectType & vsFilterReportObject
         DataSource = dvPrintSetting

@@ -297,6 +297,7 @@ Public Class SoftwareRecordGrid
 
     Private Sub sbrViewSoftwareRecord()
         ' This filters only rows already loaded, with no database or file read.
+        If dvSoftwareRecord.RowFilter = vsFilterSoftwareVersion AndAlso Me.DataSource Is dvSoftwareRecord Then Exit Sub
         Me.DataSource = Nothing
         dvSoftwareRecord.RowFilter = vsFilterSoftwareVersion
         Me.DataSource = dvSoftwareRecord

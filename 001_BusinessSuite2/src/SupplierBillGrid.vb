@@ -289,6 +289,7 @@ Partial Public Class SupplierBillGrid
 		' The filter opens with vsFilterBillInstID, which is never empty, so the other fragments
 		' can begin with " AND". These filters act only on rows already loaded and apply at once.
 		' Find properties and SortBy take effect only at the next LoadSupplierBill.
+		If dvSupplierBill.RowFilter = vsFilterBillInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID & vsFilterMaterialID & vsFilterPaymentPeriod AndAlso Me.DataSource Is dvSupplierBill Then Exit Sub
 		Me.DataSource = Nothing
 		dvSupplierBill.RowFilter = vsFilterBillInstID & vsFilterReceiveInstID & vsFilterPurchaseInstID &
 		vsFilterMaterialID & vsFilterPaymentPeriod

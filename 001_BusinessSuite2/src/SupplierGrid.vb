@@ -284,6 +284,7 @@ Public Class SupplierGrid
 
     Private Sub sbrViewSupplier()
         ' Filters only the rows already loaded and does not query the database again.
+        If dvSupplier.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterCompanyNameBranch AndAlso Me.DataSource Is dvSupplier Then Exit Sub
         Me.DataSource = Nothing
         dvSupplier.RowFilter = vsFilterFieldID & vsFilterCountryID & vsFilterCompanyNameBranch
         Me.DataSource = dvSupplier

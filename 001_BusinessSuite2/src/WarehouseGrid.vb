@@ -196,6 +196,7 @@ Public Class WarehouseGrid
 
     Private Sub sbrViewWarehouse()
         ' Filters run on the loaded rows only, with no database round trip.
+        If dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & vsFilterWarehouseReference AndAlso Me.DataSource Is dvWarehouse Then Exit Sub
         Me.DataSource = Nothing
         dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & vsFilterWarehouseReference
         Me.DataSource = dvWarehouse

@@ -170,6 +170,7 @@ Public Class WarehouseStockGrid
     Private Sub sbrViewWarehouse()
         ' The same rule applies here: vsFilterCategoryID is always set and has no AND, and every
         ' later part starts with AND.
+        If dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & fsViewDisconMaterial AndAlso DataSource Is dvWarehouse Then Exit Sub
         DataSource = Nothing
         dvWarehouse.RowFilter = vsFilterCategoryID & vsFilterMaterialID & vsFilterMaterialNameNo & fsViewDisconMaterial
         DataSource = dvWarehouse

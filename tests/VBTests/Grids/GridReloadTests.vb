@@ -74,5 +74,30 @@ Namespace Grids
                 End Using
             End Using
         End Sub
+
+        ''' <summary>Query ▸ Supplier Query re-applies its view on every cell change; a view that leaves the filter as it is leaves the grid on its row.</summary>
+        <Fact>
+        Public Sub SupplierQuery_FollowsAClickOnTheSecondRowAndTheDownKey()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Query ")
+            For Each sSupplier As String In {" A", " B", " C"}
+                FormRun.NewSupplier(clsEagle, sName & sSupplier)
+            Next
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Using frm As frmSupplierQuery = FormRun.Open(Of frmSupplierQuery)()
+                    Dim grdSupplier As SupplierGrid = FormRun.Find(Of SupplierGrid)(frm, "grdSupplier")
+                    FormRun.Find(Of TextBox)(frm, "txtSearchSupplierNameBranch").Text = sName
+                    Application.DoEvents()
+                    ClickRow(grdSupplier, 1)
+                    Assert.Equal(1, grdSupplier.CurrentRowIndex)
+                    Assert.Contains(sName & " B", grdSupplier.CaptionText)
+                    GetType(Control).GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grdSupplier, {Keys.Down})
+                    Application.DoEvents()
+                    Assert.Equal(2, grdSupplier.CurrentRowIndex)
+                    frm.Close()
+                End Using
+            End Using
+        End Sub
     End Class
 End Namespace
