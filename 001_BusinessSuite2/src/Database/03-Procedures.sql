@@ -128,6 +128,8 @@ BEGIN
         ReceiveQuantity, ReceiveNote, ShipToStock, ToDebit, ToReturn, ToDispose, ToReplace, BillDone, DiscrepancyClear)
     VALUES (@ReceiveID, @ReceiveInstID, @PurchaseID, @DiscrepancyInstID, 0, 0, 0,
         @ReceiveQuantity, @ReceiveNote, @ShipToStock, @ToDebit, @ToReturn, @ToDispose, @ToReplace, 0, 0)
+    -- An excess to return or dispose is never owed to the supplier: written billed, as its settling rows are.
+    UPDATE MaterialReceive SET BillDone = 1 WHERE ReceiveID = @ReceiveID AND (ToReturn = 1 OR ToDispose = 1)
     UPDATE MaterialReceiveInstruction SET InstDiscrepancy = 1 WHERE ReceiveInstID = @ReceiveInstID
     RETURN 0
 END
@@ -160,6 +162,7 @@ BEGIN
     IF EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID = @DiscrepancyInstID AND ReceiveInstID = @ReceiveInstID
                AND PurchaseID = @PurchaseID AND (ReturnInstID <> 0 OR DisposeInstID <> 0 OR ReplaceInstID <> 0))
         RETURN -103
+    UPDATE MaterialReceive SET BillDone = 0 WHERE ReceiveID = @ReceiveID AND (ToReturn = 1 OR ToDispose = 1)
     UPDATE MaterialReceive
     SET ReceiveInstID = @ReceiveInstID,
         PurchaseID = @PurchaseID,
@@ -170,6 +173,7 @@ BEGIN
         ToDebit = @ToDebit,
         ToReplace = @ToReplace
     WHERE ReceiveID = @ReceiveID
+    UPDATE MaterialReceive SET BillDone = 1 WHERE ReceiveID = @ReceiveID AND (ToReturn = 1 OR ToDispose = 1)
     RETURN 0
 END
 GO
@@ -235,8 +239,8 @@ GO
 -- reach those of dispose, return, replace and debit note.
 -- A settling row (dispose / return / replace) is a MaterialReceive row carrying the instruction's ID next to the
 -- DiscrepancyInstID, ReceiveInstID and PurchaseID of the discrepancy line it settles; its quantity counts against
--- that line's quantity (either sign). Goods returned or disposed are not billed: their rows are written BillDone = 1,
--- as a debited line's row is, so Supplier Bill's Add By PO / By DO leaves them out.
+-- that line's quantity (either sign). Goods returned or disposed are not billed: their rows, and the excess line they
+-- settle, are written BillDone = 1, as a debited line's row is, so Supplier Bill's Add By PO / By DO leaves them out.
 
 CREATE PROCEDURE MaterialReceive_CalculateDiscrepancyClear
     @DiscrepancyInstID int,

@@ -192,7 +192,8 @@ Namespace Forms
                 End Using
                 Assert.Empty(driver.Messages)
                 Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM SupplierBill WHERE ReceiveID = " & iReceiveID)))
-                Assert.Equal(0, CInt(FormRun.Scalar("SELECT count(*) FROM SupplierBill b INNER JOIN MaterialReceive m ON m.ReceiveID = b.ReceiveID WHERE m.DisposeInstID > 0 AND m.PurchaseID = " & iPurchaseID)))
+                ' Neither the excess disposed nor its disposal is owed: the bill is the receipt's 10 at 4.00.
+                Assert.Equal(40D, CDec(FormRun.Scalar("SELECT sum(b.BillDiscountSum) FROM SupplierBill b INNER JOIN MaterialReceive m ON m.ReceiveID = b.ReceiveID WHERE m.PurchaseID = " & iPurchaseID)))
             End Using
         End Sub
 
