@@ -473,8 +473,10 @@ Partial Public Class frmChequePrinter
     End Sub
 
     Private Sub dfbDateFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dfbDateFormat.SelectedIndexChanged
-        ' Only dteDate follows the chosen format. dteToRemitDate keeps FORMAT_DATE.
-        dteDate.CustomFormat = dfbDateFormat.psDateFormat
+        ' Only dteDate follows the chosen format. dteToRemitDate keeps FORMAT_DATE. An empty
+        ' pattern falls back to the current culture's short date.
+        If dfbDateFormat.psDateFormat = "" Then dteDate.CustomFormat = Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern Else _
+            dteDate.CustomFormat = dfbDateFormat.psDateFormat
     End Sub
 
     Private Sub tbcCheque_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcCheque.SelectedIndexChanged
@@ -502,6 +504,7 @@ Partial Public Class frmChequePrinter
     End Sub
 
     Private Sub radGroup_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    radAll.CheckedChanged, radBankNameBranch.CheckedChanged, radOrganizationNameBranch.CheckedChanged, radUnspecified.CheckedChanged, _
     radSupplierNameBranch.CheckedChanged, radCustomerNameBranch.CheckedChanged, radAccountNameNo.CheckedChanged, _
     chkDiscontinued.CheckedChanged, chkAllOrganization.CheckedChanged
 
