@@ -410,10 +410,15 @@ Partial Public Class EagleClass
 
             Case eTable.INCHARGE
                 sTableName = "Incharge"
-                selEagle = " * FROM Incharge WHERE PersonID=" & i1stID.ToString & _
+                If i1stID = 0 Then
+                    selEagle = " * FROM Incharge WHERE InchargeID=" & iLeadID.ToString
+                Else
+                    selEagle = " * FROM Incharge WHERE InchargeID<>" & iLeadID.ToString & _
+                            " AND PersonID=" & i1stID.ToString & _
                             " AND CompanyID=" & i2ndID.ToString & _
                             " AND DepartmentID=" & i3rdID.ToString & _
                             " AND TitleID=" & i4thID.ToString
+                End If
 
             Case eTable.JOBPOSITION
                 sTableName = "JobPosition"

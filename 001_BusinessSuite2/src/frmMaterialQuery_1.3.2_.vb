@@ -123,10 +123,11 @@ Public Class frmMaterialQuery
         ' photo.
         gBlankImage = fxReadPictureBoxToImage(Me.picItemPhoto)
         With Me.grdMaterial
-            ' The first load shows only current materials, matching the unchecked Discontinued
-            ' box.
-            .FindByDisconMaterial = MaterialGrid.eBoolean.No
+            ' Every material is loaded, so the Discontinued box can list the discontinued ones; the
+            ' first view shows only current materials, matching the unchecked box.
+            .FindByDisconMaterial = MaterialGrid.eBoolean.None
             .LoadMaterial()
+            .ViewByDisconMaterial = MaterialGrid.eBoolean.No
         End With
         ' Set only after the first LoadMaterial, so cell changes raised while the grid fills do
         ' not refresh the detail panel.

@@ -123,10 +123,11 @@ Public Class frmProductQuery
         gBlankImage = Me.fxReadPictureBoxToImage(Me.picItemPhoto)
 
         With Me.grdProduct
-            ' The first load lists only non-discontinued products, which matches the checkbox
-            ' starting unchecked.
-            .FindByDisconProduct = ProductGrid.eBoolean.No
+            ' Every product is loaded, so the checkbox can list the discontinued ones; the first
+            ' view lists only non-discontinued products, matching the checkbox starting unchecked.
+            .FindByDisconProduct = ProductGrid.eBoolean.None
             .LoadProduct()
+            .ViewByDisconProduct = ProductGrid.eBoolean.No
         End With
 
         ' Set only after the first load. Until then, CurrentCellChanged raised while the grid

@@ -206,6 +206,8 @@ Public Class frmUnit
                 .LoadDataSet()
                 .SelectedValue = clsEagle.piUnitID
             End With
+            iUnitID = clsEagle.piUnitID
+            bUnitUsed = False
             bDataChanged = False
             sbrDataGuard()
             sbrVariable()

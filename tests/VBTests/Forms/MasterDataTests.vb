@@ -1,0 +1,70 @@
+Imports BusinessSuite2
+
+Namespace Forms
+
+    ''' <summary>
+    ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added; Material and
+    ''' Product Query list a discontinued item under Discontinued only.
+    ''' </summary>
+    <Collection("BusinessSuite2")>
+    Public Class MasterDataTests
+
+        <Fact>
+        Public Sub InCharge_CorrectsTheNoteAlone()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("N")
+            Dim iCompanyID As Integer = FormRun.NewCompany(clsEagle, sName)
+            clsEagle.增人物(0, 0, 0, sName, sName, "", sName, "", False, EagleClass.ePOP.NONE)
+            clsEagle.增負責(clsEagle.piPersonID, iCompanyID, 0, 0, "", EagleClass.ePOP.NONE)
+            Dim frm As New frmIncharge
+            FormRun.SetField(frm, "riCompanyID", iCompanyID)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                frm.Show()
+                Application.DoEvents()
+                FormRun.Find(Of TextBox)(frm, "txtInchargeNote").Text = "buyer"
+                FormRun.Click(frm, "btnCorrect")
+                frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
+            Assert.Equal("buyer", FormRun.Scalar("SELECT InchargeNote FROM Incharge WHERE InchargeID = " & clsEagle.piInchargeID))
+        End Sub
+
+        <Fact>
+        Public Sub Unit_CorrectRightAfterAdd_RenamesTheNewUnit()
+            FormRun.Eagle()
+            Dim sSign As String = Global.VBTests.BusinessSuite2.Db.Unique("B")
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmUnit = FormRun.Open(Of frmUnit)()
+                FormRun.Find(Of ComboBox)(frm, "fcbUnitSign").Text = sSign
+                FormRun.Find(Of TextBox)(frm, "txtUnitName").Text = "Box of 100"
+                FormRun.Click(frm, "btnAdd")
+                FormRun.Find(Of TextBox)(frm, "txtUnitName").Text = "Box (100 pcs)"
+                FormRun.Click(frm, "btnCorrect")
+                frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
+            Assert.Equal("Box (100 pcs)", FormRun.Scalar("SELECT UnitName FROM Unit WHERE UnitSign = N'" & sSign & "'"))
+        End Sub
+
+        <Theory>
+        <InlineData("Material")>
+        <InlineData("Product")>
+        Public Sub Query_ListsTheDiscontinuedUnderDiscontinuedOnly(ByVal sKind As String)
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            ' An organization of its own: the query lists only this item.
+            mdiBusinessSuite2.ORGANIZATION_ID = 24
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", Global.VBTests.BusinessSuite2.Db.Unique("Old "), "P1", False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+            If sKind = "Material" Then clsEagle.增材料(clsEagle.piItemID, 24, 0, "", True, EagleClass.ePOP.NONE)
+            If sKind = "Product" Then clsEagle.增產品(clsEagle.piItemID, 24, 0, "", True, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+
+            Using frm As Form = CType(Activator.CreateInstance(GetType(frmProductQuery).Assembly.GetType("BusinessSuite2.frm" & sKind & "Query")), Form)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal(0, FormRun.Find(Of DataGrid)(frm, "grd" & sKind).VisibleRowCount)
+                FormRun.Find(Of CheckBox)(frm, "chkDiscon" & sKind).Checked = True
+                Assert.Equal(1, FormRun.Find(Of DataGrid)(frm, "grd" & sKind).VisibleRowCount)
+                frm.Close()
+            End Using
+        End Sub
+    End Class
+End Namespace
