@@ -1449,7 +1449,7 @@ namespace Eagle2CSClass
         }
 
         /// <summary>
-        /// Also keyed by NVar.ORGANIZATION_ID, not by the parameter.
+        /// Keyed by NVar.ORGANIZATION_ID, not by the parameter.
         /// </summary>
         public static string 取翻譯_標準(int ORGANIZATION_ID, string sControlName)
         {
