@@ -32,23 +32,22 @@ Namespace Forms
             Return frm
         End Function
 
-        <Theory>
-        <InlineData(250, 0, "Payment Voucher")>
-        <InlineData(0, 1500, "Receipt")>
-        Public Sub Print_ShowsTheVouchersAmount(ByVal mDebit As Decimal, ByVal mCredit As Decimal, ByVal sType As String)
-            Dim clsEagle As EagleClass = FormRun.Eagle()
-            Dim iTransactID As Integer = NewTransact(FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Payee ")), mDebit, mCredit)
-            Dim sShown As String = ""
+        ''' <summary>
+        ''' Adds the transaction's voucher (after fill, if any, sets the form), then prints it and previews the sheet;
+        ''' returns the cells of each row shown.
+        ''' </summary>
+        Private Shared Function AddAndPreview(ByVal iTransactID As Integer, ByVal fill As Action(Of frmVoucher)) As List(Of String())
+            Dim lstRows As New List(Of String())
             Using driver As New Global.VBTests.FirstRun.DialogDriver
                 driver.Handlers("frmVoucherSheet") = Sub(frmSheet)
                                                          Global.VBTests.FirstRun.DialogDriver.Click(frmSheet, "btnPreview")
                                                          Application.DoEvents()
-                                                         Dim crvViewer As Control = FormRun.Find(Of Global.RalleTro.ReportViewer)(frmSheet, "crvReportViewer")
-                                                         Dim grdRows As DataGridView = crvViewer.Controls.OfType(Of DataGridView)().Single()
-                                                         sShown = String.Join(" | ", grdRows.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(r.Cells.Count - 1).FormattedValue)))
+                                                         Dim grdRows As DataGridView = FormRun.Find(Of Global.RalleTro.ReportViewer)(frmSheet, "crvReportViewer").Controls.OfType(Of DataGridView)().Single()
+                                                         lstRows.AddRange(grdRows.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue)).ToArray()))
                                                          frmSheet.Close()
                                                      End Sub
                 Using frm As frmVoucher = OpenVoucher(iTransactID)
+                    If fill IsNot Nothing Then fill(frm)
                     FormRun.Click(frm, "btnAdd")
                     frm.Close()
                 End Using
@@ -58,6 +57,16 @@ Namespace Forms
                 End Using
                 Assert.True(driver.Opened.Contains("frmVoucherSheet"), String.Join(" | ", driver.Messages))
             End Using
+            Return lstRows
+        End Function
+
+        <Theory>
+        <InlineData(250, 0, "Payment Voucher")>
+        <InlineData(0, 1500, "Receipt")>
+        Public Sub Print_ShowsTheVouchersAmount(ByVal mDebit As Decimal, ByVal mCredit As Decimal, ByVal sType As String)
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim iTransactID As Integer = NewTransact(FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Payee ")), mDebit, mCredit)
+            Dim sShown As String = String.Join(" | ", AddAndPreview(iTransactID, Nothing).Select(Function(r) r.Last()))
             Assert.Equal(sType = "Receipt", CBool(FormRun.Scalar("SELECT IsReceipt FROM Voucher WHERE TransactID = " & iTransactID)))
             Assert.True(IsNumeric(sShown) AndAlso CDec(sShown) = mDebit + mCredit, sShown)
         End Sub
@@ -69,27 +78,11 @@ Namespace Forms
             Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Receipt Person ")
             Dim iTransactID As Integer = NewTransact(FormRun.NewCompany(clsEagle, "Payer " & sName), 0, 1500)
             clsEagle.增人物(0, 0, 0, sName, "", "", "", "", False, EagleClass.ePOP.NONE)
-            Dim sShown As String = ""
-            Using driver As New Global.VBTests.FirstRun.DialogDriver
-                driver.Handlers("frmVoucherSheet") = Sub(frmSheet)
-                                                         Global.VBTests.FirstRun.DialogDriver.Click(frmSheet, "btnPreview")
-                                                         Application.DoEvents()
-                                                         Dim grdRows As DataGridView = FormRun.Find(Of Global.RalleTro.ReportViewer)(frmSheet, "crvReportViewer").Controls.OfType(Of DataGridView)().Single()
-                                                         sShown = String.Join(" | ", grdRows.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue)))
-                                                         frmSheet.Close()
-                                                     End Sub
-                Using frm As frmVoucher = OpenVoucher(iTransactID)
-                    FormRun.Find(Of ComboBox)(frm, "fcbVoucherTo").SelectedValue = 0
-                    FormRun.Find(Of CheckBox)(frm, "chkIndividual").Checked = True
-                    FormRun.Find(Of ComboBox)(frm, "fcbFullName").SelectedValue = clsEagle.piPersonID
-                    FormRun.Click(frm, "btnAdd")
-                    frm.Close()
-                End Using
-                Using frm As frmVoucher = OpenVoucher(iTransactID)
-                    FormRun.Click(frm, "btnPrint")
-                    frm.Close()
-                End Using
-            End Using
+            Dim sShown As String = String.Join(" | ", AddAndPreview(iTransactID, Sub(frm)
+                                                                                    FormRun.Find(Of ComboBox)(frm, "fcbVoucherTo").SelectedValue = 0
+                                                                                    FormRun.Find(Of CheckBox)(frm, "chkIndividual").Checked = True
+                                                                                    FormRun.Find(Of ComboBox)(frm, "fcbFullName").SelectedValue = clsEagle.piPersonID
+                                                                                End Sub)(0))
             Assert.Contains(sName, sShown)
         End Sub
 
