@@ -1439,7 +1439,7 @@ namespace Eagle2CSClass
 
             if (!string.IsNullOrWhiteSpace(sControlName))
             {
-                EVar.selQuery = "DELETE FROM Translate WHERE ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' AND OrganizationID=" + NVar.ORGANIZATION_ID.ToString();
+                EVar.selQuery = "DELETE FROM Translate WHERE ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' AND OrganizationID=" + ORGANIZATION_ID.ToString();
 
                 NSQL.寫(EVar.selQuery, EVar.sPopTitle, ePopMessage);
             }
@@ -1448,14 +1448,11 @@ namespace Eagle2CSClass
             }
         }
 
-        /// <summary>
-        /// Keyed by NVar.ORGANIZATION_ID, not by the parameter.
-        /// </summary>
         public static string 取翻譯_標準(int ORGANIZATION_ID, string sControlName)
         {
             EVar.sPopTitle = "Get Default Translation";
 
-            EVar.selQuery = "SELECT DefaultText FROM Translate WHERE OrganizationID=" + NVar.ORGANIZATION_ID.ToString() + " AND ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' ";
+            EVar.selQuery = "SELECT DefaultText FROM Translate WHERE OrganizationID=" + ORGANIZATION_ID.ToString() + " AND ControlName=" + NVar.SQL_N + sControlName.Replace("'", "''").Trim() + "' ";
 
             return NSQL.取字串(EVar.selQuery, 譯句子(EVar.sPopTitle));
         }

@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Windows.Forms;
 using System.ComponentModel;
 using System.Drawing;
@@ -25,7 +26,17 @@ namespace ObvoVikControl
         public nudNumber()
         {
             InitializeComponent();
+            // Mono lays the text box over the buttons unless it is in front of them.
+            this.Controls.OfType<TextBox>().Single().BringToFront();
             this.TextAlign = HorizontalAlignment.Right;   //Actual instruction to right align number
+        }
+
+        // Mono leaves ChangingText set when the new text equals the old, so the user's next edit
+        // never reaches Value; .NET clears it after each update.
+        protected override void UpdateEditText()
+        {
+            base.UpdateEditText();
+            ChangingText = false;
         }
         #endregion
 

@@ -128,13 +128,13 @@ Partial Public Class NebulaClass
             Case eTimeUnit.MicroSecond
                 Return (tickEnd - tickStart).Ticks / 10
             Case eTimeUnit.MilliSecond
-                Return (tickEnd - tickStart).Milliseconds
+                Return (tickEnd - tickStart).Ticks \ TimeSpan.TicksPerMillisecond
             Case eTimeUnit.Second
-                Return (tickEnd - tickStart).Seconds
+                Return (tickEnd - tickStart).Ticks \ TimeSpan.TicksPerSecond
             Case eTimeUnit.Minute
-                Return (tickEnd - tickStart).Minutes
+                Return (tickEnd - tickStart).Ticks \ TimeSpan.TicksPerMinute
             Case eTimeUnit.Hour
-                Return (tickEnd - tickStart).Hours
+                Return (tickEnd - tickStart).Ticks \ TimeSpan.TicksPerHour
             Case eTimeUnit.Day
                 Return (tickEnd - tickStart).Days
             Case Else
@@ -150,13 +150,13 @@ Partial Public Class NebulaClass
             Case eTimeUnit.MicroSecond
                 Return Format(CLng((tickEnd - tickStart).Ticks / 10), "n" & iDecimalPoint.ToString) & " μs"
             Case eTimeUnit.MilliSecond
-                Return Format((tickEnd - tickStart).Milliseconds, "n" & iDecimalPoint.ToString) & " ms"
+                Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerMillisecond, "n" & iDecimalPoint.ToString) & " ms"
             Case eTimeUnit.Second
-                Return Format((tickEnd - tickStart).Seconds, "n" & iDecimalPoint.ToString) & " sec"
+                Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerSecond, "n" & iDecimalPoint.ToString) & " sec"
             Case eTimeUnit.Minute
-                Return Format((tickEnd - tickStart).Minutes, "n" & iDecimalPoint.ToString) & " mins"
+                Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerMinute, "n" & iDecimalPoint.ToString) & " mins"
             Case eTimeUnit.Hour
-                Return Format((tickEnd - tickStart).Hours, "n" & iDecimalPoint.ToString) & " hrs"
+                Return Format((tickEnd - tickStart).Ticks \ TimeSpan.TicksPerHour, "n" & iDecimalPoint.ToString) & " hrs"
             Case eTimeUnit.Day
                 Return Format((tickEnd - tickStart).Days, "n" & iDecimalPoint.ToString) & " days"
             Case Else

@@ -94,6 +94,10 @@ namespace CSharpTests.Eagle2CSClass
             Assert.False(NVar.DATA_READ);
             ESystem.讀翻譯(NVar.ORGANIZATION_ID + 1, sControlName);
             Assert.Equal("Conditions", EVar.psUserText);
+            Assert.Equal("Terms", ESystem.取翻譯_標準(NVar.ORGANIZATION_ID + 1, sControlName));
+            ESystem.刪翻譯(NVar.ORGANIZATION_ID + 1, sControlName);
+            ESystem.讀翻譯(NVar.ORGANIZATION_ID + 1, sControlName);
+            Assert.False(NVar.DATA_READ);
         }
 
         [Fact]

@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using CalvaFen;
 using ObvoVikControl;
@@ -94,9 +95,31 @@ namespace CSharpTests.ObvoVikControl
             }
         }
 
+        [Fact]
+        public void NumberBox_ShowsItsTextBesideTheButtonsAndTakesAKeyTypedOverAnEntry()
+        {
+            using (Form frmHost = new Form())
+            using (nudNumber nudAmount = new nudNumber())
+            {
+                nudAmount.DecimalPlaces = 2;
+                frmHost.Controls.Add(nudAmount);
+                frmHost.Show();
+                TextBox txtEntry = nudAmount.Controls.OfType<TextBox>().Single();
+                foreach (Control ctlButtons in nudAmount.Controls)
+                    Assert.True(ctlButtons == txtEntry || txtEntry.Right <= ctlButtons.Left);
+                // The user types 7.25 and leaves, comes back and types 0 over it.
+                txtEntry.Text = "7.25";
+                Assert.Equal(7.25m, nudAmount.Value);
+                txtEntry.SelectAll();
+                txtEntry.SelectedText = "0";
+                Assert.Equal(0m, nudAmount.Value);
+            }
+        }
+
         private static void Judge(nudNumber nudBox, string sText)
         {
-            nudBox.Text = sText;
+            // Typed: setting Text would bring it into range.
+            nudBox.Controls.OfType<TextBox>().Single().Text = sText;
             nudBox.Enabled = false;
             nudBox.Enabled = true;
         }

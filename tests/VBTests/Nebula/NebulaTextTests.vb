@@ -65,6 +65,16 @@ Namespace Nebula
             Dim yStart As New Date(2026, 1, 1)
             Assert.Equal("120 mins", clsNebula.算時間差字串(yStart, yStart.AddHours(2)))
             Assert.Equal("72 hrs", clsNebula.算時間差字串(yStart, yStart.AddDays(3)))
+            ' A unit given takes the whole span in it too: 26 h 30 min.
+            Dim yEnd As Date = yStart.AddMinutes(1590)
+            Assert.Equal(26L, clsNebula.算時間差(yStart, yEnd, NebulaClass.eTimeUnit.Hour))
+            Assert.Equal(1590L, clsNebula.算時間差(yStart, yEnd, NebulaClass.eTimeUnit.Minute))
+            Assert.Equal(95400L, clsNebula.算時間差(yStart, yEnd, NebulaClass.eTimeUnit.Second))
+            Assert.Equal(95400000L, clsNebula.算時間差(yStart, yEnd, NebulaClass.eTimeUnit.MilliSecond))
+            Assert.Equal("26 hrs", clsNebula.算時間差字串(yStart, yEnd, 0, NebulaClass.eTimeUnit.Hour))
+            Assert.Equal("1,590 mins", clsNebula.算時間差字串(yStart, yEnd, 0, NebulaClass.eTimeUnit.Minute))
+            Assert.Equal("95,400 sec", clsNebula.算時間差字串(yStart, yEnd, 0, NebulaClass.eTimeUnit.Second))
+            Assert.Equal("95,400,000 ms", clsNebula.算時間差字串(yStart, yEnd, 0, NebulaClass.eTimeUnit.MilliSecond))
         End Sub
 
         <Fact>
