@@ -579,6 +579,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        Dim iPriorCompanyID As Integer = iCompanyID ' put back if the Add is refused: 增公司 hands back an existing company's ID
         With clsEagle
             ' A discontinued company or person from the grid or an import cannot become a new
             ' customer.
@@ -630,6 +631,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                         sbrDataGuard()
                         sbrVariable()
                         dcbCustomerName.Focus()
+                    Else : iCompanyID = iPriorCompanyID
                     End If
                 Else
                     MsgBox(.譯句子("Error during writing to database, new Customer adding aborted!"))

@@ -472,6 +472,7 @@ Public Class frmMaterial
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        Dim iPriorItemID As Integer = iItemID ' put back if the Add is refused: 增項目 hands back an existing item's ID
         With clsEagle
             ' A discontinued item found by the name and number lookup cannot be added again.
             If Not bDisconItem Then
@@ -535,6 +536,7 @@ Public Class frmMaterial
                             Call sbrVariable()
                             dcbMaterialName.Focus()
                         End If
+                    Else : iItemID = iPriorItemID
                     End If
                 Else
                     MsgBox(.譯句子("Error during writing to database, new Material adding aborted!"))

@@ -524,6 +524,7 @@ Public Class frmProduct
     ''' item is discontinued.
     ''' </summary>
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+      Dim iPriorItemID As Integer = Me.iItemID ' put back if the Add is refused: 增項目 hands back an existing item's ID
       With clsEagle
          If Not Me.bDisconItem Then
             ' The typed category is created or selected before any item write, so SelectedValue
@@ -577,6 +578,7 @@ Public Class frmProduct
                      Me.sbrVariable()
                      Me.dcbProductName.Focus()
                   End If
+               Else : Me.iItemID = iPriorItemID
                End If
             Else
                MsgBox(.譯句子("Error during writing to database, new Product adding aborted!"))

@@ -591,6 +591,7 @@ Partial Public Class frmSupplier
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
+        Dim iPriorCompanyID As Integer = iCompanyID ' put back if the Add is refused: 增公司 hands back an existing company's ID
         With clsEagle
             ' Adding is refused when the picked or imported company or person is discontinued.
             If Not bDisconCompanyPerson Then
@@ -636,6 +637,7 @@ Partial Public Class frmSupplier
                         sbrDataGuard()
                         sbrVariable()
                         dcbSupplierName.Focus()
+                    Else : iCompanyID = iPriorCompanyID
                     End If
                 Else
                     MsgBox(clsEagle.譯句子("Error during writing to database, new Supplier adding aborted!"))

@@ -4,7 +4,8 @@ Namespace Forms
 
     ''' <summary>
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added; Material and
-    ''' Product Query list a discontinued item under Discontinued only.
+    ''' Product Query list a discontinued item under Discontinued only; an editor's Add after one refused as a
+    ''' duplicate adds a new record.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -65,6 +66,34 @@ Namespace Forms
                 Assert.Equal(1, FormRun.Find(Of DataGrid)(frm, "grd" & sKind).VisibleRowCount)
                 frm.Close()
             End Using
+        End Sub
+
+        ''' <summary>Customer (and Supplier) keep the company 增公司 hands back, Material (and Product) the item 增項目 does.</summary>
+        <Theory>
+        <InlineData("Customer", "txtPlace", "Company")>
+        <InlineData("Material", "dcbMaterialNo", "Item")>
+        Public Sub Add_AfterOneRefusedAsDuplicate_AddsANewRecord(ByVal sKind As String, ByVal sRequired As String, ByVal sBase As String)
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sOld As String = Global.VBTests.BusinessSuite2.Db.Unique("Omega "), sNew As String = Global.VBTests.BusinessSuite2.Db.Unique("Tau ")
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = CType(Activator.CreateInstance(GetType(frmCustomer).Assembly.GetType("BusinessSuite2.frm" & sKind)), Form)
+                frm.Show()
+                Application.DoEvents()
+                FormRun.Click(frm, "btnNext")
+                ' Made after the form loaded its name lists, so the typed name picks nothing from them.
+                If sKind = "Customer" Then clsEagle.增客戶(FormRun.NewCompany(clsEagle, sOld), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+                If sKind = "Material" Then clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sOld, "P1", False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+                If sKind = "Material" Then clsEagle.增材料(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+                FormRun.Find(Of Control)(frm, sRequired).Text = "P1"
+                ' Refused as a duplicate, then added under a new name.
+                For Each sName As String In {sOld, sNew}
+                    FormRun.Find(Of ComboBox)(frm, "dcb" & sKind & "Name").Text = sName
+                    FormRun.Click(frm, "btnAdd")
+                Next
+                frm.Close()
+            End Using
+            For Each sName As String In {sOld, sNew}
+                Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM " & sKind & " r JOIN " & sBase & " b ON b." & sBase & "ID = r." & sBase & "ID WHERE b." & sBase & "Name = N'" & sName & "'")))
+            Next
         End Sub
     End Class
 End Namespace
