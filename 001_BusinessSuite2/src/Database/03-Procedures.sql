@@ -154,6 +154,8 @@ BEGIN
         RETURN -108
     IF EXISTS (SELECT * FROM MaterialReceive WHERE ReceiveID = @ReceiveID AND DiscrepancyClear = 1)
         RETURN -108
+    IF EXISTS (SELECT * FROM SupplierBill WHERE ReceiveID = @ReceiveID)
+        RETURN -108
     IF @ReceiveQuantity IS NULL OR @ReceiveQuantity = 0
         RETURN -106
     IF EXISTS (SELECT * FROM MaterialReceive WHERE ReceiveID <> @ReceiveID AND DiscrepancyInstID = @DiscrepancyInstID

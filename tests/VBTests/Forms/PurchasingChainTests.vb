@@ -197,6 +197,25 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub Correct_OfALineOnABill_IsRefused()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Using driver As New Global.VBTests.FirstRun.DialogDriver
+                Dim iSupplierID As Integer = FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+                Dim iPurchaseID, iReceiveID As Integer
+                Dim iPurchaseInstID As Integer = NewPurchaseOrder(clsEagle, iSupplierID, iPurchaseID)
+                Dim iReceiveInstID As Integer = NewReceipt(clsEagle, iSupplierID, iPurchaseInstID, iPurchaseID, iReceiveID)
+                Dim iLineID As Integer = NewDiscrepancy(clsEagle, iSupplierID, iReceiveInstID, iPurchaseID, -2D, False, False)
+                Dim iDiscrepancyInstID As Integer = clsEagle.piDiscrepancyInstID
+                clsEagle.新供應商帳單指示(iSupplierID, 0, 0, ORG, Global.VBTests.BusinessSuite2.Db.Unique("B"), Date.Today, Date.Today, "", EagleClass.ePOP.NONE)
+                clsEagle.增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(clsEagle.piBillInstID, iPurchaseInstID, "", EagleClass.ePOP.NONE)
+                Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM SupplierBill WHERE ReceiveID = " & iLineID)))
+                clsEagle.改接收差異(iLineID, iDiscrepancyInstID, iReceiveInstID, iPurchaseID, 2D, "", True, False, False, False, EagleClass.ePOP.ALL)
+                Assert.Contains(driver.Messages, Function(s) s.Contains("had processed/closed"))
+                Assert.Equal(-2D, CDec(FormRun.Scalar("SELECT ReceiveQuantity FROM MaterialReceive WHERE ReceiveID = " & iLineID)))
+            End Using
+        End Sub
+
         ''' <summary>
         ''' The receive and bill forms open on the supplier list's row 0 (no supplier), so the PO and DO lists,
         ''' filtered by the supplier chosen, fill once the user chooses one; a supplier shown without being
