@@ -660,7 +660,8 @@ Partial Public Class frmMaterialBuy
     If numBuySurcharge.NotError Then numBuySurcharge.Text = Format(CDec(numBuySurcharge.Text), FORMAT_CURRENCY)
   End Sub
 
-  Private Sub numBuyItemNumber_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudBuyGST.ValueChanged, nudBuyTax.ValueChanged
+  Private Sub numBuyItemNumber_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudBuyGST.ValueChanged, nudBuyTax.ValueChanged, _
+    numBuyQuantity.TextChanged, numBuyCost.TextChanged, numBuyFee.TextChanged, nudBuyDiscount.ValueChanged, nudBuyCharge.ValueChanged
     ' This does nothing before initialisation, during a reset, during a read or while bToTextSub
     ' is set.
     If bNotInitialize And Not bReset And Not bToTextSub And Not bReadInstruction Then

@@ -7,6 +7,7 @@ Namespace Forms
     ''' (10 on a printed purchase order, made as Purchase Order makes it), received into stock as
     ''' Material Receive receives it and found short or in excess as Receiving Discrepancy records it
     ''' (only a shortage leaves stock there); then the discrepancy documents and the supplier bill.
+    ''' Material Buy's item total follows the quantity, cost and charge typed.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class PurchasingChainTests
@@ -84,6 +85,17 @@ Namespace Forms
             Next
             Return False
         End Function
+
+        <Fact>
+        Public Sub MaterialBuy_ItemTotal_FollowsQuantityCostAndCharge()
+            FormRun.Eagle()
+            Using frm As frmMaterialBuy = FormRun.Open(Of frmMaterialBuy)()
+                FormRun.Find(Of TextBox)(frm, "numBuyCost").Text = "4"
+                FormRun.Find(Of TextBox)(frm, "numBuyQuantity").Text = "8"
+                FormRun.Find(Of NumericUpDown)(frm, "nudBuyCharge").Value = 10
+                Assert.Equal(35.2D, CDec(FormRun.Find(Of TextBox)(frm, "numBuyExtended").Text))
+            End Using
+        End Sub
 
         <Fact>
         Public Sub Return_TakesASecondLine_AfterTheFirstIsDone()
