@@ -240,6 +240,7 @@ Public Class frmUnit
                 If .pbSuccess Then
                     rbChanged = True
                     fcbUnitSign.LoadDataSet()
+                    iUnitID = fcbUnitSign.SelectedValue
                     ' The name and used flag are read for whatever the reloaded list now selects.
                     txtUnitName.Text = .取字串_依證(EagleClass.eTable.UNIT, fcbUnitSign.SelectedValue, EagleClass.eGetString.UNIT_NAME)
                     bUnitUsed = .查已使用(EagleClass.eTable.UNIT, fcbUnitSign.SelectedValue)

@@ -18,6 +18,8 @@ Namespace FirstRun
         Friend ReadOnly Handlers As New Dictionary(Of String, Action(Of Form))
         Friend ReadOnly Messages As New List(Of String)
         Friend ReadOnly Opened As New List(Of String)
+        ''' <summary>The answer given to message boxes; None closes them, which answers Cancel.</summary>
+        Friend MessageAnswer As DialogResult
 
         Friend Sub New()
             tmrDriver.Start()
@@ -39,6 +41,7 @@ Namespace FirstRun
                         alHandled.Add(frm)
                         Dim fldText As FieldInfo = frm.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                         Messages.Add(frm.Text & ": " & If(fldText Is Nothing, "", CStr(fldText.GetValue(frm))))
+                        frm.DialogResult = MessageAnswer
                         frm.Close()
                         Return
                     ElseIf Handlers.ContainsKey(frm.Name) AndAlso frm.IsHandleCreated Then

@@ -3,9 +3,9 @@ Imports BusinessSuite2
 Namespace Forms
 
     ''' <summary>
-    ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added; Material and
-    ''' Product Query list a discontinued item under Discontinued only; an editor's Add after one refused as a
-    ''' duplicate adds a new record.
+    ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
+    ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
+    ''' an editor's Add after one refused as a duplicate adds a new record.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -44,6 +44,25 @@ Namespace Forms
                 Assert.Empty(drv.Messages)
             End Using
             Assert.Equal("Box (100 pcs)", FormRun.Scalar("SELECT UnitName FROM Unit WHERE UnitSign = N'" & sSign & "'"))
+        End Sub
+
+        <Fact>
+        Public Sub Unit_CorrectAfterDelete_RenamesTheShownUnit()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim iShownID As Integer
+            clsEagle.增單位(Global.VBTests.BusinessSuite2.Db.Unique("B"), "Box", EagleClass.ePOP.NONE)
+            clsEagle.增單位(Global.VBTests.BusinessSuite2.Db.Unique("K"), "Kilogram", EagleClass.ePOP.NONE)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver With {.MessageAnswer = DialogResult.OK}, frm As frmUnit = FormRun.Open(Of frmUnit)()
+                Dim fcbUnitSign As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbUnitSign")
+                fcbUnitSign.SelectedValue = clsEagle.piUnitID
+                FormRun.Click(frm, "btnDelete")
+                iShownID = CInt(fcbUnitSign.SelectedValue)
+                FormRun.Find(Of TextBox)(frm, "txtUnitName").Text = "Carton"
+                FormRun.Click(frm, "btnCorrect")
+                frm.Close()
+                Assert.Equal(1, drv.Messages.Count)
+            End Using
+            Assert.Equal("Carton", FormRun.Scalar("SELECT UnitName FROM Unit WHERE UnitID = " & iShownID))
         End Sub
 
         <Theory>
