@@ -480,8 +480,11 @@ Public Class frmBank
                     .ShowColumn = BankGrid.eGridStyle.Contact_Auto
             End Select
             .LoadBank()
+            ' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+            bNotInitialize = .RowIndex >= .RowCount
             ' This runs only when rows are visible, so an empty grid is never given a current row.
             If .VisibleRowCount > 0 Then .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
+            bNotInitialize = True
         End With
         clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
     End Sub

@@ -531,11 +531,14 @@ Public Class frmCompany
 
             .LoadCompany()
 
+            ' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+            bNotInitialize = .RowIndex >= .RowCount
             ' RowCount - 1 is the last valid row index, e.g. 4 for 5 rows. It is passed with the
             ' old RowIndex so the selection stays within the reloaded rows.
             If .VisibleRowCount > 0 Then
                 .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
             End If
+            bNotInitialize = True
         End With
 
         clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)

@@ -503,7 +503,10 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                 Case "radContact" : .ShowColumn = CustomerGrid.eGridStyle.Contact_Auto
             End Select
             .LoadCustomer()
+            ' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+            bNotInitialize = .RowIndex >= .RowCount
             If .VisibleRowCount > 0 Then .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
+            bNotInitialize = True
         End With
         clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
     End Sub

@@ -1460,9 +1460,12 @@ Public Class frmEmployee
             End Select
             Me.grdEmployee.LoadEmployee()
             '
+            ' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+            Me.bNotInitialize = .RowIndex >= .RowCount
             If Me.grdEmployee.VisibleRowCount > 0 Then
                 Me.grdEmployee.CurrentRowIndex = Me.clsNebula.修超出為正整數(Me.grdEmployee.RowIndex, Me.grdEmployee.RowCount - 1)
             End If
+            Me.bNotInitialize = True
 
         End With
 

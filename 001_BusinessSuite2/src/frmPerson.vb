@@ -555,10 +555,13 @@ Public Class frmPerson
 					.ShowColumn = PersonGrid.eGridStyle.Contact_Auto
 			End Select
 			.LoadPerson()
+			' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+			bNotInitialize = .RowIndex >= .RowCount
 			' An empty grid has RowCount 0, so no row index is set.
 			If .VisibleRowCount > 0 Then
 				.CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
 			End If
+			bNotInitialize = True
 		End With
 		Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
 	End Sub

@@ -473,8 +473,11 @@ Partial Public Class frmSupplier
                     .ShowColumn = SupplierGrid.eGridStyle.Contact_Auto
             End Select
             .LoadSupplier()
+            ' Back on the row it stood on, the fields keep what was typed (after a reload Mono raises CurrentCellChanged even then).
+            bNotInitialize = .RowIndex >= .RowCount
             ' The VisibleRowCount test skips row positioning on an empty grid.
             If .VisibleRowCount > 0 Then .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
+            bNotInitialize = True
         End With
         clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
     End Sub

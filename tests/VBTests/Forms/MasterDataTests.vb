@@ -5,7 +5,8 @@ Namespace Forms
     ''' <summary>
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
-    ''' an editor's Add after one refused as a duplicate adds a new record.
+    ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
+    ''' entry over a switch to its Communication tab.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -113,6 +114,26 @@ Namespace Forms
             For Each sName As String In {sOld, sNew}
                 Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM " & sKind & " r JOIN " & sBase & " b ON b." & sBase & "ID = r." & sBase & "ID WHERE b." & sBase & "Name = N'" & sName & "'")))
             Next
+        End Sub
+
+        <Fact>
+        Public Sub Employee_NewEntryTypedBeforeATabSwitch_IsAdded()
+            FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Linus ")
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmEmployee = FormRun.Open(Of frmEmployee)()
+                ' The first is added with the grid empty or not; the second with it listed.
+                For Each sEntry As String In {" A", " B"}
+                    FormRun.Find(Of TabControl)(frm, "tbcEmployee").SelectedIndex = 0
+                    FormRun.Click(frm, "btnNext")
+                    FormRun.Find(Of TextBox)(frm, "txtFullName").Text = sName & sEntry
+                    FormRun.Find(Of TextBox)(frm, "txtIdentityNo").Text = "ID" & sName & sEntry
+                    FormRun.Find(Of TabControl)(frm, "tbcEmployee").SelectedIndex = 1
+                    FormRun.Find(Of TextBox)(frm, "txtEmail").Text = "desk@example.org"
+                    FormRun.Click(frm, "btnAdd")
+                Next
+                frm.Close()
+            End Using
+            Assert.Equal("desk@example.org", FormRun.Scalar("SELECT Email FROM vEmployee_Communication WHERE FullName = N'" & sName & " B'"))
         End Sub
     End Class
 End Namespace
