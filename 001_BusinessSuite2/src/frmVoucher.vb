@@ -407,7 +407,7 @@ Public Class frmVoucher
 #Region "Main Other Control"
 
     Private Sub pncVoucherAttention_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
-    Handles pncVoucherAttention.TextChanged
+    Handles pncVoucherAttention.TextChanged, pncVoucherAttention.SelectedIndexChanged
 
         If bNotInitialize = True Then
             sVoucherAttention = pncVoucherAttention.Text

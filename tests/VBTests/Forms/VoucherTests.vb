@@ -5,7 +5,7 @@ Namespace Forms
     ''' <summary>
     ''' Process Record ▸ Voucher on a transaction of the organization's account: Add numbers a payment
     ''' (debit) or a receipt (credit), Print previews it with its amount; Correct keeps the person the
-    ''' voucher was saved for.
+    ''' voucher was saved for; an attention picked from the list enables Add.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class VoucherTests
@@ -119,6 +119,22 @@ Namespace Forms
             End Using
             Assert.Equal(iPersonID, CInt(FormRun.Scalar("SELECT VoucherPerID FROM Voucher WHERE TransactID = " & iTransactID)))
             Assert.Equal("corrected", CStr(FormRun.Scalar("SELECT VoucherNote FROM Voucher WHERE TransactID = " & iTransactID)))
+        End Sub
+
+        ''' <summary>On an individual's transaction, the person's name picked from the blank Attention list enables Add.</summary>
+        <Fact>
+        Public Sub AttentionPicked_AddsTheVoucher()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Attention Person ")
+            clsEagle.增人物(0, 0, 0, sName, "", "", "", "", False, EagleClass.ePOP.NONE)
+            Dim iTransactID As Integer = NewTransact(0, 0, 1500)
+            FormRun.Scalar("UPDATE Transact SET PersonID = " & clsEagle.piPersonID & " WHERE TransactID = " & iTransactID)
+            Using driver As New Global.VBTests.FirstRun.DialogDriver, frm As frmVoucher = OpenVoucher(iTransactID)
+                FormRun.Find(Of ComboBox)(frm, "pncVoucherAttention").SelectedIndex = 0
+                FormRun.Click(frm, "btnAdd")
+                frm.Close()
+            End Using
+            Assert.Equal(sName, FormRun.Scalar("SELECT VoucherAttention FROM Voucher WHERE TransactID = " & iTransactID))
         End Sub
     End Class
 End Namespace
