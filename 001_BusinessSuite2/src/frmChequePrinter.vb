@@ -571,7 +571,7 @@ Partial Public Class frmChequePrinter
     End Sub
 
     Private Sub chkIndividualLeft_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-    chkLeft.CheckedChanged
+    chkIndividual.CheckedChanged, chkLeft.CheckedChanged
 
         ' For an unspecified group with an individual payee, the first company is selected and
         ' locked. Otherwise the combo is unlocked only when no company was passed in, so a

@@ -4,7 +4,8 @@ Namespace Forms
 
     ''' <summary>
     ''' Print ▸ Cheque Printer: the date box shows the culture's short date for the first date format,
-    ''' Setup's Update All keeps the typed positions, and each Group button lists its companies.
+    ''' Setup's Update All keeps the typed positions, each Group button lists its companies and
+    ''' Individual its persons.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class ChequePrinterTests
@@ -52,6 +53,24 @@ Namespace Forms
                 FormRun.Find(Of RadioButton)(frm, "radSupplierNameBranch").Checked = True
                 FormRun.Find(Of RadioButton)(frm, "radBankNameBranch").Checked = True
                 Assert.True(FormRun.Find(Of ComboBox)(frm, "fcbCompany").FindString(sName) >= 0)
+                frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub GroupUnspecified_IndividualListsThePersons()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Payee Person ")
+            clsEagle.增人物(0, 0, 0, sName, "", "", "", "", False, EagleClass.ePOP.NONE)
+
+            Using frm As frmChequePrinter = FormRun.Open(Of frmChequePrinter)()
+                FormRun.Find(Of RadioButton)(frm, "radUnspecified").Checked = True
+                Dim chkIndividual As CheckBox = FormRun.Find(Of CheckBox)(frm, "chkIndividual")
+                Dim fcbPay As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbPay")
+                chkIndividual.Checked = True
+                Assert.True(fcbPay.FindString(sName) >= 0)
+                chkIndividual.Checked = False
+                Assert.True(fcbPay.FindString(sName) < 0)
                 frm.Close()
             End Using
         End Sub
