@@ -290,9 +290,9 @@ Partial Public Class frmChequePrinter
             End Select
 
             fcbCompany.SelectedValue = riCompanyID
+            If riPersonID > 0 Then chkIndividual.Checked = True
             fcbCompany.Enabled = False
             If riPayID > 0 Then fcbPay.Enabled = False
-            If riPersonID > 0 Then chkIndividual.Checked = True
             fcbPay.SelectedValue = riPayID
             fcbFromAccountNo.SelectedValue = riFromAccountID
             sbrReadOrganizationContact()

@@ -5,7 +5,7 @@ Namespace Forms
     ''' <summary>
     ''' Print ▸ Cheque Printer: the date box shows the culture's short date for the first date format,
     ''' Setup's Update All keeps the typed positions, each Group button lists its companies and
-    ''' Individual its persons.
+    ''' Individual its persons (and a form opened for a person shows it, locked).
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class ChequePrinterTests
@@ -71,6 +71,20 @@ Namespace Forms
                 Assert.True(fcbPay.FindString(sName) >= 0)
                 chkIndividual.Checked = False
                 Assert.True(fcbPay.FindString(sName) < 0)
+                frm.Close()
+            End Using
+            ' Opened for the person, as Remittance's Cheque button does, the form shows that person, locked.
+            Using frm As New frmChequePrinter
+                FormRun.SetField(frm, "rbFromCaller", True)
+                FormRun.SetField(frm, "rsGroup", "radAll")
+                FormRun.SetField(frm, "rsTransactNo", "")
+                FormRun.SetField(frm, "riPersonID", clsEagle.piPersonID)
+                FormRun.SetField(frm, "riPayID", clsEagle.piPersonID)
+                frm.Show()
+                Application.DoEvents()
+                Dim fcbPay As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbPay")
+                Assert.Equal(clsEagle.piPersonID, CInt(fcbPay.SelectedValue))
+                Assert.False(fcbPay.Enabled Or FormRun.Find(Of ComboBox)(frm, "fcbCompany").Enabled)
                 frm.Close()
             End Using
         End Sub
