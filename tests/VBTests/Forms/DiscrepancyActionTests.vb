@@ -30,10 +30,8 @@ Namespace Forms
                 Dim iSupplierID As Integer = Prepare(clsEagle)
                 Dim iReceiveID As Integer = FormRun.NewDiscrepancy(clsEagle, iSupplierID, 3D, sAction = "Return", sAction = "Dispose", False, False)
 
-                Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2.frmDiscrepancy" & sAction)), Form)
+                Dim frm As Form = FormRun.Open("frmDiscrepancy" & sAction)
                 Try
-                    frm.Show()
-                    Application.DoEvents()
                     ChooseSupplier(frm, iSupplierID)
                     Assert.Equal("3", FormRun.Find(Of TextBox)(frm, "num" & sAction & "Quantity").Text)
                     FormRun.Click(frm, "btnNew")

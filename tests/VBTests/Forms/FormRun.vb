@@ -40,6 +40,14 @@ Namespace Forms
             Return frm
         End Function
 
+        ''' <summary>Opens the form named BusinessSuite2.&lt;sForm&gt;, as Open does.</summary>
+        Friend Function Open(ByVal sForm As String) As Form
+            Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2." & sForm)), Form)
+            frm.Show()
+            Application.DoEvents()
+            Return frm
+        End Function
+
         Friend Function Find(Of T As Control)(ByVal frm As Form, ByVal sName As String) As T
             Return CType(frm.Controls.Find(sName, True)(0), T)
         End Function

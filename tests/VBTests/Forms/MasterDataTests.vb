@@ -78,9 +78,7 @@ Namespace Forms
             If sKind = "Product" Then clsEagle.增產品(clsEagle.piItemID, 24, 0, "", True, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess)
 
-            Using frm As Form = CType(Activator.CreateInstance(GetType(frmProductQuery).Assembly.GetType("BusinessSuite2.frm" & sKind & "Query")), Form)
-                frm.Show()
-                Application.DoEvents()
+            Using frm As Form = FormRun.Open("frm" & sKind & "Query")
                 Assert.Equal(0, FormRun.Find(Of DataGrid)(frm, "grd" & sKind).VisibleRowCount)
                 FormRun.Find(Of CheckBox)(frm, "chkDiscon" & sKind).Checked = True
                 Assert.Equal(1, FormRun.Find(Of DataGrid)(frm, "grd" & sKind).VisibleRowCount)
@@ -95,9 +93,7 @@ Namespace Forms
         Public Sub Add_AfterOneRefusedAsDuplicate_AddsANewRecord(ByVal sKind As String, ByVal sRequired As String, ByVal sBase As String)
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim sOld As String = Global.VBTests.BusinessSuite2.Db.Unique("Omega "), sNew As String = Global.VBTests.BusinessSuite2.Db.Unique("Tau ")
-            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = CType(Activator.CreateInstance(GetType(frmCustomer).Assembly.GetType("BusinessSuite2.frm" & sKind)), Form)
-                frm.Show()
-                Application.DoEvents()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open("frm" & sKind)
                 FormRun.Click(frm, "btnNext")
                 ' Made after the form loaded its name lists, so the typed name picks nothing from them.
                 If sKind = "Customer" Then clsEagle.增客戶(FormRun.NewCompany(clsEagle, sOld), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)

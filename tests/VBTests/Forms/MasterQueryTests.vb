@@ -21,10 +21,8 @@ Namespace Forms
             If sMaster = "Customer" Then clsEagle.增客戶(iCompanyID, 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess)
 
-            Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2.frm" & sMaster & "Query")), Form)
+            Dim frm As Form = FormRun.Open("frm" & sMaster & "Query")
             Try
-                frm.Show()
-                Application.DoEvents()
                 Dim grdMaster As DataGrid = FormRun.Find(Of DataGrid)(frm, "grd" & sMaster)
                 FormRun.Find(Of TextBox)(frm, "txtSearch" & sMaster & "NameBranch").Text = sName
                 Assert.Equal(1, grdMaster.VisibleRowCount)

@@ -70,9 +70,7 @@ Namespace Forms
         End Function
 
         Private Function OpenAction(ByVal sAction As String, ByVal iSupplierID As Integer) As Form
-            Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2.frmDiscrepancy" & sAction)), Form)
-            frm.Show()
-            Application.DoEvents()
+            Dim frm As Form = FormRun.Open("frmDiscrepancy" & sAction)
             FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
             Application.DoEvents()
             FormRun.Click(frm, "btnNew")

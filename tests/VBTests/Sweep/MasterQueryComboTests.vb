@@ -31,10 +31,8 @@ Namespace Sweep
                                                 iMasterID & ", " & Global.VBTests.Forms.FormRun.ORG & " FROM " & sTable)
 
             Using drv As New Global.VBTests.FirstRun.DialogDriver
-                Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2." & sForm)), Form)
+                Dim frm As Form = Global.VBTests.Forms.FormRun.Open(sForm)
                 Try
-                    frm.Show()
-                    Application.DoEvents()
                     Dim cbo As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, sCombo)
                     Assert.True(cbo.FindStringExact(sName & "()") >= 0, String.Join(" | ", drv.Messages))
                     Assert.Empty(drv.Messages)
@@ -55,10 +53,8 @@ Namespace Sweep
         Public Sub Query_CategoryNarrowsTheDocumentGrid(ByVal sForm As String, ByVal sGrid As String)
             Global.VBTests.Forms.FormRun.Eagle()
             Using drv As New Global.VBTests.FirstRun.DialogDriver
-                Dim frm As Form = CType(Activator.CreateInstance(GetType(mdiBusinessSuite2).Assembly.GetType("BusinessSuite2." & sForm)), Form)
+                Dim frm As Form = Global.VBTests.Forms.FormRun.Open(sForm)
                 Try
-                    frm.Show()
-                    Application.DoEvents()
                     ' As the form passes the category combo box's value after each load.
                     CallByName(Global.VBTests.Forms.FormRun.Find(Of DataGrid)(frm, sGrid), "ViewByCategoryID", CallType.Set, 1)
                     Assert.Empty(drv.Messages)
