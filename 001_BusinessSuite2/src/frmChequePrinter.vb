@@ -283,6 +283,8 @@ Partial Public Class frmChequePrinter
                     radCustomerNameBranch.Checked = True
                 Case "radOrganizationNameBranch"
                     radOrganizationNameBranch.Checked = True
+                Case "radUnspecified"
+                    radUnspecified.Checked = True
                 Case "radAccountNameNo"
                     radAccountNameNo.Checked = True
                 Case Else
@@ -299,9 +301,9 @@ Partial Public Class frmChequePrinter
             ' A blank transaction number keeps the cheque number produced by the account
             ' selection.
             If rsTransactNo.Trim = "" Then Else numChequeNo.Text = rsTransactNo
-            ' A company id of zero or less means the payee is not registered, so its name is
-            ' taken from rsUnregCompany.
-            If riCompanyID <= 0 Then txtPay.Text = rsUnregCompany
+            ' A company id of zero or less, with no person passed in, means the payee is not
+            ' registered, so its name is taken from rsUnregCompany.
+            If riCompanyID <= 0 And riPersonID <= 0 Then txtPay.Text = rsUnregCompany
 
         Else
             sGroup = "radAll"

@@ -1554,7 +1554,7 @@ Public Class frmRemittance
 
                 .rsTransactNo = txtFromTransactNo.Text
 
-                .numAmount.Text = numCreditTo.Text
+                .numAmount.Text = numFromDebit.Text
 
                 .txtRemark.Text = dcbFromTransactionDescription.Text & vbCrLf & txtRemitNote.Text
 
