@@ -491,7 +491,7 @@ namespace Eagle2CSClass
         }
         static public bool 查客戶訂單指示_全有存貨(int iOrderInstID, int iProductStoreOrgID)
         {
-            EVar.selQuery = " OrderInstID FROM vCustomerOrder_Price_Store WHERE IntangibleItem=0 AND ProductStock < OrderBalance AND OrderClear=0 AND OrderInstID=" + iOrderInstID.ToString();
+            EVar.selQuery = " OrderInstID FROM vCustomerOrder_Price_Store WHERE IntangibleItem=0 AND ProductStock < OrderBalance AND OrderClear=0 AND OrderInstID=" + iOrderInstID.ToString() + " AND (ProductStoreOrgID IS NULL OR ProductStoreOrgID=" + iProductStoreOrgID.ToString() + ")";
             if (NSQL.查有無(EVar.selQuery, ESystem.譯句子("Check Customer Order all have stock"), false, NEnum.POP.空白))
             { return false; } else return true;
         }
@@ -693,7 +693,7 @@ namespace Eagle2CSClass
                 if (EShare.查存在(EEnum.Table.DELIVERY_ORDER, iDeliveryID))
                 {
                     讀產品交貨(iDeliveryID);
-                    if (!EVar.pbInstInvoiceDone)
+                    if (!EVar.pbInvoiceDone)
                     {
                         if (dDeliveryQuantity - EVar.pdDeliveryQuantity <= 算客戶訂單_餘數(iOrderID))
                         {
@@ -1177,6 +1177,7 @@ namespace Eagle2CSClass
                 if (EShare.查存在(EEnum.Table.CUSTOMER_INVOICE, iInvoiceID))
                 {
                     讀客戶發票(iInvoiceID);
+                    讀客戶發票指示(EVar.piInvoiceInstID);
                     if (!EVar.pbInvoiceInstPrint)
                     {
                         StringBuilder sb = new StringBuilder();
