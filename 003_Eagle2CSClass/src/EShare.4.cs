@@ -18,6 +18,7 @@ namespace Eagle2CSClass
             // This stays empty unless a supported amount column was chosen, which leaves a gap in
             // the caption.
             string sGetOn = "";
+            EVar.selQuery = "";
             switch (eTableName)
             {
                 case EEnum.Table.SUPPLIER_BILL_INSTRUCTION:
@@ -96,7 +97,7 @@ namespace Eagle2CSClass
 			// sPopSub is the caption for both the query and the notice; with an unsupported table
 			// it reads "Get 's ".
 			EVar.sPopSub = "Get " + EVar.sTableName + "'s " + sGetOn;
-            // A blank query means the table was not matched, so nothing is sent to the database.
+            // A blank query means no table and kind matched, so nothing is sent to the database.
             if (!String.IsNullOrWhiteSpace(EVar.selQuery))
 			    return NSQL.取算數目(EVar.selQuery, EVar.sPopSub);
 
