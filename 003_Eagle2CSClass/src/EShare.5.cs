@@ -221,7 +221,7 @@ namespace Eagle2CSClass
                     break;
                 case EEnum.Table.ACCOUNT:
                     EVar.sTableName = "Account";
-                    if (i1stID == 0) 
+                    if (i1stID == 0 || eExistName == EEnum.Exist.REPORT_ID) 
                         {
                         switch (eExistName)
                             {
