@@ -476,6 +476,7 @@ namespace Eagle2CSClass
 		public static bool 查是否_依證(EEnum.Table eTableName, int i1stID, int i2ndID = 0, EEnum.GetBoolean eBooleanName = EEnum.GetBoolean.STANDARD)
 		{
 			string sMessageType="";
+			EVar.selQuery = "";
 
 			switch(eTableName)
 			{
@@ -678,7 +679,6 @@ namespace Eagle2CSClass
 				
 				default:
 					EVar.sTableName = "";
-					// Only the default branch clears selQuery.
 					EVar.selQuery = "";
 					break;
 			}
@@ -708,8 +708,8 @@ namespace Eagle2CSClass
 			StringBuilder msb = new StringBuilder();
 
 			msb.Append(" EXISTS (SELECT EmployeeID FROM Employee WHERE EmployeeID >0) ");
-			msb.Append("OR (SELECT NumberID FROM AutoNumber WHERE NumberID >0) ");
-			msb.Append("OR (SELECT PersonID FROM UserLevel WHERE PersonID >0) ");
+			msb.Append("OR EXISTS (SELECT NumberID FROM AutoNumber WHERE NumberID >0) ");
+			msb.Append("OR EXISTS (SELECT PersonID FROM UserLevel WHERE PersonID >0) ");
 
 			return NSQL.查已經(Convert.ToString(msb), "Verify Initial Setup done");
 		}
