@@ -101,6 +101,8 @@ namespace Eagle2CSClass
                             EVar.peTableName = EEnum.Table.CUSTOMER_ORDER_INSTRUCTION;
                             break;
                     case "CustomerPage":
+                            EVar.peTableName = EEnum.Table.CUSTOMER_PAGE;
+                            break;
                     case "ProductPage":
                             EVar.peTableName = EEnum.Table.PRODUCT_PAGE;
                             break;
@@ -753,7 +755,7 @@ namespace Eagle2CSClass
                                                 EVar.selQuery   = "DELETE FROM Page WHERE PageID >0 AND OrganizationID=" + i1stID;
                                                 break;
                 case EEnum.Table.PRODUCT_PAGE:  EVar.sTableName = "ProductPage";
-                                                EVar.selQuery   = "DELETE FROM ProductPage INNER JOIN Product ON ProductPage.ProductID = Product.ProductID WHERE ProductPageID >0 AND OrganizationID=" + i1stID;
+                                                EVar.selQuery   = "DELETE FROM ProductPage WHERE ProductPageID >0 AND ProductID IN (SELECT ProductID FROM Product WHERE OrganizationID=" + i1stID + ")";
                                                 break;
                               
             }
