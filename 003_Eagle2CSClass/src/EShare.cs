@@ -154,17 +154,17 @@ namespace Eagle2CSClass
                                 // SqlDbType.Image is used for the picture data, matching the
                                 // column type this code expects on the server side.
                                 SqlParameter imageDoc0Param = new SqlParameter("@DocumentImageFront", SqlDbType.Image);
-                                imageDoc0Param.Value = gImage1;
+                                imageDoc0Param.Value = (object)gImage1 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageDoc0Param);
 
                                 SqlParameter imageDoc1Param = new SqlParameter("@DocumentImageBack", SqlDbType.Image);
-                                imageDoc1Param.Value = gImage2;
+                                imageDoc1Param.Value = (object)gImage2 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageDoc1Param);
                                 break;
 
                             case EEnum.Table.ITEM:
                                 SqlParameter imageItem0Param = new SqlParameter("@ItemPhoto", SqlDbType.Image);
-                                imageItem0Param.Value = gImage1;
+                                imageItem0Param.Value = (object)gImage1 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageItem0Param);
                                 break;
 
@@ -181,29 +181,29 @@ namespace Eagle2CSClass
                                     
 
                                 SqlParameter imageEmp1Param = new SqlParameter("@Signature", SqlDbType.Image);
-                                imageEmp1Param.Value = gImage2;
+                                imageEmp1Param.Value = (object)gImage2 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageEmp1Param);
                                 break;
 
                             case EEnum.Table.ORGANIZATION:
                                 SqlParameter imageOrg0Param = new SqlParameter("@Logo", SqlDbType.Image);
-                                imageOrg0Param.Value = gImage1;
+                                imageOrg0Param.Value = (object)gImage1 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageOrg0Param);
 
                                 SqlParameter imageOrg1Param = new SqlParameter("@ArtisticName", SqlDbType.Image);
-                                imageOrg1Param.Value = gImage2;
+                                imageOrg1Param.Value = (object)gImage2 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageOrg1Param);
 
                                 SqlParameter imageOrg2Param = new SqlParameter("@Accreditor", SqlDbType.Image);
-                                imageOrg2Param.Value = gImage3;
+                                imageOrg2Param.Value = (object)gImage3 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageOrg2Param);
 
                                 SqlParameter imageOrg3Param = new SqlParameter("@CertificationBody", SqlDbType.Image);
-                                imageOrg3Param.Value = gImage4;
+                                imageOrg3Param.Value = (object)gImage4 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageOrg3Param);
 
                                 SqlParameter imageCom4Param = new SqlParameter("@TradeMark", SqlDbType.Image);
-                                imageCom4Param.Value = gImage5;
+                                imageCom4Param.Value = (object)gImage5 ?? DBNull.Value;
                                 cm2.Parameters.Add(imageCom4Param);
                                 break;
                         }
