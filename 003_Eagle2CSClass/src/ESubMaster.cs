@@ -2122,6 +2122,8 @@ namespace Eagle2CSClass
 						sb.Append("PaymentID='" + iPaymentID.ToString() + "', ");
 						sb.Append("ShipID='" + iShipID.ToString() + "', ");
 						sb.Append("EmployeeID='" + EMPLOYEE_ID.ToString() + "', ");
+						sb.Append("OfferPerID='" + iOfferPerID.ToString() + "', ");
+						sb.Append("OfferNo= " + _VNebula.SQL_N + sOfferNo.Replace("'", "''").Trim() + "', ");
 						sb.Append("OfferDate='" + yOfferDate.Date.ToString("yyy-MM-dd") + "', ");
 						if (iOfferValid == 0)
 						{
