@@ -785,7 +785,7 @@ namespace Eagle2CSClass
                 }
                 else
                 {
-                    EVar.selQuery = "INSERT INTO MailServer (MailServerID, MailServerName, MailServerURL, PortNo, EnableSSL) VALUES ('" + EVar.piMailServerID.ToString() + "', " + NVar.SQL_N + sMailServerName.Replace("'", "''").Trim() + "', " + NVar.SQL_N + iurlMailServerURL.Replace("'", "''").Trim() + "', '" + iPortNo.ToString() + "', '" + NConvert.翻是否為一零(bEnableSSL) + "')";
+                    EVar.selQuery = "INSERT INTO MailServer (MailServerID, MailServerName, MailServerURL, PortNo, EnableSSL) VALUES ('" + iMailServerID.ToString() + "', " + NVar.SQL_N + sMailServerName.Replace("'", "''").Trim() + "', " + NVar.SQL_N + iurlMailServerURL.Replace("'", "''").Trim() + "', '" + iPortNo.ToString() + "', '" + NConvert.翻是否為一零(bEnableSSL) + "')";
                     NSQL.寫(EVar.selQuery, EVar.sPopTitle);
                 }
             }
