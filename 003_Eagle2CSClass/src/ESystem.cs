@@ -2254,7 +2254,7 @@ namespace Eagle2CSClass
 
             // Keys get the "lbl" prefix so they match report text object names, e.g. ControlName
             // "Total" becomes "lblTotal".
-            EVar.selQuery = "SELECT 'lbl' + ControlName AS TextObjectName, UserText FROM Translate WHERE OrganizationID=" + ORGANIZATION_ID.ToString();
+            EVar.selQuery = "SELECT " + (NVar.ENUM_DATABASE_TYPE == NEnum.DB_TYPE.SQLite ? "'lbl' || ControlName" : "'lbl' + ControlName") + " AS TextObjectName, UserText FROM Translate WHERE OrganizationID=" + ORGANIZATION_ID.ToString();
 
             DataTable dtTranslate = new DataTable();
             dtTranslate = NSQL.選數據表(EVar.selQuery, 譯句子("Select Translation"));
