@@ -77,6 +77,7 @@ namespace Eagle2CSClass
             // This is the fallback text. It is passed to NSQL.取字串 and is also returned as is when
             // the table is not supported.
             string sStringName;
+            EVar.selQuery = "";
 
             switch (eTableName)
             {
