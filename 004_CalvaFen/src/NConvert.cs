@@ -721,7 +721,7 @@ namespace CalvaFen
             }
             else if (_MaxDecimalPoint > 6)
             {
-                iLong = Convert.ToInt32(System.Math.Floor(_Number));
+                iLong = Convert.ToInt32(System.Math.Floor(Convert.ToDecimal(_Number.ToString("f6"))));
                 // The "f" format rounds the number before the integer part is dropped. For
                 // example, 1434.4566564 with 2 places gives 0.46. A fraction that rounds up to 1
                 // gives 0, so no decimal words are produced.
@@ -729,12 +729,13 @@ namespace CalvaFen
             }
             else
             {
-                iLong = Convert.ToInt32(System.Math.Floor(_Number));
+                iLong = Convert.ToInt32(System.Math.Floor(Convert.ToDecimal(_Number.ToString("f" + _MaxDecimalPoint))));
                 dDecimal = Convert.ToDecimal(_Number.ToString("f" + _MaxDecimalPoint)) % 1;
             }
 
-            // Values below 1, including negatives, are read as "Zero" plus any decimal digits.
-            if (_Number < 1)
+            // Values that round to below 1, including negatives, are read as "Zero" plus any
+            // decimal digits.
+            if (iLong < 1)
             {
                 if (dDecimal == 0)
                 {
@@ -789,12 +790,13 @@ namespace CalvaFen
             }
             else //_Amount--> 1434.4566564 , _CentDigit--> 2 ,  _MaxCentDecimal-->5
             {
-                iLong = Convert.ToInt64(System.Math.Floor(_Amount));
+                iLong = Convert.ToInt64(System.Math.Floor(Convert.ToDecimal(_Amount.ToString("f" + iDecimalDigit))));
                 dDecimal = Convert.ToDecimal(_Amount.ToString("f" + iDecimalDigit)) % 1;
             }
 
-            // Amounts below 1, including negatives, are read as "Zero" followed by the cent words.
-            if (_Amount < 1)
+            // Amounts that round to below 1, including negatives, are read as "Zero" followed by
+            // the cent words.
+            if (iLong < 1)
             {
                 //CentDigit everywhere : {01}.4566 Only
                 //CentDigit=0 >>> (01.)4566 Only
@@ -1499,8 +1501,8 @@ namespace CalvaFen
                                         {
                                             // Text values get NVar.SQL_N in front and a closing
                                             // quote only, so SQL_N has to supply the opening
-                                            // quote. Quotes and backslashes are doubled.
-                                            sData = NVar.SQL_N + rwData[sColumnName].ToString().Replace("'", "''").Replace("\\", "\\\\") + "'";
+                                            // quote. Quotes are doubled.
+                                            sData = NVar.SQL_N + rwData[sColumnName].ToString().Replace("'", "''") + "'";
                                         }
                                         else
                                         {
@@ -1550,18 +1552,19 @@ namespace CalvaFen
                                     case "nvarchar":
                                     case "nchar":
                                     case "ntext":
-                                        sData = NVar.SQL_N + rwData[sColumnName].ToString().Replace("'", "''").Replace("\\", "\\\\") + "'";
+                                        sData = NVar.SQL_N + rwData[sColumnName].ToString().Replace("'", "''") + "'";
                                         break;
                                     case "varchar":
                                     case "char":
                                     case "text":
-                                        sData = "'" + rwData[sColumnName].ToString().Replace("'", "''").Replace("\\", "\\\\") + "'";
+                                        sData = "'" + rwData[sColumnName].ToString().Replace("'", "''") + "'";
                                         break;
                                     case "bit":
                                         sData = "'" + NConvert.翻無是否為一零(rwData[sColumnName], 0) + "'";
                                         break;
                                     case "datetime":
                                     case "datetime2":
+                                    case "smalldatetime":
                                         sData = "'" + Convert.ToDateTime(rwData[sColumnName]).ToString("yyy-MM-dd HH:mm:ss.fff") + "'";
                                         break;
                                     case "date":
@@ -1614,7 +1617,7 @@ namespace CalvaFen
             if (!String.IsNullOrEmpty(sHTML.Trim()))
             {
                 sHTML = Regex.Replace(sHTML, "&nbsp|</td>|<tr.+?>", "", RegexOptions.IgnoreCase);
-                sHTML = Regex.Replace(sHTML, "<td.+?>", " ", RegexOptions.IgnoreCase);
+                sHTML = Regex.Replace(sHTML, "<td[^>]*>", " ", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "</tr>|</ul>|<ol>", Environment.NewLine, RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "&amp;", "&", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "&#39;", "'", RegexOptions.IgnoreCase);
