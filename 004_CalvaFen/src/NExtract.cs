@@ -134,7 +134,7 @@ namespace CalvaFen
             {
                 // The trailing slash is kept, so "a/b/c.htm" gives "a/b/". A string with no '/'
                 // gives "".
-                return iurlURL.Trim().Substring(0, iurlURL.LastIndexOf('/') + 1);
+                return iurlURL.Trim().Substring(0, iurlURL.Trim().LastIndexOf('/') + 1);
             }
         }
 
@@ -633,7 +633,7 @@ namespace CalvaFen
             else
             {
                 // The trailing backslash is kept, so "C:\a\b.txt" gives "C:\a\".
-                return pathFilePath.Trim().Substring(0, pathFilePath.LastIndexOf('\\') + 1);
+                return pathFilePath.Trim().Substring(0, pathFilePath.Trim().LastIndexOf('\\') + 1);
             }
         }
 
