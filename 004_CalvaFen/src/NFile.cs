@@ -299,6 +299,7 @@ namespace CalvaFen
                     if (bPopMessage)
                     { MessageBox.Show(response.StatusDescription, "FTP File Upload"); }
                     else { NVar.ERROR_MESSAGE = response.StatusDescription; }
+                    response.Close();
                 }
                 else
                 { MessageBox.Show("Incorrect FTP address"); }
@@ -683,7 +684,8 @@ namespace CalvaFen
         public static void 檢抄和取代文件(string pathFromFilePath, string pathToFilePath, bool bPopMessage)
         {NVar.FILE_WRITE = false;
             try
-            {  if (System.IO.File.Exists(pathToFilePath)) { System.IO.File.Delete(pathToFilePath); }
+            {  if (System.IO.File.Exists(pathFromFilePath) && string.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase)) { NVar.FILE_WRITE = true; return; }
+                if (System.IO.File.Exists(pathToFilePath)) { System.IO.File.Delete(pathToFilePath); }
                 if (!System.IO.Directory.Exists(NExtract.取文件夾路徑(pathToFilePath))) { System.IO.Directory.CreateDirectory(NExtract.取文件夾路徑(pathToFilePath)); }
                 System.IO.File.Copy(pathFromFilePath, pathToFilePath);
                 NVar.FILE_WRITE = true;
@@ -723,10 +725,10 @@ namespace CalvaFen
             {
                 try
                 {
-                    DirectorySecurity asec = new DirectorySecurity();
+                    DirectorySecurity asec = new DirectoryInfo(dirDirectory.Trim()).GetAccessControl();
                     DirectoryInfo folder = new DirectoryInfo(dirDirectory.Trim());
-                    // A new, empty DirectorySecurity is applied, so only the protection flags are
-                    // set. bInheritance decides whether inherited rules are kept as explicit rules
+                    // The folder's current DirectorySecurity is applied, so only the protection flags
+                    // change. bInheritance decides whether inherited rules are kept as explicit rules
                     // when protection is turned on.
                     asec.SetAccessRuleProtection(bProtected, bInheritance);
                     folder.SetAccessControl(asec);
