@@ -373,6 +373,11 @@ namespace CalvaFen
             while (iSpace < Math.Floor(((Double)iMaxLength) / ((Double)iCharacterLength)))
             {
                 iSpace = Convert.ToInt16(sWholeSentence.IndexOf(' ', iNextAddress));
+                if (iSpace < 0)
+                {
+                    // No further space: the end of the sentence serves as the boundary.
+                    iSpace = Convert.ToInt16(sWholeSentence.Length);
+                }
                 iNextAddress = Convert.ToInt16(iSpace + 1);
                 iSpaceNumber++;
                 aiSplit[iSpaceNumber] = iSpace;
@@ -385,6 +390,14 @@ namespace CalvaFen
             // The cut uses the space before the last one found, because the last space is at or
             // past the capacity. For example, "aa bb cc dd" with capacity 6 records spaces 2, 5
             // and 8, so psFit is "aa bb" and psExcess is "cc dd".
+            if (iSpaceNumber == 1)
+            {
+                // No space lies before the capacity, so the sentence is cut at the capacity itself
+                // and spaces at the cut are dropped from the excess.
+                NVar.psFit = sWholeSentence.Substring(0, Convert.ToInt32(Math.Floor(((Double)iMaxLength) / ((Double)iCharacterLength))));
+                NVar.psExcess = sWholeSentence.Substring(Convert.ToInt32(Math.Floor(((Double)iMaxLength) / ((Double)iCharacterLength)))).TrimStart(' ');
+                return;
+            }
             NVar.psFit = sWholeSentence.Substring(0, aiSplit[iSpaceNumber - 1]);
             NVar.psExcess = sWholeSentence.Substring(aiSplit[iSpaceNumber - 1] + 1, sWholeSentence.Length - aiSplit[iSpaceNumber - 1] - 1);
         }
