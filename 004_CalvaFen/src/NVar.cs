@@ -79,11 +79,11 @@ namespace CalvaFen
         public static string DIRECTORY_DOCUMENT;
         public static string DIRECTORY_SYSTEM;
         /// <summary>
-        /// Read once, when the class is first used, and always ends with a backslash. A later
-        /// change of the current directory does not update it, nor the LocalDB and SQLite database
-        /// folders copied from it.
+        /// The executable's folder, whatever the current directory, read once when the class is
+        /// first used; it always ends with a backslash. The LocalDB and SQLite database folders
+        /// are copied from it.
         /// </summary>
-        public static string DIRECTORY_BIN = Directory.GetCurrentDirectory() + @"\";
+        public static string DIRECTORY_BIN = Application.StartupPath + @"\";
         public static string DIRECTORY_DATABASE;
         public static string DIRECTORY_DATABASE_PROGRAM;
         public static string DIRECTORY_EAGLE_PROGRAM;
