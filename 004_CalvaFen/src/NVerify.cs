@@ -321,11 +321,13 @@ namespace CalvaFen {
         /// </summary>
         public static NEnum.EXIST 查遠程文件存在(string iurlURL) {
             if (!string.IsNullOrEmpty(iurlURL.Trim())) {
-                // Lowered so it can be compared with the lowered response address.
+                // Lowered so it can be compared with the lowered response address. The request
+                // itself uses the address as given.
+                string sRequestURL = iurlURL;
                 iurlURL = iurlURL.ToLower();
 
                 try {
-                    var httpRequest = (HttpWebRequest)WebRequest.Create(iurlURL);
+                    var httpRequest = (HttpWebRequest)WebRequest.Create(sRequestURL);
                     httpRequest.Method = "HEAD";
 
                     var httpResponse = (HttpWebResponse)httpRequest.GetResponse();
@@ -557,9 +559,10 @@ namespace CalvaFen {
 
                     foreach (string w in wast) {
                         if (查是數字(w)) {
-                            // ToInt32 fails on values like "1.5" or "true", which pass the numeric
-                            // check, so such input throws instead of returning false.
-                            if (System.Convert.ToInt32(w) < 0 || System.Convert.ToInt32(w) > 255) {
+                            // Values like "1.5" or "true" pass the numeric check but are not
+                            // integers, so they return false.
+                            int n;
+                            if (!int.TryParse(w, out n) || n < 0 || n > 255) {
                                 b = false;
                             }
                         }
