@@ -273,7 +273,7 @@ namespace DrabeNix
                         {
                             if (aTLD[aTLD.GetUpperBound(0)].Length == 2)
                             {
-                                if (NVerify.查句子含字(aTLD[aTLD.GetUpperBound(0) - 1], aAllow) || NVerify.查句子含字(aTLD[aTLD.GetUpperBound(0) - 1], "co"))
+                                if (aAllow.Contains(aTLD[aTLD.GetUpperBound(0) - 1], StringComparer.OrdinalIgnoreCase) || string.Equals(aTLD[aTLD.GetUpperBound(0) - 1], "co", StringComparison.OrdinalIgnoreCase))
                                 {
                                     // Example: "dept.school.edu.tw" splits into 4 parts; "tw" has
                                     // two letters and "edu" is listed, so parts from index 3 - 2 =
