@@ -486,10 +486,10 @@ namespace DrabeNix
                 request.Method = "MKD";
 
                 request.Credentials = new NetworkCredential(sFTPUserName, sFTPPassword);
-                NVar.SUCCESS = true;
 
                 using (var resp = (FtpWebResponse)request.GetResponse())
                 {
+                    NVar.SUCCESS = true;
                     if (bPopMessage)
                     {
                         MessageBox.Show(resp.StatusCode.ToString(), "Create Remote Directory");
@@ -598,6 +598,7 @@ namespace DrabeNix
                     {
                         NVar.ERROR_MESSAGE = response.StatusDescription;
                     }
+                    response.Close();
                 }
                 else
                 {
@@ -659,6 +660,7 @@ namespace DrabeNix
                     {
                         MessageBox.Show(response.StatusDescription, "FTP File Upload");
                     }
+                    response.Close();
                 }
                 else
                 {
@@ -710,19 +712,16 @@ namespace DrabeNix
                     //Establishint the connection and getting FtpWebResponse
                     FtpWebResponse response = (FtpWebResponse)request.GetResponse();
 
-                    //Storing the response stream to a stream reader to read the contents
+                    //Storing the response stream to read the contents
                     Stream responseStream = response.GetResponseStream();
 
-                    //Reading the memory and getting from the reader
-                    StreamReader reader = new StreamReader(responseStream);
-
-                    //Creating a file to store the response and memory occupied by the reader is copied to the file
-                    StreamWriter sw = null;
+                    //Creating a file to store the response; the response stream is copied to the file
                     try
                     {
-                        sw = System.IO.File.CreateText(pathLocalFileName);
-                        sw.Write(reader.ReadToEnd());
-                        sw.Close();
+                        using (FileStream fs = System.IO.File.Create(pathLocalFileName))
+                        {
+                            responseStream.CopyTo(fs);
+                        }
                         NVar.SUCCESS = true;
 
                         if (bPopMessage)
@@ -740,6 +739,10 @@ namespace DrabeNix
                         {
                             NVar.ERROR_MESSAGE = ex.Message;
                         }
+                    }
+                    finally
+                    {
+                        response.Close();
                     }
                 }
                 else
@@ -803,7 +806,7 @@ namespace DrabeNix
             try
             {
                 byte[] sWebpage = wc.DownloadData(iurlWebFileName);
-                return Encoding.ASCII.GetString(sWebpage);
+                return Encoding.UTF8.GetString(sWebpage);
             }
             catch (Exception ex)
             {
@@ -868,7 +871,9 @@ namespace DrabeNix
                 var response = request.GetResponse();
                 var stream = response.GetResponseStream();
 
-                finalImage = Image.FromStream(stream);
+                MemoryStream memoryStream = new MemoryStream();
+                stream.CopyTo(memoryStream);
+                finalImage = Image.FromStream(memoryStream);
                 response.Close();
                 return finalImage;
             }
@@ -1006,9 +1011,10 @@ namespace DrabeNix
                 var stream = response.GetResponseStream();
 
                 finalImage = Image.FromStream(stream);
+                Bitmap bitmap = new Bitmap(finalImage);
                 response.Close();
 
-                return new Bitmap(finalImage);
+                return bitmap;
             }
             catch (Exception ex)
             {
@@ -1124,6 +1130,10 @@ namespace DrabeNix
                             break;
                     }
                     return "";
+                }
+                finally
+                {
+                    if (streamReader != null) streamReader.Dispose();
                 }
             }
             else
@@ -1668,8 +1678,8 @@ namespace DrabeNix
             {
                 try
                 {
-                    DirectorySecurity dsSecurity = new DirectorySecurity();
                     DirectoryInfo diInfo = new DirectoryInfo(dirDirectory.Trim());
+                    DirectorySecurity dsSecurity = diInfo.GetAccessControl();
 
                     dsSecurity.SetAccessRuleProtection(bProtected, bInheritance);
                     diInfo.SetAccessControl(dsSecurity);
