@@ -138,9 +138,9 @@ namespace DrabeNix
 					return Convert.ToDateTime(DateTime.Now.Month + "/" + DateTime.DaysInMonth(DateTime.Now.Year, DateTime.Now.Month) + "/"
 						+ DateTime.Now.Year);
 				case "This Week":
-					// This adds 7 minus the weekday, which lands on the next Sunday. On a Sunday
-					// it is 7 days ahead.
-					return Convert.ToDateTime((DateTime.Now.AddDays((7 - Convert.ToInt32(DateTime.Now.DayOfWeek))).ToShortDateString()));
+					// This adds 6 minus the weekday, which lands on this week's Saturday. On a
+					// Saturday it is the same day.
+					return Convert.ToDateTime((DateTime.Now.AddDays((6 - Convert.ToInt32(DateTime.Now.DayOfWeek))).ToShortDateString()));
 				case "Today":
 					return DateTime.Today;
 				case "Last Year":
