@@ -666,7 +666,7 @@ namespace DrabeNix
                   {
                         string s;
 
-                        s = drbios["MediaType"].ToString();
+                        s = Convert.ToString(drbios["MediaType"]);
                         // Only drives whose MediaType contains "Fixed" are gathered.
                         // Drive_MediaType comes from the first such drive.
                         if (DrabeNix.NVerify.查句子含字(s, "Fixed"))
