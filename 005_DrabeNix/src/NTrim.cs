@@ -118,7 +118,7 @@ namespace DrabeNix
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
                   j = sWholeSentence.Trim().LastIndexOf(cCharater);
                   iLenth = sWholeSentence.Trim().Length;
-                  if (j == iLenth - 1)
+                  if (j >= 0 && j == iLenth - 1)
                   {
                         return sWholeSentence.Trim().Substring(0, j).Trim();
                   }
