@@ -420,13 +420,14 @@ namespace DrabeNix
         {
             if (!string.IsNullOrEmpty(iurlURL.Trim()))
             {
-                // The URL is lowered before the request, so the compare below is case-insensitive
-                // but the server gets the lowered path.
+                // The URL is lowered for the compare below, so it is case-insensitive, while the
+                // server gets the path as given.
+                var sRequestURL = iurlURL;
                 iurlURL = iurlURL.ToLower();
 
                 try
                 {
-                    var oWebRequest = (System.Net.HttpWebRequest)System.Net.HttpWebRequest.Create(iurlURL);
+                    var oWebRequest = (System.Net.HttpWebRequest)System.Net.HttpWebRequest.Create(sRequestURL);
                     oWebRequest.Method = "HEAD";
 
                     var oWebResponse = (System.Net.HttpWebResponse)oWebRequest.GetResponse();
@@ -720,9 +721,10 @@ namespace DrabeNix
                 {
                     if (查是數字(IPUrlItem))
                     { // IP JA 必須為數字格式
-                        // Convert.ToInt32 throws on a part such as "1.5" or "True" that 查是數字 still
-                        // accepts.
-                        if (Convert.ToInt32(IPUrlItem) >= 0 && Convert.ToInt32(IPUrlItem) <= 255) { }
+                        // A part such as "1.5" or "True" that 查是數字 still accepts fails the
+                        // integer parse and is rejected.
+                        int iPart;
+                        if (int.TryParse(IPUrlItem, out iPart) && iPart >= 0 && iPart <= 255) { }
                         else { return false; } // 非 有效 IP 值
                     }
                     else { return false; } // 支IP之數字資料非為數字值
