@@ -441,7 +441,7 @@ namespace ObvoVikControl
                         this.CancelEdit();
                     } // end if
                 }
-                else if (this.dsMain.Tables[0].Select("TaskID <>" + NConvert.翻無為空(CurrentRow.Cells["TaskID"].Value)
+                else if (this.dsMain.Tables[0].Select("TaskID <>" + NConvert.翻無為零(CurrentRow.Cells["TaskID"].Value)
                             + " AND TaskName='" + NConvert.翻無為空(CurrentRow.Cells["TaskName"].Value).Replace("'", "''") + "' ").Count() > 0) {
                     this.mbrOkCancel = MessageBox.Show("'" + NConvert.翻無減為空(CurrentRow.Cells["TaskName"].Value, true) + "' exist in database."
                         , "Data Existence", MessageBoxButtons.OKCancel, MessageBoxIcon.Error);
