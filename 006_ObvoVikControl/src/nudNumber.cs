@@ -38,6 +38,13 @@ namespace ObvoVikControl
             base.UpdateEditText();
             ChangingText = false;
         }
+
+        // Bring Text in line with Value, which ValueChanged reports before the text is redrawn.
+        protected override void OnValueChanged(EventArgs e)
+        {
+            if (!UserEdit) UpdateEditText();
+            base.OnValueChanged(e);
+        }
         #endregion
 
 
