@@ -21,6 +21,7 @@ Partial Public Class EagleClass
         End If
 
         讀客戶發票(iInvoiceID)
+        讀客戶發票指示(piInvoiceInstID)
         ' piDeliveryID, used in the UPDATE below, is filled by the 讀客戶發票 call just above, so that
         ' call must stay before the SQL is built. An instruction flagged as printed blocks the
         ' delete.
