@@ -19,7 +19,7 @@ Partial Public Class EagleClass
       ' pbSuccess would otherwise become True for a missing delivery.
       If 查存在(eTable.DELIVERYORDER, iDeliveryID, "", "", 0, 0, 0, 0, #1/1/2000#, eExist.LEAD_ID) Then
         讀產品交貨(iDeliveryID)
-        If Not pbInstInvoiceDone Then               '已清(有發票)
+        If Not pbInvoiceDone Then               '已清(有發票)
           ' Only the increase over the stored quantity counts against the order balance. Example:
           ' stored 40 and balance 10, so a new quantity of 45 (+5) passes and 55 (+15) is
           ' rejected. The balance is 0 when the order is missing or unreadable, so then only equal
