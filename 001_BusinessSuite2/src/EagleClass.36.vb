@@ -105,7 +105,8 @@ Partial Public Class EagleClass
         Dim str As String = "SELECT TOP 1 OrderInstID" _
                         & " FROM vCustomerOrder_Price_Store" _
                         & " WHERE IntangibleItem=0 AND ProductStock < OrderBalance" _
-                        & " AND OrderClear=0 AND OrderInstID=" & iOrderInstID.ToString
+                        & " AND OrderClear=0 AND OrderInstID=" & iOrderInstID.ToString _
+                        & " AND (ProductStoreOrgID IS NULL OR ProductStoreOrgID=" & iProductStoreOrgID.ToString & ")"
         Dim cmd As SqlCommand = New SqlCommand(str, cn)
         Dim rd As SqlDataReader
 
