@@ -242,6 +242,7 @@ Partial Public Class EagleClass
                     sbEagle.Append("PaymentID='" & iPaymentID.ToString() & "', ")
                     sbEagle.Append("ShipID='" & iShipID.ToString() & "', ")
                     sbEagle.Append("EmployeeID='" & EMPLOYEE_ID.ToString() & "', ")
+                    sbEagle.Append("OfferPerID='" & iOfferPerID.ToString() & "', ")
                     sbEagle.Append("OfferDate='" & yOfferDate.Date.ToString("yyy-MM-dd") & "', ")
                     If iOfferValid = 0 Then
                         sbEagle.Append("OfferWETill='2078-12-31', ")
