@@ -1,4 +1,6 @@
 using System;
+using System.Linq;
+using System.Windows.Forms;
 using CalvaFen;
 using Eagle2CSClass;
 using Xunit;
@@ -29,6 +31,17 @@ namespace CSharpTests.Eagle2CSClass
             int iOrderInstID = Db.NewCustomerOrder(iCustomerID);
             ESale.積客戶訂單(iOrderInstID, iPriceID, 10m, 12m, 0m, 0m, DateTime.Today.AddDays(7), "", false);
             return EVar.piOrderID;
+        }
+
+        /// <summary>Runs a job that may refuse with a message box, and closes the box it shows.</summary>
+        private static void ClosingMessageBoxes(Action job)
+        {
+            using (var tmrClose = new Timer { Interval = 200 })
+            {
+                tmrClose.Tick += (s, e) => { foreach (Form frm in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name == "MessageBoxForm").ToArray()) frm.Close(); };
+                tmrClose.Start();
+                job();
+            }
         }
 
         [Fact]
@@ -156,6 +169,47 @@ namespace CSharpTests.Eagle2CSClass
             ESale.讀產品交貨(iDeliveryID);
             Assert.True(EVar.pbInvoiceDone);
             Assert.Equal(120m, ESale.算客戶發票指示_稅後小總額(iInvoiceInstID));
+        }
+
+        [Fact]
+        public void Delivery_InvoicedItemKeepsItsQuantity()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            int iDeliveryInstID = EVar.piDeliveryInstID;
+            ESale.增產品交貨(iDeliveryInstID, iOrderID, 6m, "", false);
+            int iDeliveryID = EVar.piDeliveryID;
+            ESale.讀產品交貨指示(iDeliveryInstID);
+            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
+            ESale.增客戶發票_標產品交貨_已發票及解決(EVar.piInvoiceInstID, iDeliveryID, 72m, "");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            ClosingMessageBoxes(() => ESale.改產品交貨(iDeliveryID, iOrderID, 4m, "", false));
+            ESale.讀產品交貨(iDeliveryID);
+            Assert.Equal(6m, EVar.pdDeliveryQuantity);
+        }
+
+        [Fact]
+        public void Invoice_ItemOfAPrintedInvoiceIsKept()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
+            int iDeliveryID = EVar.piDeliveryID;
+            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
+            int iInvoiceInstID = EVar.piInvoiceInstID;
+            ESale.讀客戶發票指示(iInvoiceInstID);
+            ESale.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120m, "");
+            int iInvoiceID = EVar.piInvoiceID;
+            ESale.更客戶發票指示_已列印(iInvoiceInstID, true);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+
+            ClosingMessageBoxes(() => ESale.刪客戶發票_標產品交貨_已發票及解決(iInvoiceID));
+            Assert.True(EShare.查存在(EEnum.Table.CUSTOMER_INVOICE, iInvoiceID));
+            ESale.讀產品交貨(iDeliveryID);
+            Assert.True(EVar.pbInvoiceDone);
         }
 
         [Fact]
