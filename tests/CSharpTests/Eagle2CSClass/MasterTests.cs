@@ -189,6 +189,21 @@ namespace CSharpTests.Eagle2CSClass
         }
 
         [Fact]
+        public void ProductPages_RemovedForTheOrganizationOnly()
+        {
+            ESubMaster.增產品網頁(Db.NewProduct(), true);
+            int iKeptPageID = EVar.piProductPageID;
+            NVar.ORGANIZATION_ID = 1000 + new Random().Next(1, 899000);
+            ESubMaster.增產品網頁(Db.NewProduct(), true);
+            int iPageID = EVar.piProductPageID;
+
+            EShare.除資料(EEnum.Table.PRODUCT_PAGE, NVar.ORGANIZATION_ID);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.False(EShare.查存在(EEnum.Table.PRODUCT_PAGE, iPageID));
+            Assert.True(EShare.查存在(EEnum.Table.PRODUCT_PAGE, iKeptPageID));
+        }
+
+        [Fact]
         public void Document()
         {
             int iReportID = Math.Max(NSQL.取算整數("SELECT max(ReportID) FROM Report", "Report"), 0) + 1;
