@@ -283,8 +283,8 @@ namespace CalvaFen
                         {
                             // 例如 "yahoo.com.ku" 正常
                             // 正常網域 的 非 "com" 或 若 又沒有 co 等的國別字眼時，必須是 3 個點或甚至以上的字母
-                            if (NVerify.查句子含字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], aDomain_Group1) ||
-                                NVerify.查句子含字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], "co"))
+                            if (NVerify.查字等於字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], false, aDomain_Group1) ||
+                                NVerify.查字等於字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], false, "co"))
                             {
                                 // 例如 "yahoo.com.tw" 正常
                                 // 剝除 後面關鍵名稱
