@@ -139,9 +139,9 @@ namespace CalvaFen
                     }
                 case "This Week":
                     { 
-                        // This adds 7 minus the weekday number, so the end date falls on the
-                        // Sunday after today.
-                        return ( Convert.ToDateTime( ( DateTime.Now.AddDays( 7 - Convert.ToInt32( DateTime.Now.DayOfWeek ) )).ToShortDateString() ) ) ;
+                        // This adds 6 minus the weekday number, so the end date falls on this
+                        // week's Saturday.
+                        return ( Convert.ToDateTime( ( DateTime.Now.AddDays( 6 - Convert.ToInt32( DateTime.Now.DayOfWeek ) )).ToShortDateString() ) ) ;
                     }
                 case "Today": return (DateTime.Today);
 
