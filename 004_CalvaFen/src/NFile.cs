@@ -317,9 +317,7 @@ namespace CalvaFen
             try
             {
                 byte[] data = client.DownloadData(idirWebFolder + ifileFileName);
-                // ASCII decoding turns every byte above 127 into '?', so non-ASCII content is not
-                // preserved.
-                return Encoding.ASCII.GetString(data);
+                return Encoding.UTF8.GetString(data);
             }
             catch (Exception ex)
             {if (bPopMessage)
@@ -337,7 +335,7 @@ namespace CalvaFen
             try
             {
                 byte[] data = client.DownloadData(iurlWebFileName);
-                return Encoding.ASCII.GetString(data);
+                return Encoding.UTF8.GetString(data);
             }
             catch (Exception ex)
             {if (bPopMessage)
@@ -355,7 +353,7 @@ namespace CalvaFen
                 byte[] txtcontent = webClient.DownloadData(idirWebFolder + ifileFileName);
                 // Every span from '<' to the next '>' is removed, so tags are stripped and only
                 // their text remains.
-                return Regex.Replace(Encoding.ASCII.GetString(txtcontent), "<[^>]*>", "");
+                return Regex.Replace(Encoding.UTF8.GetString(txtcontent), "<[^>]*>", "");
             }
             catch (Exception ex)
             {if (bPopMessage)
