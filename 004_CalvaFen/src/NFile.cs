@@ -665,6 +665,7 @@ namespace CalvaFen
             {
                 // An existing target is deleted first because File.Move fails when the destination
                 // exists. A missing target folder is created instead.
+                if (System.IO.File.Exists(pathFromFilePath) && string.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase)) { NVar.FILE_WRITE = true; return; }
                 if (System.IO.Directory.Exists(NExtract.取文件夾路徑(pathToFilePath)))
                 { if (System.IO.File.Exists(pathToFilePath)) { System.IO.File.Delete(pathToFilePath); } }
                 else { System.IO.Directory.CreateDirectory(NExtract.取文件夾路徑(pathToFilePath)); }
