@@ -90,6 +90,23 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void SQLite_RowCopiedByInsertString_KeepsBackslashes()
+        {
+            NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLite);
+            NVar.CONNECTION_STRING = "Data Source=" + Path.Combine(dirTemp, "Nebula.db");
+            NSQL.寫("CREATE TABLE Doc (DocID int, DocPath nvarchar(200))", "Create");
+            NSQL.寫("CREATE TABLE DocCopy (DocID int, DocPath nvarchar(200))", "Create");
+            NSQL.寫("INSERT INTO Doc (DocID, DocPath) VALUES ('1', " + NVar.SQL_N + @"C:\Eagle\Doc.pdf')", "Add Doc");
+
+            DataTable dtTo = NSQL.選資料庫表構造("DocCopy");
+            NConvert.解縱行為插入字串(dtTo);
+            string sValues = NConvert.解資料庫表為插入字串(NSQL.讀數據行("SELECT * FROM Doc", "Read Doc"), NVar.plColumnName, dtTo);
+            NSQL.寫("INSERT INTO DocCopy " + NVar.psInsertColumnList + " VALUES " + sValues, "Copy Doc");
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(@"C:\Eagle\Doc.pdf", NSQL.取字串("SELECT DocPath FROM DocCopy", "Get Path"));
+        }
+
+        [Fact]
         public void FailedQuery_ReportsAndReturnsTheDefault()
         {
             NVar.讀設資料庫登入(NEnum.DB_ENGINE.SQLite);

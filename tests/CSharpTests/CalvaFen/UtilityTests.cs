@@ -20,6 +20,24 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void FractionRoundingUpToAWholeUnit_CarriesIntoTheWords()
+        {
+            Assert.Equal("Dollar Two Only", NConvert.翻金額為拉丁文(1.999m, 2, 0, "Dollar", "", "and", "Cent", "", "Only", ""));
+            Assert.Equal("One ", NConvert.翻數目為拉丁文(0.999m, 2, "Point", ""));
+        }
+
+        [Fact]
+        public void SentenceWithNoSpaceBeforeTheCapacity_IsCutAtTheCapacity()
+        {
+            NTrim.字句分行("ChequeAmount", 6, 1);
+            Assert.Equal("Cheque", NVar.psFit);
+            Assert.Equal("Amount", NVar.psExcess);
+            NTrim.字句分行("***One Hundred Only***", 6, 1);
+            Assert.Equal("***One", NVar.psFit);
+            Assert.Equal("Hundred Only***", NVar.psExcess);
+        }
+
+        [Fact]
         public void PeriodNames_GiveStartAndEndDates()
         {
             DateTime yQuarter = new DateTime(DateTime.Today.Year, (DateTime.Today.Month - 1) / 3 * 3 + 1, 1);
@@ -54,6 +72,24 @@ namespace CSharpTests.CalvaFen
                 NFile.存字串至文件檔("line 1\nline 2", Path.Combine(dirTemp, "Note.txt"), false);
                 Assert.Equal("line 1\nline 2", NFile.開文件檔至字串(Path.Combine(dirTemp, "Note.txt"), NEnum.POP.NONE));
                 Assert.Equal("", NFile.開文件檔至字串(Path.Combine(dirTemp, "Missing.txt"), NEnum.POP.NONE));
+            }
+            finally { Directory.Delete(dirTemp, true); }
+        }
+
+        [Fact]
+        public void CopyOrMoveOntoItself_KeepsTheFile()
+        {
+            string dirTemp = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N"));
+            string pathFile = dirTemp + @"\Eagle2.mdf";
+            Directory.CreateDirectory(dirTemp);
+            try
+            {
+                File.WriteAllText(pathFile, "data");
+                NFile.檢抄和取代文件(pathFile, pathFile, false);
+                Assert.True(NVar.FILE_WRITE);
+                NFile.檢移和取代文件(pathFile, pathFile, false);
+                Assert.True(NVar.FILE_WRITE);
+                Assert.Equal("data", File.ReadAllText(pathFile));
             }
             finally { Directory.Delete(dirTemp, true); }
         }
