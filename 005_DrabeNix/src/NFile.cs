@@ -922,7 +922,9 @@ namespace DrabeNix
                 var response = request.GetResponse();
                 var stream = response.GetResponseStream();
 
-                finalImage = Image.FromStream(stream);
+                MemoryStream memoryStream = new MemoryStream();
+                stream.CopyTo(memoryStream);
+                finalImage = Image.FromStream(memoryStream);
                 response.Close();
 
                 return finalImage;
