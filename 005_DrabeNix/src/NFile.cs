@@ -777,7 +777,7 @@ namespace DrabeNix
             try
             {
                 byte[] sWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
-                return Encoding.ASCII.GetString(sWebpage);
+                return Encoding.UTF8.GetString(sWebpage);
             }
             catch (Exception ex)
             {
@@ -835,7 +835,7 @@ namespace DrabeNix
             try
             {
                 byte[] sWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
-                return Regex.Replace(Encoding.ASCII.GetString(sWebpage), "<[^>]*>", "");
+                return Regex.Replace(Encoding.UTF8.GetString(sWebpage), "<[^>]*>", "");
             }
             catch (Exception ex)
             {
