@@ -139,7 +139,7 @@ namespace DrabeNix
             {
                 // The trailing '/' is kept; with no '/' the index is -1 and the length is 0, so
                 // the result is "".
-                return iurlURL.Trim().Substring(0, (iurlURL.LastIndexOf('/') + 1));
+                return iurlURL.Trim().Substring(0, (iurlURL.Trim().LastIndexOf('/') + 1));
             }
         }
 
@@ -566,7 +566,7 @@ namespace DrabeNix
             else
             {
                 // The trailing backslash is kept; a path with no backslash gives "".
-                return pathFilePath.Trim().Substring(0, (pathFilePath.LastIndexOf('\\') + 1));
+                return pathFilePath.Trim().Substring(0, (pathFilePath.Trim().LastIndexOf('\\') + 1));
             }
         }
 
