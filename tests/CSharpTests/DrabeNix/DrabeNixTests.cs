@@ -130,5 +130,48 @@ namespace CSharpTests.DrabeNix
             Assert.Equal("example.com", NExtract.取網域_從網址("http://www.example.com/a/b?x=1"));
             Assert.Equal("example.com", NExtract.取淨網域("https://shop.example.com:8080/cart"));
         }
+
+        [Fact]
+        public void MainDomain_KeepsThreeLabelsOnlyUnderAListedSecondLevel()
+        {
+            Assert.Equal("school.edu.tw", NExtract.取淨網域("http://www.dept.school.edu.tw/path/page.asp"));
+            Assert.Equal("telecom.tw", NExtract.取淨網域("http://shop.telecom.tw/"));   // "telecom" only contains "com"
+        }
+
+        [Fact]
+        public void FolderOfPath_IgnoresLeadingSpaces()
+        {
+            Assert.Equal(@"C:\Data\", NExtract.取文件夾路徑(@"  C:\Data\Note.txt"));
+        }
+
+        [Fact]
+        public void ThisWeek_EndsOnItsSaturday()
+        {
+            DateTime ySunday = NGet.取時期之開始日("This Week");
+            Assert.Equal(ySunday.AddDays(6), NGet.取時期之結束日("This Week"));
+        }
+
+        [Fact]
+        public void IPv4_RejectsAnOversizedPart()
+        {
+            Assert.False(NVerify.查IPv4格式("10000000000.0.0.1"));
+        }
+
+        [Fact]
+        public void DownloadedPage_KeepsNonAsciiText()
+        {
+            File.WriteAllText(dirWeb + "Page.htm", "<p>價格 5</p>", new System.Text.UTF8Encoding(false));
+            Assert.Equal("<p>價格 5</p>", NFile.下載資料(new Uri(dirWeb + "Page.htm").AbsoluteUri, false));
+            Assert.Equal("價格 5", NFile.下載文字(new Uri(dirWeb).AbsoluteUri, "Page.htm", false));
+        }
+
+        [Fact]
+        public void TextFile_CanBeSavedAgainAfterReading()
+        {
+            File.WriteAllText(dirWeb + "Log.txt", "first");
+            Assert.Equal("first", NFile.開文件檔至字串(dirWeb + "Log.txt", NEnum.POP.NONE));
+            NFile.存字串至文件檔("second", dirWeb + "Log.txt", false);
+            Assert.Equal("second", File.ReadAllText(dirWeb + "Log.txt"));
+        }
     }
 }
