@@ -24,10 +24,10 @@ Partial Public Class NebulaClass
                 decimal_part = 0
             Case Is > 6
                 ' int_part is Integer, so a whole part beyond its range overflows here.
-                int_part = Math.Floor(_Number)
+                int_part = Math.Floor(CDec(Format(_Number, "f6")))
                 decimal_part = CDec(Format(_Number, "f6")) Mod 1
             Case Else
-                int_part = Math.Floor(_Number)
+                int_part = Math.Floor(CDec(Format(_Number, "f" & _MaxDecimalPoint.ToString)))
                 decimal_part = CDec(Format(_Number, "f" & _MaxDecimalPoint.ToString)) Mod 1
         End Select
         '
@@ -67,7 +67,7 @@ Partial Public Class NebulaClass
             int_part = _Amount
             decimal_part = 0
         Else
-            int_part = Math.Floor(_Amount)
+            int_part = Math.Floor(CDec(Format(_Amount, "f" & iMaxDigit.ToString)))
             decimal_part = CDec(Format(_Amount, "f" & iMaxDigit.ToString)) Mod 1
         End If
         '
