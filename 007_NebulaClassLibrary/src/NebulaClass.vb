@@ -446,6 +446,8 @@ Partial Public Class NebulaClass
                     ' CShort raises OverflowException for any position above 32767, so space
                     ' positions must stay within that range.
                     iPos = CShort(sWholeSentence.IndexOf(" "c, iStart))
+                    ' No further space: the end of the sentence serves as the boundary.
+                    If iPos < 0 Then iPos = sWholeSentence.Length
                     iStart = CShort(iPos + 1)
                     iCount = CShort(iCount + 1)
                     iSpacePos(iCount) = iPos
@@ -456,8 +458,14 @@ Partial Public Class NebulaClass
                 ' Cuts at the space found before the one that crossed the limit. In the example
                 ' that is position 9, so psFit is "the quick" and psExcess is "brown fox", with
                 ' the space between them dropped.
-                psFit = sWholeSentence.Substring(0, iSpacePos(iCount - 1))
-                psExcess = sWholeSentence.Substring(iSpacePos(iCount - 1) + 1, sWholeSentence.Length - iSpacePos(iCount - 1) - 1)
+                If iCount = 1 Then
+                    ' No space lies before the limit, so the sentence is cut at the limit itself.
+                    psFit = sWholeSentence.Substring(0, CInt(Math.Floor(iMaxLength / iCharacterLength)))
+                    psExcess = sWholeSentence.Substring(CInt(Math.Floor(iMaxLength / iCharacterLength)))
+                Else
+                    psFit = sWholeSentence.Substring(0, iSpacePos(iCount - 1))
+                    psExcess = sWholeSentence.Substring(iSpacePos(iCount - 1) + 1, sWholeSentence.Length - iSpacePos(iCount - 1) - 1)
+                End If
             End If
         End If
     End Sub
