@@ -379,6 +379,7 @@ Partial Public Class NebulaClass
                 Else
                     psMessage = ftpResponse.StatusDescription
                 End If
+                ftpResponse.Close()
             Else
                 If bPopMessage Then
                     MsgBox("Incorrect FTP address")
