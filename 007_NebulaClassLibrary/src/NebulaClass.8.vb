@@ -36,7 +36,7 @@ Partial Public Class NebulaClass
                 strPeriod(4) = Now.Year.ToString
                 Return CDate(String.Concat(strPeriod))
             Case "This Week"
-                Return DateAdd(DateInterval.Day, (7 - Now.DayOfWeek), Now).ToShortDateString
+                Return DateAdd(DateInterval.Day, (6 - Now.DayOfWeek), Now).ToShortDateString
             Case "Today"
                 Return Today
             Case "Last Year"
