@@ -235,6 +235,7 @@ Partial Public Class NebulaClass
                         End If
                     End If
                 Loop Until sTemp Is Nothing
+                stmTextfile.Close()
                 pbSuccess = True
                 Return htHashTable
             Catch ve As Exception
