@@ -85,7 +85,7 @@ Partial Public Class NebulaClass
 
         Try
 
-            If File.Exists(pathToFilePath) Then
+            If File.Exists(pathToFilePath) AndAlso Not String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
                 File.Delete(pathToFilePath)
             End If
 
@@ -111,7 +111,7 @@ Partial Public Class NebulaClass
         Me.pbSuccess = False
 
         Try
-            If File.Exists(pathToFilePath) Then
+            If File.Exists(pathToFilePath) AndAlso Not String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
                 File.Delete(pathToFilePath)
             End If
 
