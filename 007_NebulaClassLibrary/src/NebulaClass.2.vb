@@ -160,7 +160,7 @@ Partial Public Class NebulaClass
 
     End Sub
     ''' <summary>
-    ''' The security object is built empty, not read from the folder. bInheritance is passed as
+    ''' The security object is read from the folder. bInheritance is passed as
     ''' preserveInheritance: when protecting, True keeps copies of the inherited rules and False
     ''' drops them. Neither this method nor its callers get pbSuccess; failures either pop up or
     ''' are rethrown.
@@ -173,7 +173,7 @@ Partial Public Class NebulaClass
         If dirDirectory.Trim <> "" Then
             Try
 
-                Dim dSecurity As New System.Security.AccessControl.DirectorySecurity()
+                Dim dSecurity As System.Security.AccessControl.DirectorySecurity = New DirectoryInfo(dirDirectory.Trim).GetAccessControl()
 
                 Dim dInfo As New DirectoryInfo(dirDirectory.Trim)
                 dSecurity.SetAccessRuleProtection(bProtected, bInheritance)
