@@ -31,9 +31,7 @@ Partial Public Class NebulaClass
         Dim gDataFromWeb As [Byte]()
         Try
             gDataFromWeb = client.DownloadData(idirWebFolder & ifileFileName)
-            ' Encoding.ASCII turns every byte above 127 into "?", so non-ASCII text does not
-            ' survive.
-            Return Encoding.ASCII.GetString(gDataFromWeb)
+            Return Encoding.UTF8.GetString(gDataFromWeb)
         Catch ex As Exception
             ' Here the dialog is shown whatever _IsWinForm is, unlike the image methods. The ""
             ' return is reached only after the dialog; otherwise the error is rethrown.
@@ -67,7 +65,7 @@ Partial Public Class NebulaClass
         Try
             gData = client.DownloadData(idirWebFolder & ifileFileName)
             ' Tags are stripped, but entities such as &amp; are left as they are.
-            Return Regex.Replace(Encoding.ASCII.GetString(gData), "<[^>]*>", "")
+            Return Regex.Replace(Encoding.UTF8.GetString(gData), "<[^>]*>", "")
         Catch ex As Exception
             If bPopMessage = True Then
                 MsgBox(ex.Message, , "Download Text")
