@@ -254,7 +254,7 @@ Partial Public Class NebulaClass
     End Function
     Public Overloads Function 取文件夾_從網址(ByVal iurlURL As String) As String
         If iurlURL = vbNullString Then Return ""
-        Return iurlURL.Trim.Substring(0, iurlURL.LastIndexOf("/"c) + 1)
+        Return iurlURL.Trim.Substring(0, iurlURL.Trim.LastIndexOf("/"c) + 1)
     End Function
     Public Overloads Function 取文件名_從網址(ByVal iurlURL As String) As String
         If iurlURL = vbNullString Then Return ""
@@ -263,7 +263,7 @@ Partial Public Class NebulaClass
     Public Overloads Function 取網址副網址_含斜線不含網頁xx(ByVal iurlURL As String) As String
         'Get sub folders less web file name
         If iurlURL = vbNullString Then Return ""
-        If 查句子含字(取最後資料(iurlURL, "/"), ".htm", ".asp", ".js", ".cgi", ".php", ".cfm", ".do", "?") = True Then Return iurlURL.Trim.Substring(0, iurlURL.LastIndexOf("/"c) + 1)
+        If 查句子含字(取最後資料(iurlURL, "/"), ".htm", ".asp", ".js", ".cgi", ".php", ".cfm", ".do", "?") = True Then Return iurlURL.Trim.Substring(0, iurlURL.Trim.LastIndexOf("/"c) + 1)
         ' This makes sure the result ends with exactly one "/".
         If iurlURL.Trim.LastIndexOf("/"c) = iurlURL.Trim.Length - 1 Then Return iurlURL Else Return iurlURL & "/"
     End Function
