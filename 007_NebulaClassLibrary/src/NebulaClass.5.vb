@@ -315,15 +315,15 @@ Partial Public Class NebulaClass
     End Function
     Public Overloads Function 查遠程文件存在(ByVal iurlURL As String) As eExist
         If iurlURL.Trim <> "" Then
-            ' The request itself is sent lowercased, and the response URI is lowercased too, so
-            ' the comparison below ignores case.
-            iurlURL = iurlURL.ToLower
             Try
                 ' The assignment needs an HttpWebRequest; a scheme that yields another request
                 ' type fails here and returns Err.
                 Dim objWebRequest As Net.HttpWebRequest = Net.WebRequest.Create(iurlURL)
                 objWebRequest.Method = "HEAD"
                 Dim objWebResponse As Net.HttpWebResponse = objWebRequest.GetResponse()
+                ' The request goes out as given; the address and the response URI are then
+                ' lowercased, so the comparison below ignores case.
+                iurlURL = iurlURL.ToLower
                 If iurlURL.Trim.EndsWith("/") Then
                     sText = objWebResponse.ResponseUri.ToString.ToLower
                 ElseIf objWebResponse.ResponseUri.ToString.Trim.EndsWith("/") Then
