@@ -476,7 +476,7 @@ Partial Public Class NebulaClass
             If UBound(aIP) = 3 Then
                 For Each sData As String In aIP
                     If IsNumeric(sData) = True Then
-                        If (CInt(sData) >= 0 And CInt(sData) <= 255) = False Then Return False
+                        If (CDbl(sData) >= 0 And CDbl(sData) <= 255) = False Then Return False
                     Else
                         Return False
                     End If
