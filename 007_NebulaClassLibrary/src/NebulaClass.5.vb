@@ -503,7 +503,7 @@ Partial Public Class NebulaClass
             ' Table tags are handled before the general tag strip on 464. Otherwise cells and rows
             ' would run together with no space or line break.
             sHTML = Regex.Replace(sHTML, "&nbsp|</td>|<tr.+?>", "", RegexOptions.IgnoreCase)
-            sHTML = Regex.Replace(sHTML, "<td.+?>", " ", RegexOptions.IgnoreCase)
+            sHTML = Regex.Replace(sHTML, "<td[^>]*>", " ", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "</tr>|</ul>|<ol>", vbNewLine, RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "&amp;", "&", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "&#39;", "'", RegexOptions.IgnoreCase)
