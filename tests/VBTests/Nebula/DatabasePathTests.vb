@@ -20,5 +20,19 @@ Namespace Nebula
             Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & "\Microsoft SQL Server\MSSQL10_50.NEBULA08\MSSQL\Data\", dirData)
             Assert.True(File.Exists(dirData & Global.VBTests.BusinessSuite2.Db.DATABASE & ".mdf"))
         End Sub
+
+        <Fact>
+        Public Sub CopyOntoItself_KeepsTheDatabaseFile()
+            ' Attach copies the picked .mdf into the data folder; the file picked may be the one there.
+            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".mdf")
+            File.WriteAllText(pathFile, "data")
+            Try
+                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
+                clsNebula.檢抄和取代文件(pathFile, pathFile, False)
+                Assert.Equal("data", File.ReadAllText(pathFile))
+            Finally
+                File.Delete(pathFile)
+            End Try
+        End Sub
     End Class
 End Namespace

@@ -78,6 +78,30 @@ Namespace Nebula
         End Sub
 
         <Fact>
+        Public Sub ThisWeek_EndsOnItsSaturday()
+            ' The lists take the period BETWEEN its from and till dates, both days included.
+            Assert.Equal(Today.AddDays(6 - Today.DayOfWeek), clsNebula.取時期之結束日("This Week"))
+        End Sub
+
+        <Fact>
+        Public Sub AmountInWords_CarriesCentsThatRoundToADollar()
+            ' The cheque and the option example spell the amount as rounded to its cent digits.
+            Assert.Equal("Two Dollars Only", clsNebula.翻金額為拉丁文(1.999D, 2, 0, "", "Dollars", "and", "", "Cents", "Only", ""))
+        End Sub
+
+        <Fact>
+        Public Sub SentenceSplit_CutsAtTheLastSpaceThatFits()
+            ' The cheque splits its amount in words over two lines; here 15 characters fit.
+            clsNebula.字句分行("**One Hundred Only**", 150, 10)
+            Assert.Equal("**One Hundred", clsNebula.psFit)
+            Assert.Equal("Only**", clsNebula.psExcess)
+            ' A first word longer than the line is cut where the line ends.
+            clsNebula.字句分行("Seventeen Dollars", 50, 10)
+            Assert.Equal("Seven", clsNebula.psFit)
+            Assert.Equal("teen Dollars", clsNebula.psExcess)
+        End Sub
+
+        <Fact>
         Public Sub ReportDate_IsTheCrystalDateLiteral()
             Assert.Equal("(2014, 5, 24)", clsNebula.翻為報告日期(New Date(2014, 5, 24)))
         End Sub
