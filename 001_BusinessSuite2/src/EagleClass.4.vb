@@ -275,7 +275,7 @@ Partial Public Class EagleClass
                 End Try
 
             Else
-                selEagle = "INSERT INTO MailServer (MailServerID, MailServerName, MailServerURL, PortNo, EnableSSL) VALUES ('" & piMailServerID.ToString & "', @MailServerName, @MailServerURL, '" & iPortNo.ToString & "', '" & fxBoolToBit(bEnableSSL) & "')"
+                selEagle = "INSERT INTO MailServer (MailServerID, MailServerName, MailServerURL, PortNo, EnableSSL) VALUES ('" & iMailServerID.ToString & "', @MailServerName, @MailServerURL, '" & iPortNo.ToString & "', '" & fxBoolToBit(bEnableSSL) & "')"
 
                 Dim conn As New SqlConnection(fxGetEagleString)
                 Dim cmd As New SqlCommand(selEagle, conn)
