@@ -389,7 +389,7 @@ Partial Public Class EagleClass
 
             Case eTable.ACCOUNT
                 sTableName = "Account"
-                If i1stID = 0 Then
+                If i1stID = 0 OrElse eExistName = eExist.REPORT_ID Then
                     Select Case eExistName
                         Case eExist.LEAD_ID
                             selEagle = " * FROM Account WHERE AccountID =" & iLeadID.ToString
