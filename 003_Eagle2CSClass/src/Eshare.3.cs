@@ -227,6 +227,7 @@ namespace Eagle2CSClass
             // This stays empty for the branches that set no column title. The caption below then
             // uses the shorter "Get X ID" form.
             string sColTitle = "";
+            EVar.selQuery = "";
 
             switch (eTableName)
             {
