@@ -31,7 +31,7 @@ Partial Public Class NebulaClass
                 decimal_part = CDec(Format(_Number, "f" & _MaxDecimalPoint.ToString)) Mod 1
         End Select
         '
-        If _Number < 1 Then
+        If int_part < 1 Then
             If decimal_part = 0 Then
                 Return "Zero "
             Else
@@ -71,7 +71,7 @@ Partial Public Class NebulaClass
             decimal_part = CDec(Format(_Amount, "f" & iMaxDigit.ToString)) Mod 1
         End If
         '
-        If _Amount < 1 Then
+        If int_part < 1 Then
             If decimal_part = 0 Then
                 Return Trim(sDollarPrefix & "Zero " & sDollarSuffix & sEnd)
             Else
