@@ -460,9 +460,10 @@ Partial Public Class NebulaClass
                 ' that is position 9, so psFit is "the quick" and psExcess is "brown fox", with
                 ' the space between them dropped.
                 If iCount = 1 Then
-                    ' No space lies before the limit, so the sentence is cut at the limit itself.
+                    ' No space lies before the limit, so the sentence is cut at the limit itself
+                    ' and spaces at the cut are dropped from the excess.
                     psFit = sWholeSentence.Substring(0, CInt(Math.Floor(iMaxLength / iCharacterLength)))
-                    psExcess = sWholeSentence.Substring(CInt(Math.Floor(iMaxLength / iCharacterLength)))
+                    psExcess = sWholeSentence.Substring(CInt(Math.Floor(iMaxLength / iCharacterLength))).TrimStart(" "c)
                 Else
                     psFit = sWholeSentence.Substring(0, iSpacePos(iCount - 1))
                     psExcess = sWholeSentence.Substring(iSpacePos(iCount - 1) + 1, sWholeSentence.Length - iSpacePos(iCount - 1) - 1)
