@@ -85,7 +85,11 @@ Partial Public Class NebulaClass
 
         Try
 
-            If File.Exists(pathToFilePath) AndAlso Not String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
+            If File.Exists(pathFromFilePath) AndAlso String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
+                Me.pbSuccess = True
+                Return
+            End If
+            If File.Exists(pathToFilePath) Then
                 File.Delete(pathToFilePath)
             End If
 
@@ -111,7 +115,11 @@ Partial Public Class NebulaClass
         Me.pbSuccess = False
 
         Try
-            If File.Exists(pathToFilePath) AndAlso Not String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
+            If File.Exists(pathFromFilePath) AndAlso String.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase) Then
+                Me.pbSuccess = True
+                Return
+            End If
+            If File.Exists(pathToFilePath) Then
                 File.Delete(pathToFilePath)
             End If
 
