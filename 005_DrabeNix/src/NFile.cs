@@ -1555,6 +1555,11 @@ namespace DrabeNix
 
             try
             {
+                if (System.IO.File.Exists(pathFromFilePath) && string.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase))
+                {
+                    NVar.FILE_WRITE = true;
+                    return;
+                }
                 if (Directory.Exists(NExtract.取文件夾路徑(pathToFilePath)))
                 {
                     if (System.IO.File.Exists(pathToFilePath))
