@@ -21,6 +21,12 @@ Public Class NumberUpDown
         ChangingText = False
     End Sub
 
+    ' Bring Text in line with Value, which ValueChanged reports before the text is redrawn.
+    Protected Overrides Sub OnValueChanged(e As EventArgs)
+        If Not UserEdit Then UpdateEditText()
+        MyBase.OnValueChanged(e)
+    End Sub
+
     ''' <summary>
     ''' The starting flags describe a value of zero within range with no error, so they read
     ''' consistently before the first TextChanged.
