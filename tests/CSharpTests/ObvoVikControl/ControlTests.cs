@@ -96,6 +96,23 @@ namespace CSharpTests.ObvoVikControl
         }
 
         [Fact]
+        public void NumberBox_ValueChangedReadersSeeTheNewValueJudged()
+        {
+            using (nudNumber nudAmount = new nudNumber())
+            {
+                nudAmount.AllowZero = false;
+                nudAmount.Value = 1;
+                // A form's ValueChanged handler checks IsError to enable its buttons.
+                bool bErrorSeen = false;
+                nudAmount.ValueChanged += (s, e) => bErrorSeen = nudAmount.IsError;
+                nudAmount.DownButton();
+                Assert.True(bErrorSeen);
+                nudAmount.UpButton();
+                Assert.False(bErrorSeen);
+            }
+        }
+
+        [Fact]
         public void NumberBox_ShowsItsTextBesideTheButtonsAndTakesAKeyTypedOverAnEntry()
         {
             using (Form frmHost = new Form())

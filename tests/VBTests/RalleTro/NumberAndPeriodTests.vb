@@ -107,6 +107,19 @@ Namespace RalleTro
         End Sub
 
         <Fact>
+        Public Sub NumberUpDown_ValueChangedReadersSeeTheNewValueJudged()
+            Using nudQuantity As New NumberUpDown With {.AllowZero = False, .Value = 1}
+                ' A form's ValueChanged handler checks IsError to enable its buttons.
+                Dim bErrorSeen As Boolean
+                AddHandler nudQuantity.ValueChanged, Sub() bErrorSeen = nudQuantity.IsError
+                nudQuantity.DownButton()
+                Assert.True(bErrorSeen)
+                nudQuantity.UpButton()
+                Assert.False(bErrorSeen)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub NumberUpDown_ShowsItsTextBesideTheButtonsAndTakesADigitTypedOverIt()
             Using frmHost As New Form, nudDays As New NumberUpDown
                 frmHost.Controls.Add(nudDays)
