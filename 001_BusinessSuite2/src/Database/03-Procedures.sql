@@ -2,7 +2,7 @@
 -- The first ten are reached from the screens; the rest serve EagleClass wrappers no screen calls yet.
 -- Run after 01-Tables.sql and 02-Views.sql.
 -- Callers: EagleClass.29.vb, .30.vb, .31.vb, .32.vb, .33.vb (Receiving Discrepancy, its sheet and the two reprints).
--- Contract (EagleClass.2.vb 資料庫回覆): no result set; RETURN 0 = done, -100 = already exists (the OUTPUT ID
+-- Contract (EagleClass.DatabaseAutoNumber.vb 資料庫回覆): no result set; RETURN 0 = done, -100 = already exists (the OUTPUT ID
 -- still names the existing row), -101 = does not exist, -102 = duplicate, -103 = in use, -106 = data error,
 -- -108 = already closed. New IDs follow the program's own rule: max(ID) + 1.
 -- A discrepancy line is a MaterialReceive row carrying the DiscrepancyInstID, the receive instruction and
