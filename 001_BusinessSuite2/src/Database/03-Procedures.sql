@@ -1,7 +1,9 @@
 -- Eagle2 database: the stored procedures the program calls (SQL Server T-SQL; batches end with GO).
 -- The first ten are reached from the screens; the rest serve EagleClass wrappers no screen calls yet.
 -- Run after 01-Tables.sql and 02-Views.sql.
--- Callers: EagleClass.29.vb, .30.vb, .31.vb, .32.vb, .33.vb (Receiving Discrepancy, its sheet and the two reprints).
+-- Callers: EagleClass.MaterialBuyReadReceiveDiscrepancy.vb, .ReceiveDiscrepancyMaterialDispose.vb,
+-- .MaterialDisposeReturn.vb, .MaterialReturnDebit.vb, .MaterialDebitReplace.vb (Receiving Discrepancy, its sheet
+-- and the two reprints).
 -- Contract (EagleClass.DatabaseAutoNumber.vb 資料庫回覆): no result set; RETURN 0 = done, -100 = already exists (the OUTPUT ID
 -- still names the existing row), -101 = does not exist, -102 = duplicate, -103 = in use, -106 = data error,
 -- -108 = already closed. New IDs follow the program's own rule: max(ID) + 1.
@@ -237,7 +239,8 @@ END
 GO
 
 -- The procedures below belong to the same discrepancy module (dispose, return, replace, debit note, delivery
--- variance, credit correction). EagleClass.30.vb - .33.vb, .42.vb and .43.vb call them; the four discrepancy screens
+-- variance, credit correction). EagleClass.ReceiveDiscrepancyMaterialDispose.vb, .MaterialDisposeReturn.vb,
+-- .MaterialReturnDebit.vb, .MaterialDebitReplace.vb, .42.vb and .43.vb call them; the four discrepancy screens
 -- reach those of dispose, return, replace and debit note.
 -- A settling row (dispose / return / replace) is a MaterialReceive row carrying the instruction's ID next to the
 -- DiscrepancyInstID, ReceiveInstID and PurchaseID of the discrepancy line it settles; its quantity counts against

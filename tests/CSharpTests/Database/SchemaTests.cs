@@ -150,7 +150,8 @@ namespace CSharpTests.Database
         }
 
         /// <summary>
-        /// The receiving-discrepancy procedures as frmReceivingDiscrepancy calls them (EagleClass.29.vb, .30.vb):
+        /// The receiving-discrepancy procedures as frmReceivingDiscrepancy calls them
+        /// (EagleClass.MaterialBuyReadReceiveDiscrepancy.vb, .ReceiveDiscrepancyMaterialDispose.vb):
         /// a number taken twice answers -100 with the first ID, a line is added once, and an instruction with
         /// lines cannot be removed.
         /// </summary>
