@@ -240,7 +240,8 @@ GO
 
 -- The procedures below belong to the same discrepancy module (dispose, return, replace, debit note, delivery
 -- variance, credit correction). EagleClass.ReceiveDiscrepancyMaterialDispose.vb, .MaterialDisposeReturn.vb,
--- .MaterialReturnDebit.vb, .MaterialDebitReplace.vb, .42.vb and .43.vb call them; the four discrepancy screens
+-- .MaterialReturnDebit.vb, .MaterialDebitReplace.vb, .ProductSaleReadReceiveVariance.vb and
+-- .DirectorySoftwareRecord.vb call them; the four discrepancy screens
 -- reach those of dispose, return, replace and debit note.
 -- A settling row (dispose / return / replace) is a MaterialReceive row carrying the instruction's ID next to the
 -- DiscrepancyInstID, ReceiveInstID and PurchaseID of the discrepancy line it settles; its quantity counts against
