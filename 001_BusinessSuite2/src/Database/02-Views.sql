@@ -1,7 +1,8 @@
 -- Eagle2 database: views (SQL Server T-SQL; batches end with GO). Run after 01-Tables.sql.
 -- Grids, combo boxes and readers select from these views by column name; every column they cast is
 -- given a value (ISNULL) so CInt/CDec/CBool/CStr and the reader's GetXxx never meet NULL.
--- Amounts follow the program's own sums (EagleClass.60.vb/61.vb): extended = (price + fee) * (1 + charge) * quantity,
+-- Amounts follow the program's own sums (EagleClass.HashtableSettings.vb/.ItemTotalEnums.vb):
+-- extended = (price + fee) * (1 + charge) * quantity,
 -- discount sum = extended * (1 + discount) * (1 + tax + GST); discounts are stored as -0.xx.
 CREATE VIEW vAccountTypeWithAccount
 AS

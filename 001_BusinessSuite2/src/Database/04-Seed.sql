@@ -2,14 +2,15 @@
 -- Run after 01-Tables.sql, 02-Views.sql and 03-Procedures.sql, into an empty database.
 -- Record 0 of each master/instruction table is the program's "none / head office" row: the combo boxes list it
 -- (... OR XID =0), organization 0 is the head office, frmInitialize reads and then updates currency, unit,
--- payment and ship 0. AutoNumber and UserLevel stay empty: the first-run test (EagleClass.59.vb) reads
+-- payment and ship 0. AutoNumber and UserLevel stay empty: the first-run test (EagleClass.BooleanByIdDatabaseSetup.vb) reads
 -- "nothing set up yet" from their emptiness and from max(EmployeeID) being 0.
 
 -- Database version 2.0.2: clsMDIClass.vb 更新資料庫 then has no update script to run.
 INSERT INTO DBVersion (Major, Minor, Build, InstallDate) VALUES (2, 0, 2, CURRENT_TIMESTAMP)
 GO
 
--- Form types (FieldComboBox FormType, Form.FormTypeID; types 13 and up are design forms, EagleClass.47.vb 選表格檔案).
+-- Form types (FieldComboBox FormType, Form.FormTypeID; types 13 and up are design forms,
+-- EagleClass.FormReport.vb 選表格檔案).
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (0, N'General')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (1, N'System')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (2, N'Standard')
@@ -114,9 +115,9 @@ INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (
 GO
 
 -- Forms: one row per screen the main menu names (mdiBusinessSuite2.10.vb sbrManageMenuByName, keyed by FormFile).
--- EagleClass.60.vb lists a form in the menu when its MenuText is not empty or "-" and any module level
+-- EagleClass.HashtableSettings.vb lists a form in the menu when its MenuText is not empty or "-" and any module level
 -- (Purchasing, Invoicing, Inventory, ProductSale, FinanceTool, Contact) is at or under the user's level there;
--- IsGlobal forms only for users with the global right. FormName is looked up by HelpTip (EagleClass.52.vb).
+-- IsGlobal forms only for users with the global right. FormName is looked up by HelpTip (EagleClass.IdLookup.vb).
 INSERT INTO Form (FormID, FormTypeID, FormType, FormName, FormFile, MenuText, Purchasing, Invoicing, Inventory, ProductSale, FinanceTool, Contact, IsGlobal, HideMenu) VALUES (1, 1, N'System', N'Change Password', N'frmChangePassword', N'Change Password', 0, 0, 0, 0, 0, 0, 0, 0)
 INSERT INTO Form (FormID, FormTypeID, FormType, FormName, FormFile, MenuText, Purchasing, Invoicing, Inventory, ProductSale, FinanceTool, Contact, IsGlobal, HideMenu) VALUES (2, 1, N'System', N'Login', N'frmLogin', N'Login', 0, 0, 0, 0, 0, 0, 0, 0)
 INSERT INTO Form (FormID, FormTypeID, FormType, FormName, FormFile, MenuText, Purchasing, Invoicing, Inventory, ProductSale, FinanceTool, Contact, IsGlobal, HideMenu) VALUES (3, 1, N'System', N'Switch Organization', N'frmSwitchOrganization', N'Switch Organization', 0, 0, 0, 0, 0, 0, 1, 0)
