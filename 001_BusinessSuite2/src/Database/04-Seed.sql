@@ -25,7 +25,7 @@ INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (10, N'Tool')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (11, N'Administration')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (12, N'Help')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (13, N'Design')
--- Access levels a user right takes per module (mdiBusinessSuite2.9.vb: 1 Query, 2 List, 3 Master Data and Process Record,
+-- Access levels a user right takes per module (mdiBusinessSuite2.MenuAccess.vb: 1 Query, 2 List, 3 Master Data and Process Record,
 -- 4 Reprint and Tool, 5 Administration; licences offer 0-2, 0-5, all, or 8 only: FieldComboBox.4.vb FindByLicenseFor).
 INSERT INTO AccessLevel (AccessID, UserLevel, Privilege) VALUES (0, N'No Access', N'None')
 INSERT INTO AccessLevel (AccessID, UserLevel, Privilege) VALUES (1, N'Query', N'Query records')
@@ -109,12 +109,12 @@ INSERT INTO MaterialReturnInstruction (ReturnInstID, EmployeeID, OrganizationID,
 INSERT INTO MaterialDisposeInstruction (DisposeInstID, DisposeDate, DisposeInstClear, DisposeNo, DisposeRemark, EmployeeID, OrganizationID, SupplierID) VALUES (0, '1900-01-01', 0, N'', N'', 0, 0, 0)
 INSERT INTO MaterialReplaceInstruction (ReplaceInstID, EmployeeID, OrganizationID, ReplaceDate, ReplaceInstClear, ReplaceRemark, SupplierID, ReplaceNo) VALUES (0, 0, 0, '1900-01-01', 0, N'', 0, N'')
 -- Head office's date format as Administration > Option saves it (frmOption.4.vb): the program's own "MMM d, yy"
--- (mdiBusinessSuite2.2.vb FORMAT_DATE, item 3 of the format box), read at login before Option is first saved.
+-- (mdiBusinessSuite2.Declaration.vb FORMAT_DATE, item 3 of the format box), read at login before Option is first saved.
 INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (1, N'dfbDateFormat|Index', N'3', 0)
 INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (2, N'dfbDateFormat', N'MMM d, yy', 0)
 GO
 
--- Forms: one row per screen the main menu names (mdiBusinessSuite2.10.vb sbrManageMenuByName, keyed by FormFile).
+-- Forms: one row per screen the main menu names (mdiBusinessSuite2.MenuByName.vb sbrManageMenuByName, keyed by FormFile).
 -- EagleClass.HashtableSettings.vb lists a form in the menu when its MenuText is not empty or "-" and any module level
 -- (Purchasing, Invoicing, Inventory, ProductSale, FinanceTool, Contact) is at or under the user's level there;
 -- IsGlobal forms only for users with the global right. FormName is looked up by HelpTip (EagleClass.IdLookup.vb).

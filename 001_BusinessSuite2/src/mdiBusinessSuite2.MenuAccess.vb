@@ -10,7 +10,7 @@ Partial Public Class mdiBusinessSuite2
     ''' These are Shared, so every instance sees the same values. sbrMenuManagement overwrites
     ''' RIGHT_GLOBAL and all the RIGHT_* levels on each call.
     ''' </summary>
-    Public Shared EMPLOYEE_ID As Integer ', (the rest are declared in mdiBusinessSuite2.vb and .2.vb)
+    Public Shared EMPLOYEE_ID As Integer ', (the rest are declared in mdiBusinessSuite2.vb and .Declaration.vb)
     '    LOGIN_PERSON_ID As Integer, EXCLUSIVE As Boolean,
     '    LOCAL_ADMIN As Boolean,
     '    RIGHT_PURCHASING As Integer, RIGHT_INVOICING As Integer, RIGHT_INVENTORY As Integer, RIGHT_PRODUCT_SALE As Integer,
