@@ -26,7 +26,7 @@ INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (11, N'Administration')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (12, N'Help')
 INSERT INTO FormType (FormTypeID, FormTypeName) VALUES (13, N'Design')
 -- Access levels a user right takes per module (mdiBusinessSuite2.MenuAccess.vb: 1 Query, 2 List, 3 Master Data and Process Record,
--- 4 Reprint and Tool, 5 Administration; licences offer 0-2, 0-5, all, or 8 only: FieldComboBox.4.vb FindByLicenseFor).
+-- 4 Reprint and Tool, 5 Administration; licences offer 0-2, 0-5, all, or 8 only: FieldComboBox.FindByPeriodAndGroup.vb FindByLicenseFor).
 INSERT INTO AccessLevel (AccessID, UserLevel, Privilege) VALUES (0, N'No Access', N'None')
 INSERT INTO AccessLevel (AccessID, UserLevel, Privilege) VALUES (1, N'Query', N'Query records')
 INSERT INTO AccessLevel (AccessID, UserLevel, Privilege) VALUES (2, N'List', N'Query records and print lists')
