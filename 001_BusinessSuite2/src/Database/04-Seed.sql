@@ -108,7 +108,7 @@ INSERT INTO ReceiveDiscrepancyInstruction (DiscrepancyInstID, DiscrepancyAttenti
 INSERT INTO MaterialReturnInstruction (ReturnInstID, EmployeeID, OrganizationID, ReturnAddress, ReturnAttention, ReturnDate, ReturnInstClear, ReturnInstPrint, ReturnNo, ReturnPerID, ReturnRemark, ReturnTo, ShipID, SupplierID) VALUES (0, 0, 0, N'', N'', '1900-01-01', 0, 0, N'', 0, N'', N'', 0, 0)
 INSERT INTO MaterialDisposeInstruction (DisposeInstID, DisposeDate, DisposeInstClear, DisposeNo, DisposeRemark, EmployeeID, OrganizationID, SupplierID) VALUES (0, '1900-01-01', 0, N'', N'', 0, 0, 0)
 INSERT INTO MaterialReplaceInstruction (ReplaceInstID, EmployeeID, OrganizationID, ReplaceDate, ReplaceInstClear, ReplaceRemark, SupplierID, ReplaceNo) VALUES (0, 0, 0, '1900-01-01', 0, N'', 0, N'')
--- Head office's date format as Administration > Option saves it (frmOption.4.vb): the program's own "MMM d, yy"
+-- Head office's date format as Administration > Option saves it (frmOption.LoadSave.vb): the program's own "MMM d, yy"
 -- (mdiBusinessSuite2.Declaration.vb FORMAT_DATE, item 3 of the format box), read at login before Option is first saved.
 INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (1, N'dfbDateFormat|Index', N'3', 0)
 INSERT INTO Optional (OptionID, OptionKey, OptionValue, OrganizationID) VALUES (2, N'dfbDateFormat', N'MMM d, yy', 0)
