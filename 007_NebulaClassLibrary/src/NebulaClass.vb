@@ -55,7 +55,7 @@ Partial Public Class NebulaClass
     Private _Password As String
 
     Public uPAD As New struPADContent
-    ' struPADContent is built from its full copy in NebulaClass.9.vb; this short duplicate stays out.
+    ' struPADContent is built from its full copy in NebulaClass.Types.vb; this short duplicate stays out.
     'Public Structure struPADContent
     '    Public sVersion, sProducer, sName, lwDescription, swDescription As String
     '    Public sDate, sSize, sOS, sThumb320x240, sThumb640x480 As String
