@@ -66,13 +66,13 @@ namespace CalvaFen {
         /// trimmed before matching. With "red, blue" and ',' the keywords are "red" and "blue".
         /// </summary>
         public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSpliter) {
-            string[] ws = null;
-            ws = sKeywordSet.Split(cSpliter);
+            string[] aKeyword = null;
+            aKeyword = sKeywordSet.Split(cSpliter);
 
             bool b = false;
 
             if (!string.IsNullOrEmpty(sWholeSentence.Trim())) {
-                foreach (string s in ws) {
+                foreach (string s in aKeyword) {
                     if (sWholeSentence.IndexOf(s.Trim(), StringComparison.OrdinalIgnoreCase) + 1 > 0) {
                         b = true;
                     }
@@ -408,22 +408,22 @@ namespace CalvaFen {
         /// </summary>
         public static bool 查網域格式(string iURLRoot) {
             if (查句子含字(iURLRoot, ".")) {
-                string[] wast = null;
+                string[] aLabel = null;
                 bool b = false;
 
-                wast = iURLRoot.Trim().Split('.');
+                aLabel = iURLRoot.Trim().Split('.');
 
-                foreach (string w in wast) {
+                foreach (string sLabel in aLabel) {
                     // An empty label from "a..b" or a trailing dot fails this length check.
-                    if (w.Length > 63 || w.Length < 1) {
+                    if (sLabel.Length > 63 || sLabel.Length < 1) {
                         b = true;
                     }
 
-                    if (w.StartsWith("-") || w.EndsWith("-")) {
+                    if (sLabel.StartsWith("-") || sLabel.EndsWith("-")) {
                         b = true;
                     }
 
-                    if (查句子含字(w.Trim(), " ", "~", "`", "!", "@", "#", "$", "%", "^", "&", "*", "(", ")", "_", "+", "=", "{", "[", "}", "]", "|", @"\", ":", ";", "\"", "'", "<", ",", ">", "?", "/")) {
+                    if (查句子含字(sLabel.Trim(), " ", "~", "`", "!", "@", "#", "$", "%", "^", "&", "*", "(", ")", "_", "+", "=", "{", "[", "}", "]", "|", @"\", ":", ";", "\"", "'", "<", ",", ">", "?", "/")) {
                         b = true;
                     }
                 }
@@ -442,17 +442,17 @@ namespace CalvaFen {
         public static bool 查是IP網域(string iURLRoot) {
             iURLRoot = NTrim.除最後往後資料(iURLRoot, ':', false);
 
-            string[] wast = null;
+            string[] aPart = null;
             bool b = true;
 
-            wast = iURLRoot.Trim().Split('.');
+            aPart = iURLRoot.Trim().Split('.');
 
             // GetUpperBound of 3 means exactly four parts.
-            if (wast.GetUpperBound(0) == 3) {
-                foreach (string w in wast) {
+            if (aPart.GetUpperBound(0) == 3) {
+                foreach (string sPart in aPart) {
                     // Only requires the parts to be numeric, with no 0 to 255 range check. The
                     // IPv4 check below adds that range.
-                    if (查是數字(w) == false) {
+                    if (查是數字(sPart) == false) {
                         b = false;
                     }
                 }
@@ -549,20 +549,20 @@ namespace CalvaFen {
             if (!string.IsNullOrEmpty(sIP.Trim())) {
                 sIP = NTrim.除最後往後資料(sIP, ':', false);
 
-                string[] wast = null;
+                string[] aPart = null;
                 bool b;
 
-                wast = sIP.Trim().Split('.');
+                aPart = sIP.Trim().Split('.');
 
-                if (wast.GetUpperBound(0) == 3) {
+                if (aPart.GetUpperBound(0) == 3) {
                     b = true;
 
-                    foreach (string w in wast) {
-                        if (查是數字(w)) {
+                    foreach (string sPart in aPart) {
+                        if (查是數字(sPart)) {
                             // Values like "1.5" or "true" pass the numeric check but are not
                             // integers, so they return false.
                             int n;
-                            if (!int.TryParse(w, out n) || n < 0 || n > 255) {
+                            if (!int.TryParse(sPart, out n) || n < 0 || n > 255) {
                                 b = false;
                             }
                         }
@@ -632,14 +632,14 @@ namespace CalvaFen {
         /// index.
         /// </summary>
         public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSpliter) {
-            string[] ws = null;
+            string[] aKeyword = null;
             int i = -1;
-            ws = sKeywordSet.Split(cSpliter);
+            aKeyword = sKeywordSet.Split(cSpliter);
 
             if (!string.IsNullOrEmpty(sWholeSentence.Trim())) {
                 i = 0;
-                for (i = 0; i <= ws.GetUpperBound(0); i++) {
-                    if (sWholeSentence.IndexOf(ws[i].Trim(), StringComparison.OrdinalIgnoreCase) + 1 > 0) {
+                for (i = 0; i <= aKeyword.GetUpperBound(0); i++) {
+                    if (sWholeSentence.IndexOf(aKeyword[i].Trim(), StringComparison.OrdinalIgnoreCase) + 1 > 0) {
                         break;
                     }
                 }
