@@ -19,7 +19,7 @@ namespace Eagle2CSClass
 			// fails. A failed check therefore also reads as "started".
 			EVar.bErrorReturnValue = true;
 
-			StringBuilder msb = new StringBuilder();
+			StringBuilder sb = new StringBuilder();
 
 			switch(eTableName)
 			{
@@ -31,15 +31,15 @@ namespace Eagle2CSClass
 						case EEnum.Started.STANDARD:
 							// Only ITEM with STANDARD ignores iLeadID, which is why it defaults to
 							// 0. The result is true as soon as any item with a positive ID exists.
-							msb.Append("EXISTS (SELECT * FROM Item WHERE ItemID >0) ");
+							sb.Append("EXISTS (SELECT * FROM Item WHERE ItemID >0) ");
 							break;
 		
 						case EEnum.Started.INVENTORY:
 							// Stock counts as started if the item is held either as material in a
 							// warehouse or as product in a product store. The two EXISTS are
 							// joined by OR.
-							msb.Append("EXISTS (SELECT * FROM Warehouse INNER JOIN Material ON Warehouse.MaterialID = Material.MaterialID WHERE ItemID =" + iLeadID.ToString() + ") ");					
-							msb.Append("OR EXISTS (SELECT * FROM ProductStore INNER JOIN Product ON ProductStore.ProductID = Product.ProductID WHERE ItemID =" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM Warehouse INNER JOIN Material ON Warehouse.MaterialID = Material.MaterialID WHERE ItemID =" + iLeadID.ToString() + ") ");					
+							sb.Append("OR EXISTS (SELECT * FROM ProductStore INNER JOIN Product ON ProductStore.ProductID = Product.ProductID WHERE ItemID =" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -47,13 +47,13 @@ namespace Eagle2CSClass
 				case EEnum.Table.CUSTOMER:
 					EVar.sTableName = "Customer";
 				
-					msb.Append("EXISTS (SELECT * FROM Offer WHERE CustomerID=" + iLeadID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM Offer WHERE CustomerID=" + iLeadID.ToString() + ") ");
 					break;
 
 				case EEnum.Table.ACCOUNT:
 					EVar.sTableName = "Account";
 				
-					msb.Append("EXISTS (SELECT * FROM Transact WHERE AccountID=" + iLeadID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM Transact WHERE AccountID=" + iLeadID.ToString() + ") ");
 					break;
 
 				case EEnum.Table.MATERIAL_RECEIVE_INSTRUCTION:
@@ -64,7 +64,7 @@ namespace Eagle2CSClass
 						case EEnum.Started.BILL:
 							// Only receives already billed (BillDone=1) count. A receive that is
 							// not yet billed does not start the bill process.
-							msb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE BillDone=1 AND ReceiveInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE BillDone=1 AND ReceiveInstID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -77,7 +77,7 @@ namespace Eagle2CSClass
 						case EEnum.Started.PAYMENT:
 							// Payment has started once any amount has been paid. For example,
 							// BuyInstPaid 0.01 is enough.
-							msb.Append("EXISTS (SELECT * FROM MaterialBuyInstruction WHERE BuyInstID=" + iLeadID.ToString() + " AND BuyInstPaid >0) ");
+							sb.Append("EXISTS (SELECT * FROM MaterialBuyInstruction WHERE BuyInstID=" + iLeadID.ToString() + " AND BuyInstPaid >0) ");
 							break;
 					}
 					break;
@@ -88,13 +88,13 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.DELIVERY:
-							msb.Append("EXISTS (SELECT * FROM CustomerOrder INNER JOIN DeliveryOrder ON CustomerOrder.OrderID = DeliveryOrder.OrderID WHERE OrderInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM CustomerOrder INNER JOIN DeliveryOrder ON CustomerOrder.OrderID = DeliveryOrder.OrderID WHERE OrderInstID=" + iLeadID.ToString() + ") ");
 							break;
 
 						case EEnum.Started.INVOICE:
 							// The invoice check must pass through DeliveryOrder because
 							// CustomerInvoice links to an order only via DeliveryID.
-							msb.Append("EXISTS (SELECT * FROM CustomerOrder INNER JOIN DeliveryOrder ON CustomerOrder.OrderID = DeliveryOrder.OrderID INNER JOIN CustomerInvoice ON DeliveryOrder.DeliveryID = CustomerInvoice.DeliveryID WHERE CustomerOrder.OrderInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM CustomerOrder INNER JOIN DeliveryOrder ON CustomerOrder.OrderID = DeliveryOrder.OrderID INNER JOIN CustomerInvoice ON DeliveryOrder.DeliveryID = CustomerInvoice.DeliveryID WHERE CustomerOrder.OrderInstID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -105,11 +105,11 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.CLEAR:
-							msb.Append("EXISTS (SELECT * FROM CustomerOrder WHERE OrderID=" + iLeadID.ToString() + " AND ClearQuantity >0) ");
+							sb.Append("EXISTS (SELECT * FROM CustomerOrder WHERE OrderID=" + iLeadID.ToString() + " AND ClearQuantity >0) ");
 							break;
 						
 						case EEnum.Started.INVOICE:
-							msb.Append("EXISTS (SELECT * FROM DeliveryOrder INNER JOIN CustomerInvoice ON DeliveryOrder.DeliveryID = CustomerInvoice.DeliveryID INNER JOIN CustomerOrder ON DeliveryOrder.OrderID = CustomerOrder.OrderID WHERE CustomerOrder.OrderID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM DeliveryOrder INNER JOIN CustomerInvoice ON DeliveryOrder.DeliveryID = CustomerInvoice.DeliveryID INNER JOIN CustomerOrder ON DeliveryOrder.OrderID = CustomerOrder.OrderID WHERE CustomerOrder.OrderID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -120,7 +120,7 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.INVOICE:
-							msb.Append("EXISTS (SELECT * FROM DeliveryOrder WHERE InvoiceDone=1 AND DeliveryInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM DeliveryOrder WHERE InvoiceDone=1 AND DeliveryInstID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -131,7 +131,7 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.COLLECTION:
-							msb.Append("EXISTS (SELECT * FROM CustomerInvoiceInstruction WHERE InvoiceInstID=" + iLeadID.ToString() + " AND InvoiceInstReceived >0) ");
+							sb.Append("EXISTS (SELECT * FROM CustomerInvoiceInstruction WHERE InvoiceInstID=" + iLeadID.ToString() + " AND InvoiceInstReceived >0) ");
 							break;
 					}
 					break;
@@ -139,7 +139,7 @@ namespace Eagle2CSClass
 				case EEnum.Table.SUPPLIER:
 					EVar.sTableName = "Supplier";
 				
-					msb.Append("EXISTS (SELECT * FROM Quotation WHERE SupplierID=" + iLeadID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM Quotation WHERE SupplierID=" + iLeadID.ToString() + ") ");
 					break;
 
 				case EEnum.Table.PURCHASE_ORDER_INSTRUCTION:
@@ -148,13 +148,13 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{			
 						case EEnum.Started.RECEIVE:
-							msb.Append("EXISTS (SELECT * FROM PurchaseOrder INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID WHERE PurchaseInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM PurchaseOrder INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID WHERE PurchaseInstID=" + iLeadID.ToString() + ") ");
 							break;
 
 						case EEnum.Started.BILL:
 							// Goes from instruction to order to receive to bill. A bill on any
 							// receive of any order under the instruction counts.
-							msb.Append("EXISTS (SELECT * FROM PurchaseOrderInstruction INNER JOIN PurchaseOrder ON PurchaseOrderInstruction.PurchaseInstID = PurchaseOrder.PurchaseInstID INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID INNER JOIN SupplierBill ON MaterialReceive.ReceiveID = SupplierBill.ReceiveID WHERE PurchaseOrderInstruction.PurchaseInstID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM PurchaseOrderInstruction INNER JOIN PurchaseOrder ON PurchaseOrderInstruction.PurchaseInstID = PurchaseOrder.PurchaseInstID INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID INNER JOIN SupplierBill ON MaterialReceive.ReceiveID = SupplierBill.ReceiveID WHERE PurchaseOrderInstruction.PurchaseInstID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;	
@@ -165,11 +165,11 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.CLEAR:
-							msb.Append("EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseID=" + iLeadID.ToString() + " AND ClearQuantity >0) ");
+							sb.Append("EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseID=" + iLeadID.ToString() + " AND ClearQuantity >0) ");
 							break;
 
 						case EEnum.Started.BILL:
-							msb.Append("EXISTS (SELECT * FROM PurchaseOrder INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID INNER JOIN SupplierBill ON MaterialReceive.ReceiveID = SupplierBill.ReceiveID WHERE PurchaseOrder.PurchaseID=" + iLeadID.ToString() + ") ");
+							sb.Append("EXISTS (SELECT * FROM PurchaseOrder INNER JOIN MaterialReceive ON PurchaseOrder.PurchaseID = MaterialReceive.PurchaseID INNER JOIN SupplierBill ON MaterialReceive.ReceiveID = SupplierBill.ReceiveID WHERE PurchaseOrder.PurchaseID=" + iLeadID.ToString() + ") ");
 							break;
 					}
 					break;
@@ -180,7 +180,7 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.PAYMENT:
-							msb.Append("EXISTS (SELECT * FROM SupplierBillInstruction WHERE BillInstID=" + iLeadID.ToString() + " AND BillInstPaid >0) ");
+							sb.Append("EXISTS (SELECT * FROM SupplierBillInstruction WHERE BillInstID=" + iLeadID.ToString() + " AND BillInstPaid >0) ");
 							break;
 					}
 					break;	
@@ -191,7 +191,7 @@ namespace Eagle2CSClass
 					switch(eProcessName)
 					{
 						case EEnum.Started.COLLECTION:
-							msb.Append("EXISTS (SELECT * FROM ProductSaleInstruction WHERE SaleInstID=" + iLeadID.ToString() + " AND SaleInstReceived >0) ");
+							sb.Append("EXISTS (SELECT * FROM ProductSaleInstruction WHERE SaleInstID=" + iLeadID.ToString() + " AND SaleInstReceived >0) ");
 							break;
 					}
 					break;	
@@ -202,7 +202,7 @@ namespace Eagle2CSClass
 					break;
 			}
 
-			EVar.selQuery = Convert.ToString(msb);
+			EVar.selQuery = Convert.ToString(sb);
 
 			if(!String.IsNullOrWhiteSpace(EVar.selQuery))
 			{
@@ -224,7 +224,7 @@ namespace Eagle2CSClass
 		{
 			EVar.bErrorReturnValue = true;
 	
-			StringBuilder msb = new StringBuilder();
+			StringBuilder sb = new StringBuilder();
 
 			switch(eTableName)
 			{
@@ -237,8 +237,8 @@ namespace Eagle2CSClass
 						// no child rows is therefore never complete. For example, 3 receives with
 						// 2 billed gives false, 3 billed gives true, and 0 receives gives false.
 						// Rows with ToDebit=1 are left out of both halves.
-						msb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE ToDebit=0 AND ReceiveInstID=" + iLeadID.ToString() + " AND BillDone=0) ");
-						msb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE ToDebit=0 AND ReceiveInstID=" + iLeadID.ToString() + " AND BillDone=1) ");
+						sb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE ToDebit=0 AND ReceiveInstID=" + iLeadID.ToString() + " AND BillDone=0) ");
+						sb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE ToDebit=0 AND ReceiveInstID=" + iLeadID.ToString() + " AND BillDone=1) ");
 					}
 					break;
 				
@@ -250,7 +250,7 @@ namespace Eagle2CSClass
 						// Fully paid means BuyInstAmount minus BuyInstPaid equals 0. A zero amount
 						// is excluded, so an empty instruction never counts as paid. For example,
 						// 500 with 500 paid is true, and 500 with 300 paid is false.
-						msb.Append("EXISTS (SELECT * FROM MaterialBuyInstruction WHERE BuyInstID=" + iLeadID.ToString() + " AND BuyInstAmount <>0 AND (BuyInstAmount-BuyInstPaid) =0) ");
+						sb.Append("EXISTS (SELECT * FROM MaterialBuyInstruction WHERE BuyInstID=" + iLeadID.ToString() + " AND BuyInstAmount <>0 AND (BuyInstAmount-BuyInstPaid) =0) ");
 					}
 					break;
 					
@@ -261,8 +261,8 @@ namespace Eagle2CSClass
 					{
 						// Same all-and-at-least-one rule as above, applied to OrderClear on the
 						// instruction's customer orders.
-						msb.Append("NOT EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iLeadID.ToString() + " AND OrderClear=0) ");
-						msb.Append("AND EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iLeadID.ToString() + " AND OrderClear=1) ");
+						sb.Append("NOT EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iLeadID.ToString() + " AND OrderClear=0) ");
+						sb.Append("AND EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iLeadID.ToString() + " AND OrderClear=1) ");
 					}
 					break;
 					
@@ -272,8 +272,8 @@ namespace Eagle2CSClass
 					switch(eCompleteName)
 					{
 						case EEnum.Done.INST_INVOICED:
-							msb.Append("NOT EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iLeadID.ToString() + " AND InvoiceDone=0) ");
-							msb.Append("AND EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iLeadID.ToString() + " AND InvoiceDone=1) ");
+							sb.Append("NOT EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iLeadID.ToString() + " AND InvoiceDone=0) ");
+							sb.Append("AND EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iLeadID.ToString() + " AND InvoiceDone=1) ");
 							break;				
 					}
 					break;
@@ -285,7 +285,7 @@ namespace Eagle2CSClass
 					{
 						// Same rule as the buy payment above: a nonzero SaleInstAmount fully
 						// matched by SaleInstReceived.
-						msb.Append("EXISTS (SELECT * FROM ProductSaleInstruction WHERE SaleInstID=" + iLeadID.ToString() + " AND SaleInstAmount <>0 AND (SaleInstAmount-SaleInstReceived) =0) ");
+						sb.Append("EXISTS (SELECT * FROM ProductSaleInstruction WHERE SaleInstID=" + iLeadID.ToString() + " AND SaleInstAmount <>0 AND (SaleInstAmount-SaleInstReceived) =0) ");
 					}
 					break;
 
@@ -295,8 +295,8 @@ namespace Eagle2CSClass
 					switch(eCompleteName)
 					{
 						case EEnum.Done.INST_CLEAR:
-							msb.Append("NOT EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iLeadID.ToString() + " AND PurchaseClear=0) ");
-							msb.Append("AND EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iLeadID.ToString() + " AND PurchaseClear=1) ");
+							sb.Append("NOT EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iLeadID.ToString() + " AND PurchaseClear=0) ");
+							sb.Append("AND EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iLeadID.ToString() + " AND PurchaseClear=1) ");
 							break;				
 					}
 					break;	
@@ -310,8 +310,8 @@ namespace Eagle2CSClass
 							// The discrepancy rule is the same for an order (by PurchaseID) and
 							// for a discrepancy instruction (by DiscrepancyInstID). Both read
 							// MaterialReceive.
-							msb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE PurchaseID=" + iLeadID.ToString() + " AND DiscrepancyClear=0) ");
-							msb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE PurchaseID=" + iLeadID.ToString() + " AND DiscrepancyClear=1) ");
+							sb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE PurchaseID=" + iLeadID.ToString() + " AND DiscrepancyClear=0) ");
+							sb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE PurchaseID=" + iLeadID.ToString() + " AND DiscrepancyClear=1) ");
 							break;				
 					}
 					break;
@@ -322,8 +322,8 @@ namespace Eagle2CSClass
 					switch(eCompleteName)
 					{
 						case EEnum.Done.DISCREPANCY_CLEAR:
-							msb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iLeadID.ToString() + " AND DiscrepancyClear=0) ");
-							msb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iLeadID.ToString() + " AND DiscrepancyClear=1) ");
+							sb.Append("NOT EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iLeadID.ToString() + " AND DiscrepancyClear=0) ");
+							sb.Append("AND EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iLeadID.ToString() + " AND DiscrepancyClear=1) ");
 							break;				
 					}
 					break;
@@ -333,7 +333,7 @@ namespace Eagle2CSClass
 					break;
 			}
 
-			EVar.selQuery = Convert.ToString(msb);
+			EVar.selQuery = Convert.ToString(sb);
 
 			if(!String.IsNullOrWhiteSpace(EVar.selQuery))
 			{
@@ -355,26 +355,26 @@ namespace Eagle2CSClass
 		{
 			EVar.bErrorReturnValue = true;
 	
-			StringBuilder msb = new StringBuilder();
+			StringBuilder sb = new StringBuilder();
 
 			switch(eTableName)
 			{
 				case EEnum.Table.PAGE:
 					EVar.sTableName = "Page";
 				
-					msb.Append("EXISTS (SELECT * FROM Page WHERE OrganizationID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM Page WHERE OrganizationID=" + iInstID.ToString() + ") ");
 					break;
 					
 				case EEnum.Table.PRODUCT_PAGE:
 					EVar.sTableName = "ProductPage";
 				
-					msb.Append("EXISTS (SELECT * FROM ProductPage INNER JOIN Product ON ProductPage.ProductID = Product.ProductID WHERE OrganizationID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM ProductPage INNER JOIN Product ON ProductPage.ProductID = Product.ProductID WHERE OrganizationID=" + iInstID.ToString() + ") ");
 					break;
 				
 				case EEnum.Table.CUSTOMER_PAGE:
 					EVar.sTableName = "CustomerPage";
 				
-					msb.Append("EXISTS (SELECT * FROM CustomerPage INNER JOIN Customer ON CustomerPage.CustomerID = Customer.CustomerID WHERE OrganizationID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM CustomerPage INNER JOIN Customer ON CustomerPage.CustomerID = Customer.CustomerID WHERE OrganizationID=" + iInstID.ToString() + ") ");
 					break;
 				
 				case EEnum.Table.QUOTATION:
@@ -382,73 +382,73 @@ namespace Eagle2CSClass
 				
 					// A quotation holds items through UnitCost, and an offer holds items through
 					// UnitPrice. Neither is checked through a table named after itself.
-					msb.Append("EXISTS (SELECT * FROM UnitCost WHERE QuoteID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM UnitCost WHERE QuoteID=" + iInstID.ToString() + ") ");
 					break;
 
 				case EEnum.Table.OFFER:
 					EVar.sTableName = "Offer";
 				
-					msb.Append("EXISTS (SELECT * FROM UnitPrice WHERE OfferID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM UnitPrice WHERE OfferID=" + iInstID.ToString() + ") ");
 					break;
 				
 				case EEnum.Table.PURCHASE_ORDER_INSTRUCTION:
 					EVar.sTableName = "PurchaseOrderInstruction";
 				
-					msb.Append("EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM PurchaseOrder WHERE PurchaseInstID=" + iInstID.ToString() + ") ");
 					break;
 
 				case EEnum.Table.MATERIAL_RECEIVE_INSTRUCTION:
 					EVar.sTableName = "MaterialReceiveInstruction";
 								
-					msb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE ReceiveInstID=" + iInstID.ToString() + ") ");			
+					sb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE ReceiveInstID=" + iInstID.ToString() + ") ");			
 					break;				
 
 				case EEnum.Table.SUPPLIER_BILL_INSTRUCTION:
 					EVar.sTableName = "SupplierBillInstruction";
 					
-					msb.Append("EXISTS (SELECT * FROM SupplierBill WHERE BillInstID=" + iInstID.ToString() + ") ");			
+					sb.Append("EXISTS (SELECT * FROM SupplierBill WHERE BillInstID=" + iInstID.ToString() + ") ");			
 					break;
 					
 
 				case EEnum.Table.MATERIAL_BUY_INSTRUCTION:
 					EVar.sTableName = "MaterialBuyInstruction";
 
-					msb.Append("EXISTS (SELECT * FROM MaterialBuy WHERE BuyInstID=" + iInstID.ToString() + ") ");					
+					sb.Append("EXISTS (SELECT * FROM MaterialBuy WHERE BuyInstID=" + iInstID.ToString() + ") ");					
 					break;
 					
 
 				case EEnum.Table.RECEIVE_DISCREPANCY_INSTRUCTION:
 					EVar.sTableName = "ReceiveDiscrepancyInstruction";
 					
-					msb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM MaterialReceive WHERE DiscrepancyInstID=" + iInstID.ToString() + ") ");
 					break;
 					
 					
 				case EEnum.Table.CUSTOMER_ORDER_INSTRUCTION:
 					EVar.sTableName = "CustomerOrderInstruction";
 
-					msb.Append("EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM CustomerOrder WHERE OrderInstID=" + iInstID.ToString() + ") ");
 					break;
 					
 					
 				case EEnum.Table.DELIVERY_ORDER_INSTRUCTION:
 					EVar.sTableName = "DeliveryOrderInstruction";
 
-					msb.Append("EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM DeliveryOrder WHERE DeliveryInstID=" + iInstID.ToString() + ") ");
 					break;
 					
 
 				case EEnum.Table.CUSTOMER_INVOICE_INSTRUCTION:
 					EVar.sTableName = "CustomerInvoiceInstruction";
 				
-					msb.Append("EXISTS (SELECT * FROM CustomerInvoice WHERE InvoiceInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM CustomerInvoice WHERE InvoiceInstID=" + iInstID.ToString() + ") ");
 					break;
 					
 
 				case EEnum.Table.PRODUCT_SALE_INSTRUCTION:
 					EVar.sTableName = "ProductSaleInstruction";
 				
-					msb.Append("EXISTS (SELECT * FROM ProductSale WHERE SaleInstID=" + iInstID.ToString() + ") ");
+					sb.Append("EXISTS (SELECT * FROM ProductSale WHERE SaleInstID=" + iInstID.ToString() + ") ");
 					break;
 				
 				default:
@@ -456,7 +456,7 @@ namespace Eagle2CSClass
 					break;
 			}
 
-			EVar.selQuery = Convert.ToString(msb);
+			EVar.selQuery = Convert.ToString(sb);
 
 			if(!String.IsNullOrWhiteSpace(EVar.selQuery))
 			{
@@ -705,13 +705,13 @@ namespace Eagle2CSClass
 		/// </summary>
 		public static bool 查已完成_初期設定()
 		{
-			StringBuilder msb = new StringBuilder();
+			StringBuilder sb = new StringBuilder();
 
-			msb.Append(" EXISTS (SELECT EmployeeID FROM Employee WHERE EmployeeID >0) ");
-			msb.Append("OR EXISTS (SELECT NumberID FROM AutoNumber WHERE NumberID >0) ");
-			msb.Append("OR EXISTS (SELECT PersonID FROM UserLevel WHERE PersonID >0) ");
+			sb.Append(" EXISTS (SELECT EmployeeID FROM Employee WHERE EmployeeID >0) ");
+			sb.Append("OR EXISTS (SELECT NumberID FROM AutoNumber WHERE NumberID >0) ");
+			sb.Append("OR EXISTS (SELECT PersonID FROM UserLevel WHERE PersonID >0) ");
 
-			return NSQL.查已經(Convert.ToString(msb), "Verify Initial Setup done");
+			return NSQL.查已經(Convert.ToString(sb), "Verify Initial Setup done");
 		}
 		
 		public static bool 查登入許可()
