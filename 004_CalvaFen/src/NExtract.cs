@@ -662,7 +662,7 @@ namespace CalvaFen
         )
         {
             int iSite = 0;
-            String sNostr = "";
+            String sDigits = "";
 
             if (sWholeSentence.Trim(' ') == null)
             {
@@ -675,11 +675,11 @@ namespace CalvaFen
                 // decimal points are dropped.
                 if (NVerify.查是數字(sWholeSentence.Substring(iSite, 1)))
                 {
-                    sNostr = sNostr + sWholeSentence.Substring(iSite, 1);
+                    sDigits = sDigits + sWholeSentence.Substring(iSite, 1);
                 }
             }
 
-            return sNostr;
+            return sDigits;
         }
 
         //****** 取得[取淨顏色] ***
@@ -689,7 +689,7 @@ namespace CalvaFen
           String sColor
         )
         {
-            char[] spClossString = { '[', ']' };
+            char[] aBracket = { '[', ']' };
             String[] sTemp;
 
             if (sColor.Trim(' ') == null)
@@ -697,7 +697,7 @@ namespace CalvaFen
                 return "";
             }
 
-            sTemp = sColor.Split(spClossString);
+            sTemp = sColor.Split(aBracket);
 
             // Returns the text between the first '[' and the following ']', so "Color [Red]" gives
             // "Red". The input must contain a '['.
