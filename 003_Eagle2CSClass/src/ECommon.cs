@@ -218,19 +218,19 @@ namespace Eagle2CSClass
 
             // The VoucherID >0 condition means an id of 0 or below never matches a row.
             EVar.selQuery = "SELECT TransactID, VoucherDate, VoucherNo, VoucherAttention, VoucherTo, VoucherAddress, VoucherNote, VoucherPrint FROM Voucher WHERE VoucherID >0 AND VoucherID=" + iVoucherID.ToString();
-            DataRow x = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Voucher"));
-            // SUCCESS is read as set by NSQL.讀數據行. The row x is only used when the read reports
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Voucher"));
+            // SUCCESS is read as set by NSQL.讀數據行. The row drData is only used when the read reports
             // success.
             if (NVar.SUCCESS)
             {
-                EVar.piTransactID = Convert.ToInt32(x["TransactID"]);
-                EVar.pyVoucherDate = Convert.ToDateTime(x["VoucherDate"]);
-                EVar.psVoucherNo = Convert.ToString(x["VoucherNo"]);
-                EVar.psVoucherAttention = Convert.ToString(x["VoucherAttention"]);
-                EVar.psVoucherTo = Convert.ToString(x["VoucherTo"]);
-                EVar.ptVoucherAddress = Convert.ToString(x["VoucherAddress"]);
-                EVar.ptVoucherNote = Convert.ToString(x["VoucherNote"]);
-                EVar.pbVoucherPrint = Convert.ToBoolean(x["VoucherPrint"]);
+                EVar.piTransactID = Convert.ToInt32(drData["TransactID"]);
+                EVar.pyVoucherDate = Convert.ToDateTime(drData["VoucherDate"]);
+                EVar.psVoucherNo = Convert.ToString(drData["VoucherNo"]);
+                EVar.psVoucherAttention = Convert.ToString(drData["VoucherAttention"]);
+                EVar.psVoucherTo = Convert.ToString(drData["VoucherTo"]);
+                EVar.ptVoucherAddress = Convert.ToString(drData["VoucherAddress"]);
+                EVar.ptVoucherNote = Convert.ToString(drData["VoucherNote"]);
+                EVar.pbVoucherPrint = Convert.ToBoolean(drData["VoucherPrint"]);
                 NVar.DATA_READ = true;
             }
         }
@@ -826,22 +826,22 @@ namespace Eagle2CSClass
             // 不是要沖 Purchase Invoice 餘額下面
             // 算採購訂單指示戶口指示貨幣總攤付是給 Supplier Bill 沖銷結餘計算指示貨幣合計金額用的
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE TransactCredit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString() + " AND FromAccID=" + iAccountID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactDebit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Supplier Bill Instalment"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Supplier Bill Instalment"), 0, 0, "", "", "");
 
             // On any conversion or cast error, the partial total is dropped and 0 is returned
             // after the message. A caller cannot tell this from a true zero.
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
                     // Only the From side is read, because the query filters on FromAccID. The
                     // currency and date used are those of the source transaction.
-                    if (iInstCurrencyID == Convert.ToInt32(r["FromCurID"]))
-                        mTransactDebit += Convert.ToDecimal(r["TransactDebit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["FromCurID"]))
+                        mTransactDebit += Convert.ToDecimal(drData["TransactDebit"]);
                     else
-                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["FromCurID"]), Convert.ToDecimal(r["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(r["FromTransactDate"]));
+                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["FromCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["FromTransactDate"]));
                 }
                 return mTransactDebit;
             }
@@ -861,18 +861,18 @@ namespace Eagle2CSClass
             // 不是要沖 Purchase Invoice 餘額下面
             // 算採購訂單指示戶口指示貨幣已付攤付是給 Supplier Bill 沖銷結餘計算指示貨幣合計金額用的
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactCredit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["FromCurID"]))
-                        mTransactCredit += Convert.ToDecimal(r["TransactCredit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["FromCurID"]))
+                        mTransactCredit += Convert.ToDecimal(drData["TransactCredit"]);
                     else
-                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["FromCurID"]), Convert.ToDecimal(r["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(r["FromTransactDate"]));
+                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["FromCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["FromTransactDate"]));
                 }
                 return mTransactCredit;
             }
@@ -891,18 +891,18 @@ namespace Eagle2CSClass
         {
             // 在 Purchase Order 左方戶口己使用支付期
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID=" + iPurchaseInstID.ToString() + " AND FromAccID=" + iAccountID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactCredit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used by Account"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used by Account"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["FromCurID"]))
-                        mTransactCredit += Convert.ToDecimal(r["TransactCredit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["FromCurID"]))
+                        mTransactCredit += Convert.ToDecimal(drData["TransactCredit"]);
                     else
-                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["FromCurID"]), Convert.ToDecimal(r["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(r["FromTransactDate"]));
+                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["FromCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["FromTransactDate"]));
                 }
                 return mTransactCredit;
             }
@@ -920,21 +920,21 @@ namespace Eagle2CSClass
         public static decimal 算供應商帳單指示_指示貨幣_總攤付(int iBillInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT TransactDate, CurrencyID, SystemDebit, TransactDebit FROM vPurchaseOrder_Instalment WHERE TransactCredit =0 AND BillInstID=" + iBillInstID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactDebit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
                     // For example, if the instruction currency is 2 and a row is in currency 2,
                     // TransactDebit is added as is. A row in currency 3 adds SystemDebit converted
                     // from 3 to 2 at that row's date.
-                    if (iInstCurrencyID == Convert.ToInt32(r["CurrencyID"]))
-                        mTransactDebit += Convert.ToDecimal(r["TransactDebit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["CurrencyID"]))
+                        mTransactDebit += Convert.ToDecimal(drData["TransactDebit"]);
                     else
-                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["CurrencyID"]), Convert.ToDecimal(r["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(r["TransactDate"]));
+                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["CurrencyID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["TransactDate"]));
                 }
                 return mTransactDebit;
             }
@@ -953,18 +953,18 @@ namespace Eagle2CSClass
         {
             // 在 Customer Order 右方戶口訂金
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE TransactDebit=0 AND OrderInstID=" + iOrderInstID.ToString() + " AND ToAccID=" + iAccountID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactCredit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Total Deposit by Account"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Total Deposit by Account"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["ToCurID"]))
-                        mTransactCredit += Convert.ToDecimal(r["TransactCredit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["ToCurID"]))
+                        mTransactCredit += Convert.ToDecimal(drData["TransactCredit"]);
                     else
-                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["ToCurID"]), Convert.ToDecimal(r["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(r["ToTransactDate"]));
+                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
                 }
                 return mTransactCredit;
             }
@@ -982,18 +982,18 @@ namespace Eagle2CSClass
         public static decimal 算客戶訂單指示_指示貨幣_攤付已使用(int iOrderInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE OrderInstID=" + iOrderInstID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactDebit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["ToCurID"]))
-                        mTransactDebit += Convert.ToDecimal(r["TransactDebit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["ToCurID"]))
+                        mTransactDebit += Convert.ToDecimal(drData["TransactDebit"]);
                     else
-                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["ToCurID"]), Convert.ToDecimal(r["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(r["ToTransactDate"]));
+                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
                 }
                 return mTransactDebit;
             }
@@ -1010,18 +1010,18 @@ namespace Eagle2CSClass
         public static decimal 算客戶訂單指示_戶口_指示貨幣_攤付已使用(int iOrderInstID, int iAccountID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE OrderInstID=" + iOrderInstID.ToString() + " AND ToAccID=" + iAccountID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactDebit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used by Account"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used by Account"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["ToCurID"]))
-                        mTransactDebit += Convert.ToDecimal(r["TransactDebit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["ToCurID"]))
+                        mTransactDebit += Convert.ToDecimal(drData["TransactDebit"]);
                     else
-                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["ToCurID"]), Convert.ToDecimal(r["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(r["ToTransactDate"]));
+                        mTransactDebit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
                 }
                 return mTransactDebit;
             }
@@ -1039,18 +1039,18 @@ namespace Eagle2CSClass
         public static decimal 算客戶發票指示_指示貨幣_總攤付(int iInvoiceInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT TransactDate, CurrencyID, SystemCredit, TransactCredit FROM vCustomerOrder_Instalment WHERE TransactDebit =0 AND InvoiceInstID=" + iInvoiceInstID.ToString();
-            DataTable x = new DataTable();
+            DataTable dtData = new DataTable();
             decimal mTransactCredit = 0.00m;
-            x = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Invoice Grand Total"), 0, 0, "", "", "");
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Invoice Grand Total"), 0, 0, "", "", "");
 
             try
             {
-                foreach (DataRow r in x.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(r["CurrencyID"]))
-                        mTransactCredit += Convert.ToDecimal(r["TransactCredit"]);
+                    if (iInstCurrencyID == Convert.ToInt32(drData["CurrencyID"]))
+                        mTransactCredit += Convert.ToDecimal(drData["TransactCredit"]);
                     else
-                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(r["CurrencyID"]), Convert.ToDecimal(r["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(r["TransactDate"]));
+                        mTransactCredit += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["CurrencyID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["TransactDate"]));
                 }
                 return mTransactCredit;
             }
