@@ -826,7 +826,7 @@ namespace Eagle2CSClass
             // 不是要沖 Purchase Invoice 餘額下面
             // 算採購訂單指示戶口指示貨幣總攤付是給 Supplier Bill 沖銷結餘計算指示貨幣合計金額用的
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE TransactCredit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString() + " AND FromAccID=" + iAccountID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactDebit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Supplier Bill Instalment"), 0, 0, "", "", "");
 
@@ -861,7 +861,7 @@ namespace Eagle2CSClass
             // 不是要沖 Purchase Invoice 餘額下面
             // 算採購訂單指示戶口指示貨幣已付攤付是給 Supplier Bill 沖銷結餘計算指示貨幣合計金額用的
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactCredit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used"), 0, 0, "", "", "");
 
@@ -891,7 +891,7 @@ namespace Eagle2CSClass
         {
             // 在 Purchase Order 左方戶口己使用支付期
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID=" + iPurchaseInstID.ToString() + " AND FromAccID=" + iAccountID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactCredit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Purchase Order Deposit Used by Account"), 0, 0, "", "", "");
 
@@ -920,7 +920,7 @@ namespace Eagle2CSClass
         public static decimal 算供應商帳單指示_指示貨幣_總攤付(int iBillInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT TransactDate, CurrencyID, SystemDebit, TransactDebit FROM vPurchaseOrder_Instalment WHERE TransactCredit =0 AND BillInstID=" + iBillInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactDebit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"), 0, 0, "", "", "");
 
@@ -953,7 +953,7 @@ namespace Eagle2CSClass
         {
             // 在 Customer Order 右方戶口訂金
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE TransactDebit=0 AND OrderInstID=" + iOrderInstID.ToString() + " AND ToAccID=" + iAccountID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactCredit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Total Deposit by Account"), 0, 0, "", "", "");
 
@@ -982,7 +982,7 @@ namespace Eagle2CSClass
         public static decimal 算客戶訂單指示_指示貨幣_攤付已使用(int iOrderInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE OrderInstID=" + iOrderInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactDebit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used"), 0, 0, "", "", "");
 
@@ -1010,7 +1010,7 @@ namespace Eagle2CSClass
         public static decimal 算客戶訂單指示_戶口_指示貨幣_攤付已使用(int iOrderInstID, int iAccountID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE OrderInstID=" + iOrderInstID.ToString() + " AND ToAccID=" + iAccountID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactDebit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Order Deposit Used by Account"), 0, 0, "", "", "");
 
@@ -1039,7 +1039,7 @@ namespace Eagle2CSClass
         public static decimal 算客戶發票指示_指示貨幣_總攤付(int iInvoiceInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT TransactDate, CurrencyID, SystemCredit, TransactCredit FROM vCustomerOrder_Instalment WHERE TransactDebit =0 AND InvoiceInstID=" + iInvoiceInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mTransactCredit = 0.00m;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Invoice Grand Total"), 0, 0, "", "", "");
 

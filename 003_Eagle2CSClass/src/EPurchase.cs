@@ -1477,7 +1477,7 @@ namespace Eagle2CSClass
             // Refreshes the billed flag of every delivery order that has receipts against this
             // purchase order.
             EVar.selQuery = "SELECT DISTINCT ReceiveInstID FROM vMaterialReceive_Value WHERE PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive Instruction ID"), 0, 0);
 
             // A failure on one row stops the loop and shows the exception text. Delivery orders
@@ -1504,7 +1504,7 @@ namespace Eagle2CSClass
         {
             // Same refresh as above, for every delivery order covered by one supplier bill.
             EVar.selQuery = "SELECT DISTINCT ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstID=" + iBillInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Verify Supplier DO had Billed"), 0, 0);
 
             try
@@ -2021,7 +2021,7 @@ namespace Eagle2CSClass
         public static void 增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iPurchaseInstID, string tBillNote, NEnum.POP ePopMessage = 0)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Purchase Instruction"));
             foreach (DataRow tRow in tTable.Rows)
             {
@@ -2037,7 +2037,7 @@ namespace Eagle2CSClass
         public static void 增加供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, string tBillNote, NEnum.POP ePopMessage = 0)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND ReceiveInstID=" + iReceiveInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Receive Instruction"));
             foreach (DataRow tRow in tTable.Rows)
             {
@@ -2054,7 +2054,7 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString() + " AND ReceiveInstID=" + iReceiveInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Receive Instruction"));
             foreach (DataRow tRow in tTable.Rows)
             {
@@ -2071,7 +2071,7 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID, ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString() + " AND PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Purchase Instruction"));
             foreach (DataRow tRow in tTable.Rows)
             {
@@ -2090,7 +2090,7 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID, ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill Instruction"));
             foreach (DataRow tRow in tTable.Rows)
             {
@@ -2304,7 +2304,7 @@ namespace Eagle2CSClass
             // use their transaction amount. Other rows convert their system amount at the rate of
             // their own date.
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE BillInstID=" + iBillInstID.ToString();
-            DataTable tTable = new DataTable();
+            DataTable tTable;
             Decimal mAmount = 0;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"));
             try
@@ -2416,7 +2416,6 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID >0 AND BillPaymentDone='" + NConvert.翻是否為一零(bBillPaymentDone) + "' AND BillInstID =" + iBillInstID.ToString();
             }
-            tTable = new DataTable();
             mAmount = 0;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Deposit Used"));
             try

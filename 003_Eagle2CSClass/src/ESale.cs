@@ -805,7 +805,7 @@ namespace Eagle2CSClass
         static public void 標產品交貨_已發票_依客戶訂單指示(int iOrderInstID, bool bInvoiceDone)
         {
             EVar.selQuery = "SELECT DISTINCT DeliveryID FROM vDeliveryOrder_Value WHERE OrderInstID=" + iOrderInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Mark Delivery Item Invoiced by Order"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -817,7 +817,7 @@ namespace Eagle2CSClass
         static public void 驗產品交貨指示_已發票_依客戶訂單指示(int iOrderInstID)
         {
             EVar.selQuery = "SELECT DISTINCT DeliveryInstID FROM vDeliveryOrder_Value WHERE OrderInstID=" + iOrderInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Verify Delivery Order Invoiced by Order"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -829,7 +829,7 @@ namespace Eagle2CSClass
         static public void 驗產品交貨指示_已發票_依客戶發票指示(int iInvoiceInstID)
         {
             EVar.selQuery = "SELECT DISTINCT DeliveryInstID FROM vDeliveryOrder_Value WHERE InvoiceInstID=" + iInvoiceInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Verify Delivery Order Invoiced by Invoice"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -1115,7 +1115,7 @@ namespace Eagle2CSClass
         {
             NVar.SUCCESS = false;
             EVar.selQuery = "SELECT DISTINCT DeliveryID, DeliveryDiscountSum FROM vDeliveryOrder_Value WHERE ((InvoiceAfterInstClear=1 AND OrderInstClear=1) OR InvoiceAfterInstClear=0) AND InvoiceDone=0 AND ToCredit=0 AND DeliveryInstID=" + iDeliveryInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Delivery By Delivery Order"), 0, 0, "", "", "", NEnum.POP.空白);
             foreach (DataRow drData in dtData.Rows)
             {
@@ -1126,7 +1126,7 @@ namespace Eagle2CSClass
         {
             NVar.SUCCESS = false;
             EVar.selQuery = "SELECT DISTINCT DeliveryID, DeliveryDiscountSum FROM vDeliveryOrder_Value WHERE ((InvoiceAfterInstClear=1 AND OrderInstClear=1) OR InvoiceAfterInstClear=0) AND InvoiceDone=0 AND ToCredit=0 AND OrderInstID=" + iOrderInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Delivery Instruction by Order"), 0, 0, "", "", "", NEnum.POP.空白);
             foreach (DataRow drData in dtData.Rows)
             {
@@ -1137,7 +1137,7 @@ namespace Eagle2CSClass
         {
             NVar.SUCCESS = false;
             EVar.selQuery = "SELECT DISTINCT InvoiceID FROM vDeliveryOrder_Value WHERE InvoiceInstPrint=0 AND InvoiceDone=1 AND InvoiceInstID=" + iInvoiceInstID.ToString() + " AND DeliveryInstID=" + iDeliveryInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Delivery Instruction by Invoice & Delivery Order"), 0, 0, "", "", "", NEnum.POP.空白);
             foreach (DataRow drData in dtData.Rows)
             {
@@ -1148,7 +1148,7 @@ namespace Eagle2CSClass
         {
             NVar.SUCCESS = false;
             EVar.selQuery = "SELECT DISTINCT InvoiceID, DeliveryInstID FROM vDeliveryOrder_Value WHERE InvoiceInstPrint=0 AND InvoiceDone=1 AND InvoiceInstID=" + iInvoiceInstID.ToString() + " AND OrderInstID=" + iOrderInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Delivery Instruction by Invoice & Order"), 0, 0, "", "", "", NEnum.POP.空白);
             foreach (DataRow drData in dtData.Rows)
             {
@@ -1160,7 +1160,7 @@ namespace Eagle2CSClass
         {
             NVar.SUCCESS = false;
             EVar.selQuery = "SELECT DISTINCT InvoiceID, DeliveryInstID FROM vDeliveryOrder_Value WHERE InvoiceInstPrint=0 AND InvoiceDone=1 AND InvoiceInstID=" + iInvoiceInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Delivery Instruction by Invoice"), 0, 0, "", "", "", NEnum.POP.空白);
             foreach (DataRow drData in dtData.Rows)
             {
@@ -1217,7 +1217,7 @@ namespace Eagle2CSClass
             EVar.selQuery       = "SELECT DISTINCT InvoiceNo FROM CustomerInvoiceInstruction WHERE CollectionDone='" + NConvert.翻是否為一零(bCollectionDone) + "' " +
                                                           "AND CustomerID=" + iCustomerID.ToString() + " AND CollectionDate<='" + yCollectionDate.Date.ToString("yyy-MM-dd") + "' " +
                                                           " AND OrganizationID=" + ORGANIZATION_ID.ToString() + sInvoiceInstID;
-            DataTable dtData     = new DataTable();
+            DataTable dtData;
             dtData              = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Get Invoice No"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -1284,7 +1284,7 @@ namespace Eagle2CSClass
         static public decimal 算客戶發票指示_指示貨幣_已收款額(int iInvoiceInstID, int iInstCurrencyID)
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE InvoiceInstID=" + iInvoiceInstID.ToString();
-            DataTable dtData = new DataTable();
+            DataTable dtData;
             decimal mInvoiceInstAmount = 0M;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Invoice Collected Amount"), 0, 0, "", "", "", NEnum.POP.空白);
             try
@@ -1351,7 +1351,6 @@ namespace Eagle2CSClass
                                 " AND InvoiceInstPrint='"   + NConvert.翻是否為一零(bInvoiceInstPrint) + "'" +
                                 " AND CollectionDone='"     + NConvert.翻是否為一零(bCollectionDone)   +
                                 "' AND InvoiceInstID ="     + iInvoiceInstID.ToString();
-            dtData = new DataTable();
             mDepsoitUsed = 0M;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Deposit Used by Collection Date"), 0, 0, "", "", "", NEnum.POP.空白);
             try

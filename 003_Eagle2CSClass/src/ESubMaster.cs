@@ -1861,7 +1861,7 @@ namespace Eagle2CSClass
 			
 			_EVar.selQuery = "SELECT MaterialID, ItemID, OrganizationID, CurrencyID, Cost, MaterialFee, MaterialCharge, MaterialMOQ, MaterialTolerance, ShipIn, CostNote FROM vQuotation_Cost "
 				+ "WHERE MaterialID >0 AND DisconMaterial =0 AND QuoteID=" + iFrQuoteID.ToString();
-            DataTable dTable = new DataTable();
+            DataTable dTable;
             dTable = _NebulaClass.NSQL.選數據表(_EVar.selQuery, _ESys.譯句子("Select Quote Cost"));
 			
             try
@@ -2306,7 +2306,7 @@ namespace Eagle2CSClass
 			_EVar.selQuery = "SELECT "
 				+ " ProductID, ItemID, OrganizationID, CurrencyID, Price, ProductFee, ProductCharge, DeliveryIn, ProductMOQ, ProductTolerance, PriceNote "
 				+ "FROM vOffer_Price WHERE ProductID >0 AND DisconProduct =0 AND OfferID=" + iFrOfferID.ToString();
-            DataTable dTable = new DataTable();
+            DataTable dTable;
             dTable = _NebulaClass.NSQL.選數據表(_EVar.selQuery, _ESys.譯句子("Import Unit Price"));
 			
             try
@@ -2732,7 +2732,7 @@ namespace Eagle2CSClass
         {
             _EVar.sPopTitle = _ESys.譯句子("Remove Product Page by Offer");
 
-			DataTable dTable = new DataTable();
+			DataTable dTable;
 			string sProductID = "";
 			
 			dTable = 選產品網頁_依產品出價(iOfferID).Tables[0];

@@ -1818,7 +1818,7 @@ namespace Eagle2CSClass
                 if (取報告證(sReportFile) != 0)
                 {
                     EVar.selQuery = "SELECT * FROM PrintSetting WHERE OrganizationID=" + ORGANIZATION_ID.ToString() + " AND ReportID=" + 取報告證(sReportFile) + " AND DocumentID=" + iDocumentID;
-                    DataTable dtPrintSetting = new DataTable();
+                    DataTable dtPrintSetting;
                     dtPrintSetting = NSQL.選數據表(EVar.selQuery, 譯句子("Select Print Setting by Report ID"));
 
                     foreach (DataRow drPrintSetting in dtPrintSetting.Rows)
@@ -1885,7 +1885,7 @@ namespace Eagle2CSClass
             try
             {
                 EVar.selQuery = "SELECT * FROM PrintSetting WHERE OrganizationID=" + ORGANIZATION_ID.ToString() + " AND ReportID =3000";
-                DataTable dtPrintSetting = new DataTable();
+                DataTable dtPrintSetting;
                 dtPrintSetting = NSQL.選數據表(EVar.selQuery, 譯句子("Select Print Setting for LetterHead"));
 
                 foreach (DataRow drPrintSetting in dtPrintSetting.Rows)
@@ -2003,7 +2003,7 @@ namespace Eagle2CSClass
             EVar.pbFileWrite = false;
 
             EVar.selQuery = "SELECT * FROM PrintSetting WHERE OrganizationID=" + ORGANIZATION_ID.ToString() + " AND ReportID=" + iReportID + " AND DocumentID=" + iDocumentID;
-            DataTable dtPrintSetting = new DataTable();
+            DataTable dtPrintSetting;
             dtPrintSetting = NSQL.選數據表(EVar.selQuery, 譯句子("Select Print Setting by Report & Document"));
             try
             {
@@ -2047,7 +2047,7 @@ namespace Eagle2CSClass
             Hashtable htOption = new Hashtable();
 
             EVar.selQuery = "SELECT * FROM Optional WHERE OrganizationID=" + ORGANIZATION_ID.ToString();
-            DataTable dtOption = new DataTable();
+            DataTable dtOption;
             dtOption = NSQL.選數據表(EVar.selQuery, 譯句子("Select Option by Organization"));
             try
             {
@@ -2069,7 +2069,7 @@ namespace Eagle2CSClass
         /// </summary>
         public static void 創散列表_結構()
         {
-            Hashtable htemp = new Hashtable();
+            Hashtable htemp;
             NVar.CONFIG_HASHTABLE.Clear();
             NVar.CONFIG_HASHTABLE.Add("Name", "NBL Business Suite 2");
             NVar.CONFIG_HASHTABLE.Add("Version", NVar.VERSION_NO.Trim());
@@ -2236,7 +2236,7 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "SELECT FormFile, MenuText FROM Form WHERE MenuText <>'' AND MenuText <>'-' AND IsGlobal =0 AND HideMenu=0 AND (Purchasing <= " + iPurchasing.ToString() + " OR invoicing <=" + iInvoicing.ToString() + " OR Inventory <=" + iInventory.ToString() + " OR ProductSale <=" + iProductSale.ToString() + " OR FinanceTool <=" + iFinanceTool.ToString() + " OR Contact <=" + iContact.ToString() + " )";
             };
-            DataTable dtForm = new DataTable();
+            DataTable dtForm;
             dtForm = NSQL.選數據表(EVar.selQuery, 譯句子("Select Menu Item"));
             foreach (DataRow drForm in dtForm.Rows)
             {
@@ -2256,7 +2256,7 @@ namespace Eagle2CSClass
             // "Total" becomes "lblTotal".
             EVar.selQuery = "SELECT " + (NVar.ENUM_DATABASE_TYPE == NEnum.DB_TYPE.SQLite ? "'lbl' || ControlName" : "'lbl' + ControlName") + " AS TextObjectName, UserText FROM Translate WHERE OrganizationID=" + ORGANIZATION_ID.ToString();
 
-            DataTable dtTranslate = new DataTable();
+            DataTable dtTranslate;
             dtTranslate = NSQL.選數據表(EVar.selQuery, 譯句子("Select Translation"));
             try
             {

@@ -90,7 +90,7 @@ namespace DrabeNix
         /// </summary>
         public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSpliter) // NComms.查資包含
         {
-            var aKeyword = new string[] { };
+            string[] aKeyword;
             aKeyword = sKeywordSet.Split(cSpliter);
 
             bool oRetVal = false;
@@ -530,7 +530,6 @@ namespace DrabeNix
         {
             if (查句子含字(iURLRoot, new string[] { "." }))
             {
-                var aDomainsItem = new string[] { }; // 暫存
                 var Result = false;
 
                 foreach (string DomainsItem in iURLRoot.Trim().Split(new char[] { '.' }))
@@ -791,7 +790,7 @@ namespace DrabeNix
         /// </summary>
         public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSpliter) // NComms.查資包含
         {
-            var aKeyword = new string[] { };
+            string[] aKeyword;
             int RetValue = -1;
             aKeyword = sKeywordSet.Split(cSpliter);
 
