@@ -1337,7 +1337,7 @@ namespace Eagle2CSClass
         static public decimal 算客戶發票指示_指示貨幣_收款日_攤付已使用(int iCustomerID, int iInvoiceInstID, int ORGANIZATION_ID, DateTime yCollectionDate, bool bInvoiceInstPrint, bool bCollectionDone, int iInstCurrencyID)
         {
             DataTable dtData;
-            decimal mDepsoitUsed;
+            decimal mDepositUsed;
             if (iInvoiceInstID == 0)
             {
                 EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE OrderInstID >0" +
@@ -1351,7 +1351,7 @@ namespace Eagle2CSClass
                                 " AND InvoiceInstPrint='"   + NConvert.翻是否為一零(bInvoiceInstPrint) + "'" +
                                 " AND CollectionDone='"     + NConvert.翻是否為一零(bCollectionDone)   +
                                 "' AND InvoiceInstID ="     + iInvoiceInstID.ToString();
-            mDepsoitUsed = 0M;
+            mDepositUsed = 0M;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Deposit Used by Collection Date"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -1359,14 +1359,14 @@ namespace Eagle2CSClass
                 {
                     if (iInstCurrencyID == Convert.ToInt32(drData["ToCurID"]))
                     {
-                        mDepsoitUsed = mDepsoitUsed + Convert.ToDecimal(drData["TransactDebit"]);
+                        mDepositUsed = mDepositUsed + Convert.ToDecimal(drData["TransactDebit"]);
                     }
                     else
                     {
-                        mDepsoitUsed = mDepsoitUsed + EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
+                        mDepositUsed = mDepositUsed + EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
                     }
                 }
-                return mDepsoitUsed;
+                return mDepositUsed;
             }
             catch (Exception ex)
             {
