@@ -34,13 +34,13 @@ namespace CalvaFen
                 case "Inch":
                     if (dLength > 21.65)
                     {
-                        dLength = Convert.ToDouble(21.65);
+                        dLength = 21.65;
                     }
                     return Convert.ToInt32((dLength * 1463.04));
                 default:
                     if (dLength > 550)
                     {
-                        dLength = Convert.ToDouble(550);
+                        dLength = 550;
                     }
                     return Convert.ToInt32((dLength * 57.6));
             }
@@ -56,13 +56,13 @@ namespace CalvaFen
                 case "Inch":
                     if (dLength > 21.65)
                     {
-                        dLength = Convert.ToDouble(21.65);
+                        dLength = 21.65;
                     }
                     return Convert.ToInt32(((dLength * 1463.04) / 15));
                 default:
                     if (dLength > 550)
                     {
-                        dLength = Convert.ToDouble(550);
+                        dLength = 550;
                     }
                     return Convert.ToInt32(((dLength * 57.6) / 15));
             }
@@ -79,9 +79,9 @@ namespace CalvaFen
             switch (sUnit)
             {
                 case "Inch":
-                    return Convert.ToDecimal((double)(iDot / 1463.04));
+                    return Convert.ToDecimal(iDot / 1463.04);
                 default:
-                    return Convert.ToDecimal((double)(iDot / 57.6));
+                    return Convert.ToDecimal(iDot / 57.6);
             }
         }
         /// <summary>
@@ -96,9 +96,9 @@ namespace CalvaFen
             switch (sUnit)
             {
                 case "Inch":
-                    return Convert.ToDecimal((double)((iPixel * 15) / 1463.04));
+                    return Convert.ToDecimal((iPixel * 15) / 1463.04);
                 default:
-                    return Convert.ToDecimal((double)((iPixel * 15) / 57.6));
+                    return Convert.ToDecimal((iPixel * 15) / 57.6);
             }
         }
         /// <summary>
@@ -120,9 +120,9 @@ namespace CalvaFen
         {
             if (iPixel >= 2112)
             {
-                return Convert.ToInt32(31680);
+                return 31680;
             }
-            return Convert.ToInt32(iPixel * 15);
+            return iPixel * 15;
         }
         #endregion
         #region 資料源轉變

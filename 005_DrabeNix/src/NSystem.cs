@@ -185,7 +185,7 @@ namespace DrabeNix
                         }
                         catch (Exception ex)
                         {
-                              if (bPopMessage == (Boolean)true) MessageBox.Show(ex.Message, "Get UUID", MessageBoxButtons.OK, MessageBoxIcon.Error);
+                              if (bPopMessage == true) MessageBox.Show(ex.Message, "Get UUID", MessageBoxButtons.OK, MessageBoxIcon.Error);
                               else NVar.ERROR_MESSAGE = "Get UUID - " + ex.Message;
                               return uuid;
 
@@ -227,7 +227,7 @@ namespace DrabeNix
                         }
                         catch (Exception ex)
                         {
-                              if (bPopMessage == (Boolean)true) MessageBox.Show(ex.Message, "Get ProcessorID", MessageBoxButtons.OK, MessageBoxIcon.Error);
+                              if (bPopMessage == true) MessageBox.Show(ex.Message, "Get ProcessorID", MessageBoxButtons.OK, MessageBoxIcon.Error);
                               else NVar.ERROR_MESSAGE = "Get ProcessorID - " + ex.Message;
                               return cpuID;
                         }
