@@ -585,9 +585,9 @@ namespace CalvaFen {
         /// The tolerance is a fraction of the expected value. Expected 100 with tolerance 0.05
         /// accepts actual values from 95 to 105. A zero or negative expected value always fails.
         /// </summary>
-        public static bool 查在誤差內(decimal dAspected, decimal dActual, decimal cTolerance) {
-            if (dAspected > 0) {
-                if (Math.Abs(dAspected - dActual) <= (dAspected * cTolerance)) {
+        public static bool 查在誤差內(decimal dExpected, decimal dActual, decimal cTolerance) {
+            if (dExpected > 0) {
+                if (Math.Abs(dExpected - dActual) <= (dExpected * cTolerance)) {
                     return true;
                 }
                 else {

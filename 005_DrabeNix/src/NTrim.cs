@@ -16,7 +16,7 @@ namespace DrabeNix
             {
                   #region 變數宣告
                   int j = 0;
-                  int iLenth = 0;
+                  int iLength = 0;
                   int iRemove = 0;
                   #endregion
 
@@ -25,7 +25,7 @@ namespace DrabeNix
 
                   if (!String.IsNullOrEmpty(sWholeSentence.Trim()))
                   {
-                        iLenth = sWholeSentence.Length;
+                        iLength = sWholeSentence.Length;
                         foreach (string curRemove in aRemove)
                         {
                               if (!String.IsNullOrEmpty(curRemove))
@@ -41,7 +41,7 @@ namespace DrabeNix
                                           if (j > 0)
                                           {
                                                 sWholeSentence = sWholeSentence.Remove(j - 1, iRemove);
-                                                iLenth = sWholeSentence.Length;
+                                                iLength = sWholeSentence.Length;
                                           }
                                     } while (j != 0);
                               }
@@ -56,20 +56,20 @@ namespace DrabeNix
             } //除指定資料
 
             /// <summary>
-            /// Cuts the string at the first cCharater. bAfterCharacter true keeps the character, so
+            /// Cuts the string at the first cCharacter. bAfterCharacter true keeps the character, so
             /// ("key=val", '=', true) gives "key=", and false gives "key". The result is trimmed.
             /// </summary>
-            public static string 除往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter = false)
+            public static string 除往後資料(string sWholeSentence, char cCharacter, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
                   int j = 0;
-                  int iLenth = 0;
+                  int iLength = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.IndexOf(cCharater);
-                  iLenth = sWholeSentence.Length;
+                  j = sWholeSentence.IndexOf(cCharacter);
+                  iLength = sWholeSentence.Length;
                   // When the character is absent, the input comes back unchanged and untrimmed.
                   if (j < 0) return sWholeSentence;
                   if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
@@ -83,17 +83,17 @@ namespace DrabeNix
             /// <summary>
             /// Same as 除往後資料 but cuts at the last occurrence. ("a/b/c", '/', false) gives "a/b".
             /// </summary>
-            public static string 除最後往後資料(string sWholeSentence, char cCharater, Boolean bAfterCharacter = false)
+            public static string 除最後往後資料(string sWholeSentence, char cCharacter, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
                   int j = 0;
-                  int iLenth = 0;
+                  int iLength = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.LastIndexOf(cCharater);
-                  iLenth = sWholeSentence.Length;
+                  j = sWholeSentence.LastIndexOf(cCharacter);
+                  iLength = sWholeSentence.Length;
                   if (j < 0) return sWholeSentence;
                   if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
                   else
@@ -104,21 +104,21 @@ namespace DrabeNix
             } // 除最後往後資料
 
             /// <summary>
-            /// Drops cCharater once when it is the last character after trimming, so "a,b, " gives
+            /// Drops cCharacter once when it is the last character after trimming, so "a,b, " gives
             /// "a,b". Otherwise the original, untrimmed string is returned.
             /// </summary>
-            public static string 除最後資料(string sWholeSentence, char cCharater)
+            public static string 除最後資料(string sWholeSentence, char cCharacter)
             {
                   #region 變數宣告
                   int j = 0;
-                  int iLenth = 0;
+                  int iLength = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.Trim().LastIndexOf(cCharater);
-                  iLenth = sWholeSentence.Trim().Length;
-                  if (j >= 0 && j == iLenth - 1)
+                  j = sWholeSentence.Trim().LastIndexOf(cCharacter);
+                  iLength = sWholeSentence.Trim().Length;
+                  if (j >= 0 && j == iLength - 1)
                   {
                         return sWholeSentence.Trim().Substring(0, j).Trim();
                   }

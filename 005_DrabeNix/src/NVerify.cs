@@ -738,11 +738,11 @@ namespace DrabeNix
         /// Tolerance is a fraction of the expected value: expected 100, tolerance 0.05 accepts 95
         /// to 105. Expected values of zero or below always give false.
         /// </summary>
-        public static bool 查在誤差內(decimal dAspected, decimal dActual, decimal cTolerance) // 查在某誤差值內
+        public static bool 查在誤差內(decimal dExpected, decimal dActual, decimal cTolerance) // 查在某誤差值內
         {
-            if (dAspected > 0) // 分母不可為零
+            if (dExpected > 0) // 分母不可為零
             {
-                if (Math.Abs(dAspected - dActual) <= dAspected * cTolerance)
+                if (Math.Abs(dExpected - dActual) <= dExpected * cTolerance)
                 {
                     return true;
                 }
