@@ -401,7 +401,7 @@ namespace DrabeNix
 
             try
             {
-                byte[] oTemp1 = oWebClient.DownloadData(iurlURL);
+                oWebClient.DownloadData(iurlURL);
                 return true;
             }
             catch
