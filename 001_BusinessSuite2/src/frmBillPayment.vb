@@ -22,7 +22,7 @@ Public Class frmBillPayment
     Private mTotalDepositUsed As Decimal
     Private mTotalBillBalance As Decimal
 
-    Private mAdjustmentLimitxx As Decimal
+    Private mAdjustmentLimit As Decimal
 
     'FLAG
     Private bNotInitialize As Boolean

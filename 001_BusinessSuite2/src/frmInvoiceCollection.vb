@@ -25,7 +25,7 @@ Public Class frmInvoiceCollection
     Dim mTotalInvoiceAmount As Decimal
     Dim mTotalDepositUsed As Decimal
     Dim mTotalInvoiceBalance As Decimal
-    Private mAdjustmentLimitxx As Decimal
+    Private mAdjustmentLimit As Decimal
 
     Private bNotInitialize As Boolean
     Private bFieldSelect As Boolean

@@ -269,7 +269,7 @@ Partial Public Class frmMaterialBuy
             End If
         End If
     End Sub
-    Private Sub sbrDisableShipToStockXXX(ByVal _IntangibleMaterial As Boolean)
+    Private Sub sbrDisableShipToStock(ByVal _IntangibleMaterial As Boolean)
         'INVENTORY SYSTEM
         If CBool(CONFIG_HASHTABLE("Inventory2Lic")) = True Then
             ' Has effect only with the Inventory2Lic setting. Checked always follows the item

@@ -59,7 +59,7 @@ Public Class frmPosition
         End With
     End Sub
 
-    Private Sub sbrApplyAccessxx()
+    Private Sub sbrApplyAccess()
     End Sub
 #End Region
 

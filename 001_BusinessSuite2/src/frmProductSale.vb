@@ -223,7 +223,7 @@ Partial Public Class frmProductSale
     Private mSaleInstAmount As Decimal              ' Decimal     :   Sale Amount
     Private mSaleTaxedTotal As Decimal              ' Decimal     :   Total Sale Tax
     Private mSaleDiscountSum As Decimal             ' Decimal     :   Total Sale Discount
-    Private mAdjustmentLimitxx As Decimal           ' Decimal     :   Adjustment Limit
+    Private mAdjustmentLimit As Decimal           ' Decimal     :   Adjustment Limit
     Private mAmountChanged As Decimal               ' Decimal     :   Sale Instruction and Sale Item Amount Changed
 
     ''' <summary>
