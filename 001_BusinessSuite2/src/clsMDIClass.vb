@@ -81,7 +81,7 @@ Public Class clsMDIClass
     Private sMeasurement As String                                          'String to hold present measurement
     Private sHelpTitle As String                                            'String to hold help title
     Private sHelpNote As String                                             'String to hold help note
-    Private sReportVersiion As String                                       'String to hold version
+    Private sReportVersion As String                                       'String to hold version
     Private sNewValue As String                                             'String to hold new value
     Private sLetterHead As String                                           'String to hold temporary letterhead value
     Private sKeyValue As String                                             'String to hold key value 
@@ -783,10 +783,10 @@ Public Class clsMDIClass
             For Each objReportObject In _TargetReport.ReportDefinition.ReportObjects
                 If objReportObject.Kind = ReportObjectKind.TextObject Then
                     objTextObject = CType(objReportObject, TextObject)
-                    If objTextObject.Name = "lordatraVersion" Then sReportVersiion = objTextObject.Text
+                    If objTextObject.Name = "lordatraVersion" Then sReportVersion = objTextObject.Text
                 End If
             Next
-            Return sReportVersiion
+            Return sReportVersion
         Else : Return ""
         End If
     End Function
