@@ -935,7 +935,7 @@ Public Class frmDeliveryOrder
             If Not .查已開始(EagleClass.eTable.DELIVERYORDERINSTRUCTION, iDeliveryInstID, EagleClass.eStarted.INVOICE) Then
                 ' The default equals the MaxDate of the date pickers, so when the date is disabled
                 ' any pickable date passes the check below.
-                Dim dyInvoiceStarDate As Date = #12/31/2078#
+                Dim dyEarliestDate As Date = #12/31/2078#
                 Dim dyDeliveryStartDate As Date
                 Dim dyInvoiceStartDate As Date
 
@@ -945,13 +945,13 @@ Public Class frmDeliveryOrder
                     dyDeliveryStartDate = .取產品交貨指示_最早直接出倉日(iDeliveryInstID)
                     dyInvoiceStartDate = .取產品交貨指示_最早發票日(iDeliveryInstID)
                     If dyDeliveryStartDate < dyInvoiceStartDate Then
-                        dyInvoiceStarDate = dyDeliveryStartDate
+                        dyEarliestDate = dyDeliveryStartDate
                     Else
-                        dyInvoiceStarDate = dyInvoiceStartDate
+                        dyEarliestDate = dyInvoiceStartDate
                     End If
                 End If
 
-                If dteDeliveryDate.Value.Date <= dyInvoiceStarDate Then
+                If dteDeliveryDate.Value.Date <= dyEarliestDate Then
                     .更產品交貨指示(iDeliveryInstID, fcbShipMethod.SelectedValue, mdiBusinessSuite2.EMPLOYEE_ID, _
                          dteDeliveryDate.Value.Date, fcbDeliveryAttention.SelectedValue, sDeliveryAttention, _
                          fcbCustomerWithOrderUnPrint.Text, txtDeliveryAddress.Text, _
@@ -965,7 +965,7 @@ Public Class frmDeliveryOrder
                     End If
                 Else
                     MsgBox(.譯句子("Delivery Date ") & Format(dteDeliveryDate.Value.Date, mdiBusinessSuite2.FORMAT_DATE) & _
-                        .譯句子(" MUST earlier than Ship from Stock or Invoice Date " & Format(dyInvoiceStarDate, mdiBusinessSuite2.FORMAT_DATE)), _
+                        .譯句子(" MUST earlier than Ship from Stock or Invoice Date " & Format(dyEarliestDate, mdiBusinessSuite2.FORMAT_DATE)), _
                         MsgBoxStyle.OkOnly, .譯句子("Update Delivery Order"))
                 End If
             Else
