@@ -23,17 +23,17 @@ Partial Public Class EagleClass
         ' Each call opens its own connection and closes it in Finally. This holds even when
         ' THROW_EX rethrows.
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False : pbExist = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialDisposeInstruction_Remove"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
                 .Add(New SqlParameter("@DisposeInstID", SqlDbType.Int)).Value = iDisposeInstID
 
@@ -41,8 +41,8 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Remove Material Dispose", ePopMessage)
+            SQLcmd.ExecuteReader()
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Remove Material Dispose", ePopMessage)
         Catch ex As Exception
             ' ALL and SYSTEM both show the message and THROW_EX rethrows it. Any other ePOP value,
             ' such as SQL, drops the exception with no message. The Finally block still closes the
@@ -65,21 +65,21 @@ Partial Public Class EagleClass
                           ByVal dReceiveQuantity As Decimal, ByVal tDisposeNote As String, _
                           ByVal bShipToStock As Boolean, Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False : pbExist = False
 
         ' Reset first so that any failure or exception leaves piReceiveID at 0 rather than an
         ' earlier call's ID.
         piReceiveID = 0
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialDispose_Add"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
                 .Add(New SqlParameter("@DisposeInstID", SqlDbType.Int)).Value = iDisposeInstID
                 .Add(New SqlParameter("@DiscrepancyInstID", SqlDbType.Int)).Value = iDiscrepancyInstID
@@ -98,19 +98,19 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
+            SQLcmd.ExecuteReader()
             ' A return code of -100 sets pbExist but still counts as success, and the output
             ' @ReceiveID is read as for 0. The caller must check pbExist to tell a fresh row from
             ' one the procedure reports as existing.
-            If CInt(SQLcmmd.Parameters("RETURN").Value) = -100 Then
+            If CInt(SQLcmd.Parameters("RETURN").Value) = -100 Then
                 pbExist = True
-                piReceiveID = SQLcmmd.Parameters("@ReceiveID").Value
+                piReceiveID = SQLcmd.Parameters("@ReceiveID").Value
                 pbSuccess = True
-            ElseIf CInt(SQLcmmd.Parameters("RETURN").Value) = 0 Then
-                piReceiveID = SQLcmmd.Parameters("@ReceiveID").Value
+            ElseIf CInt(SQLcmd.Parameters("RETURN").Value) = 0 Then
+                piReceiveID = SQLcmd.Parameters("@ReceiveID").Value
                 pbSuccess = True
             Else
-                資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Dispose Item"), "Add Dispose Item", ePopMessage)
+                資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Dispose Item"), "Add Dispose Item", ePopMessage)
             End If
 
         Catch ex As Exception
@@ -132,19 +132,19 @@ Partial Public Class EagleClass
                           ByVal dReceiveQuantity As Decimal, ByVal tDisposeNote As String, _
                           Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         ' The row is addressed by @ReceiveID, the ID set by the add procedure. The ship-to-stock
         ' flag is not sent, so a correction leaves it as added.
         pbSuccess = False : pbExist = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialDispose_Correct"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
                 .Add(New SqlParameter("@ReceiveID", SqlDbType.Int)).Value = iReceiveID
                 .Add(New SqlParameter("@DiscrepancyInstID", SqlDbType.Int)).Value = iDiscrepancyInstID
@@ -157,9 +157,9 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
+            SQLcmd.ExecuteReader()
 
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Dispose Item"), "Correct Dispose Item", ePopMessage)
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Dispose Item"), "Correct Dispose Item", ePopMessage)
 
         Catch ex As Exception
             Select Case ePopMessage
@@ -177,7 +177,7 @@ Partial Public Class EagleClass
 
     Public Sub 讀材料破棄指示(ByVal iDisposeInstID As Integer)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLstr As String, SQLcmmd As SqlCommand, SQLdr As SqlDataReader
+        Dim SQLstr As String, SQLcmd As SqlCommand, SQLdr As SqlDataReader
 
         pbDataRead = False
 
@@ -186,10 +186,10 @@ Partial Public Class EagleClass
         ' The DisposeInstID >0 guard means an ID of 0 or below never reads a row and falls to the
         ' defaults.
         SQLstr = SQLstr & "WHERE DisposeInstID >0 AND DisposeInstID=" & iDisposeInstID.ToString
-        SQLcmmd = New SqlCommand(SQLstr, SQLcnn)
+        SQLcmd = New SqlCommand(SQLstr, SQLcnn)
         Try
             SQLcnn.Open()
-            SQLdr = SQLcmmd.ExecuteReader()
+            SQLdr = SQLcmd.ExecuteReader()
             If SQLdr.Read Then
                 With SQLdr
                     piSupplierID = .GetInt32(0)
@@ -225,7 +225,7 @@ Partial Public Class EagleClass
     ''' </summary>
     Public Function 取下破棄號碼(ByVal ORGANIZATION_ID As Integer, ByVal iPrefixLen As Integer, ByVal iDigitLen As Integer, ByVal sFirstDisposeNo As String) As String
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLstr As String, SQLcmmd As SqlCommand, SQLdr As SqlDataReader
+        Dim SQLstr As String, SQLcmd As SqlCommand, SQLdr As SqlDataReader
 
         SQLstr = "SELECT  DisposeNo "
         SQLstr = SQLstr & "FROM MaterialDisposeInstruction "
@@ -235,10 +235,10 @@ Partial Public Class EagleClass
         ' organization, not the highest DisposeNo text. If the organization has no such row, the
         ' subquery gives NULL, no row matches, and sFirstDisposeNo is returned.
         SQLstr = SQLstr & "WHERE DisposeInstID>0 AND OrganizationID=" & ORGANIZATION_ID.ToString & ")"
-        SQLcmmd = New SqlCommand(SQLstr, SQLcnn)
+        SQLcmd = New SqlCommand(SQLstr, SQLcnn)
         Try
             SQLcnn.Open()
-            SQLdr = SQLcmmd.ExecuteReader()
+            SQLdr = SQLcmd.ExecuteReader()
             If SQLdr.Read Then
                 ' fxNextNumber gets the prefix and digit lengths unchanged. A NULL DisposeNo makes
                 ' GetString throw, which lands in the Catch and also yields sFirstDisposeNo.
@@ -256,7 +256,7 @@ Partial Public Class EagleClass
 
     Public Function 取最後材料破棄指示證(ByVal ORGANIZATION_ID As Integer) As Integer
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLstr As String, SQLcmmd As SqlCommand, SQLdr As SqlDataReader
+        Dim SQLstr As String, SQLcmd As SqlCommand, SQLdr As SqlDataReader
 
         ' An aggregate always returns one row, so the IsDBNull branch handles the empty case.
         ' Unlike the next-number query, this one has no DisposeInstID>0 filter. A result of 0 can
@@ -264,10 +264,10 @@ Partial Public Class EagleClass
         SQLstr = "SELECT max(DisposeInstID) "
         SQLstr = SQLstr & "FROM MaterialDisposeInstruction "
         SQLstr = SQLstr & "WHERE OrganizationID=" & ORGANIZATION_ID.ToString
-        SQLcmmd = New SqlCommand(SQLstr, SQLcnn)
+        SQLcmd = New SqlCommand(SQLstr, SQLcnn)
         Try
             SQLcnn.Open()
-            SQLdr = SQLcmmd.ExecuteReader()
+            SQLdr = SQLcmd.ExecuteReader()
             If SQLdr.Read Then
                 If SQLdr.IsDBNull(0) Then
                     Return 0
@@ -292,17 +292,17 @@ Partial Public Class EagleClass
     Public Sub 驗材料破棄指示已清完(ByVal iDisposeInstID As Integer, ByVal iDiscrepancyInstID As Integer, _
                                      ByVal iReceiveInstID As Integer, ByVal iPurchaseID As Integer)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialDisposeInstruction_VerifyInstClear"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
                 .Add(New SqlParameter("@DisposeInstID", SqlDbType.Int)).Value = iDisposeInstID
                 .Add(New SqlParameter("@DiscrepancyInstID", SqlDbType.Int)).Value = iDiscrepancyInstID
@@ -313,8 +313,8 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Material Dispose", ePOP.SQL)
+            SQLcmd.ExecuteReader()
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Material Dispose", ePOP.SQL)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, 譯整段句子("Material Dispose"))
@@ -332,19 +332,19 @@ Partial Public Class EagleClass
                               ByVal tReturnAddress As String, ByVal tReturnRemark As String, _
                               Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         ' Resetting piReturnInstID to 0 means a failed insert never reports the previous
         ' instruction's ID.
         pbSuccess = False : piReturnInstID = 0 : pbExist = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialReturnInstruction_New"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
                 .Add(New SqlParameter("@SupplierID", SqlDbType.Int)).Value = iSupplierID
                 .Add(New SqlParameter("@ShipID", SqlDbType.Int)).Value = iShipID
@@ -367,18 +367,18 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
+            SQLcmd.ExecuteReader()
             ' The same -100/0 rule as adding a dispose item applies. -100 sets pbExist, and both
             ' codes read @ReturnInstID and set pbSuccess.
-            If CInt(SQLcmmd.Parameters("RETURN").Value) = -100 Then
+            If CInt(SQLcmd.Parameters("RETURN").Value) = -100 Then
                 pbExist = True
-                piReturnInstID = SQLcmmd.Parameters("@ReturnInstID").Value
+                piReturnInstID = SQLcmd.Parameters("@ReturnInstID").Value
                 pbSuccess = True
-            ElseIf CInt(SQLcmmd.Parameters("RETURN").Value) = 0 Then
-                piReturnInstID = SQLcmmd.Parameters("@ReturnInstID").Value
+            ElseIf CInt(SQLcmd.Parameters("RETURN").Value) = 0 Then
+                piReturnInstID = SQLcmd.Parameters("@ReturnInstID").Value
                 pbSuccess = True
             Else
-                資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Return No") & " " & sReturnNo, "New Material Return", ePopMessage)
+                資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Return No") & " " & sReturnNo, "New Material Return", ePopMessage)
             End If
 
         Catch ex As Exception
@@ -406,17 +406,17 @@ Partial Public Class EagleClass
                               ByVal tReturnAddress As String, ByVal tReturnRemark As String, _
                               Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialReturnInstruction_Update"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
 
                 .Add(New SqlParameter("@ReturnInstID", SqlDbType.Int)).Value = iReturnInstID
@@ -434,8 +434,8 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
+            SQLcmd.ExecuteReader()
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
 
         Catch ex As Exception
             Select Case ePopMessage
@@ -453,17 +453,17 @@ Partial Public Class EagleClass
 
     Public Sub 更材料退還指示接收人(ByVal iReturnInstID As Integer, ByVal sReturnAttention As String, Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialReturnInstruction_UpdateAddress"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
 
                 .Add(New SqlParameter("@ReturnInstID", SqlDbType.Int)).Value = iReturnInstID
@@ -473,8 +473,8 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
+            SQLcmd.ExecuteReader()
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
 
         Catch ex As Exception
             Select Case ePopMessage
@@ -495,17 +495,17 @@ Partial Public Class EagleClass
     ''' </summary>
     Public Sub 除材料退還指示(ByVal iReturnInstID As Integer, Optional ByVal ePopMessage As ePOP = ePOP.ALL)
         Dim SQLcnn As New SqlConnection(fxGetEagleString)
-        Dim SQLcmmd As New SqlCommand
+        Dim SQLcmd As New SqlCommand
         pbSuccess = False
 
-        With SQLcmmd
+        With SQLcmd
             .Connection = SQLcnn
             .CommandText = "MaterialReturnInstruction_Remove"
             .CommandType = CommandType.StoredProcedure
         End With
 
         Try
-            With SQLcmmd.Parameters
+            With SQLcmd.Parameters
                 .Clear()
 
                 .Add(New SqlParameter("@ReturnInstID", SqlDbType.Int)).Value = iReturnInstID
@@ -514,8 +514,8 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmmd.ExecuteReader()
-            資料庫回覆(SQLcmmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Remove Material Return", ePopMessage)
+            SQLcmd.ExecuteReader()
+            資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Remove Material Return", ePopMessage)
 
         Catch ex As Exception
             Select Case ePopMessage
