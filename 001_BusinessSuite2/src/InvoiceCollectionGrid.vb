@@ -575,7 +575,7 @@ Public Class InvoiceCollectionGrid
         Set(ByVal Value As Integer)
             ' Zero or a negative value shows every positive ID.
             If Value > 0 Then
-                vsFilterInvoiceInstID = "InvoiceInstID = " & CStr(Value.ToString)
+                vsFilterInvoiceInstID = "InvoiceInstID = " & Value.ToString
             Else
                 vsFilterInvoiceInstID = "InvoiceInstID >0 "
             End If

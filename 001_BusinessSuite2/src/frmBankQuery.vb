@@ -92,7 +92,7 @@ Public Class frmBankQuery
             Me.ToolTip1.SetToolTip(ctlAllControl, _
                  clsEagle.譯句子(clsMDI.載幫助(Me.Name, .Name)))
 
-            If CType(Array.IndexOf(clsMDI.ContainerType, .GetType()), Integer) >= 0 Then
+            If Array.IndexOf(clsMDI.ContainerType, .GetType()) >= 0 Then
                 For Each ctlContainer In .Controls
                     Call sbrScanControl(ctlContainer)
                 Next
@@ -108,7 +108,7 @@ Public Class frmBankQuery
             Call sbrControlSetting()
         End If
 
-        Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+        Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
         ' The first load leaves discontinued banks out, as the unchecked checkbox says.
         Call Me.batLoad_grdBankByDiscon()
         Call Me.batView_grdBankByFieldCountryName()
@@ -294,7 +294,7 @@ Public Class frmBankQuery
                 .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
             End If
 
-            Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+            Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
         End With
     End Sub
 

@@ -93,7 +93,7 @@ Public Class frmCompanyQuery
             Me.ToolTip1.SetToolTip(ctlAllControl, _
                  clsEagle.譯句子(clsMDI.載幫助(Me.Name, .Name)))
 
-            If CType(Array.IndexOf(clsMDI.ContainerType, .GetType()), Integer) >= 0 Then
+            If Array.IndexOf(clsMDI.ContainerType, .GetType()) >= 0 Then
                 For Each ctlContainer In .Controls
                     Call sbrScanControl(ctlContainer)
                 Next
@@ -109,7 +109,7 @@ Public Class frmCompanyQuery
             Call sbrControlSetting()
         End If
 
-        Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+        Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
         ' The first load leaves discontinued companys out, as the unchecked checkbox says.
         Call Me.batLoad_grdCompanyByDiscon()
         Call Me.batView_grdCompanyByFieldCountryName()
@@ -296,7 +296,7 @@ Public Class frmCompanyQuery
                 .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
             End If
 
-            Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+            Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
         End With
     End Sub
 

@@ -99,7 +99,7 @@ Public Class frmEmployeeQuery
             ToolTip1.SetToolTip(ctlAllControl, clsEagle.譯句子(.載幫助(Me.Name, ctlControl.Name)))
             ' The scan recurses only into types listed in ContainerType, so the radio buttons
             ' inside gbxView get tooltips too.
-            If (CType(Array.IndexOf(.ContainerType, ctlControl.GetType), Integer) >= 0) Then
+            If (Array.IndexOf(.ContainerType, ctlControl.GetType) >= 0) Then
                 For Each ctlContainer In ctlControl.Controls
                     sbrScanControl(ctlContainer)
                 Next ctlContainer

@@ -150,7 +150,7 @@ Partial Public Class frmSiteBuilder
                             ' Both the index and the font text are stored. Loading uses only the
                             ' "|Index" entry.
                             clsEagle.維網頁(mdiBusinessSuite2.ORGANIZATION_ID, wsfWebSafeFontComboBox.Name & "|Index", CStr(wsfWebSafeFontComboBox.SelectedIndex), EagleClass.ePOP.ALL)
-                            clsEagle.維網頁(mdiBusinessSuite2.ORGANIZATION_ID, wsfWebSafeFontComboBox.Name, CStr(wsfWebSafeFontComboBox.Text), EagleClass.ePOP.ALL)
+                            clsEagle.維網頁(mdiBusinessSuite2.ORGANIZATION_ID, wsfWebSafeFontComboBox.Name, wsfWebSafeFontComboBox.Text, EagleClass.ePOP.ALL)
                         End With
                     End If
 

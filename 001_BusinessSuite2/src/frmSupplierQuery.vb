@@ -98,7 +98,7 @@ Public Class frmSupplierQuery
 
             ' Array.IndexOf returns -1 when absent. Only controls whose exact runtime type is
             ' listed in ContainerType are scanned; subclasses of a listed type are not.
-            If CType(Array.IndexOf(clsMDI.ContainerType, .GetType()), Integer) >= 0 Then
+            If Array.IndexOf(clsMDI.ContainerType, .GetType()) >= 0 Then
                 ' ctlContainer is a shared field, so nested calls overwrite it. It is read only
                 ' when passed to the recursive call, so the outer loop still walks every child.
                 For Each ctlContainer In .Controls
@@ -117,7 +117,7 @@ Public Class frmSupplierQuery
             Call sbrControlSetting()
         End If
 
-        Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+        Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
         With Me.grdSupplier
             ' The first load excludes discontinued suppliers, matching the unchecked checkbox.
             .FindByDisconSupplier = SupplierGrid.eBoolean.No
@@ -349,7 +349,7 @@ Public Class frmSupplierQuery
                 .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
             End If
 
-            Call clsMDI.翻譯表格所有物件(Me, CType(mdiBusinessSuite2.TRANSLATE_DATASET, DataSet))
+            Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
 
 
         End With

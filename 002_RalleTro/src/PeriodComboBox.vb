@@ -82,7 +82,7 @@ Public Class PeriodComboBox
 
     Private Sub PeriodComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedIndexChanged
 
-        Select Case CStr(Me.Text)
+        Select Case Me.Text
             Case "<All>"
                 pyDateFrom = #1/1/1920#
                 pyDateTill = #12/31/2078#
