@@ -71,10 +71,10 @@ namespace CalvaFen
         /// 除往後資料
         /// </summary>
         /// <param name="sWholeSentence">完整句子</param>
-        /// <param name="cCharater">指定字元</param>
+        /// <param name="cCharacter">指定字元</param>
         /// <param name="bAfterCharacter">是否包含該字元，True為包含</param>
         /// <returns>除往後指定字元的句子</returns>
-        public static String 除往後資料(String sWholeSentence, Char cCharater, Boolean bAfterCharacter)
+        public static String 除往後資料(String sWholeSentence, Char cCharacter, Boolean bAfterCharacter)
         {
             int iAddress;
 
@@ -82,7 +82,7 @@ namespace CalvaFen
             {
                 return "";
             }
-            iAddress = sWholeSentence.IndexOf(cCharater);
+            iAddress = sWholeSentence.IndexOf(cCharacter);
             if (iAddress < 0)
             {
                 // If the character is absent, the text comes back unchanged and untrimmed.
@@ -103,12 +103,12 @@ namespace CalvaFen
         /// 除最後往後資料
         /// </summary>
         /// <param name="sWholeSentence">完整句子</param>
-        /// <param name="cCharater">指定字元</param>
+        /// <param name="cCharacter">指定字元</param>
         /// <param name="bAfterCharacter">是否包含該字元，True為包含</param>
         /// <returns>
         /// 除最後指定字元往後資料的句子
         /// </returns>
-        public static String 除最後往後資料(String sWholeSentence, Char cCharater, Boolean bAfterCharacter)
+        public static String 除最後往後資料(String sWholeSentence, Char cCharacter, Boolean bAfterCharacter)
         {
             int iAddress;
 
@@ -117,7 +117,7 @@ namespace CalvaFen
                 return "";
             }
             // Cuts at the last occurrence, unlike 除往後資料, which cuts at the first.
-            iAddress = sWholeSentence.LastIndexOf(cCharater);
+            iAddress = sWholeSentence.LastIndexOf(cCharacter);
             if (iAddress < 0)
             {
                 return sWholeSentence;
@@ -136,12 +136,12 @@ namespace CalvaFen
         /// 除最後資料
         /// </summary>
         /// <param name="sWholeSentence">完整句子</param>
-        /// <param name="cCharater">欲除字元</param>
+        /// <param name="cCharacter">欲除字元</param>
         /// <returns>除字元後的句子</returns>
         /// <remarks>
         /// 開發日期：2012/06/01
         /// </remarks>
-        public static String 除最後資料(String sWholeSentence, Char cCharater)
+        public static String 除最後資料(String sWholeSentence, Char cCharacter)
         {
             int iAddress;
             int iWholeSentenceLength;
@@ -153,7 +153,7 @@ namespace CalvaFen
             // Both the position and the length come from the trimmed text, so trailing spaces
             // after the character are ignored. For example, "a,b, " with ',' gives "a,b". When the
             // character is not last, the untrimmed original is returned.
-            iAddress = sWholeSentence.Trim().LastIndexOf(cCharater);
+            iAddress = sWholeSentence.Trim().LastIndexOf(cCharacter);
             iWholeSentenceLength = sWholeSentence.Trim().Length;
             if (iAddress >= 0 && iAddress == iWholeSentenceLength - 1)
             {

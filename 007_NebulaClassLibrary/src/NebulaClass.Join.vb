@@ -45,16 +45,16 @@ Partial Public Class NebulaClass
 
 #Region "Trim"
 
-    Public Shared Function 除最後資料(ByVal sWholeSentence As String, ByVal cCharater As Char) As String
-        Return CalvaFen.NTrim.除最後資料(sWholeSentence, cCharater)
+    Public Shared Function 除最後資料(ByVal sWholeSentence As String, ByVal cCharacter As Char) As String
+        Return CalvaFen.NTrim.除最後資料(sWholeSentence, cCharacter)
     End Function
 
-    Public Shared Function 除往後資料(ByVal sWholeSentence As String, ByVal cCharater As Char, ByVal bAfterCharacter As Boolean) As String
-        Return CalvaFen.NTrim.除往後資料(sWholeSentence, cCharater, bAfterCharacter)
+    Public Shared Function 除往後資料(ByVal sWholeSentence As String, ByVal cCharacter As Char, ByVal bAfterCharacter As Boolean) As String
+        Return CalvaFen.NTrim.除往後資料(sWholeSentence, cCharacter, bAfterCharacter)
     End Function
 
-    Public Shared Function 除最後往後資料(ByVal sWholeSentence As String, ByVal cCharater As Char, ByVal bAfterCharacter As Boolean) As String
-        Return CalvaFen.NTrim.除最後往後資料(sWholeSentence, cCharater, bAfterCharacter)
+    Public Shared Function 除最後往後資料(ByVal sWholeSentence As String, ByVal cCharacter As Char, ByVal bAfterCharacter As Boolean) As String
+        Return CalvaFen.NTrim.除最後往後資料(sWholeSentence, cCharacter, bAfterCharacter)
     End Function
 
     Public Shared Function 除物件名重複種類碼(ByVal sControlName As String) As String

@@ -210,11 +210,11 @@ Partial Public Class NebulaClass
 		End If
 		Return bReturn
 	End Function
-    Public Function 查在誤差內(ByVal dAspected As Decimal, ByVal dActual As Decimal, ByVal cTolerance As Decimal) As Boolean
-        If dAspected > 0 Then
+    Public Function 查在誤差內(ByVal dExpected As Decimal, ByVal dActual As Decimal, ByVal cTolerance As Decimal) As Boolean
+        If dExpected > 0 Then
             ' Tolerance is a fraction of the expected value. With expected 100 and tolerance 0.05,
             ' actual values 95 to 105 pass. Expected zero or below always fails.
-            If Math.Abs(dAspected - dActual) <= dAspected * cTolerance Then Return True Else Return False
+            If Math.Abs(dExpected - dActual) <= dExpected * cTolerance Then Return True Else Return False
         Else
             Return False
         End If
