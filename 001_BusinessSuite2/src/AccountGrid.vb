@@ -262,13 +262,13 @@ Public Class AccountGrid
                                 pbDisconMaster = Item(iRowIndex, 28)
                         End Select
 
-                        psAccountCode = Me.Item(iRowIndex, 15)
-                        psAccountName = Me.Item(iRowIndex, 16)
-                        psAccountNo = Me.Item(iRowIndex, 17)
-                        psRepay = Me.Item(iRowIndex, 18)
-                        psAccountTypeName = Me.Item(iRowIndex, 19)
-                        ptRepayNote = Me.Item(iRowIndex, 21)
-                        ptAccountNote = Me.Item(iRowIndex, 22)
+                        psAccountCode = Convert.ToString(Me.Item(iRowIndex, 15))
+                        psAccountName = Convert.ToString(Me.Item(iRowIndex, 16))
+                        psAccountNo = Convert.ToString(Me.Item(iRowIndex, 17))
+                        psRepay = Convert.ToString(Me.Item(iRowIndex, 18))
+                        psAccountTypeName = Convert.ToString(Me.Item(iRowIndex, 19))
+                        ptRepayNote = Convert.ToString(Me.Item(iRowIndex, 21))
+                        ptAccountNote = Convert.ToString(Me.Item(iRowIndex, 22))
                         pbChequeBook = Me.Item(iRowIndex, 23)
                         pbDisconAccount = Me.Item(iRowIndex, 29)
 
@@ -336,6 +336,19 @@ Public Class AccountGrid
         Me.DataSource = dvAccount
 
     End Sub
+
+    ' Wraps LIKE wildcard and bracket characters in brackets so they match literally.
+    Private Function fnEscapeLike(ByVal sText As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In sText
+            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
 
 
 #End Region
@@ -467,7 +480,7 @@ Public Class AccountGrid
             If Value <> "" Then
                 ' Doubling single quotes keeps the text inside the string literal of the filter
                 ' expression, so "O'Neil" becomes '%O''Neil%'.
-                vsFilterAccountName = " AND AccountName LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterAccountName = " AND AccountName LIKE '%" & fnEscapeLike(Value.Replace("'", "''")) & "%' "
             Else
                 vsFilterAccountName = ""
             End If
