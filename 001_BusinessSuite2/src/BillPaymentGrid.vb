@@ -407,7 +407,7 @@ Partial Public Class BillPaymentGrid
             _FindTillBillDate = Value
 
             If Value <> #12:00:00 AM# Then
-                If _FindFromBillDate > _FindTillBillDate Then
+                If _FindFromBillDate > _FindTillBillDate Or _FindFromBillDate = #12:00:00 AM# Then
                     If _FindFromBillDate = #12:00:00 AM# Then
                         _FindFromBillDate = #1/1/1920#
                     Else
@@ -471,7 +471,7 @@ Partial Public Class BillPaymentGrid
             _FindTillPaymentDate = Value
 
             If Value <> #12:00:00 AM# Then
-                If _FindFromPaymentDate > _FindTillPaymentDate Then
+                If _FindFromPaymentDate > _FindTillPaymentDate Or _FindFromPaymentDate = #12:00:00 AM# Then
                     If _FindFromPaymentDate = #12:00:00 AM# Then
                         _FindFromPaymentDate = #1/1/1920#
                     Else
