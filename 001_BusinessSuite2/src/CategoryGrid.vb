@@ -168,6 +168,7 @@ Public Class CategoryGrid
             '-------------------------------------------------------
             DataSource = Nothing
             dsCategory.Clear()
+            iRowCount = 0
             ' The Clear above is needed because Fill appends to an existing dtCategory, which
             ' would duplicate rows on reload. Fill opens and closes the connection itself.
             daBaseField.Fill(dsCategory, "dtCategory")
@@ -184,7 +185,7 @@ Public Class CategoryGrid
 
         Catch sbrError As Exception
             ' Errors are shown and not rethrown, so LoadCategory returns normally and RowCount
-            ' keeps its earlier value.
+            ' matches what the dataset holds.
             MsgBox(sbrError.Message)
         Finally
             cnBS.Close()
