@@ -281,25 +281,25 @@ Public Class CompanyGrid
                         piStateID = Me.Item(iRowIndex, 3)
                         piCountryID = Me.Item(iRowIndex, 4)
                         piCommunicationID = Me.Item(iRowIndex, 5)
-                        psCompanyNameBranch = Me.Item(iRowIndex, 6)
-                        psCompanyName = Me.Item(iRowIndex, 7)
-                        psCompanyBranch = Me.Item(iRowIndex, 8)
-                        psCompanyCode = Me.Item(iRowIndex, 9)
-                        psRegistrationNo = Me.Item(iRowIndex, 10)
-                        ptPlace = Me.Item(iRowIndex, 11)
-                        psPostalCode = Me.Item(iRowIndex, 12)
-                        psCityName = Me.Item(iRowIndex, 13)
-                        psStateName = Me.Item(iRowIndex, 14)
-                        psCountryName = Me.Item(iRowIndex, 15)
-                        psPhoneNo = Me.Item(iRowIndex, 16)
-                        psFaxNo = Me.Item(iRowIndex, 17)
-                        psEmail = Me.Item(iRowIndex, 18)
-                        psHandPhone = Me.Item(iRowIndex, 19)
-                        psWebSite = Me.Item(iRowIndex, 20)
-                        ptCompanyNote = Me.Item(iRowIndex, 21)
-                        ptMailAddress = Me.Item(iRowIndex, 22)
-                        piAddressFormat = Me.Item(iRowIndex, 23)
-                        pbDisconCompany = Me.Item(iRowIndex, 24)
+                        psCompanyNameBranch = fnNz(Me.Item(iRowIndex, 6), "")
+                        psCompanyName = fnNz(Me.Item(iRowIndex, 7), "")
+                        psCompanyBranch = fnNz(Me.Item(iRowIndex, 8), "")
+                        psCompanyCode = fnNz(Me.Item(iRowIndex, 9), "")
+                        psRegistrationNo = fnNz(Me.Item(iRowIndex, 10), "")
+                        ptPlace = fnNz(Me.Item(iRowIndex, 11), "")
+                        psPostalCode = fnNz(Me.Item(iRowIndex, 12), "")
+                        psCityName = fnNz(Me.Item(iRowIndex, 13), "")
+                        psStateName = fnNz(Me.Item(iRowIndex, 14), "")
+                        psCountryName = fnNz(Me.Item(iRowIndex, 15), "")
+                        psPhoneNo = fnNz(Me.Item(iRowIndex, 16), "")
+                        psFaxNo = fnNz(Me.Item(iRowIndex, 17), "")
+                        psEmail = fnNz(Me.Item(iRowIndex, 18), "")
+                        psHandPhone = fnNz(Me.Item(iRowIndex, 19), "")
+                        psWebSite = fnNz(Me.Item(iRowIndex, 20), "")
+                        ptCompanyNote = fnNz(Me.Item(iRowIndex, 21), "")
+                        ptMailAddress = fnNz(Me.Item(iRowIndex, 22), "")
+                        piAddressFormat = fnNz(Me.Item(iRowIndex, 23), 0)
+                        pbDisconCompany = fnNz(Me.Item(iRowIndex, 24), False)
 
                 End Select
             Else
@@ -361,6 +361,11 @@ Public Class CompanyGrid
         End If
 
     End Sub
+
+    Private Function fnNz(ByVal oValue As Object, ByVal oDefault As Object) As Object
+        If IsDBNull(oValue) Then Return oDefault
+        Return oValue
+    End Function
 
 #End Region
 
