@@ -204,6 +204,11 @@ Public Class CustomerGrid
         Catch eError As Exception
             ' Errors are shown to the user and not rethrown, so LoadCustomer returns normally even
             ' when nothing was loaded.
+            If dsCustomer.Tables.Contains("dtCustomer_Communication") Then
+                iRowCount = dsCustomer.Tables("dtCustomer_Communication").Rows.Count
+            Else
+                iRowCount = 0
+            End If
             MsgBox(eError.Message)
 
         Finally
@@ -451,14 +456,29 @@ Public Class CustomerGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' Doubling single quotes keeps a name such as O'Neil a valid string literal in the
-                ' DataView filter expression.
-                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & Value.Replace("'", "''") & "%' "
+                ' DataView filter expression, and bracketing wildcard characters matches them literally.
+                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & EscapeLikeValue(Value) & "%' "
             Else
                 vsFilterCompanyNameBranch = ""
             End If
             sbrViewCustomer()
         End Set
     End Property
+
+    Private Function EscapeLikeValue(ByVal sValue As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In sValue
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
+    End Function
 
     Private _SortBy As eSortOrder 'Property - Enumeration eSortOrder
     Public Enum eSortOrder  'Enumeration
