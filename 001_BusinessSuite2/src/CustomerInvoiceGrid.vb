@@ -199,6 +199,7 @@ Public Class CustomerInvoiceGrid
 		' previous rows.
 		Me.DataSource = Nothing
 		dsCustomerInvoice.Clear()
+		iRowCount = 0
 		Try
 			' This table name must equal the MappingName of the table style built in ShowColumn,
 			' or the custom column layout is not applied and the positional reads no longer line
@@ -533,7 +534,7 @@ Public Class CustomerInvoiceGrid
 		Set(ByVal Value As Date)
 			_FindTillInvoiceDate = Value
 			If Value <> #12:00:00 AM# Then
-				If _FindFromInvoiceDate > _FindTillInvoiceDate Then
+				If _FindFromInvoiceDate > _FindTillInvoiceDate OrElse _FindFromInvoiceDate = #12:00:00 AM# Then
 					If _FindFromInvoiceDate = #12:00:00 AM# Then
 						_FindFromInvoiceDate = #1/1/1920#
 					Else
@@ -587,7 +588,7 @@ Public Class CustomerInvoiceGrid
 		Set(ByVal Value As Date)
 			_FindTillCollectionDate = Value
 			If Value <> #12:00:00 AM# Then
-				If _FindFromCollectionDate > _FindTillCollectionDate Then
+				If _FindFromCollectionDate > _FindTillCollectionDate OrElse _FindFromCollectionDate = #12:00:00 AM# Then
 					If _FindFromCollectionDate = #12:00:00 AM# Then
 						_FindFromCollectionDate = #1/1/1920#
 					Else
