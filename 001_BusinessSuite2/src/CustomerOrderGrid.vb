@@ -286,9 +286,9 @@ Public Class CustomerOrderGrid
         ptDeliveryAddress = ""
         pbOrderClear = False
         pbIntangibleItem = False
-        ' Only column 0 is tested for DBNull. The conversions below expect every other column of a
-        ' row with an OrderID to hold a value, because CInt, CDec, CDate, CStr and CBool of DBNull
-        ' throw.
+        ' Column 0 is tested for DBNull, and a null ProductStock (column 15) leaves its default. The
+        ' conversions below expect every other column of a row with an OrderID to hold a value,
+        ' because CInt, CDec, CDate, CStr and CBool of DBNull throw.
         If iRowIndex >= 0 Then
             If IsDBNull(Item(iRowIndex, 0)) = False Then
                 piOrderID = CInt(Item(iRowIndex, 0))
@@ -306,7 +306,7 @@ Public Class CustomerOrderGrid
                 pdOrderQuantity = CDec(Item(iRowIndex, 12))
                 pdOrderBalance = CDec(Item(iRowIndex, 13))
                 pdClearQuantity = CDec(Item(iRowIndex, 14))
-                pdProductStock = CDec(Item(iRowIndex, 15))
+                If IsDBNull(Item(iRowIndex, 15)) = False Then pdProductStock = CDec(Item(iRowIndex, 15))
                 pcProductTolerance = CDec(Item(iRowIndex, 16))
                 pdProductMOQ = CDec(Item(iRowIndex, 17))
                 psUnitSign = CStr(Item(iRowIndex, 18))
@@ -717,7 +717,7 @@ Public Class CustomerOrderGrid
                 Case eSortOrder.ItemNameNo
                     osSortCustomerOrder = " ItemName, ItemNo "
                 Case eSortOrder.ItemNameNo_Desc
-                    osSortCustomerOrder = " ItemName, ItemNo DESC "
+                    osSortCustomerOrder = " ItemName DESC, ItemNo DESC "
             End Select
         End Set
     End Property
