@@ -350,6 +350,7 @@ Public Class DeliveryOrderGrid
         Catch exc As Exception
             ' Errors are shown to the user, not raised, so callers of LoadDeliveryOrder cannot
             ' tell that a load failed. The rows were already cleared above.
+            iRowCount = 0
             MsgBox(exc.Message)
         End Try
     End Sub
@@ -950,7 +951,7 @@ Public Class DeliveryOrderGrid
         Set(ByVal Value As Date)
             _FindTillDeliveryDate = Value
             If Value <> Nothing Then
-                If _FindFromDeliveryDate > _FindTillDeliveryDate Then
+                If _FindFromDeliveryDate > _FindTillDeliveryDate Or _FindFromDeliveryDate = Nothing Then
                     If _FindFromDeliveryDate = Nothing Then
                         _FindFromDeliveryDate = #1/1/1920#
                     Else
@@ -1114,7 +1115,7 @@ Public Class DeliveryOrderGrid
                 Case eSortOrder.ItemNameNo
                     osSortDeliveryOrder = " ItemName, ItemNo "
                 Case eSortOrder.ItemNameNo_Desc
-                    osSortDeliveryOrder = " ItemName, ItemNo DESC "
+                    osSortDeliveryOrder = " ItemName DESC, ItemNo DESC "
             End Select
         End Set
     End Property
