@@ -356,7 +356,7 @@ Partial Public Class DistinctComboBox
             If _FindTillDate <> CDate(Nothing) Then
                 ' A from date later than the new till date is lowered to it, so BETWEEN never
                 ' gets its bounds reversed.
-                If _FindFromDate > _FindTillDate Then
+                If _FindFromDate > _FindTillDate OrElse _FindFromDate = CDate(Nothing) Then
                     If _FindFromDate = CDate(Nothing) Then
                         _FindFromDate = #1/1/1920#
                     Else
