@@ -296,7 +296,7 @@ Partial Public Class EagleClass
 
         Dim mSQLString As String
         If sAdminUserID = "" Then
-            mSQLString = "Server=" & sServerInstanceName & "; integrated security=SSPI; Trusted_Connection=yes; "
+            mSQLString = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & "; integrated security=SSPI; Trusted_Connection=yes; "
         Else
             mSQLString = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & ";  User ID=" & sAdminUserID & "; Password=" & sAdminPassword & "; "
         End If
