@@ -54,8 +54,8 @@ Partial Public Class EagleClass
                             .Add("@EmergencyContact", SqlDbType.NVarChar).Value = sEmergencyContact.Trim
                             .Add("@ContactPerson", SqlDbType.NVarChar).Value = sContactPerson.Trim
                             .Add("@EmployeeNote", SqlDbType.NVarChar).Value = tEmployeeNote.Trim
-                            .Add(New SqlClient.SqlParameter("@EmployeePhoto", SqlDbType.Image)).Value = gEmployeePhoto
-                            .Add(New SqlClient.SqlParameter("@Signature", SqlDbType.Image)).Value = gSignature
+                            .Add(New SqlClient.SqlParameter("@EmployeePhoto", SqlDbType.Image)).Value = IIf(gEmployeePhoto Is Nothing, DBNull.Value, gEmployeePhoto)
+                            .Add(New SqlClient.SqlParameter("@Signature", SqlDbType.Image)).Value = IIf(gSignature Is Nothing, DBNull.Value, gSignature)
                         End With
                         sqLcon.Open()
                         sqlcmd.ExecuteNonQuery()
@@ -235,7 +235,7 @@ Partial Public Class EagleClass
             reader = sqlcmd.ExecuteReader()
             ' Nothing is returned both when no row matches and when the query fails, so callers
             ' cannot tell the two apart. Finally closes the connection after the Return.
-            If reader.Read() Then
+            If reader.Read() AndAlso Not reader.IsDBNull(0) Then
                 Return reader.GetValue(0)
             Else
                 Return Nothing
@@ -377,7 +377,7 @@ Partial Public Class EagleClass
                             If eUpdateField = eUpdate.All Then
                                 With sqlcmd.Parameters
                                     .Clear()
-                                    .Add(New SqlClient.SqlParameter("@ItemPhoto", SqlDbType.Image)).Value = gItemPhoto
+                                    .Add(New SqlClient.SqlParameter("@ItemPhoto", SqlDbType.Image)).Value = IIf(gItemPhoto Is Nothing, DBNull.Value, gItemPhoto)
                                     .Add("@ItemFeature", SqlDbType.NVarChar).Value = tItemFeature.Trim
                                     .Add("@ItemSpecification", SqlDbType.NVarChar).Value = tItemSpecification.Trim
                                     .Add("@ItemNote", SqlDbType.NVarChar).Value = tItemNote.Trim
@@ -502,7 +502,7 @@ Partial Public Class EagleClass
                                 If Not eUpdateField = eUpdate.Basic Then
                                     With sqlcmd.Parameters
                                         .Clear()
-                                        .Add(New SqlClient.SqlParameter("@ItemPhoto", SqlDbType.Image)).Value = gItemPhoto
+                                        .Add(New SqlClient.SqlParameter("@ItemPhoto", SqlDbType.Image)).Value = IIf(gItemPhoto Is Nothing, DBNull.Value, gItemPhoto)
                                         .Add("@ItemCode", SqlDbType.NVarChar).Value = sItemCode.Trim
                                         .Add("@ItemFeature", SqlDbType.NVarChar).Value = tItemFeature.Trim
                                         .Add("@ItemSpecification", SqlDbType.NVarChar).Value = tItemSpecification.Trim
