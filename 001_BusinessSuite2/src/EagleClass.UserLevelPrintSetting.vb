@@ -269,7 +269,7 @@ Partial Public Class EagleClass
             sSQL.Append("'" + iDotTop.ToString + "', ")
             sSQL.Append("'" + iDotWidth.ToString + "', ")
             sSQL.Append("'" + iDotHeight.ToString + "', ")
-            sSQL.Append("'" + sFontName.Replace("'", "''").Trim + "', ")
+            sSQL.Append("N'" + sFontName.Replace("'", "''").Trim + "', ")
             sSQL.Append("'" + iFontSize.ToString + "', ")
             sSQL.Append("'" + iFontStyleCode.ToString + "', ")
             sSQL.Append("N'" + sFontColor.Replace("'", "''").Trim + "', ")
