@@ -324,6 +324,7 @@ Partial Public Class EagleClass
             selEagle.Append("WHERE VoucherID=0")
         Else
             MessageBox.Show("VoucherID 0 NOT exist.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End If
         '----------------------------------------------------------------
 
