@@ -507,7 +507,7 @@ Partial Public Class EagleClass
 
     ''' <summary>
     ''' Returns True when another position of the same employee, department and title has its start
-    ''' or its end inside the given range. Positions under a different department or title never
+    ''' or its end inside the given range, or spans the range's start. Positions under a different department or title never
     ''' count. BETWEEN includes both ends, so a range starting on the day another ends counts as
     ''' overlapping.
     ''' </summary>
@@ -524,12 +524,14 @@ Partial Public Class EagleClass
         sbEagle.Append(" AND EmployeeID=" & EMPLOYEE_ID.ToString)
         sbEagle.Append(" AND DepartmentID=" & iDepartmentID.ToString)
         sbEagle.Append(" AND TitleID=" & iTitleID.ToString)
-        ' The two BETWEEN tests are grouped in parentheses so that the OR does not escape the
+        ' The BETWEEN tests are grouped in parentheses so that the OR does not escape the
         ' employee, department and title conditions.
         sbEagle.Append(" AND (PositionWEFrom BETWEEN '" + yPositionWEFrom.Date.ToString("yyy-MM-dd") + "' AND '" + yPositionWETill.Date.ToString("yyy-MM-dd") + "' ")
-        sbEagle.Append(" OR PositionWETill BETWEEN '" + yPositionWEFrom.Date.ToString("yyy-MM-dd") + "' AND '" + yPositionWETill.Date.ToString("yyy-MM-dd") + "') ")
+        sbEagle.Append(" OR PositionWETill BETWEEN '" + yPositionWEFrom.Date.ToString("yyy-MM-dd") + "' AND '" + yPositionWETill.Date.ToString("yyy-MM-dd") + "' ")
+        sbEagle.Append(" OR @PositionWEFrom BETWEEN PositionWEFrom AND PositionWETill) ")
 
         comEagle = New SqlCommand(sbEagle.ToString, conEagle)
+        comEagle.Parameters.Add("@PositionWEFrom", SqlDbType.DateTime).Value = yPositionWEFrom.Date
         Try
             conEagle.Open()
             rEagle = comEagle.ExecuteReader
