@@ -84,6 +84,7 @@ Partial Public Class EagleClass
         piCustomerID = 0
         piOfferPerID = 0
         psOfferNo = ""
+        psOfferAttention = ""
         pyOfferDate = Today
         pyOfferWETill = #12/31/2078#
         piOfferValid = 0
