@@ -110,7 +110,9 @@ Partial Public Class EagleClass
         Dim dtProduct As New DataTable
         ' The select returns only rows with ProductID above zero and DisconProduct = 0, so
         ' discontinued products get no page here.
-        dtProduct = 選產品網頁_依產品出價(iOfferID, eBoolean.All).Tables(0)
+        Dim dsProduct As DataSet = 選產品網頁_依產品出價(iOfferID, eBoolean.All)
+        If dsProduct Is Nothing Then Exit Sub
+        dtProduct = dsProduct.Tables(0)
         If dtProduct.Rows.Count > 0 Then
             Dim rowProduct As DataRow
             ' Each product runs with ePOP.NONE, so pages that already exist count as success and
@@ -206,7 +208,9 @@ Partial Public Class EagleClass
         Dim sProductIDArr As String = ""
 
         '---- 準備資料
-        dtProduct = 選產品網頁_依產品出價(iOfferID, eBoolean.All).Tables(0)
+        Dim dsProduct As DataSet = 選產品網頁_依產品出價(iOfferID, eBoolean.All)
+        If dsProduct Is Nothing Then Exit Sub
+        dtProduct = dsProduct.Tables(0)
         ' With no rows nothing is deleted and pbSuccess is not reset, so it keeps whatever the
         ' previous call left.
         If dtProduct.Rows.Count > 0 Then
