@@ -358,7 +358,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
             conEagle.Open()
-            cmdEagle.ExecuteReader()
+            cmdEagle.ExecuteNonQuery()
 
             ' A return code of -100 means the record already exists. The existing ID is still read
             ' back and the call counts as a success, with pbExist set so callers can tell it apart
@@ -422,7 +422,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
             conEagle.Open()
-            cmdEagle.ExecuteReader()
+            cmdEagle.ExecuteNonQuery()
             資料庫回覆(CInt(cmdEagle.Parameters.Item("RETURN").Value), 譯整段句子("Receive Discrepancy"), "Update Receive Discrepancy", ePopMessage)
         Catch ex As Exception
             Select Case ePopMessage
@@ -460,7 +460,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
             conEagle.Open()
-            cmdEagle.ExecuteReader()
+            cmdEagle.ExecuteNonQuery()
             資料庫回覆(CInt(cmdEagle.Parameters.Item("RETURN").Value), 譯整段句子("Receive Discrepancy"), "Update Receive Discrepancy", ePopMessage)
         Catch ex As Exception
             Select Case ePopMessage
@@ -498,7 +498,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
             conEagle.Open()
-            cmdEagle.ExecuteReader()
+            cmdEagle.ExecuteNonQuery()
             資料庫回覆(CInt(cmdEagle.Parameters.Item("RETURN").Value), 譯整段句子("Receive Discrepancy"), "Remove Receive Discrepancy", ePopMessage)
         Catch ex As Exception
             Select Case ePopMessage
