@@ -110,15 +110,19 @@ Partial Public Class EagleClass
         Dim drReceiveValue As DataRow
 
         Try
+            pbSuccess = False
             ' Fill opens and closes the connection itself when it is closed.
             sqlAdapter.Fill(dsReceiveValue, "dtReceiveValue")
 
             ' Each add runs with ePOP.SYSTEM, so a failed receipt shows a popup and the loop goes
-            ' on. pbSuccess ends as the last receipt's result and is left unchanged when no rows
-            ' match. A DBNull value stops the loop at that row, and earlier bills stay.
+            ' on. pbSuccess ends True when at least one receipt is billed, so the caller refreshes
+            ' the bill after any change. A DBNull value stops the loop at that row, and earlier bills stay.
+            Dim bAnyBilled As Boolean = False
             For Each drReceiveValue In dsReceiveValue.Tables("dtReceiveValue").Rows
                 增供應商帳單_標材料接收_已帳單及處理(iBillInstID, CInt(drReceiveValue("ReceiveID")), CDec(drReceiveValue("ReceiveDiscountSum")), tBillNote, ePOP.SYSTEM)
+                bAnyBilled = bAnyBilled OrElse pbSuccess
             Next
+            pbSuccess = bAnyBilled
 
         Catch ex As Exception
             ' ALL and SYSTEM show the same popup; any other value swallows the error without
