@@ -40,7 +40,7 @@ Partial Public Class EagleClass
             End With
 
             cnSSQL.Open()
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             ' Return -100 means the record already exists. The stored procedure still fills
             ' @ReceiveID, so the caller gets the existing ID, pbSuccess is True and pbExist flags
@@ -455,7 +455,7 @@ Partial Public Class EagleClass
             End With
 
             cnSSQL.Open()
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             ' Return -100 means a dispose instruction already exists. @DisposeInstID then holds
             ' the existing ID, and the call still counts as a success with pbExist set.
