@@ -32,7 +32,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Debit Item "), "Correct Debit Item", ePopMessage)
         Catch ex As Exception
@@ -173,7 +173,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Debit Note"), "Debit Note", ePOP.SQL)
         Catch ex As Exception
@@ -224,7 +224,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             ' A return of -100 means the instruction already exists. The existing ID still comes
             ' back in the output parameter and counts as success; pbExist is the only way to tell
@@ -285,7 +285,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace"), "Update Material Replace", ePopMessage)
         Catch ex As Exception
@@ -331,7 +331,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace"), "Remove Material Replace", ePopMessage)
         Catch ex As Exception
@@ -390,7 +390,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             ' A return of -100 is treated like 0, with pbExist set. Any other nonzero code goes to
             ' 資料庫回覆 and leaves pbSuccess False and piReceiveID 0.
@@ -451,7 +451,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Replace Item"), "Correct Replace Item", ePopMessage)
         Catch ex As Exception
@@ -552,7 +552,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconnetion.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace "), "Material Replace", ePOP.SQL)
         Catch ex As Exception
