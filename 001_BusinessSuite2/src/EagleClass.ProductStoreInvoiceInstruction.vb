@@ -193,7 +193,7 @@ Partial Public Class EagleClass
         End If
 
         If iSaleID > 0 Then
-          E_strBuilder.Append("WHERE SaleID=" & iSaleID.ToString)
+          E_strBuilder.Append(If(iDeliveryID > 0, " AND ", "WHERE ") & "SaleID=" & iSaleID.ToString)
         End If
 
       End If
