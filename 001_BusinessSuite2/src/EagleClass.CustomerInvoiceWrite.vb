@@ -249,11 +249,16 @@ Partial Public Class EagleClass
                         yEagleConn = New SqlConnection(fxGetEagleString)
                         yEagleCmd = New SqlCommand(sbEagle.ToString, yEagleConn)
                         yEagleCmd.Parameters.Add("@InvoiceNote", SqlDbType.NVarChar).Value = sInvoiceNote
+                        Dim yEagleTrans As SqlTransaction = Nothing
                         Try
                             yEagleConn.Open()
+                            yEagleTrans = yEagleConn.BeginTransaction()
+                            yEagleCmd.Transaction = yEagleTrans
                             yEagleCmd.ExecuteNonQuery()
+                            yEagleTrans.Commit()
                             pbSuccess = True
                         Catch ex As Exception
+                            If yEagleTrans IsNot Nothing AndAlso yEagleTrans.Connection IsNot Nothing Then yEagleTrans.Rollback()
                             ' This resets the ID so a failed insert is not reported as a created
                             ' invoice.
                             piInvoiceID = -1
