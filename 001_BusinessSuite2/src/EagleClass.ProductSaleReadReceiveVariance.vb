@@ -504,7 +504,7 @@ Partial Public Class EagleClass
         .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
       End With
       eagleConnection.Open()
-      eagleCommand.ExecuteReader()
+      eagleCommand.ExecuteNonQuery()
 
       Select Case CInt(eagleCommand.Parameters("RETURN").Value)
         ' -100 means a matching record already exists. Its ID is returned and the call still
@@ -562,7 +562,7 @@ Partial Public Class EagleClass
         .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
       End With
       eagleConnection.Open()
-      eagleCommand.ExecuteReader()
+      eagleCommand.ExecuteNonQuery()
 
       資料庫回覆(CInt(eagleCommand.Parameters("RETURN").Value), 譯整段句子("Variance"), "Update Receive Variance", ePopMessage)
     Catch ex As Exception
@@ -599,7 +599,7 @@ Partial Public Class EagleClass
         .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
       End With
       eagleConnection.Open()
-      eagleCommand.ExecuteReader()
+      eagleCommand.ExecuteNonQuery()
 
       資料庫回覆(CInt(eagleCommand.Parameters("RETURN").Value), 譯整段句子("Variance"), "Remove Receive Variance", ePopMessage)
     Catch ex As Exception
