@@ -408,8 +408,8 @@ Partial Public Class EagleClass
             If File.Exists(_PROGRAM_DIRECTORY & "DirectoryRecord.xml") Then
                 ' dsDataset is one instance shared with 開軟件紀錄XML, and both return that same
                 ' object. A later load from either file replaces the rows a caller already holds.
-                ' Clear empties the rows but keeps the tables from earlier loads.
-                dsDataset.Clear()
+                ' Reset removes the rows and the tables from earlier loads.
+                dsDataset.Reset()
                 dsDataset.ReadXml(_PROGRAM_DIRECTORY & "DirectoryRecord.xml", XmlReadMode.ReadSchema)
                 Return dsDataset
             Else
@@ -756,7 +756,7 @@ Partial Public Class EagleClass
             If File.Exists(_PROGRAM_DIRECTORY & "SoftwareRecord.xml") Then
                 ' This uses the same shared dsDataset as the directory loader, so loading one file
                 ' replaces the rows a caller got from the other.
-                dsDataset.Clear()
+                dsDataset.Reset()
                 dsDataset.ReadXml(_PROGRAM_DIRECTORY & "SoftwareRecord.xml", XmlReadMode.ReadSchema)
                 Return dsDataset
             Else
