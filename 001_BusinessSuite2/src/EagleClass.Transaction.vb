@@ -96,6 +96,7 @@ Partial Public Class EagleClass
                 cmdEagle.ExecuteNonQuery()
                 pbSuccess = True
             Catch ex As Exception
+                If sbTransact.ToString.StartsWith("INSERT") Then piTransactID = -1
                 ' SYSTEM and ALL show the error and THROW_EX rethrows it, which skips the log call
                 ' below. Any other value fails silently apart from the log entry. In every case
                 ' pbSuccess stays False.
