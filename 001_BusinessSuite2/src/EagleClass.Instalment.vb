@@ -183,6 +183,7 @@ Partial Public Class EagleClass
         Catch ex As Exception
             ' Any failure, including a NULL that CInt, CDec or CDate cannot convert, returns 0 for
             ' the whole total. Callers cannot tell this from "no rows".
+            加程式錯誤至文件檔("算採購訂單指示_戶口_指示貨幣_總攤付", ex.Message, False)
             Return 0
         Finally
             conEagle.Close()
@@ -212,6 +213,7 @@ Partial Public Class EagleClass
             Next
             Return décRet
         Catch ex As Exception
+            加程式錯誤至文件檔("算採購訂單指示_指示貨幣_已使用攤付", ex.Message, False)
             Return 0
         Finally
             conEagle.Close()
@@ -269,6 +271,7 @@ Partial Public Class EagleClass
             Next
             Return décRet
         Catch ex As Exception
+            加程式錯誤至文件檔("算供應商帳單指示_指示貨幣_總攤付", ex.Message, False)
             Return 0
         Finally
             conEagle.Close()
@@ -383,6 +386,7 @@ Partial Public Class EagleClass
             Next
             Return décRet
         Catch ex As Exception
+            加程式錯誤至文件檔("算客戶發票指示_指示貨幣_總攤付", ex.Message, False)
             Return 0
         Finally
             conEagle.Close()
