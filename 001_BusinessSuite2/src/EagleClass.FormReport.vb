@@ -454,7 +454,7 @@ Partial Public Class EagleClass
             ' The report must exist before the new name and file are checked.
             If 查存在(eTable.REPORT, iReportID, "", "", 0, 0, 0, 0, #1/1/2000#, eExist.LEAD_ID) = True Then
                 '是不是可以改的資料
-                If 查存在(eTable.REPORT, iReportID, sReportName, sReportFile, 0, 0, 0, 0, #1/1/2000#, eExist.LEAD_ID) = False Then
+                If 查存在(eTable.REPORT, iReportID, sReportName, sReportFile, 0, 0, 0, 0, #1/1/2000#, eExist.FORM_NAME_FILE) = False Then
                     Dim sbColumn As New StringBuilder
 
                     sbColumn.Append("UPDATE Report SET ")
