@@ -244,9 +244,8 @@ Partial Public Class EagleClass
                     If DR.IsDBNull(0) Then
                         Return sFailString
                     Else
-                        ' GetString needs a character column. Any other column type raises an
-                        ' exception, which the Catch below handles by returning an empty string.
-                        Return DR.GetString(0)
+                        ' A number column, such as the organisation's CompanyID, is returned as its text.
+                        Return DR.GetValue(0).ToString
                     End If
 
                 Else
