@@ -11,6 +11,7 @@ Partial Public Class EagleClass
 
         'Dissect eTableName and check whether the boolean exist
         selEagle = ""
+        sBooleanName = ""
         ' Each table accepts only certain eBooleanName values. Any other pairing leaves selEagle
         ' empty, and no query is run.
         Select Case eTableName
@@ -111,6 +112,7 @@ Partial Public Class EagleClass
             Case eTable.VOUCHER
                 sTableName = "Voucher"
                 If eBooleanName = eGetBoolean.PRINTED Then
+                    sBooleanName = "Printed"
                     ' With i2ndID at 0 only one voucher is looked up. Otherwise either TransactID
                     ' may match, and only the first row returned is read.
                     If i2ndID = 0 Then
