@@ -229,7 +229,7 @@ Partial Public Class EagleClass
         slSQL.Append("INSERT INTO Forex (RateID, CurrencyID, ExchangeRate, RateWEFrom, RateWETill, OldRate) VALUES ")
         slSQL.Append("('" & piRateID.ToString & "', ")
         slSQL.Append("'" & iCurrencyID.ToString & "', ")
-        slSQL.Append("'" & dExchangeRate.ToString & "', ")
+        slSQL.Append("'" & dExchangeRate.ToString(System.Globalization.CultureInfo.InvariantCulture) & "', ")
         slSQL.Append("'" & yRateWEFrom.Date.ToString("yyy-MM-dd") & "', ")
         slSQL.Append("'" & dEndDate & "', ")
         slSQL.Append("'" & sOld & "')")
@@ -267,7 +267,7 @@ Partial Public Class EagleClass
         Dim slSQL As New StringBuilder
         If iPreRateID > 0 Then slSQL.Append("UPDATE Forex SET RateWETill='" & DateAdd(DateInterval.Day, -1, yRateWEFrom).Date.ToString("yyy-MM-dd") & "' ") : slSQL.Append("WHERE RateID=" & iPreRateID.ToString & " ")
         slSQL.Append("UPDATE Forex SET ")
-        slSQL.Append("ExchangeRate='" & dExchangeRate.ToString & "', ")
+        slSQL.Append("ExchangeRate='" & dExchangeRate.ToString(System.Globalization.CultureInfo.InvariantCulture) & "', ")
         slSQL.Append("RateWEFrom='" & yRateWEFrom.Date.ToString("yyy-MM-dd") & "' ")
         slSQL.Append("WHERE RateID=" & iRateID.ToString)
 
