@@ -217,7 +217,7 @@ Partial Public Class EagleClass
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, 譯句子("Maintain Print Setting printer setting"))
         Finally
             DBConnection.Close()
-
+            If swText IsNot Nothing Then swText.Close()
         End Try
     End Sub
     Public Function 讀至散列表_選擇(ByVal ORGANIZATION_ID As Int32) As Hashtable
