@@ -133,12 +133,13 @@ Public Class EmployeeGrid
                                    & "; User ID=" & mdiBusinessSuite2.USER_ID & "; Password=" & mdiBusinessSuite2.PASSWORD & "; "
             End If
         End If
-        Dim conBusinessSuite = New SqlConnection(sEagleControlString)
+        Dim conBusinessSuite As SqlConnection = Nothing
         Dim cmdEagle = New SqlCommand
         Dim sdaEagle As SqlDataAdapter
         Dim sSQL As String
 
         Try
+            conBusinessSuite = New SqlConnection(sEagleControlString)
             ' Only fsFindEmployeeID lacks a leading AND, so it must stay first. It is never empty,
             ' because the constructor and FindByEmployeeID always set it. Find fields that were
             ' never set are Nothing, which concatenates as an empty string and adds no condition.
@@ -166,7 +167,7 @@ Public Class EmployeeGrid
         Finally
             ' Fill opens and closes a closed connection itself. Close here covers the case where
             ' an exception leaves it open.
-            conBusinessSuite.Close()
+            If conBusinessSuite IsNot Nothing Then conBusinessSuite.Close()
         End Try
 
     End Sub
@@ -203,7 +204,7 @@ Public Class EmployeeGrid
                     psSurname = Me.Item(iRowIndex, 13)
                     pyDateBirth = Me.Item(iRowIndex, 15)
                     pyDateJoin = Me.Item(iRowIndex, 16)
-                    ' DateLeft is the only column tested for DBNull here. A null in any other
+                    ' DateLeft and UserName are the only columns tested for DBNull here. A null in any other
                     ' mapped column makes its assignment throw. A missing leaving date comes back
                     ' as 31 Dec 2078, so callers cannot tell it apart from a real date of that
                     ' value.
@@ -228,7 +229,7 @@ Public Class EmployeeGrid
                     ptPersonNote = Me.Item(iRowIndex, 31)
                     ptMailAddress = Me.Item(iRowIndex, 32)
                     piAddressFormat = Me.Item(iRowIndex, 33)
-                    psUserName = Me.Item(iRowIndex, 34)
+                    psUserName = If(IsDBNull(Me.Item(iRowIndex, 34)), "", Me.Item(iRowIndex, 34))
                     pbDisconEmployee = Me.Item(iRowIndex, 35)
                     pbDisconPerson = Me.Item(iRowIndex, 36)
                     pgEmployeePhoto = Me.Item(iRowIndex, 37)
@@ -396,7 +397,7 @@ Public Class EmployeeGrid
                 ' This is DataView expression syntax, a substring match on the rows already
                 ' loaded. Quotes are doubled for the expression literal, and an empty value clears
                 ' this part.
-                vsFilterEmployeeNo = " AND EmployeeNo LIKE '%" & Replace(Value, "'", "''") & "%' "
+                vsFilterEmployeeNo = " AND EmployeeNo LIKE '%" & Replace(fnEscapeLike(Value), "'", "''") & "%' "
             Else
                 vsFilterEmployeeNo = ""
             End If
@@ -407,7 +408,7 @@ Public Class EmployeeGrid
     Public WriteOnly Property ViewByFullName() As String
         Set(ByVal Value As String)
             If Value <> "" Then
-                vsFilterFullName = " AND FullName LIKE '%" & Replace(Value, "'", "''") & "%' "
+                vsFilterFullName = " AND FullName LIKE '%" & Replace(fnEscapeLike(Value), "'", "''") & "%' "
             Else
                 vsFilterFullName = ""
             End If
@@ -426,6 +427,18 @@ Public Class EmployeeGrid
                                      & vsFilterEmployeeNo & vsFilterFullName
         Me.DataSource = dvEmployeePosition
     End Sub
+
+    Private Function fnEscapeLike(ByVal sValue As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In sValue
+            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
 
 #End Region
 
