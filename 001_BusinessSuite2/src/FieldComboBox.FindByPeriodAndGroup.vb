@@ -106,11 +106,9 @@ Partial Public Class FieldComboBox
                 _FindByDate = Nothing
                 Exit Property
             End If
-            ' An unset start is MinValue and is never greater than a real till date. The 1920
-            ' default is therefore reached only when the start holds a later date, which the
-            ' inner test excludes. A caller that wants 1920 from this setter gets MinValue
-            ' kept as is.
-            If _FindFromDate > _FindTillDate Then
+            ' An unset start is MinValue and is never greater than a real till date, so it is
+            ' tested on its own. The inner test tells "unset" apart from "later than till".
+            If _FindFromDate > _FindTillDate OrElse _FindFromDate = Nothing Then
                 If _FindFromDate = Nothing Then
                     _FindFromDate = New Date(1920, 1, 1)
                 Else
