@@ -469,7 +469,7 @@ Partial Public Class FieldComboBox
                 Case eField.AccountNo
                     Select Case value
                         Case 0 : vs看CompanyIDMid = ""
-                        Case -2 : vs看CompanyIDMid = " AND OrganizationComID "
+                        Case -2 : vs看CompanyIDMid = " AND OrganizationComID =0 "
                         Case -3 : vs看CompanyIDMid = " AND OrganizationComID >0 "
                         ' For example, 3 gives " AND OrganizationComID = 3 ".
                         Case Else : vs看CompanyIDMid = " AND OrganizationComID = " & value.ToString
