@@ -18,7 +18,7 @@ Partial Public Class FieldComboBox
                 Case -3
                     Me.vsViewByReportIDMid = " AND ReportID >0 "
                 Case Else
-                    Me.vsViewByReportIDMid = " AND OR ReportID = " + value.ToString
+                    Me.vsViewByReportIDMid = " AND ReportID = " + value.ToString
             End Select
 
             ' The clause is stored before the reload so that the reload reads the new value. Only
