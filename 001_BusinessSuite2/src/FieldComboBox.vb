@@ -371,14 +371,15 @@ Partial Public Class FieldComboBox
                 Select Case _DisplayField
 
                     Case FieldComboBox.eField.SoftwareGroup
-                        If File.Exists(_PROGRAM_DIRECTORY & "SoftwareGroup.xml") Then .ReadXml(_PROGRAM_DIRECTORY & "SoftwareGroup.xml", XmlReadMode.ReadSchema)
+                        If File.Exists(_PROGRAM_DIRECTORY & "SoftwareGroup.xml") Then .Reset() : .ReadXml(_PROGRAM_DIRECTORY & "SoftwareGroup.xml", XmlReadMode.ReadSchema)
 
                     Case FieldComboBox.eField.SoftwareCategory
-                        If File.Exists(_PROGRAM_DIRECTORY & "SoftwareCategory.xml") Then dsEagle.ReadXml(_PROGRAM_DIRECTORY & "SoftwareCategory.xml", XmlReadMode.ReadSchema)
+                        If File.Exists(_PROGRAM_DIRECTORY & "SoftwareCategory.xml") Then dsEagle.Reset() : dsEagle.ReadXml(_PROGRAM_DIRECTORY & "SoftwareCategory.xml", XmlReadMode.ReadSchema)
 
 
                     Case FieldComboBox.eField.DirectoryContent
                         If File.Exists(_PROGRAM_DIRECTORY & "DirectoryContent.xml") Then
+                            dsEagle.Reset()
                             dsEagle.ReadXml(_PROGRAM_DIRECTORY & "DirectoryContent.xml", XmlReadMode.ReadSchema)
                         End If
                 End Select
