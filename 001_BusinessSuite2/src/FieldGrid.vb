@@ -168,6 +168,7 @@ Public Class FieldGrid
             '-------------------------------------------------------
             DataSource = Nothing
             dsField.Clear()
+            iRowCount = 0
             ' The Clear above is needed because Fill appends to an existing dtField, which would
             ' duplicate rows on reload. Fill opens and closes the connection itself.
             daBaseField.Fill(dsField, "dtField")
@@ -182,8 +183,8 @@ Public Class FieldGrid
             DataSource = dvField
 
         Catch sbrError As Exception
-            ' Errors are shown and not rethrown, so LoadField returns normally and RowCount keeps
-            ' its earlier value.
+            ' Errors are shown and not rethrown, so LoadField returns normally and RowCount reports
+            ' 0 once the data set has been cleared.
             MsgBox(sbrError.Message)
         Finally
             cnBS.Close()
