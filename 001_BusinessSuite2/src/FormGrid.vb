@@ -138,6 +138,7 @@ Public Class FormGrid
             Me.DataSource = dvForm
 
         Catch ex As Exception
+            Me.iRowCount = 0
             MsgBox(ex.Message)
         Finally
             cnnEagleControl.Close()
@@ -231,7 +232,8 @@ Public Class FormGrid
             If Value <> "" Then
                 ' Doubling single quotes keeps a name such as Owner's from ending the literal in
                 ' the RowFilter expression.
-                Me.vsFilterFormName = " AND FormName LIKE '%" & Value.Replace("'", "''") & "%' "
+                ' Brackets and wildcard characters are wrapped in brackets so they match literally.
+                Me.vsFilterFormName = " AND FormName LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 Me.vsFilterFormName = ""
             End If
