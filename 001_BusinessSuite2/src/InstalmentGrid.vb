@@ -656,7 +656,7 @@ Public Class InstalmentGrid
             If Value <> Nothing Then
                 ' If the stored start lies after the new end, the start is moved back to the end,
                 ' which makes a one-day range.
-                If _FindFromTransactDate > _FindTillTransactDate Then
+                If _FindFromTransactDate = Nothing OrElse _FindFromTransactDate > _FindTillTransactDate Then
                     If _FindFromTransactDate = Nothing Then
                         _FindFromTransactDate = #1/1/1920#
                     Else
