@@ -259,6 +259,7 @@ Public Class InvoiceCollectionGrid
             DataSource = dvInvoiceCollection
 
         Catch ex As Exception
+            iRowCount = 0
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -485,7 +486,7 @@ Public Class InvoiceCollectionGrid
             If Not Value = Nothing Then
                 ' When From is later than Till, From is lowered to Till, giving a single-day
                 ' range.
-                If _FindFromInvoiceDate > _FindTillInvoiceDate Then
+                If _FindFromInvoiceDate > _FindTillInvoiceDate Or _FindFromInvoiceDate = Nothing Then
                     If _FindFromInvoiceDate = Nothing Then
                         _FindFromInvoiceDate = #1/1/1920#
                     Else
@@ -550,7 +551,7 @@ Public Class InvoiceCollectionGrid
         Set(ByVal Value As Date)
             _FindTillCollectionDate = Value
             If Not Value = Nothing Then
-                If _FindFromCollectionDate > _FindTillCollectionDate Then
+                If _FindFromCollectionDate > _FindTillCollectionDate Or _FindFromCollectionDate = Nothing Then
                     If _FindFromCollectionDate = Nothing Then
                         _FindFromCollectionDate = #1/1/1920#
                     Else
