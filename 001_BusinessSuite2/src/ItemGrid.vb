@@ -140,10 +140,10 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
             sEagleControlString = "Server=" & SERVER_NAME & "; DataBase =" & DATABASE & "; User ID=" & USER_ID & "; Password=" & PASSWORD & "; "
         End If
 
-        cnnItem = New SqlClient.SqlConnection(sEagleControlString)
         cmdItem = New SqlClient.SqlCommand
 
         Try
+            cnnItem = New SqlClient.SqlConnection(sEagleControlString)
             ' fsFindItemID opens the WHERE clause without AND and must never be empty; the other
             ' two parts start with " AND " or are empty. An unset part is Nothing, which joins as
             ' an empty string.
@@ -186,16 +186,16 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
                     ' Positions 0 to 12 follow the order in which ShowColumn adds its column
                     ' styles (ItemID through ItemPhoto), so reordering those Add calls shifts
                     ' every field read here.
-                    psItemCode = .Item(iRowIndex, 3)
-                    psItemName = .Item(iRowIndex, 4)
-                    psItemNo = .Item(iRowIndex, 5)
-                    psItemBarCode = .Item(iRowIndex, 6)
-                    ptItemFeature = .Item(iRowIndex, 7)
-                    ptItemSpecification = .Item(iRowIndex, 8)
-                    ptItemNote = .Item(iRowIndex, 9)
+                    psItemCode = .Item(iRowIndex, 3).ToString
+                    psItemName = .Item(iRowIndex, 4).ToString
+                    psItemNo = .Item(iRowIndex, 5).ToString
+                    psItemBarCode = .Item(iRowIndex, 6).ToString
+                    ptItemFeature = .Item(iRowIndex, 7).ToString
+                    ptItemSpecification = .Item(iRowIndex, 8).ToString
+                    ptItemNote = .Item(iRowIndex, 9).ToString
                     pbIntangibleItem = .Item(iRowIndex, 10)
                     pbDisconItem = .Item(iRowIndex, 11)
-                    pgItemPhoto = .Item(iRowIndex, 12)
+                    pgItemPhoto = TryCast(.Item(iRowIndex, 12), Byte())
                     ' Name and number joined with one space, e.g. "Bolt" and "M6" give "Bolt M6".
                     psItemNameNo = psItemName & " " & psItemNo
                 End With
@@ -321,12 +321,27 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
         End Set
     End Property
 
+    Private Function fnEscapeLike(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
+    End Function
+
     Dim vsFilterItemNameNo As String
     Public WriteOnly Property ViewByItemNameNo() As String
         Set(ByVal Value As String)
             If Value <> "" then
                 ' Matches the text anywhere in either ItemName or ItemNo.
-                vsFilterItemNameNo = " AND (ItemName LIKE '%" & Value.Replace("'", "''") & "%' OR ItemNo LIKE '%" & Value.Replace("'", "''") & "%') "
+                vsFilterItemNameNo = " AND (ItemName LIKE '%" & fnEscapeLike(Value) & "%' OR ItemNo LIKE '%" & fnEscapeLike(Value) & "%') "
             Else
                 vsFilterItemNameNo = ""
             End If
