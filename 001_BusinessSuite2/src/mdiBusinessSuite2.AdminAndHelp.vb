@@ -415,8 +415,8 @@ Partial Public Class mdiBusinessSuite2
                 'Database Engine installed
                 .維散列表(CONFIG_HASHTABLE, "Database Engine Installed", "True")
 
-                ' If this check fails, only "Database Engine Installed" is written in this branch.
-                ' Login, database, user and client keys keep whatever values they held before.
+                ' If this check fails, the login, demo, database, user and client keys are set as
+                ' for an engine that cannot be reached.
                 If .檢已安裝和啟動資料庫引擎(System.Windows.Forms.SystemInformation.ComputerName & INSTANCE_NAME, "master", "sa", SA_PASSWORD) Then
                     'Login is setup
                     .維散列表(CONFIG_HASHTABLE, "Login Setup", .檢登陸入設定已完成(System.Windows.Forms.SystemInformation.ComputerName & INSTANCE_NAME, "master", "sa", SA_PASSWORD).ToString)
@@ -462,6 +462,14 @@ Partial Public Class mdiBusinessSuite2
                         .維散列表(CONFIG_HASHTABLE, "Client", "True")
                         .維散列表(CONFIG_HASHTABLE, "Initial Setup", "False")
                     End If
+                Else
+                    'Database Engine NOT started or unreachable
+                    .維散列表(CONFIG_HASHTABLE, "Demo", "False")
+                    .維散列表(CONFIG_HASHTABLE, "Login Setup", "False")
+                    .維散列表(CONFIG_HASHTABLE, "Database Attached", "False")
+                    .維散列表(CONFIG_HASHTABLE, "User Setup", "False")
+                    .維散列表(CONFIG_HASHTABLE, "Client", "True")
+                    .維散列表(CONFIG_HASHTABLE, "Initial Setup", "False")
                 End If
             Else
                 'Server NOT installed
