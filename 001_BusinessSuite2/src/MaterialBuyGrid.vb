@@ -164,6 +164,7 @@ Public Class MaterialBuyGrid
             DataSource = dvMaterialBuy
 
         Catch ex
+            iRowCount = 0
             MsgBox(ex.Message)
         Finally
             oEagleContrConnection.Close()
@@ -514,7 +515,7 @@ Public Class MaterialBuyGrid
             If Value <> CDate(Nothing) Then
                 ' This mirrors FindFromBuyDate: an unset from date becomes a fixed lower bound,
                 ' and a from date later than the new till date is moved down to it.
-                If _FindFromBuyDate > _FindTillBuyDate Then
+                If _FindFromBuyDate > _FindTillBuyDate OrElse _FindFromBuyDate = CDate(Nothing) Then
                     If _FindFromBuyDate = CDate(Nothing) Then
                         _FindFromBuyDate = New DateTime(605576736000000000)
                     Else
