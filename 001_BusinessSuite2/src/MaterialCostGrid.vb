@@ -341,6 +341,19 @@ Partial Public Class MaterialCostGrid
         Me.DataSource = dvMaterialCost
 
     End Sub
+
+    Private Function fnEscapeLike(ByVal Text As String) As String
+        ' Wildcard and bracket characters are wrapped in brackets so they match literally.
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In Text
+            If ch = "*"c OrElse ch = "%"c OrElse ch = "["c OrElse ch = "]"c Then
+                sb.Append("[").Append(ch).Append("]")
+            Else
+                sb.Append(ch)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
 #End Region
 
 #Region "Function"
@@ -580,12 +593,10 @@ Partial Public Class MaterialCostGrid
         Set(ByVal Value As Date)
             _FindTillQuoteDate = Value
             If Value <> #12:00:00 AM# Then
-                If _FindFromQuoteDate > _FindTillQuoteDate Then
-                    If _FindFromQuoteDate = #12:00:00 AM# Then
-                        _FindFromQuoteDate = #1/1/1920#                         'set to earliest date
-                    Else
-                        _FindFromQuoteDate = _FindTillQuoteDate
-                    End If
+                If _FindFromQuoteDate = #12:00:00 AM# Then
+                    _FindFromQuoteDate = #1/1/1920#                         'set to earliest date
+                ElseIf _FindFromQuoteDate > _FindTillQuoteDate Then
+                    _FindFromQuoteDate = _FindTillQuoteDate
                 End If
                 ' Mirror of FindFromQuoteDate: an unset from date becomes 1 Jan 1920, and a from
                 ' date later than the till date is pulled down to equal it. Setting the till date
@@ -624,7 +635,7 @@ Partial Public Class MaterialCostGrid
             If Value <> "" Then
                 ' Single quotes are doubled so the name cannot end the string literal in the
                 ' RowFilter expression.
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & fnEscapeLike(Value.Replace("'", "''")) & "%' "
             Else
                 vsFilterMaterialNameNo = ""
 
