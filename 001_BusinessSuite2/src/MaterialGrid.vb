@@ -121,6 +121,7 @@ Partial Public Class MaterialGrid
             Me.DataSource = dvMaterial
 
         Catch eEx As Exception
+            iRowCount = 0
             MsgBox(eEx.Message)
         End Try
 
@@ -142,21 +143,21 @@ Partial Public Class MaterialGrid
                     piItemID = Me(iRowIndex, 1)
                     piCategoryID = Me(iRowIndex, 2)
                     piUnitID = Me(iRowIndex, 3)
-                    psItemCode = Me(iRowIndex, 4)
-                    psItemNameNo = Me(iRowIndex, 5)
-                    psItemName = Me(iRowIndex, 6)
-                    psItemNo = Me(iRowIndex, 7)
-                    psItemBarCode = Me(iRowIndex, 8)
-                    psUnitSign = Me(iRowIndex, 9)
-                    piLeadTime = Me(iRowIndex, 10)
-                    ptItemFeature = Me(iRowIndex, 11)
-                    ptItemSpecification = Me(iRowIndex, 12)
-                    ptMaterialNote = Me(iRowIndex, 13)
-                    ptItemNote = Me(iRowIndex, 14)
-                    pbIntangibleItem = Me(iRowIndex, 15)
-                    pbDisconMaterial = Me(iRowIndex, 16)
-                    pbDisconItem = Me(iRowIndex, 17)
-                    pgItemPhoto = Me(iRowIndex, 18)
+                    psItemCode = fnCell(4, "")
+                    psItemNameNo = fnCell(5, "")
+                    psItemName = fnCell(6, "")
+                    psItemNo = fnCell(7, "")
+                    psItemBarCode = fnCell(8, "")
+                    psUnitSign = fnCell(9, "")
+                    piLeadTime = fnCell(10, 0)
+                    ptItemFeature = fnCell(11, "")
+                    ptItemSpecification = fnCell(12, "")
+                    ptMaterialNote = fnCell(13, "")
+                    ptItemNote = fnCell(14, "")
+                    pbIntangibleItem = fnCell(15, False)
+                    pbDisconMaterial = fnCell(16, False)
+                    pbDisconItem = fnCell(17, False)
+                    pgItemPhoto = fnCell(18, Nothing)
                 End With
             Else
                 piMaterialID = 0
@@ -201,6 +202,24 @@ Partial Public Class MaterialGrid
             pgItemPhoto = Nothing
         End If
     End Sub
+
+    Private Function fnCell(ByVal iColumn As Integer, ByVal oDefault As Object) As Object
+        Dim oValue As Object = Me(iRowIndex, iColumn)
+        If IsDBNull(oValue) Then Return oDefault
+        Return oValue
+    End Function
+
+    Private Function fnEscapeLike(ByVal sValue As String) As String
+        Dim sbValue As New System.Text.StringBuilder
+        For Each cValue As Char In sValue
+            If cValue = "["c OrElse cValue = "]"c OrElse cValue = "*"c OrElse cValue = "%"c Then
+                sbValue.Append("[").Append(cValue).Append("]")
+            Else
+                sbValue.Append(cValue)
+            End If
+        Next
+        Return sbValue.ToString()
+    End Function
 
     Private Sub sbrViewMaterial()
         ' vsFilterCategoryID must come first because it has no leading AND, and the other view
@@ -394,7 +413,7 @@ Partial Public Class MaterialGrid
             If Value <> "" Then
                 ' The % wildcards on both sides make this a contains match, so "ab" also finds
                 ' "xaby".
-                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & fnEscapeLike(Value).Replace("'", "''") & "%' "
             Else
                 vsFilterItemNameNo = ""
             End If
