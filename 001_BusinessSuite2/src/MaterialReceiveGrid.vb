@@ -857,7 +857,7 @@ Partial Public Class MaterialReceiveGrid
         Set(ByVal yDate As Date)
             _FindTillReceiveDate = yDate
             If yDate <> CDate(Nothing) Then
-                If _FindFromReceiveDate > _FindTillReceiveDate Then
+                If _FindFromReceiveDate > _FindTillReceiveDate OrElse _FindFromReceiveDate = CDate(Nothing) Then
                     If _FindFromReceiveDate = CDate(Nothing) Then
                         _FindFromReceiveDate = #1/1/1920#
                     Else
