@@ -145,6 +145,11 @@ Partial Public Class PaymentGrid
             Me.DataSource = dvPayment
 
         Catch exp As Exception
+            If dsPayment.Tables.Contains("dtPayment") Then
+                iRowCount = dsPayment.Tables("dtPayment").Rows.Count
+            Else
+                iRowCount = 0
+            End If
             MsgBox(exp.Message)
         Finally
             myConnection.Close()
