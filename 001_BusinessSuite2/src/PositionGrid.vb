@@ -187,6 +187,7 @@ Partial Public Class PositionGrid
         Catch MyErr
             ' A failed query is only shown in a message box and is not rethrown. The dataset has
             ' already been cleared by then.
+            iRowCount = 0
             MsgBox(MyErr.Message)
         Finally
             ' Close runs whether or not Fill succeeded. Closing a connection that is already
@@ -224,11 +225,11 @@ Partial Public Class PositionGrid
                 piEmployeeID = Me.Item(iRowIndex, 1)
                 piDepartmentID = Me.Item(iRowIndex, 2)
                 piTitleID = Me.Item(iRowIndex, 3)
-                psDepartmentName = Me.Item(iRowIndex, 7)
-                psTitleName = Me.Item(iRowIndex, 8)
+                psDepartmentName = Convert.ToString(Me.Item(iRowIndex, 7))
+                psTitleName = Convert.ToString(Me.Item(iRowIndex, 8))
                 pyPositionWEFrom = Me.Item(iRowIndex, 9)
                 pyPositionWETill = Me.Item(iRowIndex, 10)
-                ptJobDescription = Me.Item(iRowIndex, 11)
+                ptJobDescription = Convert.ToString(Me.Item(iRowIndex, 11))
                 pbOldPosition = Me.Item(iRowIndex, 12)
 
         End Select
