@@ -117,6 +117,7 @@ Public Class ProductContentGrid
 			dvProductContent.AllowNew = False
 			Me.DataSource = dvProductContent
 		Catch ex
+			iRowCount = 0
 			MsgBox(ex.Message)
 		End Try
 	End Sub
@@ -144,10 +145,10 @@ Public Class ProductContentGrid
 						psMaterialNameNo = Me.Item(iRowIndex, 7)
 						pdMaterialVolume = Me.Item(iRowIndex, 8)
 						psMatUnitSign = Me.Item(iRowIndex, 9)
-						ptMaterialFeature = Me.Item(iRowIndex, 10)
-						ptMaterialSpecification = Me.Item(iRowIndex, 11)
-						ptProductFeature = Me.Item(iRowIndex, 12)
-						ptProductSpecification = Me.Item(iRowIndex, 13)
+						ptMaterialFeature = Me.Item(iRowIndex, 10).ToString()
+						ptMaterialSpecification = Me.Item(iRowIndex, 11).ToString()
+						ptProductFeature = Me.Item(iRowIndex, 12).ToString()
+						ptProductSpecification = Me.Item(iRowIndex, 13).ToString()
 						pbDisconMaterial = Me.Item(iRowIndex, 14)
 						pbDisconProduct = Me.Item(iRowIndex, 15)
 				End Select
