@@ -183,17 +183,17 @@ Public Class ProductGrid
                         psItemNameNo = Me.Item(iRowIndex, 5)
                         psItemName = Me.Item(iRowIndex, 6)
                         psItemNo = Me.Item(iRowIndex, 7)
-                        psItemBarCode = Me.Item(iRowIndex, 8)
+                        psItemBarCode = IIf(IsDBNull(Me.Item(iRowIndex, 8)), "", Me.Item(iRowIndex, 8))
                         psUnitSign = Me.Item(iRowIndex, 9)
                         piProduceTime = Me.Item(iRowIndex, 10)
-                        ptItemFeature = Me.Item(iRowIndex, 11)
+                        ptItemFeature = IIf(IsDBNull(Me.Item(iRowIndex, 11)), "", Me.Item(iRowIndex, 11))
                         ptItemSpecification = Me.Item(iRowIndex, 12)
-                        ptProductNote = Me.Item(iRowIndex, 13)
-                        ptItemNote = Me.Item(iRowIndex, 14)
+                        ptProductNote = IIf(IsDBNull(Me.Item(iRowIndex, 13)), "", Me.Item(iRowIndex, 13))
+                        ptItemNote = IIf(IsDBNull(Me.Item(iRowIndex, 14)), "", Me.Item(iRowIndex, 14))
                         pbIntangibleItem = Me.Item(iRowIndex, 15)
                         pbDisconProduct = Me.Item(iRowIndex, 16)
                         pbDisconItem = Me.Item(iRowIndex, 17)
-                        pgItemPhoto = Me.Item(iRowIndex, 18)
+                        pgItemPhoto = IIf(IsDBNull(Me.Item(iRowIndex, 18)), Nothing, Me.Item(iRowIndex, 18))
                 End Select
             Else
                 piProductID = 0
@@ -247,6 +247,18 @@ Public Class ProductGrid
         dvProduct.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconProduct
         Me.DataSource = dvProduct
     End Sub
+
+    Private Function fnEscapeLike(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
 #End Region
 
     'ByProduct
@@ -375,7 +387,7 @@ Public Class ProductGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' Substring match: "12" keeps "A-123".
-                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & fnEscapeLike(Value).Replace("'", "''") & "%' "
             Else
                 vsFilterItemNameNo = ""
             End If
@@ -386,9 +398,9 @@ Public Class ProductGrid
         Set(ByVal Value As eBoolean)
             Select Case Value
                 Case eBoolean.No
-                    fsViewDisconProduct = " AND DisconProduct = 0 "
+                    fsViewDisconProduct = " AND DisconProduct = False "
                 Case eBoolean.Yes
-                    fsViewDisconProduct = " AND DisconProduct = 1 "
+                    fsViewDisconProduct = " AND DisconProduct = True "
                 Case Else
                     fsViewDisconProduct = ""
             End Select
