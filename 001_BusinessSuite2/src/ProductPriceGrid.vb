@@ -590,12 +590,10 @@ Public Class ProductPriceGrid
 
                 ' This mirrors FindFromOfferDate. An unset from becomes 1/1/1920, and a from later
                 ' than the new till is lowered to it. BETWEEN includes both ends.
-                If _FindFromOfferDate > _FindTillOfferDate Then
-                    If _FindFromOfferDate = #12:00:00 AM# Then
-                        _FindFromOfferDate = #1/1/1920#
-                    Else
-                        _FindFromOfferDate = _FindTillOfferDate
-                    End If
+                If _FindFromOfferDate = #12:00:00 AM# Then
+                    _FindFromOfferDate = #1/1/1920#
+                ElseIf _FindFromOfferDate > _FindTillOfferDate Then
+                    _FindFromOfferDate = _FindTillOfferDate
                 End If
 
                 fsFindOfferPeriod = " AND OfferDate BETWEEN '" & _FindFromOfferDate.Date.ToString("yyy-MM-dd") & _
@@ -658,9 +656,9 @@ Public Class ProductPriceGrid
             ' have no Case, so choosing them keeps the previous order text.
             Select Case Value
                 Case eSortOrder.ProductID
-                    osSortProductPrice = " PriceID "
+                    osSortProductPrice = " ProductID "
                 Case eSortOrder.ProductID_DESC
-                    osSortProductPrice = " PriceID DESC "
+                    osSortProductPrice = " ProductID DESC "
                 Case eSortOrder.ProductNameNo
                     osSortProductPrice = " ProductNameNo "
                 Case eSortOrder.ProductNameNo_Desc
