@@ -501,7 +501,7 @@ Public Class ProductSaleGrid
             _FindTillSaleDate = Value
             If Value <> Nothing Then
                 ' A From later than Till is pulled down to Till, giving a one-day range.
-                If _FindFromSaleDate > _FindTillSaleDate Then
+                If _FindFromSaleDate > _FindTillSaleDate OrElse _FindFromSaleDate = Nothing Then
                     If _FindFromSaleDate = Nothing Then
                         _FindFromSaleDate = #1/1/1920#
                     Else
