@@ -175,6 +175,7 @@ Partial Public Class ProductStoreGrid
             dvProductStore.AllowNew = False
             Me.DataSource = dvProductStore
         Catch ex As Exception
+            iRowCount = 0
             MsgBox(ex.Message)
         End Try
 
@@ -361,7 +362,7 @@ Partial Public Class ProductStoreGrid
             If Value <> #12:00:00 AM# Then
                 ' This mirrors FindFromProductStoreDate. An unset From becomes the fixed lower
                 ' bound, and a From later than the new Till is pulled down to Till.
-                If _FindFromProductStoreDate > _FindTillProductStoreDate Then
+                If _FindFromProductStoreDate > _FindTillProductStoreDate OrElse _FindFromProductStoreDate = #12:00:00 AM# Then
                     If _FindFromProductStoreDate = #12:00:00 AM# Then
                         _FindFromProductStoreDate = #1/1/1920#
                     Else
