@@ -153,6 +153,7 @@ Public Class PurchaseInstalmentGrid
             Me.DataSource = dvPurchaseInstalment
 
         Catch ex As Exception
+            iRowCount = 0
             MsgBox(ex.Message)
         End Try
 
