@@ -591,9 +591,9 @@ Public Class ReceiveDiscrepancyGrid
             Select Case Value
                 Case eDiscrepancyType.AllDiscrepancy
                     ' Keeps rows with an outstanding action. These are a return or disposal that
-                    ' is flagged but has no instance yet, any row flagged for debit, and a flagged
+                    ' is flagged but has no instance yet, a flagged debit not yet billed, and a flagged
                     ' replacement whose ReceiveQuantity is 0 or less.
-                    fsFindByDiscrepancyType = " AND ((ReturnInstID =0 AND ToReturn =1) OR (DisposeInstID =0 AND ToDispose =1) OR ToDebit =1 OR (ReceiveQuantity <=0 AND ToReplace =1)) "
+                    fsFindByDiscrepancyType = " AND ((ReturnInstID =0 AND ToReturn =1) OR (DisposeInstID =0 AND ToDispose =1) OR (BillDone =0 AND ToDebit =1) OR (ReceiveQuantity <=0 AND ToReplace =1)) "
                 Case eDiscrepancyType.AllAction
                     ' Keeps rows whose flagged action has been carried out. These are a return or
                     ' disposal with an instance, a billed debit, and a flagged replacement whose
@@ -751,7 +751,7 @@ Public Class ReceiveDiscrepancyGrid
             If Value <> #12:00:00 AM# Then
                 ' A From later than the new Till is pulled down to Till, so the lower bound of the
                 ' BETWEEN never exceeds the upper one.
-                If Me._FindFromDiscrepancyDate > Me._FindTillDiscrepancyDate Then
+                If Me._FindFromDiscrepancyDate > Me._FindTillDiscrepancyDate OrElse Me._FindFromDiscrepancyDate = #12:00:00 AM# Then
                     If Me._FindFromDiscrepancyDate = #12:00:00 AM# Then
                         Me._FindFromDiscrepancyDate = #1/1/1920#
                     Else
@@ -813,7 +813,7 @@ Public Class ReceiveDiscrepancyGrid
             If Value <> #12:00:00 AM# Then
                 ' Same rules as FindTillDiscrepancyDate: a From later than Till is pulled down to
                 ' Till.
-                If Me._FindFromReturnDate > Me._FindTillReturnDate Then
+                If Me._FindFromReturnDate > Me._FindTillReturnDate OrElse Me._FindFromReturnDate = #12:00:00 AM# Then
                     If Me._FindFromReturnDate = #12:00:00 AM# Then
                         Me._FindFromReturnDate = #1/1/1920#
                     Else
@@ -872,7 +872,7 @@ Public Class ReceiveDiscrepancyGrid
             If Value <> #12:00:00 AM# Then
                 ' Same rules as FindTillDiscrepancyDate: a From later than Till is pulled down to
                 ' Till.
-                If Me._FindFromDisposeDate > Me._FindTillDisposeDate Then
+                If Me._FindFromDisposeDate > Me._FindTillDisposeDate OrElse Me._FindFromDisposeDate = #12:00:00 AM# Then
                     If Me._FindFromDisposeDate = #12:00:00 AM# Then
                         Me._FindFromDisposeDate = #1/1/1920#
                     Else
