@@ -228,14 +228,15 @@ Public Class RemittanceGrid
         'fill table dtRemittance in dataset
         Try
             adapter.Fill(dsRemittance, "dtRemittance_Transact")
-            ' RowCount changes only on a successful fill. After an error it still holds the count
-            ' from the previous load.
+            ' RowCount takes the new count on a successful fill. After an error the dataset is
+            ' already cleared, so it is set to 0.
             iRowCount = dsRemittance.Tables("dtRemittance_Transact").Rows.Count
             dvRemittance = New DataView(dsRemittance.Tables("dtRemittance_Transact"))
             ' The grid is read-only: no new row (Mono's DataGrid edits that row of an empty list on focus and fails).
             dvRemittance.AllowNew = False
             Me.DataSource = dvRemittance
         Catch ex As Exception
+            iRowCount = 0
             MsgBox(ex.Message)
         End Try
     End Sub
