@@ -226,6 +226,7 @@ Public Class ReportSettingGrid
         ' rows from piling up across reloads.
         DataSource = Nothing
         dsPrintSetting.Clear()
+        iRowCount = 0
 
         Try
             HRDbDataAdapter2.Fill(dsPrintSetting, "dtReport_PrintSetting")
