@@ -135,6 +135,7 @@ Partial Public Class ShipGrid
             Me.DataSource = dvShip
 
         Catch exp As Exception
+            iRowCount = 0
             MsgBox(exp.Message)
         Finally
             myConnection.Close()
@@ -146,17 +147,18 @@ Partial Public Class ShipGrid
         ' CurrentRowIndex is -1 when there is no current row.
         iRowIndex = Me.CurrentRowIndex
         If iRowIndex >= 0 Then
-            ' Only the ID is checked for DBNull; CType throws if another column holds DBNull.
+            ' Only the ID is checked for DBNull; Method and Note read DBNull as "", CType throws if
+            ' Fee or Charge holds DBNull.
             If Not IsDBNull(Me.Item(iRowIndex, 0)) Then     'If not empty grid
                 ' Indexes 0 to 4 follow the order ShowColumn adds columns: ID, Method, Fee,
                 ' Charge, Note.
                 Select Case _ShowColumn
                     Case Else
                         piShipID = CType(Me.Item(iRowIndex, 0), Integer)
-                        psShipMethod = CType(Me.Item(iRowIndex, 1), String)
+                        psShipMethod = Convert.ToString(Me.Item(iRowIndex, 1))
                         pmShipFee = CType(Me.Item(iRowIndex, 2), Decimal)
                         pcShipCharge = CType(Me.Item(iRowIndex, 3), Decimal)
-                        ptShipNote = CType(Me.Item(iRowIndex, 4), String)
+                        ptShipNote = Convert.ToString(Me.Item(iRowIndex, 4))
 
                 End Select
             Else
