@@ -546,7 +546,7 @@ Partial Public Class SupplierBillGrid
 			If Value <> Nothing Then
 				' Mirrors FindFromBillDate. An unset From opens the range back to 1/1/1920, and a
 				' From later than Till is pulled down to Till.
-				If _FindFromBillDate > _FindTillBillDate Then
+				If _FindFromBillDate = Nothing OrElse _FindFromBillDate > _FindTillBillDate Then
 					If _FindFromBillDate = Nothing Then
 						_FindFromBillDate = #1/1/1920#
 					Else
@@ -601,7 +601,7 @@ Partial Public Class SupplierBillGrid
 			_FindTillPaymentDate = Value
 			If Value <> Nothing Then
 				' Same rules as FindTillBillDate, applied to PaymentDate.
-				If _FindFromPaymentDate > _FindTillPaymentDate Then
+				If _FindFromPaymentDate = Nothing OrElse _FindFromPaymentDate > _FindTillPaymentDate Then
 					If _FindFromPaymentDate = Nothing Then
 						_FindFromPaymentDate = #1/1/1920#
 					Else
