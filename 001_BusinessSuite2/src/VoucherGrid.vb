@@ -206,7 +206,7 @@ Partial Public Class VoucherGrid
         ' Only fsFindTransactID has no leading AND. Every other fragment starts with " AND " or is
         ' empty, so fsFindTransactID must always hold a condition or the WHERE clause is left
         ' dangling. Fragments that were never set are Nothing and add nothing to the string.
-        sSQLstring = "SELECT * FROM vTransact_Voucher WHERE " & fsFindTransactID & fsFindVoucherID & fsFindAccountOrgID & fsFindVoucherOrgID & fsFindTransactType & fsFindVoucherType & fsFindVoucherPrint & fsFindTransactPeriod & fsFindVoucherPeriod & " ORDER BY " & osSortVoucher
+        sSQLstring = "SELECT * FROM vTransact_Voucher WHERE " & fsFindTransactID & fsFindVoucherID & fsFindAccountOrgID & fsFindVoucherOrgID & fsFindTransactType & fsFindVoucherType & fsFindContra & fsFindVoucherPrint & fsFindTransactPeriod & fsFindVoucherPeriod & " ORDER BY " & osSortVoucher
 
         ' Instantiate a new DataAdapter object 
         da = New SqlDataAdapter(sSQLstring, conn)
@@ -597,7 +597,7 @@ Partial Public Class VoucherGrid
             If Value <> Nothing Then
                 ' When From lies after the new Till, From is pulled back to Till, so the range
                 ' covers that single day.
-                If _FindFromTransactDate > _FindTillTransactDate Then
+                If _FindFromTransactDate > _FindTillTransactDate Or _FindFromTransactDate = Nothing Then
                     If _FindFromTransactDate = Nothing Then
                         _FindFromTransactDate = #1/1/1920#
                     Else
@@ -659,7 +659,7 @@ Partial Public Class VoucherGrid
             _FindTillVoucherDate = Value
 
             If Value <> Nothing Then
-                If _FindFromVoucherDate > _FindTillVoucherDate Then
+                If _FindFromVoucherDate > _FindTillVoucherDate Or _FindFromVoucherDate = Nothing Then
                     If _FindFromVoucherDate = Nothing Then
                         _FindFromVoucherDate = #1/1/1920#
                     Else
