@@ -179,15 +179,15 @@ Public Class WarehouseGrid
             With _ShowColumn
                 piWarehouseID = CType(Me.Item(iRowIndex, 0), Integer)
                 piMaterialID = CType(Me.Item(iRowIndex, 1), Integer)
-                piReceiveID = CType(Me.Item(iRowIndex, 2), Integer)
-                piBuyID = CType(Me.Item(iRowIndex, 3), Integer)
+                piReceiveID = CType(IIf(IsDBNull(Me.Item(iRowIndex, 2)), 0, Me.Item(iRowIndex, 2)), Integer)
+                piBuyID = CType(IIf(IsDBNull(Me.Item(iRowIndex, 3)), 0, Me.Item(iRowIndex, 3)), Integer)
                 psMaterialNameNo = CType(Me.Item(iRowIndex, 4), String)
                 pyWarehouseDate = CType(Me.Item(iRowIndex, 5), Date)
-                psWarehouseReference = CType(Me.Item(iRowIndex, 6), String)
+                psWarehouseReference = Me.Item(iRowIndex, 6).ToString()
                 pdMaterialIn = CType(Me.Item(iRowIndex, 7), Decimal)
                 pdMaterialOut = CType(Me.Item(iRowIndex, 8), Decimal)
                 psUnitSign = CType(Me.Item(iRowIndex, 9), String)
-                ptWarehouseNote = CType(Me.Item(iRowIndex, 10), String)
+                ptWarehouseNote = Me.Item(iRowIndex, 10).ToString()
             End With
         Else
             Exit Sub
@@ -348,7 +348,7 @@ Public Class WarehouseGrid
             If Value <> Nothing Then
                 ' This mirrors FindFromWarehouseDate. An unset From starts the range at 1 Jan
                 ' 1920, and a From later than the new Till is pulled down to Till.
-                If _FindFromWarehouseDate > _FindTillWarehouseDate Then
+                If _FindFromWarehouseDate = Nothing OrElse _FindFromWarehouseDate > _FindTillWarehouseDate Then
                     If _FindFromWarehouseDate = Nothing Then
                         _FindFromWarehouseDate = #1/1/1920#
                     Else
