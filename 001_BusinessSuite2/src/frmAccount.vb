@@ -617,7 +617,7 @@ Public Class frmAccount
             If iAccountID > 0 Then
                 fcbCompany.SelectedValue = .piCompanyID : dcbAccountName.Text = .psAccountName : fcbAccountTypeName.SelectedValue = .piAccountTypeID : fcbCurrencyName.SelectedValue = .piCurrencyID : fcbDocumentName.SelectedValue = .piDocumentID
             Else
-                fcbCompany.SelectedValue = 0 : dcbAccountName.ResetBox() : fcbAccountTypeName.ResetBox() : fcbCurrencyName.SelectedValue = 0 : fcbDocumentName.SelectedValue = 0
+                fcbCompany.SelectedValue = 0 : dcbAccountName.ResetBox() : fcbAccountTypeName.ResetBox() : fcbCurrencyName.SelectedValue = MDI.CURRENCY_ID : fcbDocumentName.SelectedValue = 0
             End If
             txtAccountNo.Text = .psAccountNo : txtRepay.Text = .psRepay : txtRepayNote.Text = .ptRepayNote : chkChequeBook.Checked = .pbChequeBook : chkDisconAccount.Checked = .pbDisconAccount : txtAccountNote.Text = .ptAccountNote
 
