@@ -192,10 +192,13 @@ Public Class frmAccountList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountByCompany.rpt") = True Then
+                        sbrReleaseReport()
+                        rptTargetReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountByCompany.rpt")
                     Else
+                        sbrReleaseReport()
                         rptTargetReport = New lsAccountByCompany
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htReportObjectSetting =
@@ -230,10 +233,13 @@ Public Class frmAccountList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountByType.rpt") = True Then
+                        sbrReleaseReport()
+                        rptTargetReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountByType.rpt")
                     Else
+                        sbrReleaseReport()
                         rptTargetReport = New lsAccountByType
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htReportObjectSetting =
@@ -263,6 +269,8 @@ Public Class frmAccountList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountCustom.rpt") = True Then
+                        sbrReleaseReport()
+                        rptTargetReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY &
                                              mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) &
                                              "lsAccountCustom.rpt")
@@ -300,6 +308,11 @@ Public Class frmAccountList
 
     Private Sub btnExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnExit.Click
         Me.Close()
+    End Sub
+
+    Private Sub sbrReleaseReport()
+        If rptTargetReport.IsLoaded Then rptTargetReport.Close()
+        rptTargetReport.Dispose()
     End Sub
 
     Private Sub sbrGetSelectString()
