@@ -235,6 +235,7 @@ Public Class frmAccountQuery
                 End If
             End If
         End With
+        obj.Dispose()
 
     End Sub
 
@@ -253,6 +254,7 @@ Public Class frmAccountQuery
             .ShowDialog()
 
         End With
+        obj.Dispose()
 
     End Sub
 
