@@ -241,6 +241,7 @@ Public Class frmBank
                         txtRegistrationNo.Text = .psRegistrationNo
                         txtBankNote.Text = .ptCompanyNote
                         tCompanyNote = .ptCompanyNote
+                        bDisconCompanyPerson = .pbDisconCompany
                         chkDisconBank.Checked = .pbDisconCompany
                         iCommunicationID = .piCommunicationID
                         .讀通訊(iCommunicationID)
