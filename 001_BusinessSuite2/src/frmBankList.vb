@@ -143,6 +143,11 @@ Public Class frmBankList
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' The form is never allowed below 1016 x 656.
         If Me.Width < 1016 Then Me.Width = 1016
@@ -195,8 +200,11 @@ Public Class frmBankList
             Select Case sListBy
                 Case "radBankDetail"
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankDetail.rpt") Then
+                        rptTargetReport.Close()
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankDetail.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsBankDetail
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htCollectObject = clsMDI.換所有報告物件字型(htCollectObject, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
@@ -213,8 +221,11 @@ Public Class frmBankList
 
                 Case "radBankIncharge"
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankIncharge.rpt") Then
+                        rptTargetReport.Close()
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankIncharge.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsBankIncharge
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htCollectObject = clsMDI.換所有報告物件字型(htCollectObject, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
@@ -228,8 +239,11 @@ Public Class frmBankList
 
                 Case "radBankMailLabel"
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankLabel.rpt") Then
+                        rptTargetReport.Close()
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankLabel.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsBankLabel
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htCollectObject = clsMDI.換所有報告物件字型(htCollectObject, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
@@ -246,6 +260,7 @@ Public Class frmBankList
                 ' settings left from the last preview are used.
                 Case "radBankCustom"
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankCustom.rpt") Then
+                        rptTargetReport.Close()
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsBankCustom.rpt")
                         sbrGetSelectString()
                         sSelectionFormula = "{Bank.BankID} > 0 AND {Bank.OrganizationID}=" & mdiBusinessSuite2.ORGANIZATION_ID.ToString & fsSelectByCountryID & fsSelectByFieldID & fsSelectByDisconBank
