@@ -188,7 +188,9 @@ Public Class frmBasicAccount
                     ' Fills the cached fields (piCurrencyID, psAccountName, psAccountNo) that the
                     ' currency check and Delete read later.
                     .讀戶口(riAccountID)
+                    bReset = True
                     fcbCurrencyName.SelectedValue = .piCurrencyID
+                    bReset = False
                     fcbAccountTypeName.SelectedValue = .piAccountTypeID
                     txtAccountCode.Text = .psAccountCode
                     chkChequeBook.Checked = .pbChequeBook
@@ -440,6 +442,7 @@ Public Class frmBasicAccount
                                      .psAccountName & (" (" & .psAccountNo & ")").Replace(" ()", "") & _
                                      .譯句子("' successfully Deleted."))
                         dcbAccountName.LoadDistinctData()
+                        dcbAccountNo.LoadDistinctData()
                         bDataChanged = False
                         rbChanged = True
                         batReset()
