@@ -420,6 +420,7 @@ Public Class frmBasicCompany
         fcbCurrencyName.SelectedValue = mdiBusinessSuite2.CURRENCY_ID
         txtPhoneNo.ResetText() : txtFaxNo.ResetText() : txtEmail.ResetText()
         txtHandphone.ResetText() : txtWebSite.ResetText()
+        chkDiscon.Checked = False
         bCompanyExist = False : bBnkSupCusExist = False : bDataChanged = False
         bReset = False
 
