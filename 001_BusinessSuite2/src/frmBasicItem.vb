@@ -225,10 +225,14 @@ Public Class frmBasicItem
     End Sub
 
     Private Sub dcbItemNameNo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dcbItemName.TextChanged, dcbItemNo.TextChanged
-        ' Typing drops the material and product IDs. Existence is re-checked only when a list
-        ' entry is selected.
-        iMaterialID = 0
-        iProductID = 0
+        ' Typing over an item that is no material or product yet drops its IDs, so Add makes a
+        ' new item for the typed name. A listed material or product keeps them for Correct and
+        ' Delete. Existence is re-checked only when a list entry is selected.
+        If Not bMatPrdExist Then
+            iItemID = 0
+            iMaterialID = 0
+            iProductID = 0
+        End If
         bDataChanged = True
         sbrDataGuard()
         sbrVariable()
