@@ -282,6 +282,7 @@ Public Class frmBillPayment
             .ViewByFieldID = fcbFieldWithSupplier.SelectedValue
         End With
         batReload_grdBillPaymentBySupplier()
+        sbrToText_BillPaymentGrid()
         sbrDataGuard()
         bDataChanged = False
     End Sub
