@@ -142,6 +142,7 @@ Public Class frmChangeLabel
                 Me.txtControlLabel.Text = sActualLabel
             End With
         Next
+        rbChanged = False
         sbrDataGuard()
         sbrVariable()
 
@@ -252,7 +253,7 @@ Public Class frmChangeLabel
             If System.Array.IndexOf(typLabelControl, ctlContainer.GetType) >= 0 Then
                 ' Only controls with text are listed. Names starting with "inf" or "nbl" are left
                 ' out, so this dialog's own notices and similar labels never appear in the list.
-                If Not .Text = "" And Not .Name.Substring(0, 3) = "inf" And Not .Name.Substring(0, 3) = "nbl" Then
+                If Not .Text = "" AndAlso Not .Name.StartsWith("inf", StringComparison.Ordinal) AndAlso Not .Name.StartsWith("nbl", StringComparison.Ordinal) Then
                     ' The "&" mnemonic marker is stripped so the list shows the visible wording.
                     sbrAddListView(clsNebula.除句間符號(.Text, "&"c), .Name, clsMDI.取表格物件種類名(ctlContainer), .Width)
                 End If
