@@ -169,7 +169,7 @@ Public Class frmChequeBankIn
             If Not rptTargetReport Is Nothing And Not bPreviewClick Then
                 ' Both offsets go through the same conversion with sMeasurement as in sbrPreview,
                 ' so the saved values match what the preview used.
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, .取指定資料(rptTargetReport.ToString, 1, "."c), fcbToAccountNo.Text), clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, .取最後資料(rptTargetReport.ToString, "."c), fcbToAccountNo.Text), clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, nudAccountSpace.Name, fcbToAccountNo.Text), CStr(nudAccountSpace.Value))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, chkIncludeLabel.Name, fcbToAccountNo.Text), CStr(chkIncludeLabel.Checked))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, chkAddAfterPrint.Name, fcbToAccountNo.Text), CStr(chkAddAfterPrint.Checked))
