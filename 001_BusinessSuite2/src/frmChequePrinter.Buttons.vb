@@ -312,13 +312,15 @@ Partial Public Class frmChequePrinter
                             ' account pair and date, for at most 300 tries; iSecondAdd is a field
                             ' and is not reset here, so the next print carries on from its current
                             ' value.
+                            Dim bNumberUsed As Boolean
                             Do
                                 txtToTransactNo.Text = "t" & clsNebula.編自動日期碼(dteToRemitDate.Value, iSecondAdd)
                                 iSecondAdd = iSecondAdd + 1
-                            Loop Until iSecondAdd = 300 Or Not .查交易號碼_已使用(fcbFromAccountNo.SelectedValue, fcbPay.SelectedValue, dteToRemitDate.Value, txtToTransactNo.Text, 15)
+                                bNumberUsed = .查交易號碼_已使用(fcbFromAccountNo.SelectedValue, fcbPay.SelectedValue, dteToRemitDate.Value, txtToTransactNo.Text, 15)
+                            Loop Until iSecondAdd >= 300 Or Not bNumberUsed
                             ' When all 300 generated numbers are taken, the cheque number becomes
                             ' the receiving transaction number.
-                            If iSecondAdd = 300 Then
+                            If bNumberUsed Then
                                 txtToTransactNo.Text = numChequeNo.Text
                             End If
                         End If
