@@ -219,10 +219,9 @@ Partial Public Class frmChequePrinter
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
                 clsEagle.編散列表匙(riOrganitionID, Me.Name, chkIncludeLabel.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkIncludeLabel.Checked))
 
-                ' Unlike the other entries, this key uses the account's displayed text, not
-                ' SelectedValue. It is found again only under that text.
+                ' Like the other entries, this key uses the account's SelectedValue.
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkSideLoading.Name, fcbFromAccountNo.Text), CStr(chkSideLoading.Checked))
+                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkSideLoading.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkSideLoading.Checked))
 
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
                 clsEagle.編散列表匙(riOrganitionID, Me.Name, chkByOrganization.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkByOrganization.Checked))
