@@ -292,6 +292,8 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
                     If System.IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyDetail.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyDetail.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsCompanyDetail
 
                         'read the translate from dataset to form font
@@ -316,6 +318,8 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
                     If System.IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyIncharge.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyIncharge.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsCompanyIncharge
 
                         'read the translate from dataset to form font
@@ -336,6 +340,8 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
                     If System.IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyLabel.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCompanyLabel.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsCompanyLabel
 
                         'read the translate from dataset to form font
