@@ -130,6 +130,7 @@ Public Class frmCurrencyConverter
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             Dim objListItem As ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
