@@ -495,6 +495,11 @@ Public Class frmCurrencyForex
 				If mbrOkCancel = MsgBoxResult.Ok Then
 					clsEagle.刪兌換(iRateID, iCurrencyID, yRateWEFrom, EagleClass.ePOP.ALL)
 					If clsEagle.pbSuccess Then
+						With grdCurrency
+							.LoadCurrencyForex()
+							If .VisibleRowCount > 0 Then .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, .RowCount - 1)
+						End With
+						sbrToText_CurrencyGrid()
 						With grdForex
 							.FindByCurrencyID = iCurrencyID
 							.LoadCurrencyForex()
