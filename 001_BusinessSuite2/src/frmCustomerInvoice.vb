@@ -1405,8 +1405,8 @@ Public Class frmCustomerInvoice
 
     Private Function fxDeliveryInstIDIn_grdDeliveryOrder() As Boolean
         ' Scans the whole loaded table, not only the visible rows.
+        bContainInDataSet = False
         If bNotInitialize And grdDeliveryOrder.RowCount > 0 Then
-            bContainInDataSet = False
             If fcbDeliveryNoToInvoice.SelectedValue > 0 Then
                 For Each rwDeliveryOrder In grdDeliveryOrder.DataSet.Tables("dtDeliveryOrder_CustomerOrder").Rows
                     If fcbDeliveryNoToInvoice.SelectedValue = rwDeliveryOrder("DeliveryInstID") Then
