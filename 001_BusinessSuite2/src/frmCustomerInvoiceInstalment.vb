@@ -421,7 +421,7 @@ Public Class frmCustomerInvoiceInstalment
 
                 If .rbReverse Then
                     grdOrderInstalment.ShowColumn = OrderInstalmentGrid.eGridStyle.CustomerOrderInstalment_Auto
-                    grdInstalment.ShowColumn = InstalmentGrid.eGridStyle.CollectInstalment_Auto
+                    grdInstalment.ShowColumn = InstalmentGrid.eGridStyle.DeductForInvoice_Auto
 
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
