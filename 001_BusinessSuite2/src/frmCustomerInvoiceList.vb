@@ -409,6 +409,8 @@ Public Class frmCustomerInvoiceList
                     If System.IO.File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCustomerInvoice.rpt") Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsCustomerInvoice.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsCustomerInvoice
 
                         'Setting the report log on info for multi language purposes
