@@ -464,6 +464,13 @@ Public Class frmCustomerInvoiceQuery
 		dteInvoiceDateFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
 		dteInvoiceDateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
 
+		With pcbCollectionPeriod
+			.LoadPeriod()
+			.Text = mdiBusinessSuite2.DATA_PERIOD
+		End With
+		dteCollectionDateFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
+		dteCollectionDateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
+
 		batReloadView_fcbCustomerWithInvoiceByCollectedField()
 
 		batReloadView_grdCustomerInvoiceByPeriodCustomerID()
