@@ -287,6 +287,13 @@ Public Class frmCustomerInvoiceSheet
 
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+
+    End Sub
+
     '----- 1. Customer Name and Branch -----
     Private Sub fcbCustomerName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbCustomerWithInvoice.SelectedIndexChanged
 
@@ -574,6 +581,8 @@ Public Class frmCustomerInvoiceSheet
                 '----- Standard Report -----
             Else
                 '----- Set the Target Report -----
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New shCustomerInvoice
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                 '----- Load Report Object and Save the Structure in Hashtable  -----
