@@ -155,6 +155,10 @@ Public Class frmCustomerList
         FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' Keeps the form at least 1016 by 656, whatever MinimumSize allows.
         If Me.Width < 1016 Then
@@ -215,6 +219,7 @@ Public Class frmCustomerList
                     If File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerDetail.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerDetail.rpt")
                     Else
+                        rptTargetReport.Close()
                         rptTargetReport = New lsCustomerDetail
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
 
@@ -238,6 +243,7 @@ Public Class frmCustomerList
                     If File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerIncharge.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerIncharge.rpt")
                     Else
+                        rptTargetReport.Close()
                         rptTargetReport = New lsCustomerIncharge
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
 
@@ -256,6 +262,7 @@ Public Class frmCustomerList
                     If File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerLabel.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsCustomerLabel.rpt")
                     Else
+                        rptTargetReport.Close()
                         rptTargetReport = New lsCustomerLabel
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
 
