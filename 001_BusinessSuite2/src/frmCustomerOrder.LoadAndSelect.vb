@@ -292,6 +292,7 @@ Partial Public Class frmCustomerOrder
     End Sub
     Private Sub fcbCustomerWithOfferOrder_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbCustomerWithOfferOrder.SelectedIndexChanged
         If fcbCustomerWithOfferOrder.NotSystemChange And Not bFieldSelect And bNotInitialize Then
+            Dim bInstructionChangedBefore As Boolean = bInstructionChanged
             With clsEagle
                 ' Customer 0 means none is picked. The currency becomes 0, the panel shows only
                 ' its label, and ship and payment go back to 0.
@@ -330,9 +331,9 @@ Partial Public Class frmCustomerOrder
             batReloadView_grdProductPriceByCustomerPaymentShip_ViewCategory()
             sbrToText_ProductPriceGrid()
             ' Picking a customer fills the invoice and delivery customers, which can raise their
-            ' own change handlers. Clearing the flag here means choosing a customer alone never
+            ' own change handlers. Restoring the flag here means choosing a customer alone never
             ' triggers the unsaved-changes prompt on close.
-            bInstructionChanged = False
+            bInstructionChanged = bInstructionChangedBefore
             sbrDataGuard()
             sbrVariable()
         End If
