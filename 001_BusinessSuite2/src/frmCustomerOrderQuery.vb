@@ -497,6 +497,12 @@ Public Class frmCustomerOrderQuery
         End With
         dteOrderDateFrom.Value = clsNebula.取時期之開始日(MDI.DATA_PERIOD)
         dteOrderDateTill.Value = clsNebula.取時期之結束日(MDI.DATA_PERIOD)
+        With pcbETAPeriod
+            .LoadPeriod()
+            .Text = MDI.DATA_PERIOD
+        End With
+        dteETADateFrom.Value = clsNebula.取時期之開始日(MDI.DATA_PERIOD)
+        dteETADateTill.Value = clsNebula.取時期之結束日(MDI.DATA_PERIOD)
 
         batReload_grdCustomerOrderByPeriodCustomerProductID()
         sbrToText_CustomerOrderGrid()
