@@ -474,6 +474,8 @@ Public Class frmCustomerOrderSheet
                 rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "shCustomerOrder.rpt")
                 htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, rptTargetReport)
             Else
+                If rptTargetReport.IsLoaded Then rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New shCustomerOrder
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                 htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
