@@ -381,9 +381,10 @@ Public Class frmDatabaseManagement
                                 .維散列表(CONFIG_HASHTABLE, "User Setup", "True")
                                 .維散列表(CONFIG_HASHTABLE, "Initial Setup", "True")
                                 .存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
+                                MsgBox("Database successfully copied.", MsgBoxStyle.OkOnly, "Copy Database")
+                            Else
+                                MsgBox("Database failed to copy.", MsgBoxStyle.OkOnly, "Copy Database")
                             End If
-
-                            MsgBox("Database successfully copied.", MsgBoxStyle.OkOnly, "Copy Database")
                         Catch ex As Exception
                             If ex.Message.IndexOf("currenctly in use") >= 0 Then
                                 MsgBox("Database failed to copy because it is currenctly in use." & vbNewLine & _
@@ -452,9 +453,10 @@ Public Class frmDatabaseManagement
                                     clsNebula.維散列表(CONFIG_HASHTABLE, "User Setup", "True")
                                     clsNebula.維散列表(CONFIG_HASHTABLE, "Initial Setup", "True")
                                     clsNebula.存散列表至二元檔(CONFIG_PATH, CONFIG_HASHTABLE, True)
+                                    MsgBox("Database successfully attached.", MsgBoxStyle.OkOnly, "Attach Database")
+                                Else
+                                    MsgBox("Database failed to attach.", MsgBoxStyle.OkOnly, "Attach Database")
                                 End If
-
-                                MsgBox("Database successfully attached.", MsgBoxStyle.OkOnly, "Attach Database")
                             Catch ex As Exception
                                 MsgBox("Database failed to attach." & vbNewLine & ex.Message, MsgBoxStyle.OkOnly, "Attach Database")
                             Finally
