@@ -412,7 +412,7 @@ Public Class frmDeliveryClearance
                 End With
 
 
-                With .pnlStatus1
+                With .pnlStatus2
                     If clsEagle.查已開始(EagleClass.eTable.DELIVERYORDERINSTRUCTION, iDeliveryInstID, EagleClass.eStarted.INVOICE) = True Then
                         .Text = clsEagle.譯句子("DO start Invoiced")
                     Else
