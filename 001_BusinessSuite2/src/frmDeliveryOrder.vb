@@ -597,12 +597,15 @@ Public Class frmDeliveryOrder
                             numDeliveryQuantity.Digit = Format(dOrderBalance, mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
                         End If
                     Else
-                        If bOrderInDelivery Then
+                        If mdiBusinessSuite2.ALLOW_NEGATIVE_PRODUCT_STOCK Then
+                            numDeliveryQuantity.NumberMax = dOrderBalance
+                            numDeliveryQuantity.Digit = Format(dOrderBalance, mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
+                        ElseIf bOrderInDelivery Then
                             numDeliveryQuantity.NumberMax = dDeliveryQuantity + dProductStock
                             numDeliveryQuantity.Digit = Format(dDeliveryQuantity, mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
                         Else
-                            numDeliveryQuantity.NumberMax = dProductStock
-                            numDeliveryQuantity.Digit = Format(dProductStock, mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
+                            numDeliveryQuantity.NumberMax = Math.Max(dProductStock, 0)
+                            numDeliveryQuantity.Digit = Format(Math.Max(dProductStock, 0), mdiBusinessSuite2.FORMAT_PRODUCT_QUANTITY)
                         End If
                     End If
 
@@ -1145,11 +1148,11 @@ Public Class frmDeliveryOrder
                         If rwOrderProduct("IntangibleItem") Then
                             .增產品交貨(iDeliveryInstID, rwOrderProduct("OrderID"), rwOrderProduct("OrderBalance"), "", False, EagleClass.ePOP.ALL)
                         Else
-                            .增產品交貨(iDeliveryInstID, rwOrderProduct("OrderID"), rwOrderProduct("OrderBalance"), "", mdiBusinessSuite2.SHIP_FROM_STOCK, EagleClass.ePOP.ALL)
+                            .增產品交貨(iDeliveryInstID, rwOrderProduct("OrderID"), rwOrderProduct("OrderBalance"), "", chkShipFromStock.Checked, EagleClass.ePOP.ALL)
                         End If
 
                         If .pbSuccess Then
-                            If mdiBusinessSuite2.SHIP_FROM_STOCK And Not CBool(rwOrderProduct("IntangibleItem")) Then
+                            If chkShipFromStock.Checked And Not CBool(rwOrderProduct("IntangibleItem")) Then
                                 .維產品貨倉_依直接出倉(.piDeliveryID, _
                                                0, dteProductStoreDate.Value.Date, _
                                                mdiBusinessSuite2.EMPLOYEE_ID, _
@@ -1219,7 +1222,7 @@ Public Class frmDeliveryOrder
                         If bIntangibleItem Or Not chkShipFromStock.Checked Then
                             .改產品交貨(iDeliveryID, iOrderID, numDeliveryQuantity.Text, txtDeliveryNote.Text, chkShipFromStock.Checked, EagleClass.ePOP.ALL)
                         Else
-                            If mdiBusinessSuite2.ALLOW_NEGATIVE_PRODUCT_STOCK Or dQuantityOut <= dProductStock Then
+                            If mdiBusinessSuite2.ALLOW_NEGATIVE_PRODUCT_STOCK Or CDec(numDeliveryQuantity.Text) <= dProductStock Then
                                 .改產品交貨(iDeliveryID, iOrderID, numDeliveryQuantity.Text, txtDeliveryNote.Text, _
                                              chkShipFromStock.Checked, EagleClass.ePOP.ALL)
 
