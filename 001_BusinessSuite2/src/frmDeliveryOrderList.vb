@@ -230,6 +230,11 @@ Public Class frmDeliveryOrderList
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' The form is kept at least 1016 x 656 so that the filter strip and the viewer below it
         ' stay usable.
@@ -382,6 +387,7 @@ Public Class frmDeliveryOrderList
             End If
 
         End With
+        changeLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -419,6 +425,8 @@ Public Class frmDeliveryOrderList
                     Else
                         ' This replaces the rptTargetReport instance. The file branch reuses
                         ' whatever instance is already held.
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsDeliveryOrderByCustomer
                         '設定譯法
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
@@ -449,6 +457,8 @@ Public Class frmDeliveryOrderList
                     If File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsDeliveryOrderByProduct.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsDeliveryOrderByProduct.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsDeliveryOrderByProduct
                         '設定譯法
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
