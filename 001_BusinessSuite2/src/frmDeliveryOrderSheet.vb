@@ -506,6 +506,8 @@ Public Class frmDeliveryOrderSheet
                 rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "shDeliveryOrder.rpt")
                 htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, MDI.ORGANIZATION_ID, rptTargetReport)
             Else
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New shDeliveryOrder
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
 
