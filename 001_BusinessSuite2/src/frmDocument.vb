@@ -228,6 +228,7 @@ Public Class frmDocument
 
                 'Put target variable to Form
                 sDocumentName = .psDocumentName
+                bFieldSelect = True
                 chkDisconDocument.Checked = .pbDisconDocument
                 Call sbrPutImageToPictureBox(picImageFront, .pgDocumentImageFront)
                 Call sbrPutImageToPictureBox(picImageBack, .pgDocumentImageBack)
@@ -482,8 +483,12 @@ Public Class frmDocument
 
         If OpenFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
-            ' The bitmap keeps the chosen file open for as long as the image is in use.
-            _PictureBox.Image() = System.Drawing.Bitmap.FromFile(OpenFileDialog1.FileName)
+            ' The file is read into memory, so it is not held open while the image is in use.
+            Dim oldImage As Image = _PictureBox.Image
+            _PictureBox.Image() = System.Drawing.Bitmap.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If oldImage IsNot Nothing Then
+                oldImage.Dispose()
+            End If
 
             bDataChanged = True
         End If
@@ -565,11 +570,11 @@ Public Class frmDocument
                     End If
 
                     'Correct Data Guard
-                    btnCorrect.Enabled = True
+                    btnCorrect.Enabled = (iDocumentID > 0)
                 End If
 
                 'Delete Data Guard
-                btnDelete.Enabled = True
+                btnDelete.Enabled = (iDocumentID > 0)
             End If
         End If
     End Sub
