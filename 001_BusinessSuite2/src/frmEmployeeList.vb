@@ -195,6 +195,11 @@ Public Class frmEmployeeList
         MDI.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     ''' <summary>
     ''' MinimumSize already holds the width at 1024, so only the 656 height floor here is stricter
     ''' than the designer's 527.
@@ -301,6 +306,7 @@ Public Class frmEmployeeList
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
         End With
+        ChangeLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -313,6 +319,7 @@ Public Class frmEmployeeList
             oCol = Nothing
             .ShowDialog()
         End With
+        ShowHelp.Dispose()
     End Sub
 
     
@@ -323,6 +330,10 @@ Public Class frmEmployeeList
     ''' </summary>
     Private Sub btnPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Dim htReportFontSetting As New Hashtable
+
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+        rptTargetReport = New ReportDocument
 
         With crvReportViewer
             Select Case sListBy
