@@ -270,6 +270,7 @@ Public Class frmEmployeeQuery
             .rbAllOrganization = False
             .ShowDialog()
         End With
+        mfrmGroupEmail.Dispose()
     End Sub
     '========================================================================
     ' MEANU EVENT
@@ -291,6 +292,7 @@ Public Class frmEmployeeQuery
                 End If
             End If
         End With
+        mfrmChangeLabel.Dispose()
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
         Dim mfrmHelp As New frmHelp
@@ -303,6 +305,7 @@ Public Class frmEmployeeQuery
             End With
             .ShowDialog()
         End With
+        mfrmHelp.Dispose()
     End Sub
     '========================================================================
     ' SUBROUTINE BUTTON EVENT
