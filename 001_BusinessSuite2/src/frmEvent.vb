@@ -52,10 +52,11 @@ Public Class frmEvent
                 .Items.Add(sMessage)
                 .SelectedIndex = .Items.Count - 1
             End With
-            ' Maximum goes first since Value outside Minimum..Maximum throws. Nothing here makes
-            ' the bar visible again once a message-only overload hid it.
+            ' Maximum goes first since Value outside Minimum..Maximum throws. The bar is made
+            ' visible again in case a message-only overload hid it.
             prgProgress.Maximum = iTotal
             prgProgress.Value = iLine
+            prgProgress.Visible = True
             Me.Show()
             Application.DoEvents()
         End If
@@ -64,6 +65,7 @@ Public Class frmEvent
     Public Sub Display(ByVal iTotal As Integer, ByVal iLine As Integer)
         prgProgress.Maximum = iTotal
         prgProgress.Value = iLine
+        prgProgress.Visible = True
         Me.Show()
         Application.DoEvents()
     End Sub
