@@ -245,6 +245,7 @@ Public Class frmExchangeRateQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -259,6 +260,7 @@ Public Class frmExchangeRateQuery
             s = Nothing
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -293,6 +295,11 @@ Public Class frmExchangeRateQuery
         bReset = True
 
         dteRateAsAt.Value = Today
+        With grdCurrencyForex
+            .FindByRateAsAt = Today
+            .LoadCurrencyForex()
+        End With
+        sbrToText_CurrencyForexGrid()
 
         With pcbPeriod
             .LoadPeriod()
@@ -319,7 +326,7 @@ Public Class frmExchangeRateQuery
 
         With grdForexHistory
             .TransferToVariable()
-            .CaptionText = clsEagle.譯句子("History for ") & .psCurrencyName
+            .CaptionText = clsEagle.譯句子("History for ") & grdCurrencyForex.psCurrencyName
         End With
     End Sub
 
