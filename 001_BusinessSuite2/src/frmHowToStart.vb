@@ -117,11 +117,13 @@ Public Class frmHowToStart
             Try
                 ' CreateText overwrites any existing file of this name without asking again.
                 SW = File.CreateText(mdiBusinessSuite2.DOCUMENT_DIRECTORY & "How To Start.txt")
-                iMaxIndex = txtHowToStart.Lines.GetUpperBound(0)
-                For iIndex = 0 To iMaxIndex
-                    SW.WriteLine(txtHowToStart.Lines(iIndex))
-                Next iIndex
-                SW.Close()
+                Using SW
+                    iMaxIndex = txtHowToStart.Lines.GetUpperBound(0)
+                    For iIndex = 0 To iMaxIndex
+                        SW.WriteLine(txtHowToStart.Lines(iIndex))
+                    Next iIndex
+                    SW.Close()
+                End Using
                 MsgBox("Export successfully")
             Catch ex As Exception
                 MsgBox(ex.Message & vbNewLine & "Export Failed")
