@@ -226,10 +226,10 @@ Public Class frmIncharge
 
 
     ''' <summary>
-    ''' Handles grdIncharge only. It clears a flag that a CurrentCellChanged left set when no
+    ''' Handles both grids. It clears a flag that a CurrentCellChanged left set when no
     ''' MouseUp followed.
     ''' </summary>
-    Private Sub grdInchargePerson_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdIncharge.Leave
+    Private Sub grdInchargePerson_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdIncharge.Leave, grdPerson.Leave
         bCellChange = False
     End Sub
 
@@ -288,6 +288,7 @@ Public Class frmIncharge
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
                 If .rbReverse Then Call batShowColumn_Translate()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -318,6 +319,7 @@ Public Class frmIncharge
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -511,6 +513,7 @@ Public Class frmIncharge
             Else
                 MsgBox(clsEagle.譯整段句子(.Text) & " already opened")
             End If
+            .Dispose()
         End With
         ' Reloads even when frmPerson was already open and not shown.
         grdPerson.LoadPerson()
@@ -538,6 +541,7 @@ Public Class frmIncharge
                     .SelectedValue = iLastDepartmentID
                 End With
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -558,6 +562,7 @@ Public Class frmIncharge
                     .SelectedValue = iLastTitleID
                 End With
             End If
+            .Dispose()
         End With
     End Sub
 
