@@ -321,10 +321,10 @@ Partial Public Class frmInitialize
                 .改單位(0, txtUnitSign.Text, txtUnitName.Text, EagleClass.ePOP.ALL)
             End If
             ' A successful write divides the charge box by 100, so 5 is stored as 0.05.
-            If txtPaymentMode.Text <> .psPaymentMode Or nudPaymentTerm.Value <> .piPaymentTerm Or nudPaymentCharge.Value <> .pcPaymentCharge Or txtPaymentNote.Text <> .ptPaymentNote Then
+            If txtPaymentMode.Text <> .psPaymentMode Or nudPaymentTerm.Value <> .piPaymentTerm Or nudPaymentCharge.Value <> .pcPaymentCharge * 100 Or txtPaymentNote.Text <> .ptPaymentNote Then
                 .改付款(0, txtPaymentMode.Text, CInt(nudPaymentTerm.Value), 0, nudPaymentCharge.Value / 100, txtPaymentNote.Text, EagleClass.ePOP.ALL)
             End If
-            If txtShipMethod.Text <> .psShipMethod Or nudShipCharge.Value <> .pcShipCharge Or txtShipNote.Text <> .ptShipNote Then
+            If txtShipMethod.Text <> .psShipMethod Or nudShipCharge.Value <> .pcShipCharge * 100 Or txtShipNote.Text <> .ptShipNote Then
                 .改運送(0, txtShipMethod.Text, 0, nudShipCharge.Value / 100, txtShipNote.Text, EagleClass.ePOP.ALL)
             End If
             ' THROW_EX makes a failed write throw. The catch keeps the form open with bDataChanged
