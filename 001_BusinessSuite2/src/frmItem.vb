@@ -480,6 +480,7 @@ Public Class frmItem
                         ' expected on the last row.
                         If .VisibleRowCount > 0 Then .CurrentRowIndex = .RowCount - 1   'Show the last row
                     End With
+                    bCellChange = False
                     batReset()
                     sbrDataGuard()
                     sbrVariable()
@@ -647,7 +648,9 @@ Public Class frmItem
         ' The photo counts as changed only when a file was actually chosen.
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Load the image from the file into the PictureBox.
-            _PictureBox.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim OldImage As Image = _PictureBox.Image
+            _PictureBox.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If OldImage IsNot Nothing Then OldImage.Dispose()
 
             bDataChanged = True
         End If
@@ -662,7 +665,7 @@ Public Class frmItem
         Dim MStream As New MemoryStream
         _PictureBox.Image.Save(MStream, _PictureBox.Image.RawFormat)
 
-        Return MStream.GetBuffer
+        Return MStream.ToArray
     End Function
 
     ''' <summary>
