@@ -72,7 +72,7 @@ Public Class frmLicenseAgreement
         mbrOkCancel = MsgBox("Export to " & mdiBusinessSuite2.DOCUMENT_DIRECTORY & "License Agreement.txt", MsgBoxStyle.OkCancel, "Export to text file")
 
         If mbrOkCancel = MsgBoxResult.Ok Then
-            Dim objStreamWriter As StreamWriter
+            Dim objStreamWriter As StreamWriter = Nothing
 
             Try
                 objStreamWriter = File.CreateText(mdiBusinessSuite2.DOCUMENT_DIRECTORY & "License Agreement.txt")
@@ -88,6 +88,10 @@ Public Class frmLicenseAgreement
                 objStreamWriter.Close()
             Catch ex As Exception
                 MsgBox(ex.Message & vbCrLf & "Export Failed")
+            Finally
+                If objStreamWriter IsNot Nothing Then
+                    objStreamWriter.Close()
+                End If
             End Try
         End If
     End Sub
