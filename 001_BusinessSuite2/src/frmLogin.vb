@@ -149,21 +149,21 @@ Public Class frmLogin
         If chkLocalAdminLogin.Checked Or chkExclusiveLogin.Checked Then
 
             With txtComputer
-                sLastComputerName = .Text
+                If Not txtUserName.ReadOnly Then sLastComputerName = .Text
                 .Text = System.Windows.Forms.SystemInformation.ComputerName
                 .BackColor = SystemColors.Control
                 .ReadOnly = True
             End With
 
             With txtUserName
-                sLastUserID = .Text
+                If Not .ReadOnly Then sLastUserID = .Text
                 .ResetText()
                 .BackColor = SystemColors.Control
                 .ReadOnly = True
             End With
 
             With txtPassword
-                sLastPassword = .Text
+                If Not .ReadOnly Then sLastPassword = .Text
                 .ResetText()
                 .BackColor = SystemColors.Control
                 .ReadOnly = True
