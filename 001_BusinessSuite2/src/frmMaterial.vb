@@ -805,7 +805,7 @@ Public Class frmMaterial
         End With
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             ' Marks the form as changed only when a file was actually chosen.
-            _PictureBox.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Call sbrPutImageToPictureBox(_PictureBox, System.IO.File.ReadAllBytes(OpenFileDialog1.FileName))
             bDataChanged = True
         End If
     End Sub
@@ -818,7 +818,7 @@ Public Class frmMaterial
         Dim MemoryStream As New System.IO.MemoryStream
         ' The image is saved in its own raw format, so a loaded JPEG is stored as JPEG.
         _PictureBox.Image.Save(MemoryStream, _PictureBox.Image.RawFormat)
-        Return MemoryStream.GetBuffer
+        Return MemoryStream.ToArray
     End Function
 
     Private Sub sbrPutImageToPictureBox(ByVal _PictureBox As PictureBox, ByVal _Image As Byte())
@@ -832,7 +832,9 @@ Public Class frmMaterial
         Dim MemoryStream As New System.IO.MemoryStream(_Image)
         ' The stream is left open on purpose. An image built with Image.FromStream needs its
         ' stream for as long as the image is used.
+        Dim OldImage As Image = _PictureBox.Image
         _PictureBox.Image = Image.FromStream(MemoryStream)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 
     Private Sub sbrImportMaterial(ByVal iImportFromOrgID As Integer)
