@@ -95,6 +95,7 @@ Partial Public Class frmMaterialBuy
                     numBuyCost.Text = Format(.rdToAmount, FORMAT_UNIT_COST)
                 End If
             End With
+            frmShowConvert.Dispose()
         End If
     End Sub
 
@@ -119,6 +120,7 @@ Partial Public Class frmMaterialBuy
                     numBuyFee.Text = Format(.rdToAmount, FORMAT_CURRENCY)
                 End If
             End With
+            frmShowConvert.Dispose()
         End If
     End Sub
 #End Region
@@ -226,7 +228,7 @@ Partial Public Class frmMaterialBuy
         ' changed. Without it, the edit does.
         If bNotInitialize And Not bReset And Not bReadInstruction Then
             If bFinanceToolLic Then
-                bInstructionChanged = False
+                ' The flag keeps whatever earlier edits have set.
             Else
                 bInstructionChanged = True
             End If
@@ -264,6 +266,7 @@ Partial Public Class frmMaterialBuy
                 End If
             End If
         End With
+        frmShowLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -323,6 +326,7 @@ Partial Public Class frmMaterialBuy
             End If
             .ShowDialog()
         End With
+        frmShowHelp.Dispose()
     End Sub
 #End Region
 
@@ -529,7 +533,7 @@ Partial Public Class frmMaterialBuy
                     ' 0.075.
                     .新材料購買指示(fcbSupplier.SelectedValue, iSupplierCurID, fcbShipMethod.SelectedValue, fcbPaymentMode.SelectedValue, EMPLOYEE_ID, ORGANIZATION_ID, sBuyFrom, sBuyNo, dteBuyDate.Value.Date, nudBuyTax.Value / 100, nudBuyGST.Value / 100, CType(numBuySurcharge.Text, Decimal), nudBuyDiscount.Value / 100, iReceptionOrgID, fcbReceptionAttention.SelectedValue, sReceptionAttention, txtReceivedBy.Text, txtReceptionAddress.Text, txtPaymentNo.Text, txtBuyRemark.Text, chkSupplierQuote.Checked, EagleClass.ePOP.NONE)
                 Loop While .pbExist = True And iSecondAdd <> 300
-                If iSecondAdd = 300 Then
+                If .pbExist = True Then
                     MsgBox(.譯句子("Error when attempt to create Supplier Sale No"))
                 End If
             Else
