@@ -201,6 +201,7 @@ Partial Public Class frmMaterialBuy
                     ' Cleared first so the cost grid is reloaded only after a successful stock
                     ' call below.
                     bStockChanged = False
+                    Dim bStockRefused As Boolean = False
                     ' When bShipToStock is False nothing is taken back out of stock, so no stock
                     ' check is made.
                     If Not bShipToStock Then
@@ -229,6 +230,7 @@ Partial Public Class frmMaterialBuy
                                 End If
                             Else
                                 MsgBox(.譯句子("Insufficient Stock or the bought Material had stocked out."), MsgBoxStyle.OkOnly, .譯句子("Correct Material Buying"))
+                                bStockRefused = True
                             End If
                         Else
                             ' Taking the line out of stock removes the grid quantity, so that much
@@ -245,10 +247,11 @@ Partial Public Class frmMaterialBuy
                                 End If
                             Else
                                 MsgBox(.譯句子("Insufficient Stock or the bought Material had stocked out."), MsgBoxStyle.OkOnly, .譯句子("Correct Material Buying"))
+                                bStockRefused = True
                             End If
                         End If
                     End If
-                    If .pbSuccess Then
+                    If .pbSuccess And Not bStockRefused Then
                         batCalculateTotal_CorrectBuyInstAmount_PaymentDone()
                         If bStockChanged Then
                             batReload_grdMaterialCostBySupplierQuoteAsAt()
