@@ -251,7 +251,7 @@ Partial Public Class frmMaterialBuy
                     ' existing line. The same material at another price stays a separate line.
                     If iMaterialID = CInt(rwMaterialBuy("MaterialID")) And CDec(numBuyCost.Text) = CDec(rwMaterialBuy("BuyCost")) _
                         And CDec(numBuyFee.Text) = CDec(rwMaterialBuy("BuyFee")) _
-                        And nudBuyCharge.Value = CDec(rwMaterialBuy("BuyCharge")) Then
+                        And nudBuyCharge.Value = CDec(rwMaterialBuy("BuyCharge")) * 100 Then
                         bMaterialInBuy = True
                         iBuyID = CInt(rwMaterialBuy("BuyID"))
                         dBuyQuantity = CDec(rwMaterialBuy("BuyQuantity"))
