@@ -321,6 +321,13 @@ Public Class frmMaterialBuyList
 
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+
+    End Sub
+
 
     '----------------------------------------------------------------------------------------
     ' Procedure 	: Form Event
@@ -559,6 +566,7 @@ Public Class frmMaterialBuyList
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
         End With
+        frmChange.Dispose()
 
     End Sub
 
@@ -583,6 +591,7 @@ Public Class frmMaterialBuyList
 
             .ShowDialog()
         End With
+        frmHelp.Dispose()
 
     End Sub
 
@@ -625,6 +634,8 @@ Public Class frmMaterialBuyList
                     Else
                         ' A new document replaces the shared one here. The Load branch instead
                         ' reloads into the existing rptTargetReport instance.
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialBuyByCategory
                         '取報告讀取資料
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
@@ -668,6 +679,8 @@ Public Class frmMaterialBuyList
                                            & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) _
                                            & "lsMaterialBuyBySupplier.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialBuyBySupplier
                         '取報告讀取資料
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
@@ -706,6 +719,8 @@ Public Class frmMaterialBuyList
                                            & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) _
                                            & "lsMaterialBuyByEmployee.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialBuyByEmployee
                         '取報告讀取資料
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
@@ -744,6 +759,8 @@ Public Class frmMaterialBuyList
                                            & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) _
                                            & "lsMaterialBuySummary.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialBuySummary
                         '取報告讀取資料
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
