@@ -372,6 +372,7 @@ Public Class frmMaterialBuyQuery
                     Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -387,6 +388,7 @@ Public Class frmMaterialBuyQuery
             Dim clW As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -493,6 +495,7 @@ Public Class frmMaterialBuyQuery
         Me.dteDateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
 
         Call batReloadView_fcbSupplierWithBuyByPaidField()
+        Call batView_fcbBuyNo_BySupplier()
         Call batReloadView_grdMaterialBuyByPeriodSupplierMaterialID()
 
         bReset = False
