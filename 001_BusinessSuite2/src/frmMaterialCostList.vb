@@ -171,6 +171,11 @@ Public Class frmMaterialCostList
         MDI.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' On resize the form is held at a minimum of 1016 by 656. This is taller than the designer
         ' MinimumSize of 1024 by 527.
@@ -298,6 +303,8 @@ Public Class frmMaterialCostList
                     Else
                         ' A new built-in report instance replaces the current document on each
                         ' preview that finds no report file.
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialCostByCategory
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
