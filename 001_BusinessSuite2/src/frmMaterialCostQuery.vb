@@ -410,6 +410,7 @@ Public Class frmMaterialCostQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -423,6 +424,7 @@ Public Class frmMaterialCostQuery
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
