@@ -190,6 +190,7 @@ Public Class frmMaterialList
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
         End With
+        frmChangeLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -217,6 +218,7 @@ Public Class frmMaterialList
                     If IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialDetail.rpt") = True Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialDetail.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialDetail
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
@@ -240,6 +242,7 @@ Public Class frmMaterialList
                     If IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialPhoto.rpt") = True Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialPhoto.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialPhoto
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
