@@ -243,6 +243,7 @@ Public Class frmMaterialQuery
                 End If
             End If
         End With
+        frmRenameLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -255,6 +256,7 @@ Public Class frmMaterialQuery
             Dim c As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
         End With
+        frmHelp.Dispose()
     End Sub
 
 #End Region
@@ -344,7 +346,9 @@ Public Class frmMaterialQuery
         ' The stream is not closed: GDI+ reads from it for as long as the image lives.
         MS = New MemoryStream(_Image)
 
+        Dim oldImage As System.Drawing.Image = _PictureBox.Image
         _PictureBox.Image = System.Drawing.Image.FromStream(MS)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
     End Sub
 
