@@ -462,7 +462,11 @@ Public Class frmMaterialQuote
                     MsgBoxStyle.OkOnly, clsEagle.譯句子("Invalid Effective Date"))
                 ' The picker is set with bReset off, so this value goes back through this handler
                 ' and is validated like a user change.
-                dteQuoteWETill.Value = DateAdd(DateInterval.Day, nudQuoteValid.Value - 1, dteQuoteDate.Value).Date
+                If nudQuoteValid.Value = 0 Then
+                    dteQuoteWETill.Value = #12/31/2078#
+                Else
+                    dteQuoteWETill.Value = DateAdd(DateInterval.Day, nudQuoteValid.Value - 1, dteQuoteDate.Value).Date
+                End If
             End If
             Call sbrDataGuard()
             Call sbrVariable()
@@ -547,6 +551,7 @@ Public Class frmMaterialQuote
                     numCost.Text = Format(.rdToAmount, mdiBusinessSuite2.FORMAT_UNIT_COST)
                 End If
             End With
+            frmConvertCurrency.Dispose()
         End If
     End Sub
 
@@ -573,6 +578,7 @@ Public Class frmMaterialQuote
                     numMaterialFee.Text = Format(.rdToAmount, mdiBusinessSuite2.FORMAT_CURRENCY)
                 End If
             End With
+            frmConvertCurrency.Dispose()
         End If
     End Sub
 
@@ -1171,6 +1177,7 @@ Public Class frmMaterialQuote
                 Call sbrVariable()
             End If
         End With
+        frmIdentitySelecter.Dispose()
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
@@ -1194,6 +1201,7 @@ Public Class frmMaterialQuote
             ' box starts from clsEagle.算平均成本 as of the quote date.
             If Not bMaterialInQuote Then
                 numCost.Text = Format(clsEagle.算平均成本(iMaterialID, iCurrencyID, mdiBusinessSuite2.ORGANIZATION_ID, dteQuoteDate.Value.Date), mdiBusinessSuite2.FORMAT_UNIT_COST)
+                dGSTedCost = CDec(numCost.Text) * (1 + (nudQuoteGST.Value / 100))
             End If
             pnlMaterialNameNo.Text = clsEagle.譯縮寫("Selected Material : ") & .psItemNameNo
             pnlUnit.Text = clsEagle.譯縮寫("Unit : ") & .psUnitSign
