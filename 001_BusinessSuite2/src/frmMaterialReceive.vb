@@ -1035,7 +1035,7 @@ Public Class frmMaterialReceive
                 Else
                     Me.chkShipToStock.Enabled = True
                     If Not Me.bPurchaseInReceive Then
-                        Me.chkShipToStock.Checked = mdiBusinessSuite2.SHIP_FROM_STOCK
+                        Me.chkShipToStock.Checked = mdiBusinessSuite2.SHIP_TO_STOCK
                     End If
                 End If
             End If
