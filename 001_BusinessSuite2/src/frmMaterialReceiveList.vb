@@ -409,6 +409,7 @@ Public Class frmMaterialReceiveList
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
         End With
+        myForm.Dispose()
     End Sub
 
     'SUBROUTINE FOR SHOW HELP.
@@ -423,6 +424,7 @@ Public Class frmMaterialReceiveList
             End With
             .ShowDialog()
         End With
+        myForm.Dispose()
     End Sub
 
     'SUBROUTINE FOR PREVIEW.
@@ -441,6 +443,7 @@ Public Class frmMaterialReceiveList
                     If File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsMaterialReceiveBySupplier.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsMaterialReceiveBySupplier.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialReceiveBySupplier
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
 
@@ -462,6 +465,7 @@ Public Class frmMaterialReceiveList
                     If File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsMaterialReceiveByMaterial.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsMaterialReceiveByMaterial.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialReceiveByMaterial
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
 
