@@ -429,6 +429,8 @@ Public Class frmMaterialStockList
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialStockValue.rpt")
                     Else
 
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialStockValue
 
                         '20060810: Report Object
