@@ -417,6 +417,7 @@ Public Class frmMaterialWarehouse
                 End If
 
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -437,6 +438,7 @@ Public Class frmMaterialWarehouse
                 End If
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -557,7 +559,7 @@ Public Class frmMaterialWarehouse
                 ' may not exceed current stock. An Out-only entry has In 0 and passes whenever
                 ' stock is not negative.
                 If mdiBusinessSuite2.ALLOW_NEGATIVE_MATERIAL_STOCK Or grdWarehouse.pdMaterialIn <= .算材料庫存(iMaterialID) Then
-                    mbrOkCancel = MsgBox(.譯句子("Warehouse Date ") & grdWarehouse.pyWarehouseDate & .譯句子("with Reference No. '") & txtWarehouseReference.Text & .譯句子("' will be Deleted permanently!"), MsgBoxStyle.OkCancel, .譯句子("Delete Material Warehouse"))
+                    mbrOkCancel = MsgBox(.譯句子("Warehouse Date ") & grdWarehouse.pyWarehouseDate & .譯句子("with Reference No. '") & grdWarehouse.psWarehouseReference & .譯句子("' will be Deleted permanently!"), MsgBoxStyle.OkCancel, .譯句子("Delete Material Warehouse"))
                     If mbrOkCancel = MsgBoxResult.Ok Then
                         .刪材料倉庫(iWarehouseID, EagleClass.ePOP.ALL)
                         If .pbSuccess Then
@@ -613,6 +615,7 @@ Public Class frmMaterialWarehouse
             grdMaterial.Focus()
 
         End If
+        frmBasicItem.Dispose()
 
     End Sub
 
