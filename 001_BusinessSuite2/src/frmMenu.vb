@@ -189,6 +189,7 @@ Public Class frmMenu
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -201,6 +202,7 @@ Public Class frmMenu
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -236,6 +238,7 @@ Public Class frmMenu
             If Not dsModified Is Nothing Then
                 For Each rwMf In dsModified.Tables("dtForm").Rows
                     clsEagle.改表格_菜單(rwMf.Item("FormID"), rwMf.Item("MenuText"), EagleClass.ePOP.ALL)
+                    If Not clsEagle.pbSuccess Then Exit Sub
                 Next
             End If
             With grdForm
