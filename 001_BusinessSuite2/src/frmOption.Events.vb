@@ -125,9 +125,11 @@ Partial Public Class frmOption
         Else
             mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
         End If
-        ' Runs on every close attempt, including one the user cancels at the prompt, so the period
-        ' in use follows the box even when the window stays open.
-        mdiBusinessSuite2.DATA_PERIOD = pcbPeriod.Text
+        ' Runs only when no unsaved changes remain, so a discarded or kept-open edit leaves the
+        ' period in use as it was.
+        If bDataChanged = False Then
+            mdiBusinessSuite2.DATA_PERIOD = pcbPeriod.Text
+        End If
     End Sub
 #End Region
 #End Region
@@ -545,9 +547,10 @@ Partial Public Class frmOption
 
         Catch ex As Exception
             MsgBox(clsEagle.譯句子("Error during update Option.") & vbCrLf & ex.Message)
+            Exit Sub
         End Try
-        ' Reached whether or not the loop raised, so after an error message the window still
-        ' closes without the unsaved-changes prompt.
+        ' Reached only when the loop completed, so after an error message the window stays open
+        ' with its changes still marked.
         bDataChanged = False
         mdiBusinessSuite2.DATA_PERIOD = pcbPeriod.Text
         mdiBusinessSuite2.SHOW_TOOL_TIP = chkShowToolTip.Checked
