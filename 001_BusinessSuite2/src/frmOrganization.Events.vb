@@ -289,6 +289,7 @@ Partial Public Class frmOrganization
                         ' Runs the full reset of btnNext_Click, which sets iOrganizationID back to
                         ' -1.
                         btnNext.PerformClick()
+                        Exit Sub
                     End If
                 End If
             End With
@@ -532,6 +533,7 @@ Partial Public Class frmOrganization
                 End If
             End If
         End With
+        frmChangeLabel.Dispose()
 
     End Sub
 
@@ -575,6 +577,7 @@ Partial Public Class frmOrganization
 
             .ShowDialog()
         End With
+        frmHelp.Dispose()
 
 
     End Sub
