@@ -157,7 +157,9 @@ Partial Public Class frmOrganization
         End With
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             ' Image.FromFile keeps the file locked for as long as this image is alive.
+            Dim gOldImage As Image = _PictureBox.Image
             _PictureBox.Image = Image.FromFile(OpenFileDialog1.FileName)
+            If gOldImage IsNot Nothing Then gOldImage.Dispose()
             bDataChanged = True
         End If
     End Sub
@@ -172,7 +174,7 @@ Partial Public Class frmOrganization
             iMemory = New System.IO.MemoryStream
             ' Saving in RawFormat keeps the loaded file's own encoding.
             _PictureBox.Image.Save(iMemory, _PictureBox.Image.RawFormat)
-            Return iMemory.GetBuffer
+            Return iMemory.ToArray
         End If
     End Function
 
@@ -189,7 +191,9 @@ Partial Public Class frmOrganization
         ' The stream is left open because GDI+ needs it for the lifetime of an image made with
         ' Image.FromStream.
         iMemory = New System.IO.MemoryStream(_Image)
+        Dim gOldImage As Image = _PictureBox.Image
         _PictureBox.Image = Image.FromStream(iMemory)
+        If gOldImage IsNot Nothing Then gOldImage.Dispose()
     End Sub
 
     Private Sub sbrImageResize()
