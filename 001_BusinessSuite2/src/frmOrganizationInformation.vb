@@ -713,8 +713,10 @@ Public Class frmOrganizationInformation
         End With
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Image.FromFile keeps the chosen file open while the image is in use.
-            _PictureBox.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            ' The chosen file is read into memory, so it is not kept open while the image is in use.
+            Dim oldImage As System.Drawing.Image = _PictureBox.Image
+            _PictureBox.Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If Not oldImage Is Nothing Then oldImage.Dispose()
             bDataChanged = True
         End If
     End Sub
