@@ -230,6 +230,7 @@ Public Class frmOrganizationList
             mlstList = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -248,6 +249,8 @@ Public Class frmOrganizationList
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsOrganizationDetail.rpt")
 
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsOrganizationDetail
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
@@ -269,6 +272,8 @@ Public Class frmOrganizationList
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsOrganizationLabel.rpt")
 
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsOrganizationLabel
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
