@@ -138,6 +138,10 @@ Public Class frmPersonList
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' These floors are applied on every resize, in addition to the designer's MinimumSize.
         If Me.Width < 1016 Then
@@ -206,6 +210,7 @@ Public Class frmPersonList
                         ' below.
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsPersonDetail.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsPersonDetail
                         'Report Textbox Label
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
@@ -230,6 +235,7 @@ Public Class frmPersonList
                     If IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsPersonLabel.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsPersonLabel.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsPersonLabel
                         'Report Textbox Label
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
