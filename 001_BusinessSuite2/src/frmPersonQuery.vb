@@ -171,6 +171,7 @@ Public Class frmPersonQuery
         If bNotInitialize And bRadioBoxCheckStatus Then
             If CType(sender, Object).GetType Is GetType(RadioButton) Then sGroup = CType(sender, RadioButton).Name
             batLoad_grdPersonByDiscon_Organization()
+            batView_grdPersonByCountryName()
             sbrToText_PersonGrid()
             sbrVariable()
         End If
