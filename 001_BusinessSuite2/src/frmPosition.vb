@@ -8,6 +8,7 @@ Public Class frmPosition
     Private iPositionID As Integer
     Private sSupportName As String
     Private bOldPosition As Boolean
+    Private yTillBeforeOld As Date
     Private bNotInitialize, bCellChange, bReset, bToTextSub, bDataChanged, bErrorCaught As Boolean
     Private mbrOkCancel, mbrYesNo As MsgBoxResult
     Private ctlForm, ctlContainer As Control
@@ -182,12 +183,12 @@ Public Class frmPosition
             If chkOldPosition.Checked Then
                 ' 12/31/2078 is the open-ended Till value used throughout the form. Marking a
                 ' position as old closes it at Today only while it is still open. Unchecking
-                ' restores the Till from the selected grid row.
+                ' restores the Till the entry held before.
                 If dtePositionWETill.Value = #12/31/2078# Then   '   Checking is had passed
                     dtePositionWETill.Value = Today
                 End If
             Else
-                dtePositionWETill.Value = grdPosition.pyPositionWETill
+                dtePositionWETill.Value = yTillBeforeOld
             End If
         End If
     End Sub
@@ -213,6 +214,7 @@ Public Class frmPosition
             If Me.dtePositionWEFrom.Value.Date > Me.dtePositionWETill.Value.Date Then
                 Me.dtePositionWETill.MinDate = dtePositionWEFrom.Value.Date
                 Me.dtePositionWETill.Value = #12/31/2078#
+                yTillBeforeOld = #12/31/2078#
             End If
 
             bDataChanged = True
@@ -238,6 +240,7 @@ Public Class frmPosition
                 End If
             End If
         End With
+        frmThisFormLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -262,6 +265,7 @@ Public Class frmPosition
             End If
             .ShowDialog()
         End With
+        frmThisFormHelp.Dispose()
     End Sub
 #End Region
 
@@ -303,6 +307,7 @@ Public Class frmPosition
         With dtePositionWETill
             .MinDate = dtePositionWEFrom.Value.Date
             .Value = #12/31/2078#
+            yTillBeforeOld = .Value
         End With
         Me.fcbDepartmentName.SelectedValue = 0
         Me.fcbTitleName.SelectedValue = 0
@@ -456,6 +461,7 @@ Public Class frmPosition
                 .SelectedValue = iLastDepartmentID
             End With
         End If
+        frmEdit.Dispose()
     End Sub
 
     Private Sub btnEditTitleName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditTitleName.Click
@@ -475,6 +481,7 @@ Public Class frmPosition
                 .SelectedValue = iLastTitleID
             End With
         End If
+        frmEdit.Dispose()
     End Sub
 #End Region
 
@@ -504,6 +511,7 @@ Public Class frmPosition
             ' is bounded by the row being shown rather than by the previous one.
             dtePositionWETill.MinDate = dtePositionWEFrom.Value.Date
             dtePositionWETill.Value = grdPosition.pyPositionWETill
+            yTillBeforeOld = grdPosition.pyPositionWETill
         End With
 
         bDataChanged = False
