@@ -598,7 +598,7 @@ Public Class frmProduct
         Me.batSupportAdd()
         With Me.clsEagle
             If Not Me.bErrorCaught Then
-               .改項目(EagleClass.eUpdate.Main, Me.iItemID, Me.fcbUnitSign.SelectedValue, Me.fcbCategoryName.SelectedValue, Me.txtItemCode.Text, Me.dcbProductName.Text, Me.dcbProductNo.Text, Me.chkIntangibleItem.Checked, Me.codItemBarCode.Text, Me.txtItemFeature.Text, Me.txtItemSpecification.Text, "", Me.fxReadPictureBoxToImage(Me.picItemPhoto), Me.chkDisconProduct.Checked, EagleClass.ePOP.ALL)
+               .改項目(EagleClass.eUpdate.Main, Me.iItemID, Me.fcbUnitSign.SelectedValue, Me.fcbCategoryName.SelectedValue, Me.txtItemCode.Text, Me.dcbProductName.Text, Me.dcbProductNo.Text, Me.chkIntangibleItem.Checked, Me.codItemBarCode.Text, Me.txtItemFeature.Text, Me.txtItemSpecification.Text, Me.tItemNote, Me.fxReadPictureBoxToImage(Me.picItemPhoto), Me.chkDisconProduct.Checked, EagleClass.ePOP.ALL)
                If clsEagle.pbSuccess Then
                   .改產品(iProductID, Me.iItemID, mdiBusinessSuite2.ORGANIZATION_ID, Convert.ToInt32(Me.nudProduceTime.Value), Me.txtProductNote.Text, Me.chkDisconProduct.Checked, EagleClass.ePOP.ALL)
                   If clsEagle.pbSuccess Then
@@ -844,7 +844,9 @@ Public Class frmProduct
             .FilterIndex = 1
         End With
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            _PictureBox.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim imgOld As Image = _PictureBox.Image
+            _PictureBox.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If Not imgOld Is Nothing Then imgOld.Dispose()
             Me.bDataChanged = True
         End If
     End Sub 'sbrOpenImageToPictureBox
@@ -858,7 +860,7 @@ Public Class frmProduct
         If _PictureBox.Image Is Nothing Then Return Me.gBlankImage         'use blank image as image
         Dim mstReadPictureBoxToImage As New MemoryStream()                                              'Code_Required
         _PictureBox.Image.Save(mstReadPictureBoxToImage, _PictureBox.Image.RawFormat)                   'Code_Required
-        Return mstReadPictureBoxToImage.GetBuffer()                                                     'Code_Required
+        Return mstReadPictureBoxToImage.ToArray()                                                       'Code_Required
     End Function
     ''' <summary>
     ''' Null or zero-length bytes fall back to gBlankImage. Image.FromStream needs its stream to
