@@ -272,7 +272,7 @@ Public Class frmProductContent
                     .CaptionText = clsEagle.譯句子("Average Product Cost: ") & sLocalSymbol & Format(clsEagle.算今日產品成本(iProductID, mdiBusinessSuite2.CURRENCY_ID, mdiBusinessSuite2.ORGANIZATION_ID), mdiBusinessSuite2.FORMAT_CURRENCY)
                 End With
                 batReload_grdProductContentByProduct()
-                sbrToText_ProductContentGrid()
+                If grdProductContent.VisibleRowCount > 0 Then sbrToText_ProductContentGrid()
 
                 sbrDataGuard()
                 sbrVariable()
@@ -420,7 +420,10 @@ Public Class frmProductContent
                 .刪產品成分(iProductContentID, EagleClass.ePOP.ALL)
                 ' The caption refresh, the reset of the change flag and the button update below
                 ' run whether or not the delete succeeded.
-                If .pbSuccess Then batReload_grdProductContentByProduct()
+                If .pbSuccess Then
+                    batReload_grdProductContentByProduct()
+                    sbrReadDataSet_ProductContentGrid()
+                End If
                 grdProduct.CaptionText = .譯句子("Average Product Cost: ") & sLocalSymbol & Format(.算今日產品成本(iProductID, mdiBusinessSuite2.CURRENCY_ID, mdiBusinessSuite2.ORGANIZATION_ID), mdiBusinessSuite2.FORMAT_CURRENCY)
                 bDataChanged = False
 
