@@ -366,7 +366,11 @@ Public Class frmProductContentQuery
 
             With grdProductContent
                 .ShowColumn = ProductContentGrid.eGridStyle.ProductContent_Auto
-                .FindByProductID = iProductID
+                If iProductID > 0 Then
+                    .FindByProductID = iProductID
+                Else
+                    .FindByProductID = -1
+                End If
                 .FindByMaterialID = 0
                 .LoadProductContent()
             End With
@@ -397,7 +401,11 @@ Public Class frmProductContentQuery
             With grdProductContent
                 .ShowColumn = ProductContentGrid.eGridStyle.ProductWithMaterial_Auto
                 .FindByProductID = 0
-                .FindByMaterialID = iMaterialID
+                If iMaterialID > 0 Then
+                    .FindByMaterialID = iMaterialID
+                Else
+                    .FindByMaterialID = -1
+                End If
                 .LoadProductContent()
             End With
 
