@@ -154,7 +154,7 @@ Public Class frmProductList
     End Sub
 
     Private Sub cmnChangeLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnChangeLabel.Click
-        Dim frmChangeLabel As New frmChangeLabel
+        Using frmChangeLabel As New frmChangeLabel
         With frmChangeLabel
             .rfrmScannedForm = Me
             .ShowDialog()
@@ -163,10 +163,11 @@ Public Class frmProductList
             clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
             clsEagle.Translate = TRANSLATE_DATASET
         End With
+        End Using
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
-        Dim frmNewForm As New frmHelp
+        Using frmNewForm As New frmHelp
         With frmNewForm
             clsEagle.讀幫助(Me.Name, Me.Name)   ' Read from database
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
@@ -174,6 +175,7 @@ Public Class frmProductList
             Dim hhFS As ListBox.ObjectCollection = (.lstStatus.Items) : hhFS = Nothing
             .ShowDialog()
         End With
+        End Using
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
@@ -186,6 +188,8 @@ Public Class frmProductList
                     If System.IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) & "lsProductDetail.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) & "lsProductDetail.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductDetail
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
                         htReportObjectTranslate = clsMDI.換所有報告物件字型(htReportObjectTranslate, rptTargetReport, FONT_REPORT)
@@ -204,6 +208,8 @@ Public Class frmProductList
                     If System.IO.File.Exists(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) & "lsProductPhoto.rpt") Then
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) & "lsProductPhoto.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductPhoto
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
                         htReportObjectTranslate = clsMDI.換所有報告物件字型(htReportObjectTranslate, rptTargetReport, FONT_REPORT)
