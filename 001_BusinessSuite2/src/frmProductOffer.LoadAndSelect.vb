@@ -424,7 +424,7 @@ Partial Public Class frmProductOffer
 
     Private Sub fcbOfferNo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbOfferNo.SelectedIndexChanged
         'Reset By Program - Start
-        If fcbCustomer.NotSystemChange And bNotInitialize And Not bReset Then
+        If fcbOfferNo.NotSystemChange And bNotInitialize And Not bReset Then
 
             With clsEagle
                 If Not fcbOfferNo.SelectedValue Is Nothing Then
