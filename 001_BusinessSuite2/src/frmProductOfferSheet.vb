@@ -213,6 +213,8 @@ Public Class frmProductOfferSheet
     Private Sub Form_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Removes this form's name from the open-forms list.
         FORM_OPEN_ARRAYLIST.Remove(Me.Name)
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
     End Sub
 
     Private Sub fcbCustomerName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbCustomerWithOffer.SelectedIndexChanged
@@ -362,7 +364,7 @@ Public Class frmProductOfferSheet
         rbPrinted = False
         ' The report is rebuilt before output, so it reflects the current options even if Preview
         ' was never pressed.
-        If CInt(fcbOfferNo.SelectedValue) > 0 Then
+        If CInt(fcbOfferNo.SelectedValue) > 0 And rbStandardPrice = False Then
             sbrPreviewOffer()
         Else
             sbrPreviewStandardPrice()
@@ -392,6 +394,7 @@ Public Class frmProductOfferSheet
             End With
             rbPrinted = True
         Catch excError As Exception
+            btnPrint.Enabled = True
             MsgBox(excError.Message)
         End Try
         sbrVariable()
@@ -414,6 +417,8 @@ Public Class frmProductOfferSheet
                 rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "shProductOffer.rpt")
                 htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, ORGANIZATION_ID, rptTargetReport)
             Else
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New shProductOffer
 
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
