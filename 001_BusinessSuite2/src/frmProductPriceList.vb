@@ -266,6 +266,7 @@ Public Class frmProductPriceList
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -278,6 +279,7 @@ Public Class frmProductPriceList
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -292,6 +294,8 @@ Public Class frmProductPriceList
                     If System.IO.File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductPriceByCategory.rpt") = True Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductPriceByCategory.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductPriceByCategory
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         aphReportObjectSetting = clsMDI.換所有報告物件字型(aphReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
@@ -315,6 +319,8 @@ Public Class frmProductPriceList
                     If System.IO.File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductPriceByCustomer.rpt") = True Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductPriceByCustomer.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductPriceByCustomer
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         aphReportObjectSetting = clsMDI.換所有報告物件字型(aphReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
