@@ -237,6 +237,7 @@ Public Class frmProductQuery
 
             End If
         End With
+        ofrmChangeLabel.Dispose()
 
     End Sub
 
@@ -250,6 +251,7 @@ Public Class frmProductQuery
             End With
             .ShowDialog()
         End With
+        ffrmHelp.Dispose()
     End Sub
 
     ''' <summary>
@@ -342,7 +344,11 @@ Public Class frmProductQuery
 
         pmemoryMemoryStream = New System.IO.MemoryStream(_Image)
 
+        Dim pimgOldImage As Image = _PictureBox.Image
+
         _PictureBox.Image = Image.FromStream(pmemoryMemoryStream)
+
+        If Not pimgOldImage Is Nothing Then pimgOldImage.Dispose()
 
     End Sub
 
