@@ -148,7 +148,7 @@ Partial Public Class frmProductSale
             '
             sbrCalculateExtendedDiscountSum()
             '
-            If sender.ToString = "nudSaleDiscount" Or sender.ToString = "nudSaleTax" Or sender.ToString = "nudSaleGST" Then
+            If sender Is nudSaleDiscount Or sender Is nudSaleTax Or sender Is nudSaleGST Then
                 bInstructionChanged = True
             Else
                 ' Line edits count only once the instruction has been saved (iSaleInstID above 0).
@@ -394,7 +394,7 @@ Partial Public Class frmProductSale
             ' With the finance tool licence, received edits do not flag the instruction as
             ' changed.
             If bFinanceToolLic Then
-                bInstructionChanged = False
+                ' The flag keeps any earlier instruction edit.
             Else
                 bInstructionChanged = True
             End If
