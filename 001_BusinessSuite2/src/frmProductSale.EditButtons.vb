@@ -392,7 +392,8 @@ Partial Public Class frmProductSale
                 Or Not chkShipFromStock.Checked Then
                     bStockChanged = False
                     dProductStock = .算產品存貨(iProductID)
-                    ' Only the increase is checked against stock. For example, stored quantity 5
+                    ' For an item already shipped from stock, only the increase is checked against
+                    ' stock. For example, stored quantity 5
                     ' and new quantity 8 give 3. A decrease gives a negative number, which always
                     ' passes the stock test.
                     dQuantityOut = CDec(numSaleQuantity.Text) - dSaleQuantity
@@ -408,7 +409,7 @@ Partial Public Class frmProductSale
                                         numSaleFee.Text, nudSaleCharge.Value / 100,
                                         txtSaleNote.Text, chkShipFromStock.Checked, EagleClass.ePOP.All)
                         Else
-                            If mdiBusinessSuite2.ALLOW_NEGATIVE_PRODUCT_STOCK Or dQuantityOut <= dProductStock Then
+                            If mdiBusinessSuite2.ALLOW_NEGATIVE_PRODUCT_STOCK Or CDec(numSaleQuantity.Text) <= dProductStock Then
                                 .改產品銷售(iSaleID, numSaleQuantity.Text, numSalePrice.Text,
                                             numSaleFee.Text, nudSaleCharge.Value / 100,
                                             txtSaleNote.Text, chkShipFromStock.Checked, EagleClass.ePOP.All)
