@@ -493,7 +493,7 @@ Partial Public Class frmProductSale
                     If iProductID = CInt(rwProductSale("ProductID")) And _
                             CDec(numSalePrice.Text) = CDec(rwProductSale("SalePrice")) And _
                             CDec(numSaleFee.Text) = CDec(rwProductSale("SaleFee")) And _
-                            nudSaleCharge.Value = CDec(rwProductSale("SaleCharge")) Then
+                            nudSaleCharge.Value = CDec(rwProductSale("SaleCharge")) * 100 Then
                         bProductInSale = True
                         iSaleID = rwProductSale("SaleID")
                         dSaleQuantity = rwProductSale("SaleQuantity")
