@@ -83,8 +83,8 @@ Partial Public Class frmProductSale
                             ' is non-zero and at most 5% of the amount. For example, with 1000 due
                             ' and 960 received, 40/1000 = 0.04 shows it, while 940 received gives
                             ' 0.06 and hides it. An overpayment such as 1010 received gives -0.01,
-                            ' which also shows it.
-                            If mdiBusinessSuite2.CURRENCY_ID <> iCustomerCurID And CType(numSaleInstAmount.Text, Decimal) - CType(numSaleInstReceived.Text, Decimal) <> 0 And ((CType(numSaleInstAmount.Text, Decimal) - CType(numSaleInstReceived.Text, Decimal)) / CType(numSaleInstAmount.Text, Decimal)) <= 0.05 Then
+                            ' whose size of 0.01 also shows it.
+                            If mdiBusinessSuite2.CURRENCY_ID <> iCustomerCurID And CType(numSaleInstAmount.Text, Decimal) - CType(numSaleInstReceived.Text, Decimal) <> 0 And Math.Abs((CType(numSaleInstAmount.Text, Decimal) - CType(numSaleInstReceived.Text, Decimal)) / CType(numSaleInstAmount.Text, Decimal)) <= 0.05 Then
                                 btnSaleSettled.Visible = True
                             Else
                                 btnSaleSettled.Visible = False
