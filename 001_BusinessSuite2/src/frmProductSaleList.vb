@@ -398,6 +398,8 @@ Public Class frmProductSaleList
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsProductSaleByCategory.rpt")
                     Else
                         'report object setting
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductSaleByCategory
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
@@ -422,6 +424,8 @@ Public Class frmProductSaleList
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsProductSaleByCustomer.rpt")
                     Else
                         'report object setting
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductSaleByCustomer
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
@@ -440,6 +444,8 @@ Public Class frmProductSaleList
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsProductSaleByEmployee.rpt")
                     Else
                         'report object setting
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductSaleByEmployee
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
@@ -458,6 +464,8 @@ Public Class frmProductSaleList
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsProductSaleSummary.rpt")
                     Else
                         'report object setting
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductSaleSummary
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, MDI.FONT_REPORT)
