@@ -389,6 +389,7 @@ Public Class frmProductSaleQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
 
         End With
 
@@ -407,6 +408,7 @@ Public Class frmProductSaleQuery
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
