@@ -433,6 +433,8 @@ Public Class frmProductSaleSheet : Inherits System.Windows.Forms.Form
             Else
                 ' Without that file the built-in report is used, and only in that case are user
                 ' translations, report font, decimals, letterhead and object settings applied.
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New shProductSale
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                 htTempReportObjectSetting = clsMDI.換所有報告物件字型(htTempReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
