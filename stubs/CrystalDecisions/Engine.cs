@@ -213,6 +213,21 @@ namespace CrystalDecisions.CrystalReports.Engine
             }
             parameterValues.Clear();
             RecordSelectionFormula = "";
+            IsLoaded = true;
+        }
+
+        /// <summary>True from the report's Load (or a report class's construction) until Close.</summary>
+        public bool IsLoaded { get; private set; }
+
+        /// <summary>Unloads the report. The stand-in holds no engine job or temporary file to free.</summary>
+        public void Close()
+        {
+            IsLoaded = false;
+        }
+
+        public void Dispose()
+        {
+            Close();
         }
 
         /// <summary>Reads a report in the plain text form described in README.md.</summary>
