@@ -506,7 +506,7 @@ Public Class CompanyGrid
             If Value <> "" Then
                 ' A single quote is doubled for the RowFilter literal, e.g. O'Neil becomes LIKE
                 ' '%O''Neil%'. The match is on any part of the name.
-                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterCompanyNameBranch = ""
             End If
