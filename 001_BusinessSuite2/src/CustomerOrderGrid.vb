@@ -669,7 +669,7 @@ Public Class CustomerOrderGrid
             If Value <> "" Then
                 ' Single quotes are doubled so the value stays inside the filter's string literal.
                 ' The value is matched anywhere in ProductNameNo.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
