@@ -1070,7 +1070,7 @@ Public Class DeliveryOrderGrid
                 ' Single quotes are doubled so a name such as O'Ring stays inside the RowFilter
                 ' literal, giving LIKE '%O''Ring%'. The % on both sides matches the text anywhere
                 ' in ProductNameNo.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
