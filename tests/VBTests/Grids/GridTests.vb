@@ -218,5 +218,52 @@ Namespace Grids
                 frm.Close()
             End Using
         End Sub
+
+        ''' <summary>frmBasicItem saves an item without a photo; the Item editor's grid hands its row over all the same.</summary>
+        <Fact>
+        Public Sub ItemGrid_TransfersAnItemSavedWithoutPhoto()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Bolt ")
+            clsEagle.增項目(EagleClass.eUpdate.Basic, 0, 0, "", sName, "M6", False, "", "", "", "", Nothing, False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "item")
+            Dim iItemID As Integer = clsEagle.piItemID
+            Dim grdItem As New ItemGrid
+            Using frm As Form = Host(grdItem)
+                With grdItem
+                    .ShowColumn = ItemGrid.eGridStyle.FullList_Auto
+                    .SortBy = ItemGrid.eSortOrder.ItemID
+                    .LoadItem()
+                    .ViewByItemNameNo = sName
+                    Assert.Equal(1, .VisibleRowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iItemID, .piItemID)
+                    Assert.Equal(sName & " M6", .psItemNameNo)
+                    Assert.Null(.pgItemPhoto)
+                End With
+                frm.Close()
+            End Using
+        End Sub
+
+        ''' <summary>frmCustomerQuery's search box: a customer whose name holds a per cent sign is found by its name.</summary>
+        <Fact>
+        Public Sub CustomerGrid_FindsACustomerByANameWithAPercentSign()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Save 5% ")
+            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "customer")
+            Dim grdCustomer As New CustomerGrid
+            Using frm As Form = Host(grdCustomer)
+                With grdCustomer
+                    .ShowColumn = CustomerGrid.eGridStyle.Particular_Auto
+                    .FindByORGANIZATION_ID = FormRun.ORG
+                    .FindByDisconCustomer = CustomerGrid.eBoolean.No
+                    .LoadCustomer()
+                    .ViewByCompanyNameBranch = sName
+                    Assert.Equal(1, .VisibleRowCount)
+                End With
+                frm.Close()
+            End Using
+        End Sub
     End Class
 End Namespace
