@@ -163,6 +163,7 @@ Public Class AccountGrid
             ' its name "dtAccount", which is what the table style in ShowColumn maps to.
             Me.DataSource = Nothing
             dsAccount.Clear()
+            iRowCount = 0
             oAccount.Fill(dsAccount, "dtAccount")
 
             ' This counts the rows loaded from the database, and the ViewBy filters do not change
