@@ -146,6 +146,7 @@ Partial Public Class BillPaymentGrid
         ' previous result.
         Me.DataSource = Nothing
         dsBillPayment.Clear()
+        iRowCount = 0
         Try
             SQLdaBillInstruction.Fill(dsBillPayment, "dtSupplierBillInstruction")
 
@@ -159,7 +160,7 @@ Partial Public Class BillPaymentGrid
 
         Catch ex As Exception
             ' The dataset was already cleared, so after a failure the grid shows whatever the
-            ' table now holds. iRowCount keeps its previous value.
+            ' table now holds, and iRowCount is 0.
             MsgBox(ex.Message)
         End Try
 
