@@ -229,6 +229,7 @@ Public Class CompanyGrid
             ' reload from duplicating rows.
             Me.DataSource = Nothing
             dsCompany.Clear()
+            iRowCount = 0
             sAdapter.Fill(dsCompany, "dtCompany_Communication")
             ' Counts every row loaded, not the rows left visible by a ViewBy filter.
             iRowCount = dsCompany.Tables("dtCompany_Communication").Rows.Count
@@ -241,7 +242,7 @@ Public Class CompanyGrid
 
         Catch oError
             ' The error is only shown, not rethrown, so the caller cannot tell a failed load from
-            ' an empty one. iRowCount keeps its previous value.
+            ' an empty one. iRowCount is 0 then.
             MsgBox(oError.Message)
 
         Finally
