@@ -220,6 +220,7 @@ Public Class CustomerOrderGrid
         ' replace the previous result. The table and its columns remain.
         Me.DataSource = Nothing
         dsCustomerOrder.Clear()
+        iRowCount = 0
         Try
             ' The table name must equal the MappingName of the table style built in ShowColumn, or
             ' the grid falls back to default columns and the index order read by
