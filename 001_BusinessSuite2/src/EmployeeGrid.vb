@@ -149,10 +149,11 @@ Public Class EmployeeGrid
 
             sdaEagle = New SqlDataAdapter(sSQL, conBusinessSuite)
             ' Fill merges into an existing table, so without Clear each load would add its rows to
-            ' the previous ones. If the query fails, the dataset has already been emptied, but
-            ' iRowCount keeps its previous value, because the Catch skips the count.
+            ' the previous ones. If the query fails, the dataset has already been emptied and
+            ' iRowCount is 0.
             Me.DataSource = Nothing
             dsEmployeePosition.Clear()
+            iRowCount = 0
             sdaEagle.Fill(dsEmployeePosition, "dtEmployee")
             ' This counts every row loaded, not only the rows left visible by a RowFilter.
             iRowCount = dsEmployeePosition.Tables("dtEmployee").Rows.Count
