@@ -251,9 +251,10 @@ Public Class InstalmentGrid
 
         ' Clearing removes the old rows before the new fill so that results do not pile up across
         ' loads. If Fill then fails, the message is shown, the cleared rows stay gone and
-        ' iRowCount keeps its previous count.
+        ' iRowCount is 0.
         Me.DataSource = Nothing
         dsInstalment.Clear()
+        iRowCount = 0
 
         Try
             ' Fill opens and closes the connection itself when the connection is closed, so no
