@@ -154,6 +154,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
 
             Me.DataSource = Nothing
             dsItem.Clear()
+            iRowCount = 0
             ' Fill opens and closes the connection itself. dsItem is cleared first so a reload
             ' replaces rows instead of adding to them.
             adpItem.Fill(dsItem, "dtItem")
