@@ -570,8 +570,7 @@ Public Class CustomerOrderGrid
             If Value <> Nothing Then
                 ' Mirror of FindFromOrderDate: an unset From becomes the fixed far lower bound,
                 ' and a From later than Till collapses to Till.
-                If _FindFromOrderDate > _FindTillOrderDate _
-                                And _FindFromOrderDate = Nothing Then
+                If _FindFromOrderDate = Nothing Then
                     _FindFromOrderDate = #1/1/1920#
                 ElseIf _FindFromOrderDate > _FindTillOrderDate Then
                     _FindFromOrderDate = _FindTillOrderDate
@@ -625,8 +624,7 @@ Public Class CustomerOrderGrid
             If Value <> Nothing Then
                 ' An unset From becomes the fixed far lower bound. A set From later than Till
                 ' collapses to Till.
-                If _FindFromETA > _FindTillETA _
-                                And _FindFromETA = Nothing Then
+                If _FindFromETA = Nothing Then
                     _FindFromETA = #1/1/1920#
                 ElseIf _FindFromETA > _FindTillETA Then
                     _FindFromETA = _FindTillETA
