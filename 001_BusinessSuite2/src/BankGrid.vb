@@ -515,7 +515,7 @@ Partial Public Class BankGrid
             If Not Value = "" Then
                 ' Doubling single quotes keeps a name such as O'Neil inside the LIKE literal of
                 ' the RowFilter expression. An empty string removes the name filter.
-                Me.vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & Value.Replace("'", "''") & "%' "
+                Me.vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 Me.vsFilterCompanyNameBranch = ""
             End If
