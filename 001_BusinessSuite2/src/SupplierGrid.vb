@@ -343,7 +343,7 @@ Public Class SupplierGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' A single quote is doubled for the RowFilter literal; the match is on any part.
-                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterCompanyNameBranch = ""
             End If
