@@ -347,7 +347,7 @@ Public Class PersonGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' A single quote is doubled for the RowFilter literal; the match is on any part.
-                vsFilterFullName = " AND FullName LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterFullName = " AND FullName LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterFullName = ""
             End If
