@@ -220,7 +220,7 @@ Public Class ProductStoreStockGrid
             If Value <> "" Then
                 ' Doubling quotes keeps the filter expression valid. The % signs make it a
                 ' contains match.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
