@@ -381,7 +381,7 @@ Public Class CurrencyForexGrid
 
                 ' An unset From date gets the fixed lower bound. Otherwise From is pulled up to
                 ' Till.
-                If _FindFromRateWEFrom > _FindTillRateWEFrom Then
+                If _FindFromRateWEFrom > _FindTillRateWEFrom Or _FindFromRateWEFrom = Nothing Then
 
                     If _FindFromRateWEFrom = Nothing Then
 
