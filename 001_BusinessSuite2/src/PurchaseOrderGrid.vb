@@ -500,7 +500,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
         Set(ByVal TillPurchaseDate As Date)
             _FindTillPurchaseDate = TillPurchaseDate
             If TillPurchaseDate <> CDate(System.DateTime.MinValue) Then
-                If _FindFromPurchaseDate > _FindTillPurchaseDate Then
+                If _FindFromPurchaseDate > _FindTillPurchaseDate Or _FindFromPurchaseDate = CDate(System.DateTime.MinValue) Then
                     If _FindFromPurchaseDate = CDate(System.DateTime.MinValue) Then
                         _FindFromPurchaseDate = #1/1/1920#
                     Else
@@ -554,7 +554,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
         Set(ByVal TillPost As Date)
             _FindTillETA = TillPost
             If TillPost <> CDate(System.DateTime.MinValue) Then
-                If _FindFromETA > _FindTillETA Then
+                If _FindFromETA > _FindTillETA Or _FindFromETA = CDate(System.DateTime.MinValue) Then
                     If _FindFromETA = CDate(System.DateTime.MinValue) Then
                         _FindFromETA = #1/1/1920#
                     Else
