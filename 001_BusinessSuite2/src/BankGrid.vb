@@ -200,6 +200,7 @@ Partial Public Class BankGrid
             ' DataSet property keeps returning it.
             Me.DataSource = Nothing
             dsBank.Clear()
+            Me.iRowCount = 0
             ' The table name must match the MappingName given to the table style in ShowColumn.
             ' Otherwise the grid falls back to its default columns, and the ordinals in
             ' sbrTransferToVariable no longer follow the Add order.
@@ -213,8 +214,8 @@ Partial Public Class BankGrid
             Me.DataSource = dvBank
 
         Catch ex As Exception
-            ' The error is shown and not rethrown. iRowCount keeps its previous value, while the
-            ' table was already cleared above.
+            ' The error is shown and not rethrown. The table was already cleared above, and
+            ' iRowCount is 0.
             MsgBox(ex.Message)
 
         Finally
