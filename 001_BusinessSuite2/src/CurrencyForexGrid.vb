@@ -151,9 +151,10 @@ Public Class CurrencyForexGrid
         ' hands out.
         DataSource = Nothing
         dsCurrencyForex.Clear()
+        iRowCount = 0
 
         ' On failure the message is shown and nothing is rethrown. The dataset is already cleared,
-        ' while iRowCount and DataSource keep their previous values.
+        ' and iRowCount is 0.
         Try
             oDBAdapter.Fill(dsCurrencyForex, "dtCurrency_Forex")
             iRowCount = dsCurrencyForex.Tables("dtCurrency_Forex").Rows.Count
