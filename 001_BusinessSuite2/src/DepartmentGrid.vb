@@ -169,6 +169,7 @@ Public Class DepartmentGrid
             '-------------------------------------------------------
             DataSource = Nothing
             dsDepartment.Clear()
+            iRowCount = 0
             ' The Clear above is needed because Fill appends to an existing dtDepartment, which
             ' would duplicate rows on reload. Fill opens and closes the connection itself.
             daBaseField.Fill(dsDepartment, "dtDepartment")
@@ -185,7 +186,7 @@ Public Class DepartmentGrid
 
         Catch sbrError As Exception
             ' Errors are shown and not rethrown, so LoadDepartment returns normally and RowCount
-            ' keeps its earlier value.
+            ' is 0.
             MsgBox(sbrError.Message)
         Finally
             cnBS.Close()
