@@ -129,8 +129,9 @@ Public Class DirectoryRecordGrid
       If bUseXML Then
             With dsDirectoryRecord
                 .Clear()
+                iRowCount = 0
                 ' The dataset is emptied before this check, so when the file is missing no rows
-                ' remain while RowCount and the view keep their previous values.
+                ' remain and RowCount is 0.
                 If System.IO.File.Exists(_PROGRAM_DIRECTORY & "DirectoryRecord.xml") Then
                     Me.DataSource = Nothing
                     .ReadXml(_PROGRAM_DIRECTORY & "DirectoryRecord.xml", XmlReadMode.ReadSchema)
@@ -201,6 +202,7 @@ Public Class DirectoryRecordGrid
         ' the message.
         Me.DataSource = Nothing
         dsDirectoryRecord.Clear()
+        iRowCount = 0
       ssqlAdapter.Fill(dsDirectoryRecord, "dtDirectoryRecord")
 
             sbrInsertColumn()
