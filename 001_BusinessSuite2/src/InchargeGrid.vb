@@ -161,6 +161,7 @@ Public Class InchargeGrid
             ' Fill appends rows to an existing table, so the table is cleared first.
             Me.DataSource = Nothing
             dsIncharge.Clear()
+            iRowCount = 0
             sAdapter.Fill(dsIncharge, "dtIncharge_Person")
             iRowCount = dsIncharge.Tables("dtIncharge_Person").Rows.Count
             dvIncharge = New DataView(dsIncharge.Tables("dtIncharge_Person"))
