@@ -148,9 +148,10 @@ Public Class OrderInstalmentGrid
         ' Get the Contents
         Me.DataSource = Nothing
         dsOrderInstalment.Clear()
+        iRowCount = 0
 
         ' If the query fails, only a message is shown. The dataset has already been cleared, and
-        ' RowCount keeps its previous value.
+        ' RowCount is 0.
         Try
             selSelect.Fill(dsOrderInstalment, "dtCustomerOrder_Instalment")
 
