@@ -190,6 +190,7 @@ Public Class PersonGrid
             ' Fill appends rows to an existing table, so the table is cleared first.
             Me.DataSource = Nothing
             dsPerson.Clear()
+            iRowCount = 0
             sAdapter.Fill(dsPerson, "dtPerson_Communication")
             iRowCount = dsPerson.Tables("dtPerson_Communication").Rows.Count
             dvPerson = New DataView(dsPerson.Tables("dtPerson_Communication"))
