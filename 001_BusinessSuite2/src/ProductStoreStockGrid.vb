@@ -78,6 +78,7 @@ Public Class ProductStoreStockGrid
         ' every reload.
         Me.DataSource = Nothing
         dsProductStore.Clear()
+        iRowCount = 0
         Try
             dscmd.Fill(dsProductStore, "dtProductStore_Stock")
             ' This counts every loaded row and ignores any later RowFilter.
