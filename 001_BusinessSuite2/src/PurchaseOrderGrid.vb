@@ -143,6 +143,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
         ' below refills the same table. The DataSet property keeps returning the same instance.
         Me.DataSource = Nothing
         dsPurchaseOrder.Clear()
+        iRowCount = 0
 
         Try
             ' Fill opens and closes the connection itself when it is closed.
