@@ -121,11 +121,12 @@ Public Class SoftwareRecordGrid
     End Property
 
     Private Sub sbrFillSoftwareRecordGrid()
-        ' If the file is missing, the dataset is emptied but RowCount and DataSource keep their
-        ' previous values.
+        ' If the file is missing, the dataset is emptied and RowCount is 0, while DataSource
+        ' keeps its previous value.
         If bUseXML Then
             With dsSoftwareRecord
                 .Clear()
+                iRowCount = 0
 
                 ' The path is built by plain concatenation, so PROGRAM_DIRECTORY must end with a
                 ' directory separator.
@@ -198,6 +199,7 @@ Public Class SoftwareRecordGrid
                 ' this load's rows.
                 Me.DataSource = Nothing
                 dsSoftwareRecord.Clear()
+                iRowCount = 0
                 oAdapterEagleControl.Fill(dsSoftwareRecord, "dtSoftwareRecord")
 
                 sbrInsertColumn()
