@@ -192,6 +192,7 @@ Public Class SupplierGrid
             ' Fill appends rows to an existing table, so the table is cleared first.
             Me.DataSource = Nothing
             dsSupplier.Clear()
+            iRowCount = 0
             sAdapter.Fill(dsSupplier, "dtSupplier_Communication")
             iRowCount = dsSupplier.Tables("dtSupplier_Communication").Rows.Count
             dvSupplier = New DataView(dsSupplier.Tables("dtSupplier_Communication"))
