@@ -158,6 +158,7 @@ Public Class UserGrid
             ' Fill appends rows to an existing table, so the table is cleared first.
             Me.DataSource = Nothing
             dsUser.Clear()
+            iRowCount = 0
             sAdapter.Fill(dsUser, "dtPerson_User")
             iRowCount = dsUser.Tables("dtPerson_User").Rows.Count
             dvUser = New DataView(dsUser.Tables("dtPerson_User"))
