@@ -600,7 +600,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property ViewByMaterialNameNo() As String
         Set(ByVal Value As String)
             If Value <> "" Then
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Value & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
             End If
