@@ -265,5 +265,85 @@ Namespace Grids
                 frm.Close()
             End Using
         End Sub
+
+        ''' <summary>A material of the organization, its item made without a photo (as imported rows are); returns its MaterialID.</summary>
+        Private Shared Function NewMaterial(ByVal sName As String) As Integer
+            Dim iItemID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(ItemID), 0) + 1 FROM Item"))
+            FormRun.Scalar("INSERT INTO Item (ItemID, ItemName) VALUES (" & iItemID & ", N'" & sName & "')")
+            Dim iMaterialID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(MaterialID), 0) + 1 FROM Material"))
+            FormRun.Scalar("INSERT INTO Material (MaterialID, ItemID, OrganizationID) VALUES (" & iMaterialID & ", " & iItemID & ", " & FormRun.ORG & ")")
+            Return iMaterialID
+        End Function
+
+        <Fact>
+        Public Sub MaterialGrid_TransfersAMaterialWhoseItemHasNoPhoto()
+            FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Bolt ")
+            Dim iMaterialID As Integer = NewMaterial(sName)
+            Dim grd As New MaterialGrid
+            Using frm As Form = Host(grd)
+                With grd
+                    .ShowColumn = MaterialGrid.eGridStyle.FullList_Auto
+                    .FindByMaterialID = iMaterialID
+                    .LoadMaterial()
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    Assert.Equal(iMaterialID, .piMaterialID)
+                    Assert.Equal(sName, .psItemName)
+                    Assert.Null(.pgItemPhoto)
+                End With
+                frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MaterialGrid_SearchBoxFindsANameWithAnAsterisk()
+            FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Timber 2*4 ")
+            NewMaterial(sName)
+            Dim grd As New MaterialGrid
+            Using frm As Form = Host(grd)
+                With grd
+                    .ShowColumn = MaterialGrid.eGridStyle.FullList_Auto
+                    .FindByORGANIZATION_ID = FormRun.ORG
+                    .LoadMaterial()
+                    .ViewByItemNameNo = sName
+                    Assert.Equal(1, .VisibleRowCount)
+                End With
+                frm.Close()
+            End Using
+        End Sub
+
+        ''' <summary>A transaction of today on a new account of the organization; returns its TransactID.</summary>
+        Private Shared Function NewTransact(ByVal bContra As Boolean) As Integer
+            Dim iAccountID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(AccountID), 0) + 1 FROM Account"))
+            FormRun.Scalar("INSERT INTO Account (AccountID, AccountName, OrganizationID, CurrencyID) VALUES (" & iAccountID & ", N'Cash', " & FormRun.ORG & ", 0)")
+            Dim iTransactID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(TransactID), 0) + 1 FROM Transact"))
+            FormRun.Scalar("INSERT INTO Transact (TransactID, AccountID, TransactDebit, TransactDate, TransactDescription, Contra) VALUES (" &
+                           iTransactID & ", " & iAccountID & ", 10, '" & Date.Today.ToString("yyyy-MM-dd") & "', N'Grid test', " & If(bContra, 1, 0) & ")")
+            Return iTransactID
+        End Function
+
+        <Fact>
+        Public Sub VoucherGrid_LeavesOutContraTransactions_AsfrmVoucherAsks()
+            FormRun.Eagle()
+            Dim iPlainID As Integer = NewTransact(False)
+            Dim iContraID As Integer = NewTransact(True)
+            Dim grd As New VoucherGrid
+            Using frm As Form = Host(grd)
+                With grd
+                    .ShowColumn = VoucherGrid.eGridStyle.Voucher_Auto
+                    .FindByAccountOrgID = FormRun.ORG
+                    .FindByTransactID = 0
+                    .FindFromTransactDate = Date.Today
+                    .FindTillTransactDate = Date.Today
+                    .FindByContra = VoucherGrid.eBoolean.No
+                    .LoadVoucher()
+                    Assert.Contains(CObj(iPlainID), Column(grd, "TransactID"))
+                    Assert.DoesNotContain(CObj(iContraID), Column(grd, "TransactID"))
+                End With
+                frm.Close()
+            End Using
+        End Sub
     End Class
 End Namespace
