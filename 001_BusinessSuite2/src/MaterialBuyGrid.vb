@@ -576,7 +576,7 @@ Public Class MaterialBuyGrid
             If Value <> "" Then
                 ' Single quotes are doubled because RowFilter string literals are quoted with
                 ' them. The % on both sides matches the text anywhere in MaterialNameNo.
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
             End If
