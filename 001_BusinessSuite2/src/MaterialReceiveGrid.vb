@@ -928,7 +928,7 @@ Partial Public Class MaterialReceiveGrid
     Public WriteOnly Property ViewByMaterialNameNo() As String
         Set(ByVal sName As String)
             If sName <> "" Then
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & sName.Replace("'", "''") & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(sName, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
             End If
