@@ -630,7 +630,7 @@ Public Class ProductPriceGrid
                 ' Single quotes are doubled so the text stays one RowFilter literal. The % on both
                 ' sides matches the text anywhere in ProductNameNo. An empty string drops the
                 ' condition.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
