@@ -567,7 +567,7 @@ Public Class ProductSaleGrid
             If Value <> "" Then
                 ' A % on both sides matches the text anywhere in ProductNameNo; quotes are doubled
                 ' for the filter literal.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
