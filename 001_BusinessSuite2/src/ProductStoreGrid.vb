@@ -419,7 +419,7 @@ Partial Public Class ProductStoreGrid
             If Value <> "" Then
                 ' Single quotes are doubled so a value with an apostrophe stays a valid string
                 ' literal in the RowFilter. The value matches anywhere in the name.
-                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductNameNo = " AND ProductNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterProductNameNo = ""
             End If
@@ -431,7 +431,7 @@ Partial Public Class ProductStoreGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' Quotes are doubled here too, and the match is a contains-match on the reference.
-                vsFilterProductStoreReference = " AND ProductStoreReference LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterProductStoreReference = " AND ProductStoreReference LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterProductStoreReference = ""
             End If
