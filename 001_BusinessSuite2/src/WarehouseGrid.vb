@@ -398,7 +398,7 @@ Public Class WarehouseGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' Doubling single quotes keeps a quote in the search text inside the LIKE literal.
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
             End If
@@ -410,7 +410,7 @@ Public Class WarehouseGrid
     Public WriteOnly Property ViewByWarehouseReference() As String
         Set(ByVal Value As String)
             If Value <> "" Then
-                vsFilterWarehouseReference = " AND WarehouseReference LIKE '%" & Value.Replace("'", "''") & "%' "
+                vsFilterWarehouseReference = " AND WarehouseReference LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterWarehouseReference = ""
             End If
