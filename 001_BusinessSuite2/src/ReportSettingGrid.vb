@@ -531,7 +531,7 @@ Public Class ReportSettingGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' LIKE with a trailing % is a prefix match within the loaded rows.
-                vsFilterReportObject = " AND ReportObject LIKE '" & Value.Replace("'", "''") & "%' "
+                vsFilterReportObject = " AND ReportObject LIKE '" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterReportObject = ""
             End If
