@@ -426,9 +426,9 @@ Partial Public Class MaterialGrid
         Set(ByVal Value As eBoolean)
             Select Case Value
                 Case eBoolean.No
-                    fsViewDisconMaterial = " AND DisconMaterial = 0 "
+                    fsViewDisconMaterial = " AND DisconMaterial = False "
                 Case eBoolean.Yes
-                    fsViewDisconMaterial = " AND DisconMaterial = 1 "
+                    fsViewDisconMaterial = " AND DisconMaterial = True "
                 Case Else
                     fsViewDisconMaterial = ""
             End Select
