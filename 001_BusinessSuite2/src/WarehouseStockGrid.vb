@@ -283,9 +283,9 @@ Public Class WarehouseStockGrid
         Set(ByVal Value As eBoolean)
             Select Case Value
                 Case eBoolean.No
-                    fsViewDisconMaterial = " AND DisconMaterial = 0 "
+                    fsViewDisconMaterial = " AND DisconMaterial = False "
                 Case eBoolean.Yes
-                    fsViewDisconMaterial = " AND DisconMaterial = 1 "
+                    fsViewDisconMaterial = " AND DisconMaterial = True "
                 ' eBoolean.None, the default, drops the discontinued condition.
                 Case Else
                     fsViewDisconMaterial = ""
