@@ -345,5 +345,30 @@ Namespace Grids
                 frm.Close()
             End Using
         End Sub
+
+        <Fact>
+        Public Sub ReceiveDiscrepancyGrid_AllDiscrepancyLeavesOutADebitAlreadyBilled()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim iSupplierID As Integer = FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim iOpenID As Integer = FormRun.NewDiscrepancy(clsEagle, iSupplierID, -2D, False, False, True, False)
+            Dim iBilledID As Integer = FormRun.NewDiscrepancy(clsEagle, iSupplierID, -3D, False, False, True, False)
+            ' The debit note bills the shortage, as frmDiscrepancyDebitNote does.
+            FormRun.Scalar("UPDATE MaterialReceive SET BillDone = 1 WHERE ReceiveID = " & iBilledID)
+            ' As frmReceivingDiscrepancy loads it.
+            Dim grd As New ReceiveDiscrepancyGrid
+            Using frm As Form = Host(grd)
+                With grd
+                    .ShowColumn = ReceiveDiscrepancyGrid.eGridStyle.ReceiveDiscrepancy_Auto
+                    .FindByBillOrgID = FormRun.ORG
+                    .FindByDiscrepancyType = ReceiveDiscrepancyGrid.eDiscrepancyType.AllDiscrepancy
+                    .FindFromDiscrepancyDate = Date.Today
+                    .FindTillDiscrepancyDate = Date.Today
+                    .LoadReceiveDiscrepancy()
+                    Assert.Contains(CObj(iOpenID), Column(grd, "ReceiveID"))
+                    Assert.DoesNotContain(CObj(iBilledID), Column(grd, "ReceiveID"))
+                End With
+                frm.Close()
+            End Using
+        End Sub
     End Class
 End Namespace
