@@ -933,7 +933,7 @@ Public Class ReceiveDiscrepancyGrid
             If Value <> #12:00:00 AM# Then
                 ' Same rules as FindTillDiscrepancyDate: a From later than Till is pulled down to
                 ' Till.
-                If Me._FindFromReplaceDate > Me._FindTillReplaceDate Then
+                If Me._FindFromReplaceDate > Me._FindTillReplaceDate OrElse Me._FindFromReplaceDate = #12:00:00 AM# Then
                     If Me._FindFromReplaceDate = #12:00:00 AM# Then
                         Me._FindFromReplaceDate = #1/1/1920#
                     Else
