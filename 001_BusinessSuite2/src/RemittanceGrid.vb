@@ -574,8 +574,8 @@ Public Class RemittanceGrid
             _FindTillTransactDate = Value
             If Value <> Date.MinValue Then
                 'FromDate is more than TillDate, make the grid not show any receive item
-                If _FindFromTransactDate > _FindTillTransactDate Then
-                    ' The from bound is later than the new till date. If it was never set, it is
+                If _FindFromTransactDate > _FindTillTransactDate OrElse _FindFromTransactDate = Date.MinValue Then
+                    ' The from bound is unset or later than the new till date. If it was never set, it is
                     ' pushed far into the past to make an open-ended range. Otherwise it is
                     ' lowered to the till date, so the range becomes that one day.
                     If _FindFromTransactDate = Date.MinValue Then
