@@ -406,6 +406,7 @@ Public Class frmDeliveryOrderList
 
             .ShowDialog()
         End With
+        frmHelp.Dispose()
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
