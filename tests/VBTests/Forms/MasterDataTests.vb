@@ -131,5 +131,26 @@ Namespace Forms
             End Using
             Assert.Equal("desk@example.org", FormRun.Scalar("SELECT Email FROM vEmployee_Communication WHERE FullName = N'" & sName & " B'"))
         End Sub
+
+        ''' <summary>Item: the photo Add and Correct store is the image's bytes alone, without the stream's spare capacity.</summary>
+        <Fact>
+        Public Sub Item_PhotoBytes_AreTheImageAlone()
+            Dim gPng() As Byte
+            Using bmp As New Drawing.Bitmap(8, 8), msPng As New IO.MemoryStream
+                bmp.Save(msPng, Drawing.Imaging.ImageFormat.Png)
+                gPng = msPng.ToArray
+            End Using
+            Using frm As New frmItem
+                Dim picPhoto As PictureBox = FormRun.Find(Of PictureBox)(frm, "picItemPhoto")
+                picPhoto.Image = Drawing.Image.FromStream(New IO.MemoryStream(gPng))
+                Dim gExpected() As Byte
+                Using msPhoto As New IO.MemoryStream
+                    picPhoto.Image.Save(msPhoto, picPhoto.Image.RawFormat)
+                    gExpected = msPhoto.ToArray
+                End Using
+                Dim fxRead As Reflection.MethodInfo = GetType(frmItem).GetMethod("fxReadPictureBoxToImage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Assert.Equal(gExpected, CType(fxRead.Invoke(frm, New Object() {picPhoto}), Byte()))
+            End Using
+        End Sub
     End Class
 End Namespace
