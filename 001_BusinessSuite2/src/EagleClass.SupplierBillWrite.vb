@@ -157,11 +157,15 @@ Partial Public Class EagleClass
         Dim drReceiveValue As DataRow
 
         Try
+            pbSuccess = False
             sqlAdapter.Fill(dsReceiveValue, "dtReceiveValue")
 
+            Dim bAnyBilled As Boolean = False
             For Each drReceiveValue In dsReceiveValue.Tables("dtReceiveValue").Rows
                 增供應商帳單_標材料接收_已帳單及處理(iBillInstID, CInt(drReceiveValue("ReceiveID")), CDec(drReceiveValue("ReceiveDiscountSum")), tBillNote, ePOP.SYSTEM)
+                bAnyBilled = bAnyBilled OrElse pbSuccess
             Next
+            pbSuccess = bAnyBilled
 
         Catch ex As Exception
             Select Case ePopMessage
