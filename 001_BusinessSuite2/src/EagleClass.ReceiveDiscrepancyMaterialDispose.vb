@@ -106,7 +106,7 @@ Partial Public Class EagleClass
 
             cnSSQL.Open()
             ' Unlike the add, there is no -100 branch; every return code is handed on unchanged.
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             資料庫回覆(CInt(cmSSQL.Parameters("RETURN").Value), 譯整段句子("Discrepancy Item"), "Correct Discrepancy Item", ePopMessage)
         Catch ex As Exception
@@ -338,7 +338,7 @@ Partial Public Class EagleClass
             End With
 
             cnSSQL.Open()
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             資料庫回覆(CInt(cmSSQL.Parameters("RETURN").Value), 譯整段句子("Discrepancy Item"), "Discrepancy Iten", ePOP.SQL)
         Catch ex As Exception
@@ -371,7 +371,7 @@ Partial Public Class EagleClass
             End With
 
             cnSSQL.Open()
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             資料庫回覆(CInt(cmSSQL.Parameters("RETURN").Value), 譯整段句子("Receive Discrepancy"), "Receive Discrepancy", ePOP.SQL)
         Catch ex As Exception
@@ -513,7 +513,7 @@ Partial Public Class EagleClass
             End With
 
             cnSSQL.Open()
-            cmSSQL.ExecuteReader()
+            cmSSQL.ExecuteNonQuery()
 
             資料庫回覆(CInt(cmSSQL.Parameters("RETURN").Value), 譯整段句子("Material Dispose "), "Update Material Dispose", ePopMessage)
         Catch ex As Exception
