@@ -103,7 +103,7 @@ Partial Public Class EagleClass
                 Try
                     With sqlcmd.Parameters
                         .Clear()
-                        .Add(New SqlClient.SqlParameter("@Signature", SqlDbType.Image)).Value = gSignature
+                        .Add(New SqlClient.SqlParameter("@Signature", SqlDbType.Image)).Value = IIf(gSignature Is Nothing, DBNull.Value, gSignature)
                     End With
                     sqLcon.Open()
                     sqlcmd.ExecuteNonQuery()
