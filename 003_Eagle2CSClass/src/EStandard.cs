@@ -301,7 +301,7 @@ namespace Eagle2CSClass
                     sbSQL.Append("INSERT INTO Forex (RateID, CurrencyID, ExchangeRate, RateWEFrom, RateWETill, OldRate) VALUES ");
                     sbSQL.Append("('" + EVar.piRateID.ToString() + "', ");
                     sbSQL.Append("'" + iCurrencyID.ToString() + "', ");
-                    sbSQL.Append("'" + dExchangeRate.ToString() + "', ");
+                    sbSQL.Append("'" + dExchangeRate.ToString(System.Globalization.CultureInfo.InvariantCulture) + "', ");
                     sbSQL.Append("'" + yRateWEFrom.Date.ToString("yyy-MM-dd") + "', ");
                     sbSQL.Append("'" + sRateWETill + "', ");
                     sbSQL.Append("'" + bOldRate + "')");
@@ -343,7 +343,7 @@ namespace Eagle2CSClass
                         sbSQL.Append("WHERE RateID=" + iRateID_LastRecord.ToString() + "; ");
                     }
                     sbSQL.Append("UPDATE Forex SET ");
-                    sbSQL.Append("ExchangeRate='" + dExchangeRate.ToString() + "', ");
+                    sbSQL.Append("ExchangeRate='" + dExchangeRate.ToString(System.Globalization.CultureInfo.InvariantCulture) + "', ");
                     sbSQL.Append("RateWEFrom='" + yRateWEFrom.Date.ToString("yyy-MM-dd") + "' ");
                     sbSQL.Append("WHERE RateID=" + iRateID.ToString());
                     NSQL.寫(Convert.ToString(sbSQL), EVar.sPopTitle, NEnum.POP.evError);
