@@ -1900,7 +1900,7 @@ namespace Eagle2CSClass
                     }
                     else sb.Append("DELETE FROM ProductStore ");
                     if (iDeliveryID > 0)     sb.Append("WHERE DeliveryID=" + iDeliveryID.ToString());
-                    if (iSaleID > 0)            sb.Append("WHERE SaleID="     + iSaleID.ToString());
+                    if (iSaleID > 0)            sb.Append((iDeliveryID > 0 ? " AND " : "WHERE ") + "SaleID="     + iSaleID.ToString());
                 }
                 NSQL.寫(sb.ToString(), EVar.sPopTitle, NEnum.POP.空白);
             }
