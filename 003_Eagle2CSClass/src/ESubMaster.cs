@@ -162,7 +162,7 @@ namespace Eagle2CSClass
                     sb.Append("'" + iDotTop.ToString() + "', ");
                     sb.Append("'" + iDotWidth.ToString() + "', ");
                     sb.Append("'" + iDotHeight.ToString() + "', ");
-                    sb.Append("'" + sFontName.Replace("'", "''").Trim() + "', ");
+                    sb.Append(_VNebula.SQL_N + sFontName.Replace("'", "''").Trim() + "', ");
                     sb.Append("'" + iFontSize.ToString() + "', ");
                     sb.Append("'" + iFontStyleCode.ToString() + "', ");
                     sb.Append(_VNebula.SQL_N + sFontColor.Replace("'", "''").Trim() + "', ");
@@ -604,6 +604,7 @@ namespace Eagle2CSClass
 			{
                 MessageBox.Show("VoucherID 0 NOT exist.", _EVar.sPopTitle
 					, MessageBoxButtons.OK, MessageBoxIcon.Error);
+				return;
 			}
 
 			_NebulaClass.NSQL.寫(Convert.ToString(sb), _EVar.sPopTitle);
