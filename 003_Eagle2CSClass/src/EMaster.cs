@@ -734,7 +734,7 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT Signature FROM Employee WHERE EmployeeID= " + EMPLOYEE_ID.ToString();
 
             DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Get Employee's Signature"));
-            return CalvaFen.NVar.SUCCESS ? (byte[])K["Signature"] : null;
+            return CalvaFen.NVar.SUCCESS && K["Signature"] != DBNull.Value ? (byte[])K["Signature"] : null;
         }
 
         /// <summary>
