@@ -169,13 +169,14 @@ namespace Eagle2CSClass
                                 break;
 
                             case EEnum.Table.EMPLOYEE:
-                                // The photo parameter is added only when a photo is given, so an
+                                // The photo parameter is added when a photo is given or the
+                                // statement uses it (a missing photo goes as NULL), so an
                                 // EMPLOYEE statement without @EmployeePhoto can still run. The
                                 // signature below is always bound.
-                                if (gImage1 != null)
+                                if (gImage1 != null || sqlStatement.Contains("@EmployeePhoto"))
                                 {
                                     SqlParameter imageEmp0Param = new SqlParameter("@EmployeePhoto", SqlDbType.Image);
-                                    imageEmp0Param.Value = gImage1;
+                                    imageEmp0Param.Value = (object)gImage1 ?? DBNull.Value;
                                     cm2.Parameters.Add(imageEmp0Param);
                                 }
                                     
