@@ -80,5 +80,16 @@ Namespace BusinessSuite2
             clsEagle.資料庫回覆(0, "Unit", "Delete Unit", EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess)
         End Sub
+
+        <Fact>
+        Public Sub ProductStore_RowOfADeliveryAndASale_IsUpdated()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim iID As Integer = clsEagle.取下證(EagleClass.eTable.PRODUCTSTORE) + 500000
+            clsEagle.維產品貨倉_依直接出倉(iID, iID, Date.Today, 0, 1, 0, 0, 5D, "", "", EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            ' The row is there now, so the same delivery and sale update it.
+            clsEagle.維產品貨倉_依直接出倉(iID, iID, Date.Today, 0, 1, 0, 0, 7D, "", "", EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+        End Sub
     End Class
 End Namespace
