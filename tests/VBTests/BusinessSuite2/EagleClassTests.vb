@@ -91,5 +91,19 @@ Namespace BusinessSuite2
             clsEagle.維產品貨倉_依直接出倉(iID, iID, Date.Today, 0, 1, 0, 0, 7D, "", "", EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess)
         End Sub
+
+        <Fact>
+        Public Sub ExchangeRate_IsStoredWhateverTheDecimalSeparator()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim iCurrencyID As Integer = clsEagle.取下證(EagleClass.eTable.FOREX) + 700000
+            Dim ciThread As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                clsEagle.增兌換(iCurrencyID, 1.25D, #1/1/2030#, EagleClass.ePOP.NONE)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = ciThread
+            End Try
+            Assert.True(clsEagle.pbSuccess)
+        End Sub
     End Class
 End Namespace
