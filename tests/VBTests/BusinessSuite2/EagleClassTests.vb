@@ -105,5 +105,15 @@ Namespace BusinessSuite2
             End Try
             Assert.True(clsEagle.pbSuccess)
         End Sub
+
+        <Fact>
+        Public Sub Position_InsideALongerOne_Overlaps()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim iEmployeeID As Integer = clsEagle.取下證(EagleClass.eTable.JOBPOSITION) + 900000
+            clsEagle.增職位(iEmployeeID, 1, 1, #1/1/2030#, #12/31/2030#, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Assert.True(clsEagle.查職位_有重疊(0, iEmployeeID, 1, 1, #3/1/2030#, #4/30/2030#))
+            Assert.False(clsEagle.查職位_有重疊(0, iEmployeeID, 1, 1, #1/1/2031#, #3/31/2031#))
+        End Sub
     End Class
 End Namespace
