@@ -50,6 +50,18 @@ namespace CSharpTests.Eagle2CSClass
         }
 
         [Fact]
+        public void ExchangeRate_IsStoredWhateverTheDecimalSeparator()
+        {
+            int iCurrencyID = Db.NewCurrency();
+            var ciThread = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+            try { EStandard.增兌換(iCurrencyID, 1.25m, new DateTime(2024, 1, 1)); }
+            finally { System.Threading.Thread.CurrentThread.CurrentCulture = ciThread; }
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            Assert.Equal(1.25m, EStandard.取兌換率(iCurrencyID));
+        }
+
+        [Fact]
         public void Conversion_UsesBothRatesOfTheDay()
         {
             int iFrom = Db.NewCurrency(), iTo = Db.NewCurrency();
