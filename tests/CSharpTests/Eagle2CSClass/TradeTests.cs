@@ -225,6 +225,16 @@ namespace CSharpTests.Eagle2CSClass
         }
 
         [Fact]
+        public void ProductStore_RowOfADeliveryAndASale_IsUpdated()
+        {
+            int iID = EShare.取下證(EEnum.Table.PRODUCT_STORE) + 500000;
+            ESale.維產品貨倉_依直接出倉(iID, iID, DateTime.Today, 0, 1, 0, 0m, 5m);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+            ESale.維產品貨倉_依直接出倉(iID, iID, DateTime.Today, 0, 1, 0, 0m, 7m);
+            Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
+        }
+
+        [Fact]
         public void Prices_AverageOverTheOffersOfTheDay()
         {
             int iCustomerID = Db.NewCustomer(), iProductID = Db.NewProduct(), iCurrencyID = Db.NewCurrency();
