@@ -468,6 +468,7 @@ namespace Eagle2CSClass
                             SQL.Append("WHERE TransactID=" + EVar.piTransactID.ToString());
                         }
                         NSQL.寫(Convert.ToString(SQL), EVar.sPopTitle);
+                        if (!NVar.SUCCESS && SQL.ToString().StartsWith("INSERT")) EVar.piTransactID = -1;
                     }
                     else
                         MessageBox.Show(sBlankMessage, EVar.sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error);
