@@ -2023,12 +2023,15 @@ namespace Eagle2CSClass
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString();
             DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Purchase Instruction"));
+            bool bAnyBilled = false;
             foreach (DataRow tRow in tTable.Rows)
             {
                 // POP.NUMBER is passed on, but the called method reads ePopMessage only for its
                 // own messages. A refused receipt still shows its message box.
                 EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(tRow["ReceiveID"]), Convert.ToDecimal(tRow["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
+                bAnyBilled = bAnyBilled || NVar.SUCCESS;
             }
+            NVar.SUCCESS = bAnyBilled;
         }
 
         /// <summary>
@@ -2039,10 +2042,13 @@ namespace Eagle2CSClass
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND ReceiveInstID=" + iReceiveInstID.ToString();
             DataTable tTable;
             tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Receive Instruction"));
+            bool bAnyBilled = false;
             foreach (DataRow tRow in tTable.Rows)
             {
                 EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(tRow["ReceiveID"]), Convert.ToDecimal(tRow["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
+                bAnyBilled = bAnyBilled || NVar.SUCCESS;
             }
+            NVar.SUCCESS = bAnyBilled;
         }
 
         /// <summary>
