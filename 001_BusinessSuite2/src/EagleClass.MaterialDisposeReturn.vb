@@ -41,7 +41,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Remove Material Dispose", ePopMessage)
         Catch ex As Exception
             ' ALL and SYSTEM both show the message and THROW_EX rethrows it. Any other ePOP value,
@@ -98,7 +98,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             ' A return code of -100 sets pbExist but still counts as success, and the output
             ' @ReceiveID is read as for 0. The caller must check pbExist to tell a fresh row from
             ' one the procedure reports as existing.
@@ -157,7 +157,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Dispose Item"), "Correct Dispose Item", ePopMessage)
 
@@ -313,7 +313,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Dispose "), "Material Dispose", ePOP.SQL)
 
         Catch ex As Exception
@@ -367,7 +367,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             ' The same -100/0 rule as adding a dispose item applies. -100 sets pbExist, and both
             ' codes read @ReturnInstID and set pbSuccess.
             If CInt(SQLcmd.Parameters("RETURN").Value) = -100 Then
@@ -434,7 +434,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
 
         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Update Material Return", ePopMessage)
 
         Catch ex As Exception
@@ -514,7 +514,7 @@ Partial Public Class EagleClass
             End With
 
             SQLcnn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Remove Material Return", ePopMessage)
 
         Catch ex As Exception
