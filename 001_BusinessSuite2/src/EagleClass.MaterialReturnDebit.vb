@@ -42,7 +42,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             ' A return code of -100 still counts as success and also sets pbExist. Callers must
             ' test pbExist to tell an existing record from a new one. In both cases piReceiveID
@@ -118,7 +118,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             Call 資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Return Item"), "Correct Return Item", ePopMessage)
 
@@ -356,7 +356,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             Call 資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Material Return", ePOP.SQL)
 
@@ -398,7 +398,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             Call 資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Return"), "Material Return", ePOP.SQL)
 
@@ -461,7 +461,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             If CInt(SQLcmd.Parameters("RETURN").Value) = -100 Then
                 pbExist = True
@@ -540,7 +540,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             Call 資料庫回覆(SQLcmd.Parameters("RETURN").Value, _
                                        譯整段句子("Debit Note"), _
@@ -590,7 +590,7 @@ Partial Public Class EagleClass
             End With
 
             SQLconn.Open()
-            SQLcmd.ExecuteReader()
+            SQLcmd.ExecuteNonQuery()
 
             ' The title text is the same as in 更材料索款指示, so a message does not show which of the
             ' two updates failed.
