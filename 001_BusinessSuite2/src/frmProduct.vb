@@ -874,7 +874,9 @@ Public Class frmProduct
             _Image = Me.gBlankImage         'use blank image as image
         End If
         Dim _mstPictureBoxToImage As New MemoryStream(_Image)                                           'Code_Required
+        Dim imgOld As Image = _PictureBox.Image
         _PictureBox.Image = Image.FromStream(_mstPictureBoxToImage)                                     'Code_Required
+        If Not imgOld Is Nothing Then imgOld.Dispose()
     End Sub
 #End Region
 #Region "sbr - Import Product"
