@@ -475,6 +475,8 @@ Public Class frmProductOfferSheet
                     rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "shProductStandardPricePhoto.rpt")
                     htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, ORGANIZATION_ID, rptTargetReport)
                 Else
+                    rptTargetReport.Close()
+                    rptTargetReport.Dispose()
                     rptTargetReport = New shProductStandardPricePhoto
 
                     .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
@@ -491,6 +493,8 @@ Public Class frmProductOfferSheet
                     rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "shProductStandardPrice.rpt")
                     htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, ORGANIZATION_ID, rptTargetReport)
                 Else
+                    rptTargetReport.Close()
+                    rptTargetReport.Dispose()
                     rptTargetReport = New shProductStandardPrice
 
                     .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(ORGANIZATION_ID)
