@@ -6,7 +6,7 @@ Namespace Forms
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
-    ''' entry over a switch to its Communication tab.
+    ''' entry over a switch to its Communication tab; Product's Correct stores the photo as saved.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -151,6 +151,29 @@ Namespace Forms
                 Dim fxRead As Reflection.MethodInfo = GetType(frmItem).GetMethod("fxReadPictureBoxToImage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 Assert.Equal(gExpected, CType(fxRead.Invoke(frm, New Object() {picPhoto}), Byte()))
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub Product_Correct_StoresThePhotoWithoutTrailingBytes()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            mdiBusinessSuite2.ORGANIZATION_ID = 26
+            Dim gPhoto() As Byte
+            Using bmp As New Drawing.Bitmap(4, 4), mst As New IO.MemoryStream
+                bmp.Save(mst, Drawing.Imaging.ImageFormat.Png)
+                gPhoto = mst.ToArray()
+            End Using
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", Global.VBTests.BusinessSuite2.Db.Unique("Lamp "), "P1", False, gItemPhoto:=gPhoto, ePopMessage:=EagleClass.ePOP.NONE)
+            Dim iItemID As Integer = clsEagle.piItemID
+            clsEagle.增產品(iItemID, 26, 0, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmProduct = FormRun.Open(Of frmProduct)()
+                FormRun.Click(frm, "btnCorrect")
+                frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
+            ' A PNG ends with its IEND chunk's CRC.
+            Dim gStored() As Byte = CType(FormRun.Scalar("SELECT ItemPhoto FROM Item WHERE ItemID = " & iItemID), Byte())
+            Assert.Equal(New Byte() {&HAE, &H42, &H60, &H82}, gStored.Skip(gStored.Length - 4).ToArray())
         End Sub
     End Class
 End Namespace
