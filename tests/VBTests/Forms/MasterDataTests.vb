@@ -6,7 +6,8 @@ Namespace Forms
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
-    ''' entry over a switch to its Communication tab; Product's Correct stores the photo as saved.
+    ''' entry over a switch to its Communication tab; Product's Correct stores the photo as saved;
+    ''' Position's Old box, ticked and cleared on a new entry, gives the Till back.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -174,6 +175,32 @@ Namespace Forms
             ' A PNG ends with its IEND chunk's CRC.
             Dim gStored() As Byte = CType(FormRun.Scalar("SELECT ItemPhoto FROM Item WHERE ItemID = " & iItemID), Byte())
             Assert.Equal(New Byte() {&HAE, &H42, &H60, &H82}, gStored.Skip(gStored.Length - 4).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub Position_OldTickedAndClearedOnANewEntry_ReopensTheTill()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Nora ")
+            clsEagle.增人物(0, 0, 0, sName, sName, "", sName, "", False, EagleClass.ePOP.NONE)
+            clsEagle.增員工(clsEagle.piPersonID, FormRun.ORG, sName, #1/1/1990#, #1/1/2020#, #12/31/2078#, "", "", "", False, New Byte() {}, New Byte() {}, EagleClass.ePOP.NONE)
+            Dim iEmployeeID As Integer = clsEagle.piEmployeeID
+            clsEagle.增部門(Global.VBTests.BusinessSuite2.Db.Unique("Dept "), EagleClass.ePOP.NONE)
+            clsEagle.增頭銜(Global.VBTests.BusinessSuite2.Db.Unique("Title "), EagleClass.ePOP.NONE)
+            ' A position that ended before today.
+            clsEagle.增職位(iEmployeeID, clsEagle.piDepartmentID, clsEagle.piTitleID, #1/1/2020#, #6/30/2021#, "", True, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Dim frm As New frmPosition
+            FormRun.SetField(frm, "riEmployeeID", iEmployeeID)
+            FormRun.SetField(frm, "ryDateJoin", #1/1/2020#)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver With {.MessageAnswer = DialogResult.Yes}
+                frm.Show()
+                Application.DoEvents()
+                FormRun.Click(frm, "btnReset")
+                FormRun.Find(Of CheckBox)(frm, "chkOldPosition").Checked = True
+                FormRun.Find(Of CheckBox)(frm, "chkOldPosition").Checked = False
+                Assert.Equal(#12/31/2078#, FormRun.Find(Of DateTimePicker)(frm, "dtePositionWETill").Value.Date)
+                frm.Close()
+            End Using
         End Sub
     End Class
 End Namespace
