@@ -407,6 +407,7 @@ Public Class frmProduct
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)  'Code_Required
                 End If                                                                          'Code_Required
             End If                                                                              'Code_Required
+            .Dispose()
         End With                                                                                'Code_Required
 
     End Sub 'cmnChangeLabel_Click
@@ -451,6 +452,7 @@ Public Class frmProduct
                 End With                                                                        'Code_Required
             End If                                                                              'Code_Required
             .ShowDialog()                                                                       'Code_Required
+            .Dispose()
          End With                                                                               'Code_Required
     End Sub 'cmnHelp_Click
 #End Region
