@@ -333,6 +333,7 @@ Public Class frmProductContent
 
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -358,6 +359,7 @@ Public Class frmProductContent
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
