@@ -554,6 +554,7 @@ Public Class frmProductContentQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -570,6 +571,7 @@ Public Class frmProductContentQuery
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
