@@ -327,6 +327,7 @@ Public Class frmProductOfferSheet
                 ' Reassigned so clsEagle uses TRANSLATE_DATASET as it stands after relabelling.
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -341,6 +342,7 @@ Public Class frmProductOfferSheet
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
