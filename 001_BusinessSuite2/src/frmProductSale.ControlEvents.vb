@@ -469,6 +469,7 @@ Partial Public Class frmProductSale
                     clsMDI.翻譯表格所有物件(Me, TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -536,6 +537,7 @@ Partial Public Class frmProductSale
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
