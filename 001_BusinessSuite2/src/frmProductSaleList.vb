@@ -362,6 +362,7 @@ Public Class frmProductSaleList
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -375,6 +376,7 @@ Public Class frmProductSaleList
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             lstAllItems = .lstStatus.Items
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
