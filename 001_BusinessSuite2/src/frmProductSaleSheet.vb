@@ -302,6 +302,7 @@ Public Class frmProductSaleSheet : Inherits System.Windows.Forms.Form
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -314,6 +315,7 @@ Public Class frmProductSaleSheet : Inherits System.Windows.Forms.Form
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
