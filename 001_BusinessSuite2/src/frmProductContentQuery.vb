@@ -237,7 +237,11 @@ Public Class frmProductContentQuery
             grdProduct.CaptionText = clsEagle.譯句子("Average Product Cost: ") & sLocalCurrency & clsEagle.算今日產品成本(iProductID, 0, mdiBusinessSuite2.ORGANIZATION_ID).ToString(mdiBusinessSuite2.FORMAT_CURRENCY)
             With grdProductContent
                 .ShowColumn = ProductContentGrid.eGridStyle.ProductContent_Auto
-                .FindByProductID = iProductID
+                If iProductID > 0 Then
+                    .FindByProductID = iProductID
+                Else
+                    .FindByProductID = -1
+                End If
                 .FindByMaterialID = 0
                 .LoadProductContent()
             End With
@@ -282,7 +286,11 @@ Public Class frmProductContentQuery
             With grdProductContent
                 .ShowColumn = ProductContentGrid.eGridStyle.ProductWithMaterial_Auto
                 .FindByProductID = 0
-                .FindByMaterialID = iMaterialID
+                If iMaterialID > 0 Then
+                    .FindByMaterialID = iMaterialID
+                Else
+                    .FindByMaterialID = -1
+                End If
                 .LoadProductContent()
             End With
 
