@@ -7,7 +7,8 @@ Namespace Forms
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
     ''' entry over a switch to its Communication tab; Product's Correct stores the photo as saved;
-    ''' Position's Old box, ticked and cleared on a new entry, gives the Till back.
+    ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
+    ''' no content while its product list is empty.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -199,6 +200,28 @@ Namespace Forms
                 FormRun.Find(Of CheckBox)(frm, "chkOldPosition").Checked = True
                 FormRun.Find(Of CheckBox)(frm, "chkOldPosition").Checked = False
                 Assert.Equal(#12/31/2078#, FormRun.Find(Of DateTimePicker)(frm, "dtePositionWETill").Value.Date)
+                frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ProductContentQuery_CategoryWithNoProductShown_ListsNoContent()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            clsEagle.增種類(Global.VBTests.BusinessSuite2.Db.Unique("Lamps "), EagleClass.ePOP.NONE)
+            Dim iCategoryID As Integer = clsEagle.piCategoryID
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, iCategoryID, "", Global.VBTests.BusinessSuite2.Db.Unique("Lamp "), "P1", False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iProductID As Integer = clsEagle.piProductID
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", Global.VBTests.BusinessSuite2.Db.Unique("Bulb "), "M1", False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增材料(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            clsEagle.增產品成分(iProductID, clsEagle.piMaterialID, 2D, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Using frm As Form = FormRun.Open("frmProductContentQuery")
+                ' A search text no product matches, then the category: the product list is empty.
+                FormRun.Find(Of TextBox)(frm, "txtSearchProductNameNo").Text = Global.VBTests.BusinessSuite2.Db.Unique("None ")
+                FormRun.Find(Of ComboBox)(frm, "fcbCategoryWithProduct").SelectedValue = iCategoryID
+                Assert.Equal(0, FormRun.Find(Of DataGrid)(frm, "grdProduct").VisibleRowCount)
+                Assert.Equal(0, FormRun.Find(Of DataGrid)(frm, "grdProductContent").VisibleRowCount)
                 frm.Close()
             End Using
         End Sub
