@@ -1176,7 +1176,9 @@ Public Class frmEmployee
         End With
 
         If Me.OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            _PictureBox.Image = Image.FromFile(Me.OpenFileDialog1.FileName)
+            Dim imgOld As Image = _PictureBox.Image
+            _PictureBox.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Me.OpenFileDialog1.FileName)))
+            If Not imgOld Is Nothing Then imgOld.Dispose()
             Me.bDataChanged = True
 
         End If
@@ -1195,7 +1197,7 @@ Public Class frmEmployee
         Else
             MS = New System.IO.MemoryStream
             _PictureBox.Image.Save(MS, _PictureBox.Image.RawFormat)
-            Return MS.GetBuffer()
+            Return MS.ToArray()
         End If
 
     End Function
