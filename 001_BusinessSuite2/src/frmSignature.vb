@@ -204,7 +204,9 @@ Public Class frmSignature
         End With
 
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            picSignature.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim imgOld As Image = picSignature.Image
+            picSignature.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If Not imgOld Is Nothing Then imgOld.Dispose()
             bDataChanged = False
         End If
     End Sub
@@ -216,7 +218,7 @@ Public Class frmSignature
         Dim imgMemory As New IO.MemoryStream
         ' Saving in the image's own RawFormat keeps a loaded JPEG or PNG in its original encoding.
         picSignature.Image.Save(imgMemory, picSignature.Image.RawFormat)
-        Return imgMemory.GetBuffer
+        Return imgMemory.ToArray
     End Function
 
     Private Sub sbrPutImageToPictureBox(ByVal _Image() As Byte)
