@@ -622,7 +622,7 @@ Partial Public Class frmSiteBuilder
                 If .ShowDialog() = DialogResult.OK Then
                     ' The file is re-encoded as PNG whatever the source format, because the page
                     ' and the size checks look only for Logo.png.
-                    Image.FromFile(.FileName).Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\Logo.png", System.Drawing.Imaging.ImageFormat.Png)
+                    Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(.FileName))).Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\Logo.png", System.Drawing.Imaging.ImageFormat.Png)
                 End If
             End With
         End If
