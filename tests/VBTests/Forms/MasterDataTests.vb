@@ -6,7 +6,7 @@ Namespace Forms
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
-    ''' entry over a switch to its Communication tab; Product's Correct stores the photo as saved;
+    ''' entry over a switch to its Communication tab; Product's Correct and Employee's Add store the photo as saved;
     ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
     ''' no content while its product list is empty.
     ''' </summary>
@@ -175,6 +175,24 @@ Namespace Forms
             End Using
             ' A PNG ends with its IEND chunk's CRC.
             Dim gStored() As Byte = CType(FormRun.Scalar("SELECT ItemPhoto FROM Item WHERE ItemID = " & iItemID), Byte())
+            Assert.Equal(New Byte() {&HAE, &H42, &H60, &H82}, gStored.Skip(gStored.Length - 4).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub Employee_Add_StoresThePhotoWithoutTrailingBytes()
+            FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Grace ")
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmEmployee = FormRun.Open(Of frmEmployee)()
+                FormRun.Click(frm, "btnNext")
+                FormRun.Find(Of TextBox)(frm, "txtFullName").Text = sName
+                FormRun.Find(Of TextBox)(frm, "txtIdentityNo").Text = "ID" & sName
+                FormRun.Find(Of TabControl)(frm, "tbcEmployee").SelectedIndex = 1
+                FormRun.Find(Of TextBox)(frm, "txtEmail").Text = "desk@example.org"
+                FormRun.Click(frm, "btnAdd")
+                frm.Close()
+            End Using
+            ' The photo box holds the form's PNG placeholder, and a PNG ends with its IEND chunk's CRC.
+            Dim gStored() As Byte = CType(FormRun.Scalar("SELECT e.EmployeePhoto FROM Employee e JOIN Person p ON p.PersonID = e.PersonID WHERE p.FullName = N'" & sName & "'"), Byte())
             Assert.Equal(New Byte() {&HAE, &H42, &H60, &H82}, gStored.Skip(gStored.Length - 4).ToArray())
         End Sub
 
