@@ -198,7 +198,7 @@ Partial Public Class frmChequePrinter
                 ' Both offsets are converted with the current sMeasurement, so the stored
                 ' values depend on sbrApplyOption having chosen the unit first.
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, .取指定資料(rptTargetReport.ToString(), 1, "."c), CStr(fcbFromAccountNo.SelectedValue)), _
+                clsEagle.編散列表匙(riOrganitionID, Me.Name, .取最後資料(rptTargetReport.ToString(), "."c), CStr(fcbFromAccountNo.SelectedValue)), _
                 clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
 
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
