@@ -1419,8 +1419,8 @@ Public Class frmCustomerInvoice
     End Function
 
     Private Function fxOrderInstIDIn_grdDeliveryOrder() As Boolean
+        bContainInDataSet = False
         If bNotInitialize And grdDeliveryOrder.RowCount > 0 Then
-            bContainInDataSet = False
             If fcbOrderNoToInvoice.SelectedValue > 0 Then
                 For Each rwDeliveryOrder In grdDeliveryOrder.DataSet.Tables("dtDeliveryOrder_CustomerOrder").Rows
                     If fcbOrderNoToInvoice.SelectedValue = rwDeliveryOrder("OrderInstID") Then
