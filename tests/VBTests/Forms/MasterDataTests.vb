@@ -8,7 +8,8 @@ Namespace Forms
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
     ''' entry over a switch to its Communication tab; Product's Correct and Employee's Add store the photo as saved;
     ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
-    ''' no content while its product list is empty.
+    ''' no content while its product list is empty; the first account of an organization starts in the
+    ''' default currency; Material's Add after a name typed over a picked item adds a new item.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -242,6 +243,43 @@ Namespace Forms
                 Assert.Equal(0, FormRun.Find(Of DataGrid)(frm, "grdProductContent").VisibleRowCount)
                 frm.Close()
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub Account_FirstOfAnOrganization_StartsInTheDefaultCurrency()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            ' An organization without accounts: the form opens on an empty list.
+            mdiBusinessSuite2.ORGANIZATION_ID = 61
+            clsEagle.新貨幣(0, "D", Global.VBTests.BusinessSuite2.Db.Unique("Dollar "), "Cent", EagleClass.ePOP.NONE)
+            Dim iDefaultCurrencyID As Integer = mdiBusinessSuite2.CURRENCY_ID
+            mdiBusinessSuite2.CURRENCY_ID = clsEagle.piCurrencyID
+            Try
+                Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmAccount = FormRun.Open(Of frmAccount)()
+                    Assert.Equal(clsEagle.piCurrencyID, CInt(FormRun.Find(Of ComboBox)(frm, "fcbCurrencyName").SelectedValue))
+                    frm.Close()
+                End Using
+            Finally
+                mdiBusinessSuite2.CURRENCY_ID = iDefaultCurrencyID
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub Material_NameTypedAfterAPickedItem_AddsANewItem()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sNo As String = Global.VBTests.BusinessSuite2.Db.Unique("N"), sOld As String = Global.VBTests.BusinessSuite2.Db.Unique("Sigma "), sNew As String = Global.VBTests.BusinessSuite2.Db.Unique("Rho ")
+            ' An item that is no material yet, so Add stays offered when it is picked.
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sOld, sNo, False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmBasicItem = FormRun.Open(Of frmBasicItem)()
+                Dim dcbItemName As ComboBox = FormRun.Find(Of ComboBox)(frm, "dcbItemName")
+                FormRun.Find(Of ComboBox)(frm, "dcbItemNo").Text = sNo
+                dcbItemName.SelectedIndex = dcbItemName.FindStringExact(sOld)
+                dcbItemName.Text = sNew
+                FormRun.Click(frm, "btnAdd")
+                frm.Close()
+            End Using
+            For Each sName As String In {sOld, sNew}
+                Assert.Equal(If(sName = sNew, 1, 0), CInt(FormRun.Scalar("SELECT count(*) FROM Material m JOIN Item i ON i.ItemID = m.ItemID WHERE i.ItemName = N'" & sName & "'")))
+            Next
         End Sub
     End Class
 End Namespace
