@@ -7,7 +7,8 @@ Namespace Reports
 
     ''' <summary>
     ''' Supplier List's Preview shows in its report viewer only the suppliers its filters select;
-    ''' Purchase Order Sheet exports the chosen order with its lines to PDF.
+    ''' Purchase Order Sheet exports the chosen order with its lines to PDF; a list's second Preview
+    ''' closes the report its first one showed.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class ReportTests
@@ -114,6 +115,25 @@ Namespace Reports
             Assert.Contains(alLine, Function(l) l.Contains(asItem(0)) And l.Contains("40"))
             Assert.Contains(alLine, Function(l) l.Contains(asItem(1)) And l.Contains("15"))
             Assert.True(CBool(FormRun.Scalar("SELECT PurchaseInstPrint FROM PurchaseOrderInstruction WHERE PurchaseInstID = " & iPurchaseInstID)))
+        End Sub
+
+        ''' <summary>A second Preview closes the report document the first one showed.</summary>
+        <Theory>
+        <InlineData("frmAccountList")>
+        <InlineData("frmBankList")>
+        <InlineData("frmCompanyList")>
+        <InlineData("frmCustomerList")>
+        Public Sub List_PreviewAgain_ClosesThePreviousReport(ByVal sForm As String)
+            FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
+                FormRun.Click(frm, "btnPreview")
+                Dim rptFirst As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                FormRun.Click(frm, "btnPreview")
+                Assert.False(rptFirst.IsLoaded)
+                Assert.Same(FormRun.GetField(frm, "rptTargetReport"), FormRun.Find(Of Global.RalleTro.ReportViewer)(frm, "crvReportViewer").ReportSource)
+                frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
         End Sub
     End Class
 End Namespace
