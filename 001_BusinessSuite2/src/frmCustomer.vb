@@ -851,7 +851,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                 fcbFieldName.ResetBox()
                 dcbCustomerName.ResetBox()
                 dcbCustomerBranch.ResetBox()
-                fcbCurrencyName.SelectedValue = 0
+                fcbCurrencyName.SelectedValue = MDI.CURRENCY_ID
                 fcbPaymentMode.SelectedValue = 0
             End If
             txtRegistrationNo.Text = .psRegistrationNo : tCompanyNote = .ptCompanyNote
