@@ -853,7 +853,7 @@ Partial Public Class frmSupplier
                 fcbFieldName.ResetBox()
                 dcbSupplierName.ResetBox()
                 dcbSupplierBranch.ResetBox()
-                fcbCurrencyName.SelectedValue = 0
+                fcbCurrencyName.SelectedValue = mdiBusinessSuite2.CURRENCY_ID
                 fcbPaymentMode.SelectedValue = 0
             End If
 
