@@ -355,6 +355,8 @@ Public Class frmMaterialCostList
                                              MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & _
                                              "lsMaterialCostBySupplier.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialCostBySupplier
 
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
