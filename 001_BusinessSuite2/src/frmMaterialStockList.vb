@@ -472,6 +472,8 @@ Public Class frmMaterialStockList
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialStock.rpt")
                     Else
 
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialStock
 
                         '20060810: Report Object
@@ -511,6 +513,8 @@ Public Class frmMaterialStockList
                         rptTargetReport.Load(EAGLE_PROGRAM_DIRECTORY & ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsMaterialInOut.rpt")
                     Else
 
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsMaterialInOut
 
                         '20060810: Report Object
