@@ -835,7 +835,7 @@ Public Class frmMaterialQuote
                         sQuoteNo, dteQuoteDate.Value.Date, nudQuoteValid.Value, _
                         nudQuoteTax.Value / 100, nudQuoteGST.Value / 100, txtQuoteRemark.Text, EagleClass.ePOP.NONE)
                 Loop Until Not .pbExist Or iSecondAdd = 300
-                If iSecondAdd = 300 Then
+                If .pbExist Then
                     Call MsgBox(.譯句子("Error when attempt to create Quotation No"))
                 End If
             Else
