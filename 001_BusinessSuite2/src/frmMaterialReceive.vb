@@ -672,9 +672,9 @@ Public Class frmMaterialReceive
                     Me.fcbReceiveNo.Text = Me.sReceiveNo
                     .新材料接收指示(Me.fcbSupplierWithPurchaseUnBill.SelectedValue, MDI.EMPLOYEE_ID, MDI.ORGANIZATION_ID, Me.sReceiveNo, Me.dteReceiveDate.Value.Date, Me.txtReceiveRemark.Text, False, EagleClass.ePOP.NONE)
                 Loop Until Not .pbExist Or Me.iSecondAdd = 300
-                ' After 300 tries the message is shown. The pbSuccess check below still decides
-                ' whether the form moves on.
-                If Me.iSecondAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Supplier DO No"))
+                ' When all 300 tries clash the message is shown. The pbSuccess check below still
+                ' decides whether the form moves on.
+                If .pbExist Then MsgBox(.譯句子("Error when attempt to create Supplier DO No"))
             Else
                 .新材料接收指示(Me.fcbSupplierWithPurchaseUnBill.SelectedValue, MDI.EMPLOYEE_ID, MDI.ORGANIZATION_ID, Me.fcbReceiveNo.Text, Me.dteReceiveDate.Value.Date, Me.txtReceiveRemark.Text, False, EagleClass.ePOP.ALL)
             End If
