@@ -733,7 +733,7 @@ Public Class frmOrganizationInformation
             ' when stored.
             _PictureBox.Image.Save(Buffer, _PictureBox.Image.RawFormat)
 
-            fxReadPictureBoxToImage = Buffer.GetBuffer
+            fxReadPictureBoxToImage = Buffer.ToArray
 
         End If
     End Function
