@@ -4,7 +4,8 @@ Namespace Forms
 
     ''' <summary>
     ''' Company, Bank and Customer Query: typing a name narrows the list to that master, the persons in
-    ''' charge follow the chosen row, and Show Discon switches to discontinued masters only.
+    ''' charge follow the chosen row, and Show Discon switches to discontinued masters only. Person
+    ''' Query keeps its name filter when another group is chosen.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterQueryTests
@@ -37,6 +38,28 @@ Namespace Forms
                 frm.Close()
                 frm.Dispose()
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub PersonQuery_NameFilter_StaysOverAGroupSwitch()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Person ") & "."
+            clsEagle.增人物(0, 0, 0, sName, "", "", Global.VBTests.BusinessSuite2.Db.Unique("ID"), "", False, EagleClass.ePOP.NONE)
+            clsEagle.增人物(0, 0, 0, sName & " Other", "", "", Global.VBTests.BusinessSuite2.Db.Unique("ID"), "", False, EagleClass.ePOP.NONE)
+            clsEagle.增人物(0, 0, 0, Global.VBTests.BusinessSuite2.Db.Unique("Person "), "", "", Global.VBTests.BusinessSuite2.Db.Unique("ID"), "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open("frmPersonQuery")
+                Dim grdPerson As DataGrid = FormRun.Find(Of DataGrid)(frm, "grdPerson")
+                FormRun.Find(Of TextBox)(frm, "txtSearchFullName").Text = sName
+                Assert.Equal(2, grdPerson.VisibleRowCount)
+                ' Persons in charge of no master and no employee: all three are of the group.
+                FormRun.Find(Of RadioButton)(frm, "radUnspecified").Checked = True
+                Application.DoEvents()
+                Assert.Equal(2, grdPerson.VisibleRowCount)
+                frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
         End Sub
     End Class
 End Namespace
