@@ -64,5 +64,34 @@ Namespace Sweep
                 End Try
             End Using
         End Sub
+
+        ''' <summary>Material Buy Query's Reset lists the buy numbers as on opening, not those of the supplier chosen before.</summary>
+        <Fact>
+        Public Sub MaterialBuyQuery_Reset_ClearsTheSupplierFromTheBuyNumbers()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim iSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Q"))
+            clsEagle.新材料購買指示(iSupplierID, 0, 0, 0, 0, Global.VBTests.Forms.FormRun.ORG, "", Global.VBTests.BusinessSuite2.Db.Unique("u"), Date.Today, 0, 0, 0, 0,
+                                 Global.VBTests.Forms.FormRun.ORG, 0, "", "", "", "", "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Dim iBuyInstID As Integer = clsEagle.piBuyInstID
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As Form = Global.VBTests.Forms.FormRun.Open("frmMaterialBuyQuery")
+                Try
+                    Dim fcbBuyNo As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbBuyNo")
+                    Dim Listed As Func(Of Boolean) = Function() CType(fcbBuyNo.DataSource, DataView).Cast(Of DataRowView).Any(Function(r) CInt(r("BuyInstID")) = iBuyInstID)
+                    Assert.False(Listed())
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithBuy").SelectedValue = iSupplierID
+                    Application.DoEvents()
+                    Assert.True(Listed())
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnReset")
+                    Assert.False(Listed())
+                    Assert.Empty(drv.Messages)
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+            End Using
+        End Sub
     End Class
 End Namespace
