@@ -4,7 +4,8 @@ Namespace Sweep
 
     ''' <summary>
     ''' File ▸ Change Password changes the signed-in person's password; the program's SQL login
-    ''' password (PASSWORD), which every later connection uses, stays as it was.
+    ''' password (PASSWORD), which every later connection uses, stays as it was. Option's period, chosen
+    ''' and discarded, leaves the period in use as it was.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class AdminChangePasswordTests
@@ -38,6 +39,24 @@ Namespace Sweep
             Assert.Equal(sLoginPassword, mdiBusinessSuite2.PASSWORD)
         End Sub
 
+        ''' <summary>Option: a period chosen and then discarded at the close prompt leaves the period in use as it was.</summary>
+        <Fact>
+        Public Sub Option_DiscardedPeriod_LeavesThePeriodInUse()
+            Global.VBTests.Forms.FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver With {.MessageAnswer = DialogResult.Yes}
+                Dim frm As Form = Global.VBTests.Forms.FormRun.Open("frmOption")
+                Try
+                    Dim pcbPeriod As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "pcbPeriod")
+                    pcbPeriod.SelectedItem = pcbPeriod.Items.Cast(Of Object).First(Function(o) CStr(o) <> "This Year")
+                    frm.Close()
+                    Assert.Single(drv.Messages)
+                    Assert.Equal("This Year", mdiBusinessSuite2.DATA_PERIOD)
+                Finally
+                    frm.Dispose()
+                    mdiBusinessSuite2.DATA_PERIOD = "This Year"
+                End Try
+            End Using
+        End Sub
     End Class
 
 End Namespace
