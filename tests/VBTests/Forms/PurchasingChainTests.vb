@@ -7,7 +7,8 @@ Namespace Forms
     ''' (10 on a printed purchase order, made as Purchase Order makes it), received into stock as
     ''' Material Receive receives it and found short or in excess as Receiving Discrepancy records it
     ''' (only a shortage leaves stock there); then the discrepancy documents and the supplier bill.
-    ''' Material Buy's item total follows the quantity, cost and charge typed.
+    ''' Material Buy's item total follows the quantity, cost and charge typed, and a cost with a charge
+    ''' finds the buy's line at that cost and charge.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class PurchasingChainTests
@@ -92,6 +93,32 @@ Namespace Forms
                 FormRun.Find(Of TextBox)(frm, "numBuyQuantity").Text = "8"
                 FormRun.Find(Of NumericUpDown)(frm, "nudBuyCharge").Value = 10
                 Assert.Equal(35.2D, CDec(FormRun.Find(Of TextBox)(frm, "numBuyExtended").Text))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MaterialBuy_CostWithCharge_FindsItsLineOfTheBuy()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim iSupplierID As Integer = FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim sItem As String = Global.VBTests.BusinessSuite2.Db.Unique("Bolt ")
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sItem, sItem, False, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增材料(clsEagle.piItemID, ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iMaterialID As Integer = clsEagle.piMaterialID
+            ' A standard cost of 4.00 with a 10% charge, and 5 bought at that cost and charge.
+            clsEagle.增材料成本(0, iMaterialID, 0, 4D, 0, 0.1D, 1, 0, 0, "", EagleClass.ePOP.NONE)
+            clsEagle.新材料購買指示(iSupplierID, 0, 0, 0, 0, ORG, "", Global.VBTests.BusinessSuite2.Db.Unique("u"), Date.Today, 0, 0, 0, 0, ORG, 0, "", "", "", "", "", False, EagleClass.ePOP.NONE)
+            Dim iBuyInstID As Integer = clsEagle.piBuyInstID
+            clsEagle.積材料購買(iBuyInstID, iMaterialID, 5D, 4D, 0, 0.1D, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "buy line")
+            Using driver As New Global.VBTests.FirstRun.DialogDriver, frm As frmMaterialBuy = FormRun.Open(Of frmMaterialBuy)()
+                FormRun.Find(Of ComboBox)(frm, "fcbSupplier").SelectedValue = iSupplierID
+                FormRun.Find(Of ComboBox)(frm, "fcbBuyNo").SelectedValue = iBuyInstID
+                Application.DoEvents()
+                ' The cost is clicked: the line bought at that cost and charge shows its quantity.
+                Dim grdMaterialCost As DataGrid = FormRun.Find(Of DataGrid)(frm, "grdMaterialCost")
+                GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grdMaterialCost, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                Assert.Equal(5D, CDec(FormRun.Find(Of TextBox)(frm, "numBuyQuantity").Text))
+                Assert.Empty(driver.Messages)
             End Using
         End Sub
 
