@@ -123,6 +123,7 @@ Namespace Reports
         <InlineData("frmBankList")>
         <InlineData("frmCompanyList")>
         <InlineData("frmCustomerList")>
+        <InlineData("frmMaterialBuyList")>
         Public Sub List_PreviewAgain_ClosesThePreviousReport(ByVal sForm As String)
             FormRun.Eagle()
             Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
