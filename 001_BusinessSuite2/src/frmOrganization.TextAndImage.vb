@@ -156,9 +156,8 @@ Partial Public Class frmOrganization
             .FilterIndex = 1
         End With
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
-            ' Image.FromFile keeps the file locked for as long as this image is alive.
             Dim gOldImage As Image = _PictureBox.Image
-            _PictureBox.Image = Image.FromFile(OpenFileDialog1.FileName)
+            _PictureBox.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
             If gOldImage IsNot Nothing Then gOldImage.Dispose()
             bDataChanged = True
         End If
