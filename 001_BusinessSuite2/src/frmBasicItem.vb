@@ -340,7 +340,7 @@ Public Class frmBasicItem
                         .增項目(EagleClass.eUpdate.Basic, fcbUnitSign.SelectedValue, 0, .取下號碼(EagleClass.eTable.ITEM, 0, iPrefixLen, iDigitLen, sFirstItemCode), dcbItemName.Text, dcbItemNo.Text, chkIntangibleItem.Checked, codItemBarCode.Text, "", "", "", Nothing, False, EagleClass.ePOP.SYSTEM)
                     Loop Until .pbExist = False Or iCountAdd = 300
 
-                    If iCountAdd = 300 Then
+                    If .pbExist = True Then
                         MsgBox(.譯句子("Error when attempt to create ItemCode"))
                     End If
                 Else
