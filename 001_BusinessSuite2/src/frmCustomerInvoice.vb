@@ -976,7 +976,7 @@ Public Class frmCustomerInvoice
 
                 .新客戶發票指示(fcbCustomerWithDeliveryUnCollect.SelectedValue, fcbPaymentMode.SelectedValue, MDI.EMPLOYEE_ID, MDI.ORGANIZATION_ID, sInvoiceNo, dteInvoiceDate.Value.Date, dteCollectionDate.Value.Date, fcbInvoiceAttention.SelectedValue, sInvoiceAttention, txtInvoiceTo.Text, txtInvoiceAddress.Text, txtInvoiceRemark.Text, EagleClass.ePOP.NONE)
             Loop Until .pbExist = False Or iCountAdd = 300
-            If iCountAdd = 300 Then
+            If .pbExist = True Then
                 MsgBox(.譯句子("Error when attempt to create Invoice No"))
             End If
             ' pbSuccess decides whether the new invoice is selected. After 300 attempts it holds
