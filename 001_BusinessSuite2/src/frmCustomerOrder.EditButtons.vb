@@ -95,9 +95,9 @@ Partial Public Class frmCustomerOrder
 
                 Loop Until Not .pbExist Or iSecondAdd = 300
 
-                ' After 300 tries the message is shown, but the pbSuccess check below still runs
-                ' on the result of the last attempt.
-                If iSecondAdd = 300 Then
+                ' When all 300 tries clash the message is shown, but the pbSuccess check below
+                ' still runs on the result of the last attempt.
+                If .pbExist Then
                     MsgBox(.譯句子("Error when attempt to create Customer Order No"))
                 End If
             Else
