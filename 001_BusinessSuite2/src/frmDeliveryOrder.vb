@@ -911,7 +911,7 @@ Public Class frmDeliveryOrder
                     dteDeliveryDate.Value.Date, fcbDeliveryAttention.SelectedValue, sDeliveryAttention, fcbCustomerWithOrderUnPrint.Text, txtDeliveryAddress.Text, _
                     txtDeliveryRemark.Text, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
-            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Delivery Order No"))
+            If .pbExist Then MsgBox(.譯句子("Error when attempt to create Delivery Order No"))
 
             ' On success the DO combo is reloaded so the new DO can be selected by the
             ' piDeliveryInstID just returned.
