@@ -279,7 +279,7 @@ Public Class frmDiscrepancyDebitNote
                 fcbDebitNo.Text = .取下索款號碼(mdiBusinessSuite2.ORGANIZATION_ID, iPrefixLen, iDigitLen, sFirstNo)
                 .新材料索款指示(iSupplierID, CInt(fcbPaymentMode.SelectedValue), mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, fcbDebitNo.Text, dteDebitDate.Value.Date, dtePaymentDate.Value.Date, 0, txtDebitAttention.Text, fcbSupplierWithDiscrepancy.Text, txtDebitAddress.Text, txtDebitRemark.Text, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
-            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Debit No"))
+            If .pbExist Then MsgBox(.譯句子("Error when attempt to create Debit No"))
 
             If .pbSuccess Then
                 With fcbDebitNo
