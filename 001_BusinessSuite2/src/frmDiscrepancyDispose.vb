@@ -264,7 +264,7 @@ Public Class frmDiscrepancyDispose
                 fcbDisposeNo.Text = .取下破棄號碼(mdiBusinessSuite2.ORGANIZATION_ID, iPrefixLen, iDigitLen, sFirstNo)
                 .新材料破棄指示(iSupplierID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, fcbDisposeNo.Text, dteDisposeDate.Value.Date, txtDisposeRemark.Text, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
-            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Dispose No"))
+            If .pbExist Then MsgBox(.譯句子("Error when attempt to create Dispose No"))
 
             If .pbSuccess Then
                 With fcbDisposeNo
