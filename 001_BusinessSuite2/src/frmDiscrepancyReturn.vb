@@ -275,7 +275,7 @@ Public Class frmDiscrepancyReturn
                 fcbReturnNo.Text = .取下退還號碼(mdiBusinessSuite2.ORGANIZATION_ID, iPrefixLen, iDigitLen, sFirstNo)
                 .新材料退還指示(iSupplierID, CInt(fcbShipMethod.SelectedValue), mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, fcbReturnNo.Text, dteReturnDate.Value.Date, 0, txtReturnAttention.Text, fcbSupplierWithDiscrepancy.Text, txtReturnAddress.Text, txtReturnRemark.Text, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
-            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Return No"))
+            If .pbExist Then MsgBox(.譯句子("Error when attempt to create Return No"))
 
             If .pbSuccess Then
                 With fcbReturnNo
