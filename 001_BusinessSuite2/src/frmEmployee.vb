@@ -715,7 +715,7 @@ Public Class frmEmployee
                 ' Each pass fetches the next number and tries the insert, and a number that
                 ' already exists (pbExist) makes it try again. Example: if three generated numbers
                 ' are already taken, the fourth pass succeeds with iCountAdd = 4. After 300
-                ' attempts the loop stops and the message below is shown.
+                ' attempts the loop stops; if the last number is taken the message below is shown.
                 Do
                     Me.iCountAdd += 1
                     Me.txtEmployeeNo.Text = _
@@ -727,7 +727,7 @@ Public Class frmEmployee
                             Me.fxReadPictureBoxToImage(Me.picSignature), EagleClass.ePOP.NONE)
                 Loop Until .pbExist = False Or Me.iCountAdd = 300
 
-                If Me.iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Employee No"))
+                If .pbExist = True Then MsgBox(.譯句子("Error when attempt to create Employee No"))
 
                 If .pbSuccess Then
 
