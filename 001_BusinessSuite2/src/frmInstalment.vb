@@ -1072,7 +1072,7 @@ Public Class frmInstalment
                             iSecondAdd = iSecondAdd + 1
                         Loop Until iSecondAdd = 300 Or bTransactNoUsed = False
 
-                        If iSecondAdd = 300 Then
+                        If bTransactNoUsed = True Then
                             MsgBox(.譯句子("Error when attempt to generate Transaction No"))
                         End If
 
@@ -1092,7 +1092,7 @@ Public Class frmInstalment
                             iSecondAdd = iSecondAdd + 1
                         Loop Until iSecondAdd = 300 Or bTransactNoUsed = False
 
-                        If iSecondAdd = 300 Then
+                        If bTransactNoUsed = True Then
                             MsgBox(.譯句子("Error when attempt to generate Transaction No"))
                         End If
 
