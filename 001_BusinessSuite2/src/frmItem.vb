@@ -463,9 +463,9 @@ Public Class frmItem
                         txtItemCode.Text = .取下號碼(EagleClass.eTable.ITEM, 0, iPrefixLen, iDigitLen, sFirstItemCode)
                         .增項目(EagleClass.eUpdate.All, CInt(fcbUnitSign.SelectedValue), CInt(fcbCategoryName.SelectedValue), txtItemCode.Text, dcbItemName.Text, dcbItemNo.Text, chkIntangibleItem.Checked, txtItemBarCode.Text, txtItemFeature.Text, txtItemSpecification.Text, txtItemNote.Text, fxReadPictureBoxToImage(picItemPhoto), chkDisconItem.Checked, EagleClass.ePOP.NONE)
                     Loop Until Not .pbExist Or iCountAdd = 300
-                    ' After 300 attempts the message is shown, but the .pbSuccess check below
-                    ' still decides whether the form is refreshed.
-                    If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
+                    ' When all 300 attempts clash the message is shown, but the .pbSuccess check
+                    ' below still decides whether the form is refreshed.
+                    If .pbExist Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
                 Else
                     .增項目(EagleClass.eUpdate.All, CInt(fcbUnitSign.SelectedValue), CInt(fcbCategoryName.SelectedValue), txtItemCode.Text, dcbItemName.Text, dcbItemNo.Text, chkIntangibleItem.Checked, txtItemBarCode.Text, txtItemFeature.Text, txtItemSpecification.Text, txtItemNote.Text, fxReadPictureBoxToImage(picItemPhoto), chkDisconItem.Checked, EagleClass.ePOP.ALL)
                 End If
