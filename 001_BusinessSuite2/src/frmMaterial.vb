@@ -491,7 +491,7 @@ Public Class frmMaterial
                                 txtItemCode.Text = .取下號碼(EagleClass.eTable.ITEM, 0, iPrefixLen, iDigitLen, sFirstItemCode)
                                 .增項目(EagleClass.eUpdate.All, fcbUnitSign.SelectedValue, fcbCategoryName.SelectedValue, txtItemCode.Text, dcbMaterialName.Text, dcbMaterialNo.Text, chkIntangibleItem.Checked, txtItemBarCode.Text, txtItemFeature.Text, txtItemSpecification.Text, txtMaterialNote.Text, fxReadPictureBoxToImage(picItemPhoto), chkDisconMaterial.Checked, EagleClass.ePOP.NONE)
                             Loop Until (.pbExist = False Or iCountAdd = 300)
-                            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
+                            If .pbExist = True Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
                         Else
                             .增項目(EagleClass.eUpdate.All, fcbUnitSign.SelectedValue, fcbCategoryName.SelectedValue, txtItemCode.Text, dcbMaterialName.Text, dcbMaterialNo.Text, chkIntangibleItem.Checked, txtItemBarCode.Text, txtItemFeature.Text, txtItemSpecification.Text, txtMaterialNote.Text, fxReadPictureBoxToImage(picItemPhoto), chkDisconMaterial.Checked, EagleClass.ePOP.SYSTEM)
                         End If
