@@ -543,7 +543,7 @@ Public Class frmProduct
                            Me.txtItemCode.Text = .取下號碼(EagleClass.eTable.ITEM, 0, Me.iPrefixLen, Me.iDigitLen, Me.sFirstItemCode)
                         .增項目(EagleClass.eUpdate.All, Me.fcbUnitSign.SelectedValue, Me.fcbCategoryName.SelectedValue, Me.txtItemCode.Text, Me.dcbProductName.Text, Me.dcbProductNo.Text, Me.chkIntangibleItem.Checked, Me.codItemBarCode.Text, Me.txtItemFeature.Text, Me.txtItemSpecification.Text, Me.txtProductNote.Text, Me.fxReadPictureBoxToImage(Me.picItemPhoto), Me.chkDisconProduct.Checked, EagleClass.ePOP.NONE)
                      Loop Until Not .pbExist Or Me.iCountAdd = 300
-                     If Me.iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
+                     If .pbExist Then MsgBox(.譯句子("Error when attempt to create ItemCode"))
                   Else
                      .增項目(EagleClass.eUpdate.All, Me.fcbUnitSign.SelectedValue, Me.fcbCategoryName.SelectedValue, Me.txtItemCode.Text, Me.dcbProductName.Text, Me.dcbProductNo.Text, Me.chkIntangibleItem.Checked, Me.codItemBarCode.Text, Me.txtItemFeature.Text, Me.txtItemSpecification.Text, Me.txtProductNote.Text, Me.fxReadPictureBoxToImage(Me.picItemPhoto), Me.chkDisconProduct.Checked, EagleClass.ePOP.SYSTEM)
                   End If
