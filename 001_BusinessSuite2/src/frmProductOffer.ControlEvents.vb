@@ -512,8 +512,8 @@ Partial Public Class frmProductOffer
 
             Loop While .pbExist = True And iCountAdd <> 300
 
-            ' The loop has reached its 300-attempt limit.
-            If iCountAdd = 300 Then
+            ' All 300 attempts found the number taken.
+            If .pbExist = True Then
                 MsgBox(.譯句子("Error when attempt to create Offer No"))
             End If
 
