@@ -79,7 +79,7 @@ Partial Public Class frmProductSale
                     chkCustomerOffer.Checked, _
                     EagleClass.ePOP.None)
             Loop Until (Not .pbExist Or iCountAdd = 300)
-            If iCountAdd = 300 Then
+            If .pbExist Then
                 MsgBox(.譯句子("Error when attempt to Add Sale No"), MsgBoxStyle.OkOnly)
             End If
 
