@@ -845,8 +845,8 @@ Partial Public Class frmPurchaseOrder
                 .新採購訂單指示(fcbSupplierWithQuotePurchase.SelectedValue, fcbPurchaseAttention.SelectedValue, fcbShipMethod.SelectedValue, fcbPaymentMode.SelectedValue, EMPLOYEE_ID, ORGANIZATION_ID, sPurchaseNo, dtePurchaseDate.Value.Date, 0, nudPurchaseDiscount.Value / 100, sPurchaseAttention, iShipOrgID, fcbShipAttention.SelectedValue, sShipAttention, txtShipTo.Text, txtShipAddress.Text, iBillOrgID, fcbBillAttention.SelectedValue, sBillAttention, txtBillTo.Text, txtBillAddress.Text, txtPurchaseRemark.Text, chkBillAfterInstClear.Checked, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
 
-            ' After 300 tries the message is shown, but .pbSuccess is still checked below.
-            If iCountAdd = 300 Then
+            ' When all 300 tries clash the message is shown, but .pbSuccess is still checked below.
+            If .pbExist Then
                 MsgBox(.譯句子("Error when attempt to create Purchase Order No"))
             End If
 
