@@ -583,9 +583,9 @@ fcbDiscrepancyAttention.SelectedIndexChanged ' 選擇聯絡人姓名
                                         sDiscrepancyAttention, sDiscrepancyTo, txtDiscrepancyRemark.Text, True, EagleClass.ePOP.NONE)
 
             Loop Until Not .pbExist Or iCountAdd = 300
-            ' Hitting the limit only shows a message. pbSuccess from the last attempt still
-            ' decides whether the new record is selected.
-            If iCountAdd = 300 Then MsgBox(.譯句子("Error when attempt to create Discrepancy No"))
+            ' When all 300 tries clash, only a message is shown. pbSuccess from the last attempt
+            ' still decides whether the new record is selected.
+            If .pbExist Then MsgBox(.譯句子("Error when attempt to create Discrepancy No"))
 
             ' On success the list is reloaded so the new ID exists in it before it is selected.
             ' Selecting it runs the SelectedIndexChanged handler, which reads the record back.
