@@ -1021,7 +1021,7 @@ Public Class frmRemittance
     ''' <summary>
     ''' Fills blank transaction numbers with "t" plus a code built from the date and iSecondAdd. It
     ''' retries with the next iSecondAdd until no TRANSACT row has that number, or until 300
-    ''' attempts. After 300 attempts a message is shown and the last candidate is left in the box.
+    ''' attempts. If all 300 are taken a message is shown and the last candidate is left in the box.
     ''' </summary>
     Private Sub batGenerateTransactNo()
 
@@ -1031,16 +1031,18 @@ Public Class frmRemittance
 
         '### Generate Transact No
         With clsEagle
+            Dim bNumberUsed As Boolean
             ' Only a blank number is generated. A number the user typed is kept as typed.
             If txtFromTransactNo.Text.Trim = "" Then
                 iSecondAdd = 0
                 Do
                     txtFromTransactNo.Text = "t" & clsNebula.編自動日期碼(dteFromRemitDate.Value, iSecondAdd)
                     iSecondAdd = iSecondAdd + 1
+                    bNumberUsed = .查存在(EagleClass.eTable.TRANSACT, 0, txtFromTransactNo.Text, "", 0, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID)
 
-                Loop Until iSecondAdd = 300 Or Not .查存在(EagleClass.eTable.TRANSACT, 0, txtFromTransactNo.Text, "", 0, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID)
+                Loop Until iSecondAdd = 300 Or Not bNumberUsed
 
-                If iSecondAdd = 300 Then
+                If bNumberUsed Then
                     MsgBox(.譯句子("Error when attempt to generate Transaction No"))
                 End If
             End If
@@ -1053,10 +1055,11 @@ Public Class frmRemittance
                     Do
                         txtToTransactNo.Text = "t" & clsNebula.編自動日期碼(dteToRemitDate.Value, iSecondAdd)
                         iSecondAdd = iSecondAdd + 1
+                        bNumberUsed = .查存在(EagleClass.eTable.TRANSACT, 0, txtToTransactNo.Text, "", 0, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID)
 
-                    Loop Until iSecondAdd = 300 Or Not .查存在(EagleClass.eTable.TRANSACT, 0, txtToTransactNo.Text, "", 0, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID)
+                    Loop Until iSecondAdd = 300 Or Not bNumberUsed
 
-                    If iSecondAdd = 300 Then
+                    If bNumberUsed Then
                         MsgBox(.譯句子("Error when attempt to generate Transaction No"))
                     End If
                 End If
