@@ -939,7 +939,7 @@ Public Class frmSupplierBill
                     .新供應商帳單指示(fcbSupplierWithReceiveUnPaid.SelectedValue, fcbPaymentMode.SelectedValue, MDI.EMPLOYEE_ID, MDI.ORGANIZATION_ID, sBillNo, dteBillDate.Value.Date, dtePaymentDate.Value.Date, txtBillRemark.Text, EagleClass.ePOP.NONE)
                 Loop Until .pbExist = False Or iSecondAdd = 300
 
-                If iSecondAdd = 300 Then
+                If .pbExist = True Then
                     MsgBox(.譯句子("Error when attempt to create Supplier Bill No"))
                 End If
             Else
