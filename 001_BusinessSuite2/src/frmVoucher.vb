@@ -690,8 +690,8 @@ Public Class frmVoucher
                     bIsReceipt, EagleClass.ePOP.NONE)
             Loop Until Not .pbExist Or iCountAdd = 300
 
-            ' After 300 passes this only shows a message. The pbSuccess check below still runs.
-            If iCountAdd = 300 Then
+            ' If every pass clashed this only shows a message. The pbSuccess check below still runs.
+            If .pbExist Then
                 MsgBox(.譯句子("Error when attempt to create Receipt / Payment Voucher No"))
             End If
 
