@@ -338,19 +338,6 @@ Public Class AccountGrid
 
     End Sub
 
-    ' Wraps LIKE wildcard and bracket characters in brackets so they match literally.
-    Private Function fnEscapeLike(ByVal sText As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In sText
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString()
-    End Function
-
 
 #End Region
 
@@ -481,7 +468,7 @@ Public Class AccountGrid
             If Value <> "" Then
                 ' Doubling single quotes keeps the text inside the string literal of the filter
                 ' expression, so "O'Neil" becomes '%O''Neil%'.
-                vsFilterAccountName = " AND AccountName LIKE '%" & fnEscapeLike(Value.Replace("'", "''")) & "%' "
+                vsFilterAccountName = " AND AccountName LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterAccountName = ""
             End If

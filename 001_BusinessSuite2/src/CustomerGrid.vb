@@ -457,28 +457,13 @@ Public Class CustomerGrid
             If Value <> "" Then
                 ' Doubling single quotes keeps a name such as O'Neil a valid string literal in the
                 ' DataView filter expression, and bracketing wildcard characters matches them literally.
-                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & EscapeLikeValue(Value) & "%' "
+                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterCompanyNameBranch = ""
             End If
             sbrViewCustomer()
         End Set
     End Property
-
-    Private Function EscapeLikeValue(ByVal sValue As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In sValue
-            Select Case c
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
 
     Private _SortBy As eSortOrder 'Property - Enumeration eSortOrder
     Public Enum eSortOrder  'Enumeration

@@ -398,7 +398,7 @@ Public Class EmployeeGrid
                 ' This is DataView expression syntax, a substring match on the rows already
                 ' loaded. Quotes are doubled for the expression literal, and an empty value clears
                 ' this part.
-                vsFilterEmployeeNo = " AND EmployeeNo LIKE '%" & Replace(fnEscapeLike(Value), "'", "''") & "%' "
+                vsFilterEmployeeNo = " AND EmployeeNo LIKE '%" & Replace(System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]"), "'", "''") & "%' "
             Else
                 vsFilterEmployeeNo = ""
             End If
@@ -409,7 +409,7 @@ Public Class EmployeeGrid
     Public WriteOnly Property ViewByFullName() As String
         Set(ByVal Value As String)
             If Value <> "" Then
-                vsFilterFullName = " AND FullName LIKE '%" & Replace(fnEscapeLike(Value), "'", "''") & "%' "
+                vsFilterFullName = " AND FullName LIKE '%" & Replace(System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]"), "'", "''") & "%' "
             Else
                 vsFilterFullName = ""
             End If
@@ -428,18 +428,6 @@ Public Class EmployeeGrid
                                      & vsFilterEmployeeNo & vsFilterFullName
         Me.DataSource = dvEmployeePosition
     End Sub
-
-    Private Function fnEscapeLike(ByVal sValue As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In sValue
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
 
 #End Region
 

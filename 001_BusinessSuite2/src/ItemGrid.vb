@@ -322,27 +322,12 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
         End Set
     End Property
 
-    Private Function fnEscapeLike(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            Select Case c
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
-
     Dim vsFilterItemNameNo As String
     Public WriteOnly Property ViewByItemNameNo() As String
         Set(ByVal Value As String)
             If Value <> "" then
                 ' Matches the text anywhere in either ItemName or ItemNo.
-                vsFilterItemNameNo = " AND (ItemName LIKE '%" & fnEscapeLike(Value) & "%' OR ItemNo LIKE '%" & fnEscapeLike(Value) & "%') "
+                vsFilterItemNameNo = " AND (ItemName LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' OR ItemNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%') "
             Else
                 vsFilterItemNameNo = ""
             End If

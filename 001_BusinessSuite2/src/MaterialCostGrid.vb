@@ -341,19 +341,6 @@ Partial Public Class MaterialCostGrid
         Me.DataSource = dvMaterialCost
 
     End Sub
-
-    Private Function fnEscapeLike(ByVal Text As String) As String
-        ' Wildcard and bracket characters are wrapped in brackets so they match literally.
-        Dim sb As New System.Text.StringBuilder
-        For Each ch As Char In Text
-            If ch = "*"c OrElse ch = "%"c OrElse ch = "["c OrElse ch = "]"c Then
-                sb.Append("[").Append(ch).Append("]")
-            Else
-                sb.Append(ch)
-            End If
-        Next
-        Return sb.ToString()
-    End Function
 #End Region
 
 #Region "Function"
@@ -635,7 +622,7 @@ Partial Public Class MaterialCostGrid
             If Value <> "" Then
                 ' Single quotes are doubled so the name cannot end the string literal in the
                 ' RowFilter expression.
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & fnEscapeLike(Value.Replace("'", "''")) & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
 

@@ -209,18 +209,6 @@ Partial Public Class MaterialGrid
         Return oValue
     End Function
 
-    Private Function fnEscapeLike(ByVal sValue As String) As String
-        Dim sbValue As New System.Text.StringBuilder
-        For Each cValue As Char In sValue
-            If cValue = "["c OrElse cValue = "]"c OrElse cValue = "*"c OrElse cValue = "%"c Then
-                sbValue.Append("[").Append(cValue).Append("]")
-            Else
-                sbValue.Append(cValue)
-            End If
-        Next
-        Return sbValue.ToString()
-    End Function
-
     Private Sub sbrViewMaterial()
         ' vsFilterCategoryID must come first because it has no leading AND, and the other view
         ' fragments all start with " AND ". This filters the already loaded rows only, without
@@ -413,7 +401,7 @@ Partial Public Class MaterialGrid
             If Value <> "" Then
                 ' The % wildcards on both sides make this a contains match, so "ab" also finds
                 ' "xaby".
-                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & fnEscapeLike(Value).Replace("'", "''") & "%' "
+                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterItemNameNo = ""
             End If

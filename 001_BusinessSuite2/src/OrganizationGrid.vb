@@ -310,20 +310,6 @@ Public Class OrganizationGrid
         Me.DataSource = dvOrganization
     End Sub
 
-    ' Wraps LIKE wildcard and bracket characters in brackets so they match literally.
-    Private Function fnBracketLikeChars(ByVal sValue As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In sValue
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
-
 #End Region
 
 #Region " Event Call "
@@ -483,7 +469,7 @@ Public Class OrganizationGrid
             If Value <> "" Then
                 ' Single quotes are doubled so the value stays inside the RowFilter string
                 ' literal. O'Neil becomes LIKE '%O''Neil%'.
-                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & fnBracketLikeChars(Value).Replace("'", "''") & "%' "
+                vsFilterCompanyNameBranch = " AND CompanyNameBranch LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterCompanyNameBranch = ""
             End If

@@ -247,18 +247,6 @@ Public Class ProductGrid
         dvProduct.RowFilter = vsFilterCategoryID & vsFilterItemName & vsFilterItemNameNo & fsViewDisconProduct
         Me.DataSource = dvProduct
     End Sub
-
-    Private Function fnEscapeLike(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
 #End Region
 
     'ByProduct
@@ -387,7 +375,7 @@ Public Class ProductGrid
         Set(ByVal Value As String)
             If Value <> "" Then
                 ' Substring match: "12" keeps "A-123".
-                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & fnEscapeLike(Value).Replace("'", "''") & "%' "
+                vsFilterItemNameNo = " AND ItemNameNo LIKE '%" & System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]").Replace("'", "''") & "%' "
             Else
                 vsFilterItemNameNo = ""
             End If

@@ -258,26 +258,13 @@ Public Class WarehouseStockGrid
             If Value <> "" Then
                 ' Single quotes are doubled so the value stays one literal, and the value is
                 ' matched anywhere in MaterialNameNo.
-                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Replace(fnEscapeLike(Value), "'", "''") & "%' "
+                vsFilterMaterialNameNo = " AND MaterialNameNo LIKE '%" & Replace(System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]"), "'", "''") & "%' "
             Else
                 vsFilterMaterialNameNo = ""
             End If
             Call sbrViewWarehouse()
         End Set
     End Property
-
-    ' Wraps LIKE wildcard and bracket characters in brackets so they match literally.
-    Private Function fnEscapeLike(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
 
     Public WriteOnly Property ViewByDisconMaterial() As eBoolean
         Set(ByVal Value As eBoolean)
