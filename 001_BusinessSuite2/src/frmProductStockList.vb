@@ -319,6 +319,8 @@ Public Class frmProductStockList
                     If File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductStockValue.rpt") = True Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductStockValue.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductStockValue
                         '查出舊的報告物件資料  translate report object text
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
@@ -341,6 +343,8 @@ Public Class frmProductStockList
                     If File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductStock.rpt") = True Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductStock.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductStock
                         '查出舊的報告物件資料  translate report object text
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
@@ -360,6 +364,8 @@ Public Class frmProductStockList
                     If File.Exists(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductInOut.rpt") = True Then
                         rptTargetReport.Load(MDI.EAGLE_PROGRAM_DIRECTORY & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "lsProductInOut.rpt")
                     Else
+                        rptTargetReport.Close()
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsProductInOut
                         '查出舊的報告物件資料  translate report object text
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(MDI.ORGANIZATION_ID)
