@@ -259,6 +259,7 @@ Public Class frmProductStoreQuery
                 End If
             End If
         End With
+        frmChangeLabel.Dispose()
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -272,6 +273,7 @@ Public Class frmProductStoreQuery
             End With
             .ShowDialog()
         End With
+        frmHelp.Dispose()
     End Sub
 
 #End Region
