@@ -395,6 +395,7 @@ Public Class frmPurchaseOrderQuery
 					clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
 				End If
 			End If
+			.Dispose()
 		End With
 	End Sub
 #End Region
@@ -411,6 +412,7 @@ Public Class frmPurchaseOrderQuery
 
 			objLang = Nothing
 			.ShowDialog()
+			.Dispose()
 		End With
 	End Sub
 #End Region
