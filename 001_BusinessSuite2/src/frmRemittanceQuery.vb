@@ -343,6 +343,7 @@ Public Class frmRemittanceQuery
                 End If
             End If
         End With
+        frmChangeLabel.Dispose()
     End Sub
 
 #End Region
@@ -359,6 +360,7 @@ Public Class frmRemittanceQuery
             lstMoreItems = Nothing
             .ShowDialog()
         End With
+        frmHelp.Dispose()
     End Sub
 #End Region
 
@@ -405,6 +407,7 @@ Public Class frmRemittanceQuery
         dteDateFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
         dteDateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
         batReload_grdTransactByPeriodAccount()
+        pnlCurrency.Text = clsEagle.譯縮寫("Currency: ")
         '   sbr_reSet_後() 設置reSet後的propery
         bReset = False 'Reset完成
     End Sub
