@@ -242,6 +242,7 @@ Private MDI As New mdiBusinessSuite2
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
         End With
+        frmChangeLabel.Dispose()
 
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -261,6 +262,7 @@ Private MDI As New mdiBusinessSuite2
 
             .ShowDialog()
         End With
+        frmHelp.Dispose()
 
 
     End Sub
@@ -281,7 +283,7 @@ Private MDI As New mdiBusinessSuite2
 
                 .DisplayField = FieldComboBox.eField.InvoiceNo
                 .LoadDataSet()
-                .ViewByCustomerID = fcbCustomerWithInvoice.SelectedValue
+                If fcbCustomerWithInvoice.SelectedValue = 0 Then .ViewByCustomerID = -1 Else .ViewByCustomerID = fcbCustomerWithInvoice.SelectedValue
             End With
             Call sbrDataGuard()
             sbrVariable()
