@@ -163,8 +163,12 @@ Public Class frmReprintCustomerOrder
                 .DisplayField = FieldComboBox.eField.OrderNo
                 .LoadDataSet()
                 ' The customer filter is set again after the reload, so the list stays limited to
-                ' the chosen customer.
-                .ViewByCustomerID = CInt(fcbCustomerWithOrder.SelectedValue)
+                ' the chosen customer, or shows none when no customer is chosen, as at load.
+                If IsNumeric(fcbCustomerWithOrder.SelectedValue) AndAlso CInt(fcbCustomerWithOrder.SelectedValue) <> 0 Then
+                    .ViewByCustomerID = CInt(fcbCustomerWithOrder.SelectedValue)
+                Else
+                    .ViewByCustomerID = -1
+                End If
             End With
             sbrDataGuard()
             sbrVariable()
