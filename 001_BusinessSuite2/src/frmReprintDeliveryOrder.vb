@@ -76,7 +76,7 @@ Public Class frmReprintDeliveryOrder
     Private Sub sbrApplyInitialize()
         With clsEagle
             .讀自動號碼("Delivery No", mdiBusinessSuite2.ORGANIZATION_ID)
-            If .pbDataRead Then
+            If Not .pbDataRead Then
                 sFirstDeliveryNo = "D" & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) & "000001"
             Else
                 sFirstDeliveryNo = .psFirstNo
