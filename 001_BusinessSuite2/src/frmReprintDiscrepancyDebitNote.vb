@@ -199,7 +199,11 @@ Public Class frmReprintDiscrepancyDebitNote
                 clsEagle.標材料差異索款指示已列印(CInt(.SelectedValue), False)
                 .DisplayField = BusinessSuite2.FieldComboBox.eField.BillDebitNo
                 .LoadDataSet()
-                .ViewBySupplierID = CInt(Me.fcbSupplierWithDebit.SelectedValue)
+                If CInt(Me.fcbSupplierWithDebit.SelectedValue) = 0 Then
+                    .ViewBySupplierID = -1
+                Else
+                    .ViewBySupplierID = CInt(Me.fcbSupplierWithDebit.SelectedValue)
+                End If
             End With
             sbrDataGuard()
             Call sbrVariable()
