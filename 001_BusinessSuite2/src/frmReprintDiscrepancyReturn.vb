@@ -245,7 +245,7 @@ Public Class frmReprintDiscrepancyReturn
                 Call clsEagle.標材料差異退還指示已列印(CInt(.SelectedValue), False) '重新定位，重新下載資料
                 .DisplayField = FieldComboBox.eField.MaterialReturnNo
                 .LoadDataSet()
-                .ViewBySupplierID = CInt(fcbSupplierWithReturn.SelectedValue)
+                If CInt(fcbSupplierWithReturn.SelectedValue) = 0 Then .ViewBySupplierID = -1 Else .ViewBySupplierID = CInt(fcbSupplierWithReturn.SelectedValue)
             End With
 
             ' Re-checks the button against whatever selection remains after the reload.
