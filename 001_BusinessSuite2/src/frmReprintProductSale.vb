@@ -104,9 +104,9 @@ Public Class frmReprintProductSale
         With clsEagle
             .讀自動號碼("Sale No", MDI.ORGANIZATION_ID)
             If .pbDataRead Then
-                sFirstSaleNo = "S" & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "000001"
-            Else
                 sFirstSaleNo = .psFirstNo
+            Else
+                sFirstSaleNo = "S" & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "000001"
             End If
 
             iPrefixLen = .piPrefixLength
@@ -270,7 +270,11 @@ Public Class frmReprintProductSale
 
                 .DisplayField = FieldComboBox.eField.SaleNo
                 .LoadDataSet()
-                .ViewByCustomerID = CInt(fcbCustomerWithSale.SelectedValue)
+                If CInt(fcbCustomerWithSale.SelectedValue) = 0 Then
+                    .ViewByCustomerID = -2
+                Else
+                    .ViewByCustomerID = CInt(fcbCustomerWithSale.SelectedValue)
+                End If
             End With
             Call sbrDataGuard()
             Call sbrVariable()
