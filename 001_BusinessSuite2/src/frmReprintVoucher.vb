@@ -69,7 +69,7 @@ Public Class frmReprintVoucher
     Private Sub sbrApplyInitialize()
         With clsEagle
             .讀自動號碼("Receipt No", MDI.ORGANIZATION_ID)
-            If .pbDataRead Then
+            If Not .pbDataRead Then
                 sFirstReceiptNo = "R" & MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "000001"
             Else
                 sFirstReceiptNo = .psFirstNo
