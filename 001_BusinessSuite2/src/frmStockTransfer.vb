@@ -308,6 +308,10 @@ Public Class frmStockTransfer
                 grdWarehouseStock.ViewByDisconMaterial = WarehouseStockGrid.eBoolean.No
                 grdProductStoreStock.ViewByDisconProduct = ProductStoreStockGrid.eBoolean.No
             End If
+            Call sbrToText_MaterialGrid()
+            Call sbrToText_ProductGrid()
+            Call sbrDataGuard()
+            Call sbrVariable()
         End If
     End Sub
 
@@ -437,6 +441,9 @@ Public Class frmStockTransfer
                 .增產品貨倉(iToProductID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
                            CDate(dteTransferDate.Value.Date), CDec(numMaterialToTransfer.Text), 0, _
                            txtReferenceNo.Text, txtProductStoreNote.Text, EagleClass.ePOP.ALL)
+                Dim bPosted As Boolean = .pbSuccess
+                If Not bPosted Then MsgBox(.譯句子("The second part of the transfer was not posted. Please check both stocks."), _
+                                           MsgBoxStyle.Exclamation, .譯句子("Transfer " & Me.Text))
                 ' Filters are set again after the reload, so the view follows the current category
                 ' and checkbox.
                 With grdWarehouseStock
@@ -467,7 +474,7 @@ Public Class frmStockTransfer
                 Call sbrToText_ProductGrid()
                 ' A completed post counts as saved. sbrDataGuard then re-checks the buttons
                 ' against the reloaded stock.
-                bDataChanged = False
+                bDataChanged = Not bPosted
                 Call sbrDataGuard()
                 Call sbrVariable()
             End If
@@ -486,6 +493,9 @@ Public Class frmStockTransfer
                 .增材料倉庫(iToMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
                        CDate(dteTransferDate.Value.Date), CDec(numProductToTransfer.Text), 0, _
                            txtReferenceNo.Text, txtWarehouseNote.Text, EagleClass.ePOP.ALL)
+                Dim bPosted As Boolean = .pbSuccess
+                If Not bPosted Then MsgBox(.譯句子("The second part of the transfer was not posted. Please check both stocks."), _
+                                           MsgBoxStyle.Exclamation, .譯句子("Transfer " & Me.Text))
                 With grdWarehouseStock
                     .LoadWarehouseStock()
                     .ViewByCategoryID = fcbCategoryWithMaterial.SelectedValue
@@ -510,7 +520,7 @@ Public Class frmStockTransfer
                         .CurrentRowIndex = clsNebula.修超出為正整數(.RowIndex, (.RowCount - 1))
                 End With
                 Call sbrToText_ProductGrid()
-                bDataChanged = False
+                bDataChanged = Not bPosted
                 Call sbrDataGuard()
                 Call sbrVariable()
             End If
@@ -561,9 +571,8 @@ Public Class frmStockTransfer
             txtWarehouseNote.Text = clsEagle.譯句子("Transfer to Product Store.")
             txtProductStoreNote.Text = clsEagle.譯句子("Transfer from Warehouse.")
         End With
-        ' Picking another row discards any pending edit flag, because the panel now holds that
-        ' row's values.
-        bDataChanged = False
+        ' Picking another row keeps any pending edit flag, because typed quantities and the other
+        ' panel's entry are still there.
         bToTextSub = False
     End Sub
 
@@ -595,7 +604,6 @@ Public Class frmStockTransfer
             txtWarehouseNote.Text = clsEagle.譯句子("Transfer from Product Store.")
             txtProductStoreNote.Text = clsEagle.譯句子("Transfer to Warehouse.")
         End With
-        bDataChanged = False
         bToTextSub = False
     End Sub
 
