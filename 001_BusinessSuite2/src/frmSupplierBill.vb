@@ -1293,8 +1293,8 @@ Public Class frmSupplierBill
     End Sub
 
     Private Function fxReceiveInstIDIn_grdMaterialReceive() As Boolean
+        bContainInDataSet = False
         If bNotInitialize = True And grdMaterialReceive.RowCount > 0 Then
-            bContainInDataSet = False
             If CInt(fcbReceiveNoToBill.SelectedValue) > 0 Then
                 ' Rows are matched against the loaded table; a row with a matching ReceiveInstID
                 ' sets the result to True.
@@ -1323,8 +1323,8 @@ Public Class frmSupplierBill
     End Function
 
     Private Function fxReceiveInstIDIn_grdSupplierBill() As Boolean
+        bContainInDataSet = False
         If bNotInitialize = True And grdSupplierBill.RowCount > 0 Then
-            bContainInDataSet = False
             If CInt(fcbReceiveNoToBill.SelectedValue) > 0 Then
                 For Each rwSupplierBill In grdSupplierBill.DataSet.Tables("dtSupplierBill_MaterialReceive").Rows
                     If CInt(fcbReceiveNoToBill.SelectedValue) = CInt(rwSupplierBill("ReceiveInstID")) Then
