@@ -296,6 +296,7 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
                     Call clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                     clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End Select
+            .Dispose()
         End With
     End Sub
 
@@ -311,6 +312,7 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -330,6 +332,7 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
                         ' No organization file, so the built-in report is used. The font, decimal
                         ' and hide-detail changes are applied only on this path, so chkHideDetail
                         ' has no effect on a report loaded from file.
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsSupplierBill
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htInstructionAlteration = clsMDI.換所有報告物件字型(htInstructionAlteration, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
