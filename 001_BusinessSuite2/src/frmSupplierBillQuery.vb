@@ -603,6 +603,11 @@ Public Class frmSupplierBillQuery
         fcbReceiveNo.ViewBySupplierID = -1
         fcbBillDebitNo.ViewBySupplierID = -1
 
+        With pcbBillPeriod
+            .LoadPeriod()
+            .Text = mdiBusinessSuite2.DATA_PERIOD
+        End With
+
         dteBillDateFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
         dteBillDateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
 
