@@ -170,6 +170,7 @@ Public Class frmSupplierList
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
         End With
+        frmChange.Dispose()
 
     End Sub
 
@@ -185,6 +186,7 @@ Public Class frmSupplierList
             End With
             .ShowDialog()
         End With
+        frmHelpTip.Dispose()
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
@@ -200,6 +202,7 @@ Public Class frmSupplierList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierDetail.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierDetail.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsSupplierDetail
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
@@ -218,6 +221,7 @@ Public Class frmSupplierList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierIncharge.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierIncharge.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsSupplierIncharge
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
@@ -233,6 +237,7 @@ Public Class frmSupplierList
                     If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierLabel.rpt") Then
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "lsSupplierLabel.rpt")
                     Else
+                        rptTargetReport.Dispose()
                         rptTargetReport = New lsSupplierLabel
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
