@@ -236,6 +236,7 @@ Public Class frmSupplierQuery
             .rbAllOrganization = False
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -257,6 +258,7 @@ Public Class frmSupplierQuery
 
             End If
 
+            .Dispose()
         End With
     End Sub
 
@@ -269,6 +271,7 @@ Public Class frmSupplierQuery
             Dim lstStatus As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
