@@ -158,6 +158,7 @@ Public Class frmSwitchOrganization
 
             End If
         End With
+        objForm.Dispose()
 
     End Sub
 
@@ -184,6 +185,7 @@ Public Class frmSwitchOrganization
             .ShowDialog()
 
         End With
+        objForm.Dispose()
 
     End Sub
 
