@@ -448,6 +448,7 @@ Public Class frmUser
                 .ToolTipText = clsEagle.譯句子("Can't Update for Person without any relation with the Organization.")
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -528,11 +529,7 @@ Public Class frmUser
 
     Private Sub btnUpdate_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         Dim sPassword As String
-        If grdUser.psUserName = "" Then
-            sPassword = fxNewTemporaryPassword()
-        Else
-            sPassword = txtLoginUserName.Text
-        End If
+        sPassword = fxNewTemporaryPassword()
         If CStr(mdiBusinessSuite2.CONFIG_HASHTABLE("Edition")) = "Basic" Then
             '用戶名--密碼--人事部--全企業--訂單收貨發貨財務客戶覓貨員工
             clsEagle.改人物_用戶名密碼(iPersonID, txtLoginUserName.Text, sPassword, chkPersonnelDept.Checked, False, EagleClass.ePOP.ALL)
@@ -547,8 +544,8 @@ Public Class frmUser
                 If grdUser.psUserName = "" Then
                     MsgBox("User '" & txtLoginUserName.Text & .譯句子("' successfully updated!" & vbCrLf & "Temporary password is '") & sPassword & .譯句子("', for security purpose, please change it as soon as possible."), MsgBoxStyle.OkOnly, .譯句子("Update User"))
                 Else
-                    'has change access level only
-                    MsgBox("Access Level for User '" & txtLoginUserName.Text & .譯句子("' successfully updated!"), MsgBoxStyle.OkOnly, .譯句子("Update User"))
+                    'has change access level, password set to a new temporary one
+                    MsgBox("Access Level for User '" & txtLoginUserName.Text & .譯句子("' successfully updated!" & vbCrLf & "Temporary password is '") & sPassword & .譯句子("', for security purpose, please change it as soon as possible."), MsgBoxStyle.OkOnly, .譯句子("Update User"))
                 End If
             End With
             With grdUser 'Load grid again, beware the users data
