@@ -89,13 +89,15 @@ Public Class frmUserOption
     End Sub
 
     ''' <summary>
-    ''' This runs on every close, including the title-bar button, so the period, site and tooltip
-    ''' choices are always written back to the shared settings.
+    ''' This runs on every close, including the title-bar button, so the site and tooltip choices
+    ''' are always written back to the shared settings, and the period is when it is a listed one.
     ''' </summary>
     Private Sub Form_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
 
-        mdiBusinessSuite2.DATA_PERIOD = Me.pcbPeriod.Text
+        If pcbPeriod.Items.Contains(Trim(pcbPeriod.Text)) And Trim(pcbPeriod.Text) <> "" Then
+            mdiBusinessSuite2.DATA_PERIOD = Me.pcbPeriod.Text
+        End If
 
         ' A domain on the 192.168.1. local network is kept as is, so the Main/Spare choice only
         ' applies when some other domain is in use.
@@ -142,6 +144,7 @@ Public Class frmUserOption
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
