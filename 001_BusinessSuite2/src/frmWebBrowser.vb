@@ -206,6 +206,7 @@ Public Class frmWebBrowser
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -223,6 +224,7 @@ Public Class frmWebBrowser
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             lstForm = .lstStatus.Items
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
