@@ -20,7 +20,7 @@ Public Class frmWebInfo
                   & .Item("Database Attached") & .Item("User Setup") & .Item("Initial Setup") _
                   & .Item("Demo"))
             ' Each check sleeps 1 second, up to 5 in all. If the page completes on the 5th check,
-            ' this still returns False.
+            ' this still returns True.
             If fxCheckPageComplete(5) Then
                 ' The file is written once, with the first successful load's date; later loads
                 ' only touch its access time.
@@ -40,7 +40,7 @@ Public Class frmWebInfo
                 Threading.Thread.Sleep(1000)
                 Application.DoEvents()
             Loop Until (webMain.ReadyState = WebBrowserReadyState.Complete Or iCount = iSecond)
-            If iCount >= iSecond Then Return False Else Return True
+            If webMain.ReadyState = WebBrowserReadyState.Complete Then Return True Else Return False
         Catch ex As Exception
             Return False
         End Try
