@@ -245,7 +245,7 @@ Partial Public Class mdiBusinessSuite2
 
                     If mbrOkCancel = MsgBoxResult.Ok Then
                         With clsNebula
-                            .檢移和取代文件(EAGLE_PROGRAM_DIRECTORY & "Config.bin", EAGLE_PROGRAM_DIRECTORY & "Removed\Config.bin", True)
+                            .檢移和取代文件(CONFIG_PATH, EAGLE_PROGRAM_DIRECTORY & "Removed\Config.bin", True)
 
                             CONFIG_HASHTABLE = clsEagle.創散列表_結構(SystemInformation.ComputerName, INSTANCE_NAME, DATABASE)
                             '設備證
