@@ -83,7 +83,6 @@ Partial Public Class mdiBusinessSuite2
                 ' the user.
                 Call sbrFormAlreadyOpen(.Text)
             End If
-            .Show()
         End With
     End Sub
 
@@ -98,7 +97,6 @@ Partial Public Class mdiBusinessSuite2
             Else
                 Call sbrFormAlreadyOpen(.Text)
             End If
-            .Show()
         End With
     End Sub
 
@@ -113,7 +111,6 @@ Partial Public Class mdiBusinessSuite2
             Else
                 Call sbrFormAlreadyOpen(.Text)
             End If
-            .Show()
         End With
     End Sub
 
