@@ -172,14 +172,14 @@ Public Class NumberBox
             If IsNumeric(Text) Then
                 _IsNumber = True
                 _NotNumber = False
-                If CDec(Text) > _NumberMax Or CDec(Text) < _NumberMin Then
+                If Not FitsDecimal(Text) OrElse CDec(Text) > _NumberMax OrElse CDec(Text) < _NumberMin Then
                     _IsOverflow = True
                     _NotOverflow = False
                 Else
                     _IsOverflow = False
                     _NotOverflow = True
                 End If
-                If CDec(Text) = 0 Then
+                If FitsDecimal(Text) AndAlso CDec(Text) = 0 Then
                     _IsZero = True
                     _NotZero = False
                 Else
@@ -220,7 +220,7 @@ Public Class NumberBox
             If IsNumeric(Text) Then
                 _IsNumber = True
                 _NotNumber = False
-                If CDec(Text) > _NumberMax Or CDec(Text) < _NumberMin Then
+                If Not FitsDecimal(Text) OrElse CDec(Text) > _NumberMax OrElse CDec(Text) < _NumberMin Then
                     _IsOverflow = True
                     _NotOverflow = False
 
@@ -235,7 +235,7 @@ Public Class NumberBox
                         BackColor = SystemColors.Window
                     End If
                 End If
-                If CDec(Text) = 0 Then
+                If FitsDecimal(Text) AndAlso CDec(Text) = 0 Then
                     _IsZero = True
                     _NotZero = False
                     ' With NumberMin 1, AllowZero False and Text "0", Orange is replaced by
@@ -268,5 +268,14 @@ Public Class NumberBox
         End If
 
     End Sub
+
+    Private Function FitsDecimal(s As String) As Boolean
+        Try
+            Dim d As Decimal = CDec(s)
+            Return True
+        Catch ex As OverflowException
+            Return False
+        End Try
+    End Function
 
 End Class
