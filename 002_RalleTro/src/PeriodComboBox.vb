@@ -71,7 +71,9 @@ Public Class PeriodComboBox
 #Region "Change Back To Last Value"
     Private Sub Me_KeyUp(ByVal sender As Object,
               ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
-        Me.Text = Me.sLastText
+        If Not _AllowEdit Then
+            Me.Text = Me.sLastText
+        End If
     End Sub
 
     Private Sub Me_SelectedIndexChanged(ByVal sender As Object,
@@ -90,24 +92,20 @@ Public Class PeriodComboBox
                 pyDateFrom = #1/1/2000#
                 pyDateTill = #12/31/2078#
             Case "This Year"
-                pyDateFrom = CDate("1/1/" & Now.Year.ToString)
-                pyDateTill = CDate("12/31/" & Now.Year.ToString)
+                pyDateFrom = New DateTime(Now.Year, 1, 1)
+                pyDateTill = New DateTime(Now.Year, 12, 31)
 
             Case "This Half Year"
-                pyDateFrom = CDate(Math.Floor(Now.Month / 6.1) * 6 + 1 & "/1/" & Now.Year.ToString)
-                pyDateTill = CDate(Math.Ceiling(Now.Month / 6.1) * 6 _
-                    & "/" & DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling(Now.Month / 6.1) * 6)).ToString _
-                    & "/" & Now.Year.ToString)
+                pyDateFrom = New DateTime(Now.Year, CInt(Math.Floor(Now.Month / 6.1) * 6 + 1), 1)
+                pyDateTill = New DateTime(Now.Year, CInt(Math.Ceiling(Now.Month / 6.1) * 6), _
+                    DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling(Now.Month / 6.1) * 6)))
             Case "This Quarter"
-                pyDateFrom = CDate(Math.Floor(Now.Month / 3.1) * 3 + 1 & "/1/" & Now.Year.ToString)
-                pyDateTill = CDate(Math.Ceiling(Now.Month / 3.1) * 3 _
-                    & "/" & DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling(Now.Month / 3.1) * 3)).ToString _
-                    & "/" & Now.Year.ToString)
+                pyDateFrom = New DateTime(Now.Year, CInt(Math.Floor(Now.Month / 3.1) * 3 + 1), 1)
+                pyDateTill = New DateTime(Now.Year, CInt(Math.Ceiling(Now.Month / 3.1) * 3), _
+                    DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling(Now.Month / 3.1) * 3)))
             Case "This Month"
-                pyDateFrom = CDate(Now.Month.ToString & "/1/" & Now.Year.ToString)
-                pyDateTill = CDate(Now.Month.ToString _
-                    & "/" & DateTime.DaysInMonth(Now.Year, Now.Month).ToString _
-                    & "/" & Now.Year.ToString)
+                pyDateFrom = New DateTime(Now.Year, Now.Month, 1)
+                pyDateTill = New DateTime(Now.Year, Now.Month, DateTime.DaysInMonth(Now.Year, Now.Month))
             Case "This Week"
                 pyDateFrom = CDate(DateAndTime.DateAdd(DateInterval.Day, DayOfWeek.Sunday - Now.DayOfWeek, Now).ToShortDateString)
                 pyDateTill = CDate(DateAndTime.DateAdd(DateInterval.Day, DayOfWeek.Saturday - Now.DayOfWeek, Now).ToShortDateString)
@@ -141,35 +139,32 @@ Public Class PeriodComboBox
                 pyDateTill = #12/31/2078#
 
             Case "Last Year"
-                pyDateFrom = CDate("1/1/" & (Now.Year - 1).ToString)
-                pyDateTill = CDate("12/31/" & (Now.Year - 1).ToString)
+                pyDateFrom = New DateTime(Now.Year - 1, 1, 1)
+                pyDateTill = New DateTime(Now.Year - 1, 12, 31)
             Case "Last Half Year"
                 If Now.Month < 7 Then
-                    pyDateFrom = CDate("7/1/" & (Now.Year - 1).ToString)
-                    pyDateTill = CDate("12/31/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 7, 1)
+                    pyDateTill = New DateTime(Now.Year - 1, 12, 31)
                 Else
-                    pyDateFrom = CDate("1/1/" & (Now.Year).ToString)
-                    pyDateTill = CDate("6/30/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, 1, 1)
+                    pyDateTill = New DateTime(Now.Year, 6, 30)
                 End If
             Case "Last Quarter"
                 If Now.Month < 4 Then
-                    pyDateFrom = CDate("10/1/" & (Now.Year - 1).ToString)
-                    pyDateTill = CDate("12/31/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 10, 1)
+                    pyDateTill = New DateTime(Now.Year - 1, 12, 31)
                 Else
-                    pyDateFrom = CDate(Math.Floor((Now.Month - 3) / 3.1) * 3 + 1 & "/1/" & (Now.Year).ToString)
-                    pyDateTill = CDate(Math.Ceiling((Now.Month - 3) / 3.1) * 3 _
-                        & "/" & DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling((Now.Month - 3) / 3.1) * 3)).ToString _
-                        & "/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, CInt(Math.Floor((Now.Month - 3) / 3.1) * 3 + 1), 1)
+                    pyDateTill = New DateTime(Now.Year, CInt(Math.Ceiling((Now.Month - 3) / 3.1) * 3), _
+                        DateTime.DaysInMonth(Now.Year, CInt(Math.Ceiling((Now.Month - 3) / 3.1) * 3)))
                 End If
             Case "Last Month"
                 If Now.Month < 2 Then
-                    pyDateFrom = CDate("12/1/" & (Now.Year - 1).ToString)
-                    pyDateTill = CDate("12/31/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 12, 1)
+                    pyDateTill = New DateTime(Now.Year - 1, 12, 31)
                 Else
-                    pyDateFrom = CDate((Now.Month - 1).ToString & "/1/" & (Now.Year).ToString)
-                    pyDateTill = CDate((Now.Month - 1).ToString _
-                        & "/" & DateTime.DaysInMonth(Now.Year, Now.Month - 1).ToString _
-                        & "/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, Now.Month - 1, 1)
+                    pyDateTill = New DateTime(Now.Year, Now.Month - 1, DateTime.DaysInMonth(Now.Year, Now.Month - 1))
                 End If
             Case "Last Week"
                 pyDateFrom = CDate(DateAndTime.DateAdd(DateInterval.Day, DayOfWeek.Sunday - Now.DayOfWeek - 7, Now).ToShortDateString)
@@ -180,33 +175,33 @@ Public Class PeriodComboBox
 
 
             Case "From Last 3 Years"
-                pyDateFrom = CDate("1/1/" & (Now.Year - 3).ToString)
+                pyDateFrom = New DateTime(Now.Year - 3, 1, 1)
                 pyDateTill = #12/31/2078#
             Case "From Last 2 Years"
-                pyDateFrom = CDate("1/1/" & (Now.Year - 2).ToString)
+                pyDateFrom = New DateTime(Now.Year - 2, 1, 1)
                 pyDateTill = #12/31/2078#
             Case "From Last Year"
-                pyDateFrom = CDate("1/1/" & (Now.Year - 1).ToString)
+                pyDateFrom = New DateTime(Now.Year - 1, 1, 1)
                 pyDateTill = #12/31/2078#
             Case "From Last Half Year"
                 If Now.Month < 7 Then
-                    pyDateFrom = CDate("7/1/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 7, 1)
                 Else
-                    pyDateFrom = CDate("1/1/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, 1, 1)
                 End If
                 pyDateTill = #12/31/2078#
             Case "From Last Quarter"
                 If Now.Month < 4 Then
-                    pyDateFrom = CDate("10/1/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 10, 1)
                 Else
-                    pyDateFrom = CDate(Math.Floor((Now.Month - 3) / 3.1) * 3 + 1 & "/1/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, CInt(Math.Floor((Now.Month - 3) / 3.1) * 3 + 1), 1)
                 End If
                 pyDateTill = #12/31/2078#
             Case "From Last Month"
                 If Now.Month < 2 Then
-                    pyDateFrom = CDate("12/1/" & (Now.Year - 1).ToString)
+                    pyDateFrom = New DateTime(Now.Year - 1, 12, 1)
                 Else
-                    pyDateFrom = CDate((Now.Month - 1).ToString & "/1/" & (Now.Year).ToString)
+                    pyDateFrom = New DateTime(Now.Year, Now.Month - 1, 1)
                 End If
                 pyDateTill = #12/31/2078#
 
