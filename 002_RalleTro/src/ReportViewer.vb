@@ -305,10 +305,10 @@ Public Class ReportViewer
     <Category("_Content"), Description("HashTable to set object setting")> _
     Public WriteOnly Property ReportObjectSetting() As Hashtable
         Set(ByVal Value As Hashtable)
-            ' Uses the same Nothing fallback as Language and ReportObjectText.
+            ' Nothing falls back to an nblCopyright entry that only sets its visibility flag.
             If Value Is Nothing Then
                 htReportObjectSetting.Clear()
-                htReportObjectSetting.Add("nblCopyright", sCopyright & vbCrLf & sWebSite)
+                htReportObjectSetting.Add("nblCopyright", "||||||||||True")
                 _htReportObjectSetting = htReportObjectSetting
             Else
                 _htReportObjectSetting = Value
@@ -401,6 +401,7 @@ Public Class ReportViewer
         ' The logon is set here for the whole report, and again for each table in sbrSetLogonInfo,
         ' from the same four values.
         rptCrystalReport.SetDatabaseLogon(_UserID, _Password, _ServerName, _Database)
+        ParameterFields = New CrystalDecisions.Shared.ParameterFields()
         sbrScanReportObject(rptCrystalReport)
 
         Me.ParameterFieldInfo = ParameterFields
