@@ -14,9 +14,9 @@ Partial Public Class NebulaClass
             sConnection = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & _
                                       ";Integrated Security=SSPI; Trusted_Connection=yes; " 'ch#2.2.9
         Else
-            sConnection = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & _
-                                    "; User ID=" & sAdminUserID & _
-                                    "; Password=" & sAdminPassword & "; " 'ch#2.2.9
+            sConnection = (New SqlConnectionStringBuilder With {.DataSource = sServerInstanceName, .InitialCatalog = sDatabaseName, _
+                                    .UserID = sAdminUserID, _
+                                    .Password = sAdminPassword}).ConnectionString 'ch#2.2.9
         End If
         Dim dbcn As New SqlConnection(sConnection)
         Dim sSQL As String = ""
@@ -241,7 +241,7 @@ Partial Public Class NebulaClass
         ' and SqlCommand cannot send it. SINGLE_USER gives RESTORE the sole access it needs, and
         ' MULTI_USER reopens the database to other users. @BackupFile is bound once for the whole
         ' batch.
-        Dim sSQL As String = "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET SINGLE_USER" & vbCrLf & _
+        Dim sSQL As String = "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET SINGLE_USER WITH ROLLBACK IMMEDIATE" & vbCrLf & _
                              "RESTORE DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] FROM DISK = @BackupFile" & vbCrLf & _
                              "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET MULTI_USER"
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
