@@ -68,32 +68,32 @@ Partial Public Class NebulaClass
                     ' filled.
                     rwRow = dsDataset.Tables("Company_Info").Rows(0)
                     uPAD.Company_Name = rwRow("Company_Name")
-                    If dsDataset.Tables.Contains("Address_1") Then
+                    If rwRow.Table.Columns.Contains("Address_1") Then
                         uPAD.Address_1 = rwRow("Address_1")
                     Else
                         uPAD.Address_1 = ""
                     End If
-                    If dsDataset.Tables.Contains("Address_2") Then
+                    If rwRow.Table.Columns.Contains("Address_2") Then
                         uPAD.Address_2 = rwRow("Address_2")
                     Else
                         uPAD.Address_2 = ""
                     End If
-                    If dsDataset.Tables.Contains("City_Town") Then
+                    If rwRow.Table.Columns.Contains("City_Town") Then
                         uPAD.City_Town = rwRow("City_Town")
                     Else
                         uPAD.City_Town = ""
                     End If
-                    If dsDataset.Tables.Contains("State_Province") Then
+                    If rwRow.Table.Columns.Contains("State_Province") Then
                         uPAD.State_Province = rwRow("State_Province")
                     Else
                         uPAD.State_Province = ""
                     End If
-                    If dsDataset.Tables.Contains("Zip_Postal_Code") Then
+                    If rwRow.Table.Columns.Contains("Zip_Postal_Code") Then
                         uPAD.Zip_Postal_Code = rwRow("Zip_Postal_Code")
                     Else
                         uPAD.Zip_Postal_Code = ""
                     End If
-                    If dsDataset.Tables.Contains("Country") Then
+                    If rwRow.Table.Columns.Contains("Country") Then
                         uPAD.Country = rwRow("Country")
                     Else
                         uPAD.Country = ""
@@ -132,22 +132,22 @@ Partial Public Class NebulaClass
                     uPAD.Sales_Email = rwRow("Sales_Email")
                     uPAD.Support_Email = rwRow("Support_Email")
                     uPAD.General_Email = rwRow("General_Email")
-                    If dsDataset.Tables.Contains("Sales_Phone") Then
+                    If rwRow.Table.Columns.Contains("Sales_Phone") Then
                         uPAD.Sales_Phone = rwRow("Sales_Phone")
                     Else
                         uPAD.Sales_Phone = ""
                     End If
-                    If dsDataset.Tables.Contains("Support_Phone") Then
+                    If rwRow.Table.Columns.Contains("Support_Phone") Then
                         uPAD.Support_Phone = rwRow("Support_Phone")
                     Else
                         uPAD.Support_Phone = ""
                     End If
-                    If dsDataset.Tables.Contains("General_Phone") Then
+                    If rwRow.Table.Columns.Contains("General_Phone") Then
                         uPAD.General_Phone = rwRow("General_Phone")
                     Else
                         uPAD.General_Phone = ""
                     End If
-                    If dsDataset.Tables.Contains("Fax_Phone") Then
+                    If rwRow.Table.Columns.Contains("Fax_Phone") Then
                         uPAD.Fax_Phone = rwRow("Fax_Phone")
                     Else
                         uPAD.Fax_Phone = ""
@@ -174,12 +174,12 @@ Partial Public Class NebulaClass
                     uPAD.Program_Release_Date = uPAD.Program_Release_Month & "/" & uPAD.Program_Release_Day & "/" & uPAD.Program_Release_Year
 
                     uPAD.Program_Cost_Dollars = rwRow("Program_Cost_Dollars")
-                    If dsDataset.Tables.Contains("Program_Cost_Other_Code") Then
+                    If rwRow.Table.Columns.Contains("Program_Cost_Other_Code") Then
                         uPAD.Program_Cost_Other_Code = rwRow("Program_Cost_Other_Code")
                     Else
                         uPAD.Program_Cost_Other_Code = ""
                     End If
-                    If dsDataset.Tables.Contains("Program_Cost_Other") Then
+                    If rwRow.Table.Columns.Contains("Program_Cost_Other") Then
                         uPAD.Program_Cost_Other = rwRow("Program_Cost_Other")
                     Else
                         uPAD.Program_Cost_Other = ""
@@ -223,24 +223,24 @@ Partial Public Class NebulaClass
                     ' the "no expiry" defaults in the Catch rather than flagging critical
                     ' information.
                     rwRow = dsDataset.Tables("Expire_Info").Rows(0)
-                    If dsDataset.Tables.Contains("Has_Expire_Info") Then
+                    If rwRow.Table.Columns.Contains("Has_Expire_Info") Then
                         uPAD.Has_Expire_Info = rwRow("Has_Expire_Info")
                     Else
                         ' "N" is the same no-expiry marker the Catch uses, so downstream code
                         ' sees one value for "absent".
                         uPAD.Has_Expire_Info = "N"
                     End If
-                    If dsDataset.Tables.Contains("Expire_Count") Then
+                    If rwRow.Table.Columns.Contains("Expire_Count") Then
                         uPAD.Expire_Count = rwRow("Expire_Count")
                     Else
                         uPAD.Expire_Count = ""
                     End If
-                    If dsDataset.Tables.Contains("Expire_Based_On") Then
+                    If rwRow.Table.Columns.Contains("Expire_Based_On") Then
                         uPAD.Expire_Based_On = rwRow("Expire_Based_On")
                     Else
                         uPAD.Expire_Based_On = ""
                     End If
-                    If dsDataset.Tables.Contains("Expire_Other_Info") Then
+                    If rwRow.Table.Columns.Contains("Expire_Other_Info") Then
                         uPAD.Expire_Other_Info = rwRow("Expire_Other_Info")
                     Else
                         uPAD.Expire_Other_Info = ""
@@ -334,17 +334,17 @@ Partial Public Class NebulaClass
                     ' the section fails and the secondary and additional URLs are not
                     ' assigned.
                     uPAD.Primary_Download_URL = rwRow("Primary_Download_URL")
-                    If dsDataset.Tables.Contains("Secondary_Download_URL") Then
+                    If rwRow.Table.Columns.Contains("Secondary_Download_URL") Then
                         uPAD.Secondary_Download_URL = rwRow("Secondary_Download_URL")
                     Else
                         uPAD.Secondary_Download_URL = ""
                     End If
-                    If dsDataset.Tables.Contains("Additional_Download_URL_1") Then
+                    If rwRow.Table.Columns.Contains("Additional_Download_URL_1") Then
                         uPAD.Additional_Download_URL_1 = rwRow("Additional_Download_URL_1")
                     Else
                         uPAD.Additional_Download_URL_1 = ""
                     End If
-                    If dsDataset.Tables.Contains("Additional_Download_URL_2") Then
+                    If rwRow.Table.Columns.Contains("Additional_Download_URL_2") Then
                         uPAD.Additional_Download_URL_2 = rwRow("Additional_Download_URL_2")
                     Else
                         uPAD.Additional_Download_URL_2 = ""
@@ -359,12 +359,12 @@ Partial Public Class NebulaClass
                     ' Permission data is optional. A failure adds a note but does not mark
                     ' critical information as missing.
                     rwRow = dsDataset.Tables("Permissions").Rows(0)
-                    If dsDataset.Tables.Contains("Distribution_Permissions") Then
+                    If rwRow.Table.Columns.Contains("Distribution_Permissions") Then
                         uPAD.Distribution_Permissions = rwRow("Distribution_Permissions")
                     Else
                         uPAD.Distribution_Permissions = ""
                     End If
-                    If dsDataset.Tables.Contains("EULA") Then
+                    If rwRow.Table.Columns.Contains("EULA") Then
                         uPAD.EULA = rwRow("EULA")
                     Else
                         uPAD.EULA = ""
@@ -844,19 +844,19 @@ Partial Public Class NebulaClass
                     ' straight to the outer Catch, which leaves pbSuccess False and skips the
                     ' line that sets it.
                     rwRow = dsDataset.Tables("ASP").Rows(0)
-                    If dsDataset.Tables.Contains("ASP_FORM") Then
+                    If rwRow.Table.Columns.Contains("ASP_FORM") Then
                         uPAD.ASP_FORM = rwRow("ASP_FORM")
                     Else
                         ' "N" is the default here, matching the value set when the ASP table
                         ' is absent, so both paths give the same result.
                         uPAD.ASP_FORM = "N"
                     End If
-                    If dsDataset.Tables.Contains("ASP_Member") Then
+                    If rwRow.Table.Columns.Contains("ASP_Member") Then
                         uPAD.ASP_Member = rwRow("ASP_Member")
                     Else
                         uPAD.ASP_Member = "N"
                     End If
-                    If dsDataset.Tables.Contains("ASP_Member_Number") Then
+                    If rwRow.Table.Columns.Contains("ASP_Member_Number") Then
                         uPAD.ASP_Member_Number = rwRow("ASP_Member_Number")
                     Else
                         uPAD.ASP_Member_Number = ""
