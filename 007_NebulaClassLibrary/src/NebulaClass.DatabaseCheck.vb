@@ -289,7 +289,7 @@ Partial Public Class NebulaClass
             MasterConnection.Open()
             MasterReader = MasterCommand.ExecuteReader
             If MasterReader.Read Then
-                Return MasterReader.GetBoolean(0)
+                Return Convert.ToInt32(MasterReader.GetValue(0)) <> 0
             Else
                 Return False
             End If
@@ -330,7 +330,10 @@ Partial Public Class NebulaClass
         If sLoginName = "" Then
             sMasterString = "Server=" & sServerInstanceName & "; DataBase = Master; integrated security=SSPI; Trusted_Connection=yes; Connect Timeout=5; "
         Else
-            sMasterString = "Server=" & sServerInstanceName & "; DataBase = Master;  User ID=" & sLoginName & "; Password=" & sLoginPassword & "; Connect Timeout=5; "
+            Dim csbLogin As New SqlConnectionStringBuilder("Server=" & sServerInstanceName & "; DataBase = Master; Connect Timeout=5; ")
+            csbLogin.UserID = sLoginName
+            csbLogin.Password = sLoginPassword
+            sMasterString = csbLogin.ConnectionString
         End If
 
         Dim MasterConnection As New SqlConnection(sMasterString)
@@ -394,14 +397,14 @@ Partial Public Class NebulaClass
         If sLoginName = "" Then
             ' This connects straight to the named database, so a login without access fails at
             ' Open and the method returns False. The query then looks for a database user with the
-            ' same name as the login.
+            ' same name as the login, or, with no login name, for the user the connection maps to.
             sConnection = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & "; integrated security=SSPI; Trusted_Connection=yes; Connect Timeout=5; "
         Else
             sConnection = "Server=" & sServerInstanceName & "; DataBase =" & sDatabaseName & ";  User ID=" & sLoginName & "; Password=" & sLoginPassword & "; Connect Timeout=5; "
         End If
 
         Dim Connection As New SqlConnection(sConnection)
-        Dim SQL As String = "SELECT name FROM sysusers WHERE name = @name"
+        Dim SQL As String = "SELECT name FROM sysusers WHERE name = ISNULL(NULLIF(@name, N''), USER_NAME())"
         Dim Command As New SqlCommand(SQL, Connection)
         Command.Parameters.AddWithValue("@name", If(sLoginName, ""))
         Dim Reader As SqlDataReader
@@ -495,7 +498,12 @@ Partial Public Class NebulaClass
         Dim asUserID(255) As String
         Dim iRow As Integer
 
-        Dim ConSQLServer As New SqlConnection(fxGetConnectionString)
+        Dim csbServer As New SqlConnectionStringBuilder(fxGetConnectionString)
+        If sServerInstanceName <> "" Then
+            csbServer.DataSource = sServerInstanceName
+            csbServer.InitialCatalog = "master"
+        End If
+        Dim ConSQLServer As New SqlConnection(csbServer.ConnectionString)
         Dim CmdSQLServer As SqlCommand
         Dim ReadSQLServer As SqlDataReader
         ' This also drops every name beginning with NT, such as the NT AUTHORITY and NT SERVICE
@@ -526,7 +534,12 @@ Partial Public Class NebulaClass
         Dim asUserID(255) As String
         Dim iRow As Integer
 
-        Dim ConSQLServer As New SqlConnection(fxGetConnectionString)
+        Dim csbServer As New SqlConnectionStringBuilder(fxGetConnectionString)
+        If sServerInstanceName <> "" Then
+            csbServer.DataSource = sServerInstanceName
+            csbServer.InitialCatalog = "master"
+        End If
+        Dim ConSQLServer As New SqlConnection(csbServer.ConnectionString)
         Dim CmdSQLServer As SqlCommand
         Dim ReadSQLServer As SqlDataReader
         Dim sSQL As String = "SELECT name FROM sysdatabases"
