@@ -84,7 +84,9 @@ Partial Public Class NebulaClass
     Public Function 加字於指定字後(ByVal sString As String, ByVal sAfterWord As String, ByVal iAfterIndex As Integer, ByVal sAddWord As String) As String
         If Trim(sString) = Nothing Then Return ""
         If sString.Length <= iAfterIndex Then Return sString
-        Return sString.Insert(sString.IndexOf(sAfterWord, iAfterIndex) + 1, sAddWord)
+        Dim iFound As Integer = sString.IndexOf(sAfterWord, iAfterIndex)
+        If iFound < 0 Then Return sString
+        Return sString.Insert(iFound + sAfterWord.Length, sAddWord)
     End Function
 
 	''' <summary>
