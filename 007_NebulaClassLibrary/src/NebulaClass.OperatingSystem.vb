@@ -112,9 +112,9 @@ Partial Public Class NebulaClass
                             Case Is >= 90
                                 sOSName = "Microsoft Windows Me"
                             Case Is > 0
-                                ' Version.Revision is an Integer, so its ToString holds only
-                                ' digits.
-                                If oOS.Version.Revision.ToString = "2222A" Then
+                                ' Second Edition is told apart by its build number, 2222, as in
+                                ' 翻作業系統版本為名稱.
+                                If oOS.Version.Build = 2222 Then
                                     sOSName = "Microsoft Windows 98 Second Edition"
                                 Else
                                     sOSName = "Microsoft Windows 98"
@@ -489,12 +489,20 @@ Partial Public Class NebulaClass
                 "SELECT * FROM Win32_BaseBoard")
                 Dim oSearcherDesktopMonitor As Management.ManagementObjectSearcher = New Management.ManagementObjectSearcher( _
                 "SELECT * FROM Win32_DesktopMonitor")
+                Dim colOS As Management.ManagementObjectCollection = Nothing
+                Dim colCS As Management.ManagementObjectCollection = Nothing
+                Dim colCSP As Management.ManagementObjectCollection = Nothing
+                Dim colCPU As Management.ManagementObjectCollection = Nothing
+                Dim colMB As Management.ManagementObjectCollection = Nothing
+                Dim colDM As Management.ManagementObjectCollection = Nothing
+                Try
 
                 With hofHW
                     .Clear()
 
                     Dim oneOS As Management.ManagementObject
-                    For Each oneOS In oSearcherWin32_OperatingSystem.Get()
+                    colOS = oSearcherWin32_OperatingSystem.Get()
+                    For Each oneOS In colOS
                         If Not (oneOS("Name") Is Nothing) Then sOSName = oneOS("Name").ToString
                         If Not (oneOS("CSName") Is Nothing) Then .Add("CSName", oneOS("CSName").ToString)
                         If 查作業系統大或等於(eOS.WIN2K) Then
@@ -518,7 +526,8 @@ Partial Public Class NebulaClass
                     Next
 
                     Dim oneCS As Management.ManagementObject
-                    For Each oneCS In oSearcherWin32_ComputerSystem.Get()
+                    colCS = oSearcherWin32_ComputerSystem.Get()
+                    For Each oneCS In colCS
                         If 查作業系統大或等於(eOS.WIN2K) Then
                             If Not (oneCS("Domain") Is Nothing) Then .Add("Domain", oneCS("Domain").ToString)
                         End If
@@ -533,7 +542,8 @@ Partial Public Class NebulaClass
                     Next
 
                     Dim oneSysInfo As Management.ManagementObject
-                    For Each oneSysInfo In oSearcherWin32_ComputerSystemProduct.Get()
+                    colCSP = oSearcherWin32_ComputerSystemProduct.Get()
+                    For Each oneSysInfo In colCSP
                         If Not (oneSysInfo("Vendor") Is Nothing) Then .Add("SysVendor", oneSysInfo("Vendor").ToString)
                         If Not (oneSysInfo("Name") Is Nothing) Then .Add("SysName", oneSysInfo("Name").ToString)
                         If Not (oneSysInfo("Caption") Is Nothing) Then .Add("SysCaption", oneSysInfo("Caption").ToString)
@@ -545,7 +555,8 @@ Partial Public Class NebulaClass
                     Next
 
                     Dim oneCPU As Management.ManagementObject
-                    For Each oneCPU In oSearcherCPU.Get()
+                    colCPU = oSearcherCPU.Get()
+                    For Each oneCPU In colCPU
                         ' Trim removes the leading and trailing spaces in the WMI string before it
                         ' is stored.
                         If Not (oneCPU("Name") Is Nothing) Then .Add("CPUName", Trim(oneCPU("Name").ToString))
@@ -563,7 +574,8 @@ Partial Public Class NebulaClass
                     Next
 
                     Dim oneMB As Management.ManagementObject
-                    For Each oneMB In oSearcherMotherBoard.Get()
+                    colMB = oSearcherMotherBoard.Get()
+                    For Each oneMB In colMB
                         If Not (oneMB("Manufacturer") Is Nothing) Then .Add("BaseBoardManufacturer", oneMB("Manufacturer").ToString)
                         If Not (oneMB("SerialNumber") Is Nothing) Then .Add("MoBoSerialNumber", oneMB("SerialNumber").ToString)
                         Exit For
@@ -572,7 +584,8 @@ Partial Public Class NebulaClass
 
                     Dim oneDM As Management.ManagementObject
                     Dim intDisplayCount As Integer
-                    For Each oneDM In oSearcherDesktopMonitor.Get()
+                    colDM = oSearcherDesktopMonitor.Get()
+                    For Each oneDM In colDM
                         intDisplayCount = intDisplayCount + 1
                         If Not (oneDM("ScreenWidth") Is Nothing) Then .Add("ScreenWidth" & intDisplayCount.ToString, CUInt(oneDM("ScreenWidth")).ToString)
                         If Not (oneDM("ScreenHeight") Is Nothing) Then .Add("ScreenHeight" & intDisplayCount.ToString, CUInt(oneDM("ScreenHeight")).ToString)
@@ -598,6 +611,20 @@ Partial Public Class NebulaClass
                     .Add("SystemRead", "True")
                 End With
                 Return hofHW
+                Finally
+                    If colOS IsNot Nothing Then colOS.Dispose()
+                    If colCS IsNot Nothing Then colCS.Dispose()
+                    If colCSP IsNot Nothing Then colCSP.Dispose()
+                    If colCPU IsNot Nothing Then colCPU.Dispose()
+                    If colMB IsNot Nothing Then colMB.Dispose()
+                    If colDM IsNot Nothing Then colDM.Dispose()
+                    oSearcherWin32_OperatingSystem.Dispose()
+                    oSearcherWin32_ComputerSystem.Dispose()
+                    oSearcherWin32_ComputerSystemProduct.Dispose()
+                    oSearcherCPU.Dispose()
+                    oSearcherMotherBoard.Dispose()
+                    oSearcherDesktopMonitor.Dispose()
+                End Try
             Catch ex As Exception
                 hofHW.Add("SystemRead", "False")
                 If bPopMessage Then
