@@ -137,14 +137,14 @@ Public Class NumberUpDown
             If IsNumeric(Text) Then
                 _IsNumber = True
                 _NotNumber = False
-                If CDec(Text) > Maximum Or CDec(Text) < Minimum Then
+                If Not FitsDecimal(Text) OrElse CDec(Text) > Maximum OrElse CDec(Text) < Minimum Then
                     _IsOverflow = True
                     _NotOverflow = False
                 Else
                     _IsOverflow = False
                     _NotOverflow = True
                 End If
-                If CDec(Text) = 0 Then
+                If FitsDecimal(Text) AndAlso CDec(Text) = 0 Then
                     _IsZero = True
                     _NotZero = False
                 Else
@@ -187,7 +187,7 @@ Public Class NumberUpDown
                 _NotNumber = False
                 ' The range is checked against the typed text, which can lie outside Minimum
                 ' to Maximum while it is being entered.
-                If CDec(Text) > Maximum Or CDec(Text) < Minimum Then
+                If Not FitsDecimal(Text) OrElse CDec(Text) > Maximum OrElse CDec(Text) < Minimum Then
                     _IsOverflow = True
                     _NotOverflow = False
 
@@ -202,7 +202,7 @@ Public Class NumberUpDown
                         BackColor = SystemColors.Window
                     End If
                 End If
-                If CDec(Text) = 0 Then
+                If FitsDecimal(Text) AndAlso CDec(Text) = 0 Then
                     _IsZero = True
                     _NotZero = False
                     If _AllowZero = False Then
@@ -234,5 +234,14 @@ Public Class NumberUpDown
         End If
 
     End Sub
+
+    Private Function FitsDecimal(s As String) As Boolean
+        Try
+            Dim d As Decimal = CDec(s)
+            Return True
+        Catch ex As OverflowException
+            Return False
+        End Try
+    End Function
 
 End Class
