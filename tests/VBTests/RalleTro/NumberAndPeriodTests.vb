@@ -84,6 +84,16 @@ Namespace RalleTro
         End Sub
 
         <Fact>
+        Public Sub NumberBox_TakesANumberTooLongForADecimalAsOverflow()
+            Using nbxAmount As New NumberBox
+                nbxAmount.Text = New String("9"c, 30)
+                Assert.True(nbxAmount.IsOverflow)
+                Assert.True(nbxAmount.IsError)
+                Assert.Equal(Color.Orange, nbxAmount.BackColor)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub NumberUpDown_JudgesTheTextAgainstMinimumAndMaximum()
             Using nudQuantity As New NumberUpDown With {.Minimum = 0, .Maximum = 10, .AllowZero = False}
                 Assert.True(nudQuantity.IsZero)
@@ -103,6 +113,15 @@ Namespace RalleTro
                 nudQuantity.Enabled = True
                 Assert.True(nudQuantity.NotError)
                 Assert.Equal(SystemColors.Window, nudQuantity.BackColor)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub NumberUpDown_TakesATypedNumberTooLongForADecimalAsOverflow()
+            Using nudQuantity As New NumberUpDown With {.Maximum = 10}
+                nudQuantity.Controls.OfType(Of TextBox).Single.Text = New String("9"c, 30)
+                Assert.True(nudQuantity.IsOverflow)
+                Assert.Equal(Color.Orange, nudQuantity.BackColor)
             End Using
         End Sub
 
@@ -163,6 +182,29 @@ Namespace RalleTro
                 Assert.Equal(New Date() {yWeek, yWeek.AddDays(6)}, Period("This Week"))
                 Assert.Equal(New Date() {yWeek.AddDays(-7), yWeek.AddDays(-1)}, Period("Last Week"))
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub Period_NamesBecomeTheSameDatesInADayFirstCulture()
+            Dim ciUser As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+            Try
+                Dim yToday As Date = Today
+                Dim yMonth As New Date(yToday.Year, yToday.Month, 1)
+                Using pcbPeriod As New PeriodComboBox
+                    pcbPeriod.LoadPeriod()
+                    Dim Period = Function(sName As String) As Date()
+                                     pcbPeriod.SelectedIndex = pcbPeriod.Items.IndexOf(sName)
+                                     Return New Date() {pcbPeriod.pyDateFrom, pcbPeriod.pyDateTill}
+                                 End Function
+                    Assert.Equal(New Date() {New Date(yToday.Year, 1, 1), New Date(yToday.Year, 12, 31)}, Period("This Year"))
+                    Assert.Equal(New Date() {yMonth, yMonth.AddMonths(1).AddDays(-1)}, Period("This Month"))
+                    Assert.Equal(New Date() {New Date(yToday.Year - 1, 1, 1), New Date(yToday.Year - 1, 12, 31)}, Period("Last Year"))
+                    Assert.Equal(New Date() {yMonth.AddMonths(-1), #12/31/2078#}, Period("From Last Month"))
+                End Using
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = ciUser
+            End Try
         End Sub
 
         <Fact>
