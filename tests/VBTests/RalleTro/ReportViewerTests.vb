@@ -59,6 +59,22 @@ Namespace RalleTro
             End With
         End Sub
 
+        <Fact>
+        Public Sub SecondPreview_PassesTheNewHeaderValuesOnly()
+            ' A list form's viewer prepares a report again on each Preview, with the values set then.
+            Using rpvViewer As New ReportViewer
+                With rpvViewer
+                    .ReportName = New lsCustomerTest
+                    .Title = "Customers 2025"
+                    .CrystalReportSetting()
+                    .ReportName = New lsCustomerTest
+                    .Title = "Customers 2026"
+                    .CrystalReportSetting()
+                    Assert.Equal("Customers 2026", ParameterValue(rpvViewer, "pfnTitle"))
+                End With
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
