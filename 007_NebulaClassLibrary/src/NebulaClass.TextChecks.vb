@@ -271,17 +271,17 @@ Partial Public Class NebulaClass
 			Case "From Year 2000"
 				Return #1/1/2000#
 			Case "This Year"
-				Return CDate("1/1/" & Now.Year.ToString)
+				Return New DateTime(Now.Year, 1, 1)
 			Case "This Half Year"
 				' Dividing by 6.1 keeps June in the first half. Month 6 gives 6/6.1 = 0.98, floor
 				' 0, so start month 1. Month 7 gives 1.15, floor 1, so start month 7.
-				Return CDate((Math.Floor(Now.Month / 6.1) * 6 + 1).ToString & "/1/" & Now.Year.ToString)
+				Return New DateTime(Now.Year, Math.Floor(Now.Month / 6.1) * 6 + 1, 1)
 			Case "This Quarter"
 				' Month 3 gives 0.97, so start month 1. Month 4 gives 1.29, so 4. Month 12 gives
 				' 3.87, so 10.
-				Return CDate((Math.Floor(Now.Month / 3.1) * 3 + 1).ToString & "/1/" & Now.Year.ToString)
+				Return New DateTime(Now.Year, Math.Floor(Now.Month / 3.1) * 3 + 1, 1)
 			Case "This Month"
-				Return CDate(Now.Month.ToString & "/1/" & Now.Year.ToString)
+				Return New DateTime(Now.Year, Now.Month, 1)
 			Case "This Week"
 				' DayOfWeek counts Sunday as 0, so on a Wednesday this steps back 3 days to
 				' Sunday. ToShortDateString drops the time part.
@@ -305,26 +305,26 @@ Partial Public Class NebulaClass
 			Case "From Past 3 Days"
 				Return CDate(DateAdd(DateInterval.Day, -3, Now).ToShortDateString)
 			Case "Last Year"
-				Return CDate("1/1/" & (Now.Year - 1).ToString)
+				Return New DateTime(Now.Year - 1, 1, 1)
 			Case "Last Half Year"
 				If Now.Month < 7 Then
-					Return CDate("7/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 7, 1)
 				Else
-					Return CDate("1/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, 1, 1)
 				End If
 			Case "Last Quarter"
 				If Now.Month < 4 Then
-					Return CDate("10/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 10, 1)
 				Else
 					' Subtracting 3 moves back one quarter. Month 5 gives 2/3.1, floor 0, so
 					' January. Month 12 gives 9/3.1, floor 2, so July.
-					Return CDate((Math.Floor((Now.Month - 3) / 3.1) * 3 + 1).ToString & "/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, Math.Floor((Now.Month - 3) / 3.1) * 3 + 1, 1)
 				End If
 			Case "Last Month"
 				If Now.Month < 2 Then
-					Return CDate("12/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 12, 1)
 				Else
-					Return CDate((Now.Month - 1).ToString & "/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, Now.Month - 1, 1)
 				End If
 			Case "Last Week"
 				' Goes to the Sunday one week before this week's Sunday.
@@ -332,30 +332,30 @@ Partial Public Class NebulaClass
 			Case "Yesterday"
 				Return CDate(DateAdd(DateInterval.Day, -1, Now).ToShortDateString)
 			Case "From Last 3 Years"
-				Return CDate("1/1/" & (Now.Year - 3).ToString)
+				Return New DateTime(Now.Year - 3, 1, 1)
 			Case "From Last 2 Years"
-				Return CDate("1/1/" & (Now.Year - 2).ToString)
+				Return New DateTime(Now.Year - 2, 1, 1)
 			Case "From Last Year"
-				Return CDate("1/1/" & (Now.Year - 1).ToString)
+				Return New DateTime(Now.Year - 1, 1, 1)
 			' These "From Last" periods return the same start as the matching "Last" periods
 			' above.
 			Case "From Last Half Year"
 				If Now.Month < 7 Then
-					Return CDate("7/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 7, 1)
 				Else
-					Return CDate("1/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, 1, 1)
 				End If
 			Case "From Last Quarter"
 				If Now.Month < 4 Then
-					Return CDate("10/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 10, 1)
 				Else
-					Return CDate((Math.Floor((Now.Month - 3) / 3.1) * 3 + 1).ToString & "/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, Math.Floor((Now.Month - 3) / 3.1) * 3 + 1, 1)
 				End If
 			Case "From Last Month"
 				If Now.Month < 2 Then
-					Return CDate("12/1/" & (Now.Year - 1).ToString)
+					Return New DateTime(Now.Year - 1, 12, 1)
 				Else
-					Return CDate((Now.Month - 1).ToString & "/1/" & Now.Year.ToString)
+					Return New DateTime(Now.Year, Now.Month - 1, 1)
 				End If
 			Case Else
 				Return #1/1/1920#
