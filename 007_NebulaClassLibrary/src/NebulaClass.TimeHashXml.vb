@@ -10,67 +10,37 @@ Partial Public Class NebulaClass
     Function 取時期之結束日(ByVal sPeriodName As String) As Date
         Select Case sPeriodName
             Case "This Year"
-                Return "12/31/" & Now.Year.ToString
+                Return New Date(Now.Year, 12, 31)
             Case "This Half Year"
-                Dim strPeriod(4) As String
-                strPeriod(0) = (Math.Ceiling(Now.Month / 6.1) * 6).ToString
-                strPeriod(1) = "/"
-                strPeriod(2) = (Date.DaysInMonth(Now.Year, (Math.Ceiling(Now.Month / 6.1) * 6))).ToString
-                strPeriod(3) = "/"
-                strPeriod(4) = Now.Year.ToString
-                Return CDate(String.Concat(strPeriod))
+                Return New Date(Now.Year, (Math.Ceiling(Now.Month / 6.1) * 6), Date.DaysInMonth(Now.Year, (Math.Ceiling(Now.Month / 6.1) * 6)))
             Case "This Quarter"
-                Dim strPeriod(4) As String
-                strPeriod(0) = (Math.Ceiling(Now.Month / 3.1) * 3).ToString
-                strPeriod(1) = "/"
-                strPeriod(2) = (Date.DaysInMonth(Now.Year, (Math.Ceiling(Now.Month / 3.1) * 3))).ToString
-                strPeriod(3) = "/"
-                strPeriod(4) = Now.Year.ToString
-                Return CDate(String.Concat(strPeriod))
+                Return New Date(Now.Year, (Math.Ceiling(Now.Month / 3.1) * 3), Date.DaysInMonth(Now.Year, (Math.Ceiling(Now.Month / 3.1) * 3)))
             Case "This Month"
-                Dim strPeriod(4) As String
-                strPeriod(0) = (Now.Month).ToString
-                strPeriod(1) = "/"
-                strPeriod(2) = (Date.DaysInMonth(Now.Year, Now.Month)).ToString
-                strPeriod(3) = "/"
-                strPeriod(4) = Now.Year.ToString
-                Return CDate(String.Concat(strPeriod))
+                Return New Date(Now.Year, Now.Month, Date.DaysInMonth(Now.Year, Now.Month))
             Case "This Week"
                 Return DateAdd(DateInterval.Day, (6 - Now.DayOfWeek), Now).ToShortDateString
             Case "Today"
                 Return Today
             Case "Last Year"
-                Return "12/31/" & (Now.Year - 1).ToString
+                Return New Date(Now.Year - 1, 12, 31)
             Case "Last Half Year"
                 If Now.Month < 7 Then
-                    Return "12/31/" & (Now.Year - 1).ToString
+                    Return New Date(Now.Year - 1, 12, 31)
                 Else
-                    Return "6/30/" & Now.Year.ToString
+                    Return New Date(Now.Year, 6, 30)
                 End If
             Case "Last Quarter"
-                Dim strPeriod(4) As String
                 If Now.Month < 4 Then
-                    Return "12/31/" & (Now.Year - 1).ToString
+                    Return New Date(Now.Year - 1, 12, 31)
                 Else
-                    strPeriod(0) = (Math.Ceiling((Now.Month - 3) / 3.1) * 3).ToString
-                    strPeriod(1) = "/"
-                    strPeriod(2) = (Date.DaysInMonth(Now.Year, (Math.Ceiling((Now.Month - 3) / 3.1) * 3))).ToString
-                    strPeriod(3) = "/"
-                    strPeriod(4) = Now.Year.ToString
+                    Return New Date(Now.Year, (Math.Ceiling((Now.Month - 3) / 3.1) * 3), Date.DaysInMonth(Now.Year, (Math.Ceiling((Now.Month - 3) / 3.1) * 3)))
                 End If
-                Return CDate(String.Concat(strPeriod))
             Case "Last Month"
-                Dim strPeriod(4) As String
                 If Now.Month < 2 Then
-                    Return "12/31/" & (Now.Year - 1).ToString
+                    Return New Date(Now.Year - 1, 12, 31)
                 Else
-                    strPeriod(0) = (Now.Month - 1).ToString
-                    strPeriod(1) = "/"
-                    strPeriod(2) = (Date.DaysInMonth(Now.Year, (Now.Month - 1))).ToString
-                    strPeriod(3) = "/"
-                    strPeriod(4) = Now.Year.ToString
+                    Return New Date(Now.Year, Now.Month - 1, Date.DaysInMonth(Now.Year, (Now.Month - 1)))
                 End If
-                Return CDate(String.Concat(strPeriod))
             Case "Last Week"
                 Return DateAdd(DateInterval.Day, (0 - Now.DayOfWeek) - 1, Now).ToShortDateString
             Case "Yesterday"
