@@ -84,6 +84,21 @@ Namespace Nebula
         End Sub
 
         <Fact>
+        Public Sub DataPeriod_GivesTheSameDatesInADayFirstCulture()
+            ' The list and query forms fill their date boxes from the period chosen in Option.
+            Dim ciUser As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+            Try
+                Assert.Equal(New Date(Today.Year, 12, 31), clsNebula.取時期之結束日("This Year"))
+                Dim yHalf As Date = If(Today.Month < 7, New Date(Today.Year - 1, 7, 1), New Date(Today.Year, 1, 1))
+                Assert.Equal(yHalf, clsNebula.取時期之開始日("Last Half Year"))
+                Assert.Equal(yHalf.AddMonths(6).AddDays(-1), clsNebula.取時期之結束日("Last Half Year"))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = ciUser
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub AmountInWords_CarriesCentsThatRoundToADollar()
             ' The cheque and the option example spell the amount as rounded to its cent digits.
             Assert.Equal("Two Dollars Only", clsNebula.翻金額為拉丁文(1.999D, 2, 0, "", "Dollars", "and", "", "Cents", "Only", ""))
