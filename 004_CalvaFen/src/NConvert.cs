@@ -1725,9 +1725,8 @@ namespace CalvaFen
             return "";
         }
         /// <summary>
-        /// Inserts sAddWord one character after the start of the first sAfterWord found at or after
-        /// iAfterIndex. If no match is found, IndexOf gives -1, so the word goes at position 0.
-        /// Strings no longer than iAfterIndex come back unchanged.
+        /// Inserts sAddWord right after the first sAfterWord found at or after iAfterIndex. Strings
+        /// no longer than iAfterIndex, or without sAfterWord there, come back unchanged.
         /// </summary>
         public static String 加字於指定字後(String sString, String sAfterWord, Int32 iAfterIndex, String sAddWord)
         {
@@ -1739,7 +1738,9 @@ namespace CalvaFen
             {
                 return sString;
             }
-            return sString.Insert(sString.IndexOf(sAfterWord, iAfterIndex) + 1, sAddWord);
+            int iFound = sString.IndexOf(sAfterWord, iAfterIndex);
+            if (iFound < 0) return sString;
+            return sString.Insert(iFound + sAfterWord.Length, sAddWord);
         }
         #endregion OTHER FUNCTIONS
     }
