@@ -51,7 +51,7 @@ namespace DrabeNix
                                           {
                                                 if (Environment.OSVersion.Version.Minor > 0)
                                                 {
-                                                      if (Convert.ToString(Environment.OSVersion.Version.Revision) == "2222A")
+                                                      if (Environment.OSVersion.Version.Build == 2222)
                                                       {
                                                             sOS = "Microsoft Windows 98 Second Edition";
                                                       }
