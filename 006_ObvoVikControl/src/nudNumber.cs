@@ -203,7 +203,7 @@ namespace ObvoVikControl
                     _IsNumber = true;
                     _NotNumber = false;
 
-                    if ((Convert.ToDecimal(this.Text) > Maximum) ||
+                    if (!FitsDecimal(this.Text) || (Convert.ToDecimal(this.Text) > Maximum) ||
                         (Convert.ToDecimal(this.Text) < Minimum))
                     {
                         _IsOverflow = true;
@@ -215,7 +215,7 @@ namespace ObvoVikControl
                         _NotOverflow = true;
                     }
 
-                    if (Convert.ToDecimal(this.Text) == 0)
+                    if (FitsDecimal(this.Text) && Convert.ToDecimal(this.Text) == 0)
                     {
                         _IsZero = true;
                         _NotZero = false;
@@ -270,7 +270,7 @@ namespace ObvoVikControl
                     _IsNumber = true;
                     _NotNumber = false;
 
-                    if ((Convert.ToDecimal(this.Text) > Maximum) ||
+                    if (!FitsDecimal(this.Text) || (Convert.ToDecimal(this.Text) > Maximum) ||
                         (Convert.ToDecimal(this.Text) < Minimum))
                     {
                         _IsOverflow = true;
@@ -287,7 +287,7 @@ namespace ObvoVikControl
                     // This runs after the range check, so LightPink wins over Orange. Example:
                     // Minimum 1, Maximum 10, Text "0" and AllowZero false give IsOverflow true,
                     // IsError true and LightPink.
-                    if (Convert.ToDecimal(this.Text) == 0)
+                    if (FitsDecimal(this.Text) && Convert.ToDecimal(this.Text) == 0)
                     {
                         _IsZero = true;
                         _NotZero = false;
@@ -326,6 +326,12 @@ namespace ObvoVikControl
                 }
             }
 
+        }
+
+        private static bool FitsDecimal(string s)
+        {
+            try { Convert.ToDecimal(s); return true; }
+            catch (OverflowException) { return false; }
         }
         #endregion
         #endregion
