@@ -58,7 +58,9 @@ Public Class WebSafeFont
 #Region "Change Back To Last Value"
     Private Sub Me_KeyUp(ByVal sender As Object,
               ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
-        Me.Text = Me.sLastText
+        If Not _AllowEdit Then
+            Me.Text = Me.sLastText
+        End If
     End Sub
 
     Private Sub Me_SelectedIndexChanged(ByVal sender As Object,
