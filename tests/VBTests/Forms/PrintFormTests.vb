@@ -5,7 +5,8 @@ Namespace Forms
 
     ''' <summary>
     ''' Envelope Printer fills the envelope from the chosen master and previews the chosen size;
-    ''' Voucher Sheet exports the voucher (PDF) and marks it printed, as frmVoucher's Print expects.
+    ''' Voucher Sheet exports the voucher (PDF) and marks it printed, as frmVoucher's Print expects;
+    ''' Reprint Product Sale, after releasing a sale made without a customer, lists the other such sales.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class PrintFormTests
@@ -63,6 +64,38 @@ Namespace Forms
 
             Assert.True(CBool(FormRun.Scalar("SELECT VoucherPrint FROM Voucher WHERE VoucherID = " & iVoucherID)))
             Assert.True(File.Exists(mdiBusinessSuite2.DOCUMENT_DIRECTORY & "Payment Voucher " & sVoucherNo & ".pdf"))
+        End Sub
+
+        <Fact>
+        Public Sub ReprintProductSale_AllowRePrint_KeepsListingTheSalesWithoutCustomer()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            clsEagle.增客戶(FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Customer ")), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iCustomerID As Integer = clsEagle.piCustomerID
+            ' Two printed sales without a customer (customer 0) and one printed sale of the customer.
+            Dim alSaleInstID As New List(Of Integer)
+            For Each iSaleCustomerID As Integer In New Integer() {0, 0, iCustomerID}
+                clsEagle.新產品銷售指示(iSaleCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("S"), Today, 0D, 0D, 0D, 0D, 0, "", "", "", 0, 0, "", "", "", "", "", False, EagleClass.ePOP.NONE)
+                clsEagle.更產品銷售指示_已列印(clsEagle.piSaleInstID, True, EagleClass.ePOP.NONE)
+                Assert.True(clsEagle.pbSuccess, "printed sale")
+                alSaleInstID.Add(clsEagle.piSaleInstID)
+            Next
+
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                drv.MessageAnswer = DialogResult.OK
+                Using frm As frmReprintProductSale = FormRun.Open(Of frmReprintProductSale)()
+                    Dim fcbSaleNo As ComboBox = FormRun.Find(Of ComboBox)(frm, "fcbSaleNo")
+                    fcbSaleNo.SelectedValue = alSaleInstID(0)
+                    Application.DoEvents()
+                    FormRun.Click(frm, "btnAllowRePrint")
+                    Dim alListed As List(Of Integer) = fcbSaleNo.Items.Cast(Of DataRowView)().Select(Function(r) CInt(r(fcbSaleNo.ValueMember))).ToList()
+                    Assert.DoesNotContain(alSaleInstID(0), alListed)
+                    Assert.Contains(alSaleInstID(1), alListed)
+                    Assert.DoesNotContain(alSaleInstID(2), alListed)
+                    frm.Close()
+                End Using
+                Assert.Equal(1, drv.Messages.Count)
+            End Using
+            Assert.False(CBool(FormRun.Scalar("SELECT SaleInstPrint FROM ProductSaleInstruction WHERE SaleInstID = " & alSaleInstID(0))))
         End Sub
     End Class
 End Namespace
