@@ -124,6 +124,8 @@ Namespace Reports
         <InlineData("frmCompanyList")>
         <InlineData("frmCustomerList")>
         <InlineData("frmMaterialBuyList")>
+        <InlineData("frmProductStockList")>
+        <InlineData("frmPurchaseOrderList")>
         Public Sub List_PreviewAgain_ClosesThePreviousReport(ByVal sForm As String)
             FormRun.Eagle()
             Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
