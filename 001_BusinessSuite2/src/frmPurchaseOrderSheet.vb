@@ -588,6 +588,8 @@ Public Class frmPurchaseOrderSheet
             Else
                 ' Only the built-in layout gets the font, decimal, letterhead and object settings;
                 ' a custom file gets only the 標誌 settings.
+                Me.rptTargetReport.Close()
+                Me.rptTargetReport.Dispose()
                 Me.rptTargetReport = New shPurchaseOrder
 
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
