@@ -236,6 +236,8 @@ Public Class frmVoucherSheet
                 rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY + mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, CChar("0")) + sReportFile + ".rpt")
                 htReportObjectSetting = clsEagle.維散列表_標誌報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, rptTargetReport)
             Else
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 If radPaymentVoucher.Checked Then rptTargetReport = New shPaymentVoucher Else rptTargetReport = New shReceipt
                 .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
                 htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
