@@ -136,6 +136,7 @@ Public Class frmReprintCustomerOrder
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
 
+            .Dispose()
         End With
     End Sub
 
@@ -148,6 +149,7 @@ Public Class frmReprintCustomerOrder
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
