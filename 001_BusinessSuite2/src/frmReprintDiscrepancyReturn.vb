@@ -217,6 +217,7 @@ Public Class frmReprintDiscrepancyReturn
             End If
 
 
+            .Dispose()
         End With
 
     End Sub
@@ -232,6 +233,7 @@ Public Class frmReprintDiscrepancyReturn
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
