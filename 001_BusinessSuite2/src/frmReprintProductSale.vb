@@ -233,6 +233,7 @@ Public Class frmReprintProductSale
 
             End If
 
+            .Dispose()
         End With
 
     End Sub
@@ -250,6 +251,7 @@ Public Class frmReprintProductSale
             End With
 
             Call .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
