@@ -219,6 +219,7 @@ Public Class frmReprintPurchaseOrder
                 'newly added , after translate the form
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -235,6 +236,7 @@ Public Class frmReprintPurchaseOrder
 
             .ShowDialog()
 
+            .Dispose()
         End With
     End Sub
 
