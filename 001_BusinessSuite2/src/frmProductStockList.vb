@@ -287,6 +287,7 @@ Public Class frmProductStockList
                 ' Reassigned so later translations use the dataset just changed by the label edit.
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -302,6 +303,7 @@ Public Class frmProductStockList
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
