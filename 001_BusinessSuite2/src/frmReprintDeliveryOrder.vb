@@ -191,7 +191,11 @@ Public Class frmReprintDeliveryOrder
                 ' cleared. The customer view is then applied again because the reload does not
                 ' restore it.
                 .LoadDataSet()
-                .ViewByCustomerID = CInt(Me.fcbCustomerWithDelivery.SelectedValue)
+                If CInt(Me.fcbCustomerWithDelivery.SelectedValue) = 0 Then
+                    .ViewByCustomerID = -1
+                Else
+                    .ViewByCustomerID = CInt(Me.fcbCustomerWithDelivery.SelectedValue)
+                End If
             End With
             Call sbrDataGuard()
             Call sbrVariable()
