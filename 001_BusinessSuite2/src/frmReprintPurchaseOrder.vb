@@ -255,7 +255,11 @@ Public Class frmReprintPurchaseOrder
                 .LoadDataSet()
 
                 ' This reapplies the current supplier filter to the freshly loaded list.
-                .ViewBySupplierID = fcbSupplierWithPurchase.SelectedValue()
+                If CInt(fcbSupplierWithPurchase.SelectedValue) = 0 Then
+                    .ViewBySupplierID = -1
+                Else
+                    .ViewBySupplierID = CInt(fcbSupplierWithPurchase.SelectedValue)
+                End If
             End With
 
             sbrDataGuard()
