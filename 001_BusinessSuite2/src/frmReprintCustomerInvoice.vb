@@ -155,9 +155,9 @@ Private MDI As New mdiBusinessSuite2
 
         'To read First Number of Running number in Last Customer Invoice Number
         clsFinancial.讀自動號碼("Invoice No", Me.MDI.ORGANIZATION_ID)
-        ' When pbDataRead is True, a default first number is built from the organization ID, e.g.
+        ' When pbDataRead is False, a default first number is built from the organization ID, e.g.
         ' organization 5 gives "I05000001". Otherwise the stored first number is used.
-        If clsFinancial.pbDataRead = True Then
+        If clsFinancial.pbDataRead = False Then
             sFirstInvoiceNo = "I" & Me.MDI.ORGANIZATION_ID.ToString.PadLeft(2, "0") & "000001"
         Else
             sFirstInvoiceNo = clsFinancial.psFirstNo
