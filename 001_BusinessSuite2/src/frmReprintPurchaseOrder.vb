@@ -88,7 +88,7 @@ Public Class frmReprintPurchaseOrder
 
             .讀自動號碼("Purchase No", ORGANIZATION_ID)
 
-            If .pbDataRead Then
+            If Not .pbDataRead Then
                 'Use Smart Guess            
                 sFirstPurchaseNo = "P" & ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & "000001"
             Else
