@@ -126,6 +126,10 @@ Namespace Reports
         <InlineData("frmMaterialBuyList")>
         <InlineData("frmProductStockList")>
         <InlineData("frmPurchaseOrderList")>
+        <InlineData("frmSupplierBillList")>
+        <InlineData("frmSupplierList")>
+        <InlineData("frmTransactList")>
+        <InlineData("frmUserList")>
         Public Sub List_PreviewAgain_ClosesThePreviousReport(ByVal sForm As String)
             FormRun.Eagle()
             Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
