@@ -5,8 +5,9 @@ Namespace Grids
 
     ''' <summary>
     ''' The schema's views give the rows and amounts their readers show, for rows added as the jobs add
-    ''' them: the remittance grid lists plain transactions, collections count as received, a BOM line
-    ''' shows its material, an account is offered once, an order's deposit reaches its bill and invoice.
+    ''' them: the remittance grid lists plain transactions (Remittance Query's Reset drops the account's
+    ''' currency), collections count as received, a BOM line shows its material, an account is offered
+    ''' once, an order's deposit reaches its bill and invoice.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class ViewRowsTests
@@ -20,9 +21,9 @@ Namespace Grids
             Return frm
         End Function
 
-        Private Shared Function NewAccount(ByVal clsEagle As EagleClass, ByVal iCompanyID As Integer) As Integer
+        Private Shared Function NewAccount(ByVal clsEagle As EagleClass, ByVal iCompanyID As Integer, Optional ByVal iCurrencyID As Integer = 0) As Integer
             Dim sNo As String = Global.VBTests.BusinessSuite2.Db.Unique("A")
-            clsEagle.增戶口(0, iCompanyID, 0, 0, 0, FormRun.ORG, "C", "Current", sNo, "", "", "", False, EagleClass.ePOP.NONE)
+            clsEagle.增戶口(0, iCompanyID, iCurrencyID, 0, 0, FormRun.ORG, "C", "Current", sNo, "", "", "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "account")
             Return clsEagle.piAccountID
         End Function
@@ -75,6 +76,26 @@ Namespace Grids
                     Assert.Equal(250D, .pdFromTransactDebit)
                     Assert.Equal("Note", .ptTransactRemitNote)
                 End With
+                frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RemittanceQuery_Reset_DropsTheAccountsCurrency()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sSymbol As String = Global.VBTests.BusinessSuite2.Db.Unique("$")
+            clsEagle.新貨幣(0, sSymbol, Global.VBTests.BusinessSuite2.Db.Unique("Dollar "), "Cent", EagleClass.ePOP.NONE)
+            Dim iCompanyID As Integer = FormRun.NewCompany(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Bank "))
+            Dim iAccountID As Integer = NewAccount(clsEagle, iCompanyID, clsEagle.piCurrencyID)
+            NewTransact(clsEagle, iAccountID, iCompanyID, 250D, 0D)
+            Using frm As Form = FormRun.Open("frmRemittanceQuery")
+                Dim pnlCurrency As StatusBarPanel = FormRun.Find(Of StatusBar)(frm, "barInfo").Panels(3)
+                Dim sOpen As String = pnlCurrency.Text
+                FormRun.Find(Of ComboBox)(frm, "fcbAccountWithTransact").SelectedValue = iAccountID
+                Assert.EndsWith(sSymbol, pnlCurrency.Text)
+                ' Reset goes back to no account: the currency as at open, not the account's.
+                FormRun.Click(frm, "btnReset")
+                Assert.Equal(sOpen, pnlCurrency.Text)
                 frm.Close()
             End Using
         End Sub
