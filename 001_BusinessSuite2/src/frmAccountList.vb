@@ -162,6 +162,7 @@ Public Class frmAccountList
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -175,6 +176,7 @@ Public Class frmAccountList
             Dim lstStatus As ListBox.ObjectCollection = .lstStatus.Items
             lstStatus = Nothing
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
