@@ -187,6 +187,7 @@ Public Class frmBankQuery
             .rbAllOrganization = False
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -207,6 +208,7 @@ Public Class frmBankQuery
 
             End If
 
+            .Dispose()
         End With
     End Sub
 
@@ -216,6 +218,7 @@ Public Class frmBankQuery
             .txtHelpTitle.Text = Me.clsEagle.psHelpTipTitle
             .txtHelpNote.Text = Me.clsEagle.psHelpTipNote
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
