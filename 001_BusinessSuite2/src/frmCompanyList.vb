@@ -255,6 +255,7 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
                 'reload the translate from all the text changed on that form
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -271,6 +272,7 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
