@@ -188,6 +188,7 @@ Public Class frmCompanyQuery
             .rbAllOrganization = Me.chkAllOrganization.Checked
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -208,6 +209,7 @@ Public Class frmCompanyQuery
 
             End If
 
+            .Dispose()
         End With
     End Sub
 
@@ -217,6 +219,7 @@ Public Class frmCompanyQuery
             .txtHelpTitle.Text = Me.clsEagle.psHelpTipTitle
             .txtHelpNote.Text = Me.clsEagle.psHelpTipNote
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
