@@ -370,6 +370,7 @@ Public Class frmCustomerInvoiceList
                 clsEagle.Translate = MDI.TRANSLATE_DATASET   'after translation refresh translate dataset
             End If
 
+            .Dispose()
         End With
 
     End Sub
@@ -389,6 +390,7 @@ Public Class frmCustomerInvoiceList
 
             .ShowDialog()
 
+            .Dispose()
         End With
 
     End Sub
