@@ -355,6 +355,7 @@ Public Class frmCustomerInvoiceQuery
 					End With
 				End If
 			End If
+			.Dispose()
 		End With
 	End Sub
 
@@ -367,6 +368,7 @@ Public Class frmCustomerInvoiceQuery
 			With .lstStatus.Items
 			End With
 			.ShowDialog()
+			.Dispose()
 		End With
 	End Sub
 
