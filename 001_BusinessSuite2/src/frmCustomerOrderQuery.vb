@@ -406,6 +406,7 @@ Public Class frmCustomerOrderQuery
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -420,6 +421,7 @@ Public Class frmCustomerOrderQuery
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
