@@ -187,6 +187,7 @@ Public Class frmCustomerQuery
             .rbAllOrganization = False
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -207,6 +208,7 @@ Public Class frmCustomerQuery
 
             End If
 
+            .Dispose()
         End With
     End Sub
 
@@ -216,6 +218,7 @@ Public Class frmCustomerQuery
             .txtHelpTitle.Text = Me.clsEagle.psHelpTipTitle
             .txtHelpNote.Text = Me.clsEagle.psHelpTipNote
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
