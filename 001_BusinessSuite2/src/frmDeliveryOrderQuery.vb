@@ -399,6 +399,7 @@ Public Class frmDeliveryOrderQuery
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -413,6 +414,7 @@ Public Class frmDeliveryOrderQuery
 
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
