@@ -625,6 +625,7 @@ Public Class frmInstalmentQuery
 
             End If
 
+            .Dispose()
         End With
 
     End Sub
@@ -638,6 +639,7 @@ Public Class frmInstalmentQuery
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
