@@ -265,6 +265,7 @@ Public Class frmMaterialCostList
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -279,6 +280,7 @@ Public Class frmMaterialCostList
             zListBoxBinding = .lstStatus.Items()
             zListBoxBinding = Nothing
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
