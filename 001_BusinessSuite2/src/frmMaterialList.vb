@@ -203,6 +203,7 @@ Public Class frmMaterialList
             Dim objcol As ListBox.ObjectCollection = .lstStatus.Items
             objcol = Nothing
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
