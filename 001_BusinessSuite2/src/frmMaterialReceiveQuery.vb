@@ -455,6 +455,7 @@ Public Class frmMaterialReceiveQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -467,6 +468,7 @@ Public Class frmMaterialReceiveQuery
             With .lstStatus.Items
             End With
             .ShowDialog()                                                           'Call Help Form after value pass
+            .Dispose()
         End With
     End Sub
 #End Region
