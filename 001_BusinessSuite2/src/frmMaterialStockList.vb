@@ -385,6 +385,7 @@ Public Class frmMaterialStockList
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
 
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -405,6 +406,7 @@ Public Class frmMaterialStockList
 
             .ShowDialog()
 
+            .Dispose()
         End With
 
     End Sub
