@@ -278,6 +278,7 @@ Public Class frmMaterialWarehouseQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -290,6 +291,7 @@ Public Class frmMaterialWarehouseQuery
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
