@@ -215,6 +215,7 @@ Public Class frmOrganizationList
 
             End If
 
+            .Dispose()
         End With
 
     End Sub
