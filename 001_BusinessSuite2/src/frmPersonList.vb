@@ -179,6 +179,7 @@ Public Class frmPersonList
                 ' change.
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -193,6 +194,7 @@ Public Class frmPersonList
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
