@@ -223,6 +223,7 @@ Public Class frmPersonQuery
                     .reCompanyGroup = frmGroupEmail.eCompanyGroup.Unspecified
             End Select
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -237,6 +238,7 @@ Public Class frmPersonQuery
                 ' Only a reverse change reloads the grid columns.
                 If .rbReverse Then batShowColumn_Translate()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -249,6 +251,7 @@ Public Class frmPersonQuery
             ItemsTemp = .lstStatus.Items
             ItemsTemp = Nothing
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
