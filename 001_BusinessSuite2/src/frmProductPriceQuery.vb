@@ -431,6 +431,7 @@ Public Class frmProductPriceQuery
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -443,6 +444,7 @@ Public Class frmProductPriceQuery
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
