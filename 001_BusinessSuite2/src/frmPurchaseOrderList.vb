@@ -360,6 +360,7 @@ Public Class frmPurchaseOrderList
                 ' new text.
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -372,6 +373,7 @@ Public Class frmPurchaseOrderList
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
