@@ -211,6 +211,7 @@ Public Class frmReceivingDiscrepancyQuery
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -220,6 +221,7 @@ Public Class frmReceivingDiscrepancyQuery
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
