@@ -460,6 +460,7 @@ Public Class frmSupplierBillQuery
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -475,6 +476,7 @@ Public Class frmSupplierBillQuery
 
             .ShowDialog()
 
+            .Dispose()
         End With
     End Sub
 
