@@ -196,6 +196,7 @@ Dim MDI As New mdiBusinessSuite2
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
 
+            .Dispose()
         End With
 
     End Sub
@@ -216,6 +217,7 @@ Dim MDI As New mdiBusinessSuite2
 
             .ShowDialog()
 
+            .Dispose()
         End With
     End Sub
 
