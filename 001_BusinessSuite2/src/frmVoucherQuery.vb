@@ -204,6 +204,7 @@ Public Class frmVoucherQuery
                 End If
 
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -214,6 +215,7 @@ Public Class frmVoucherQuery
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
