@@ -93,5 +93,26 @@ Namespace Sweep
                 End Try
             End Using
         End Sub
+
+        ''' <summary>Supplier Bill Query's Reset shows the data period as the bill period, as it does the bill dates.</summary>
+        <Fact>
+        Public Sub SupplierBillQuery_Reset_ShowsTheDataPeriodAsTheBillPeriod()
+            Global.VBTests.Forms.FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As Form = Global.VBTests.Forms.FormRun.Open("frmSupplierBillQuery")
+                Try
+                    Dim pcbBillPeriod As ComboBox = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "pcbBillPeriod")
+                    Dim sOpen As String = pcbBillPeriod.Text
+                    pcbBillPeriod.SelectedIndex = (pcbBillPeriod.SelectedIndex + 1) Mod pcbBillPeriod.Items.Count
+                    Assert.NotEqual(sOpen, pcbBillPeriod.Text)
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnReset")
+                    Assert.Equal(sOpen, pcbBillPeriod.Text)
+                    Assert.Empty(drv.Messages)
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+            End Using
+        End Sub
     End Class
 End Namespace
