@@ -1309,8 +1309,8 @@ Public Class frmSupplierBill
     End Function
 
     Private Function fxPuchaseInstIDIn_grdMaterialReceive() As Boolean
+        bContainInDataSet = False
         If bNotInitialize = True And grdMaterialReceive.RowCount > 0 Then
-            bContainInDataSet = False
             If CInt(fcbPurchaseNoToBill.SelectedValue) > 0 Then
                 For Each rwMaterialReceive In grdMaterialReceive.DataSet.Tables("dtMaterialReceive_PurchaseOrder").Rows
                     If CInt(fcbPurchaseNoToBill.SelectedValue) = CInt(rwMaterialReceive("PurchaseInstID")) Then
@@ -1337,8 +1337,8 @@ Public Class frmSupplierBill
     End Function
 
     Private Function fxPuchaseInstIDIn_grdSupplierBill() As Boolean
+        bContainInDataSet = False
         If bNotInitialize = True And grdSupplierBill.RowCount > 0 Then
-            bContainInDataSet = False
             If CInt(fcbPurchaseNoToBill.SelectedValue) > 0 Then
                 For Each rwSupplierBill In grdSupplierBill.DataSet.Tables("dtSupplierBill_MaterialReceive").Rows
                     If CInt(fcbPurchaseNoToBill.SelectedValue) = CInt(rwSupplierBill("PurchaseInstID")) Then
