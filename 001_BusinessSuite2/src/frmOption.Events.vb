@@ -125,9 +125,9 @@ Partial Public Class frmOption
         Else
             mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
         End If
-        ' Runs only when no unsaved changes remain, so a discarded or kept-open edit leaves the
-        ' period in use as it was.
-        If bDataChanged = False Then
+        ' Runs only when no unsaved changes remain and the text is a listed period, so a discarded
+        ' or kept-open edit leaves the period in use as it was.
+        If bDataChanged = False And pcbPeriod.Items.Contains(Trim(pcbPeriod.Text)) Then
             mdiBusinessSuite2.DATA_PERIOD = pcbPeriod.Text
         End If
     End Sub
