@@ -5,7 +5,7 @@ Namespace Sweep
     ''' <summary>
     ''' File ▸ Change Password changes the signed-in person's password; the program's SQL login
     ''' password (PASSWORD), which every later connection uses, stays as it was. Option's period, chosen
-    ''' and discarded, leaves the period in use as it was.
+    ''' and discarded, leaves the period in use as it was. The User Editor reports the password it sets.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class AdminChangePasswordTests
@@ -37,6 +37,36 @@ Namespace Sweep
             End Try
             Assert.Equal(sNew, CStr(Global.VBTests.Forms.FormRun.Scalar("SELECT UserPassword FROM Person WHERE PersonID = " & iPersonID)))
             Assert.Equal(sLoginPassword, mdiBusinessSuite2.PASSWORD)
+        End Sub
+
+        ''' <summary>
+        ''' Administration ▸ User, Update on a person who already has a user name (a reset): the person's
+        ''' password becomes a new temporary one, and the message reports it.
+        ''' </summary>
+        <Fact>
+        Public Sub UserEditor_UpdateOfAUser_ReportsThePasswordItSets()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim sUserName As String = Global.VBTests.BusinessSuite2.Db.Unique("usr")
+            clsEagle.增人物(0, 0, 0, "User " & sUserName, "", "", "ID" & sUserName, "", False, EagleClass.ePOP.NONE)
+            Dim iPersonID As Integer = clsEagle.piPersonID
+            clsEagle.增員工(iPersonID, Global.VBTests.Forms.FormRun.ORG, "E" & sUserName, #1/1/1990#, Today, #12/31/2050#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
+            clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "old", True, False, EagleClass.ePOP.NONE)
+            clsEagle.維用戶權限(iPersonID, Global.VBTests.Forms.FormRun.ORG, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Using frm As Form = Global.VBTests.Forms.FormRun.Open("frmUser")
+                    ' Newest person first, then a click on the grid picks that row.
+                    Dim grdUser As UserGrid = Global.VBTests.Forms.FormRun.Find(Of UserGrid)(frm, "grdUser")
+                    grdUser.SortBy = UserGrid.eSortOrder.PersonID_DESC
+                    grdUser.LoadUser()
+                    GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grdUser, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
+                    Assert.Equal(iPersonID, grdUser.piPersonID)
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnUpdate")
+                    frm.Close()
+                End Using
+                Dim sUpdated As String = drv.Messages.Single()
+                Assert.True(sUpdated.Contains("Temporary password is '"), sUpdated)
+                Assert.Equal(sUpdated.Split("'"c)(3), CStr(Global.VBTests.Forms.FormRun.Scalar("SELECT UserPassword FROM Person WHERE PersonID = " & iPersonID)))
+            End Using
         End Sub
 
         ''' <summary>Option: a period chosen and then discarded at the close prompt leaves the period in use as it was.</summary>
