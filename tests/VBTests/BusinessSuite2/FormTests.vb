@@ -5,7 +5,8 @@ Namespace BusinessSuite2
 
     ''' <summary>
     ''' The program's windows as it opens them: every form comes up with the controls its designer
-    ''' lays out (resources included), and the program starts on the MDI container.
+    ''' lays out (resources included), the program starts on the MDI container, and a menu opens its
+    ''' window once.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class FormTests
@@ -39,6 +40,25 @@ Namespace BusinessSuite2
             Assert.IsType(Of mdiBusinessSuite2)(frmMain)
             Assert.True(frmMain.IsMdiContainer)
             frmMain.Dispose()
+        End Sub
+
+        ''' <summary>Master Data ▸ Shipping Method Editor chosen while its window is open says so and opens no second window.</summary>
+        <Fact>
+        Public Sub RecordMenu_ChosenAgain_OpensNoSecondWindow()
+            Global.VBTests.Forms.FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver
+                Using mdi As New mdiBusinessSuite2
+                    Dim mit As MenuItem = mdi.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).First(Function(m) m.Text = "Shipping Method Editor")
+                    mit.PerformClick()
+                    mit.PerformClick()
+                    Application.DoEvents()
+                    ' The window in the main window, and none of its own outside it.
+                    Dim alShip As List(Of Form) = mdi.MdiChildren.Concat(Application.OpenForms.Cast(Of Form)).Where(Function(f) f.Name = "frmShip").Distinct().ToList()
+                    alShip.ForEach(Sub(f) f.Close())
+                    Assert.Equal(1, alShip.Count)
+                    Assert.True(drv.Messages.Count = 1 AndAlso drv.Messages(0).EndsWith(" already opened"), String.Join(" | ", drv.Messages))
+                End Using
+            End Using
         End Sub
     End Class
 End Namespace
