@@ -164,7 +164,6 @@ Public Class frmSignature
 
     Private Sub btnLoadImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadImage.Click
         sbrOpenImageToPictureBox()
-        bDataChanged = True
     End Sub
 
     Private Sub btnClearImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearImage.Click
@@ -207,7 +206,7 @@ Public Class frmSignature
             Dim imgOld As Image = picSignature.Image
             picSignature.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
             If Not imgOld Is Nothing Then imgOld.Dispose()
-            bDataChanged = False
+            bDataChanged = True
         End If
     End Sub
 
