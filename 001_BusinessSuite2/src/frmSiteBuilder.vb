@@ -296,7 +296,7 @@ Partial Public Class frmSiteBuilder
         stModal.AppendLine("<div style='width: " & (nmrPageWidth.Value - 20).ToString & "px; height: " & CType(nmrPageHeight.Value * 0.85, Double).ToString & "px; background-color: " & txtPageBGColor.Text & "; text-align: justify; padding: 10px;'>")
         stModal.AppendLine("<h2>" & txtHomeTopic1.Text & "</h2>")
         stModal.AppendLine("<p>")
-        If IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage1.jpg") Then
+        If chkShowHomeImage1.Checked AndAlso IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage1.jpg") Then
             stModal.AppendLine("<a><img style='margin-left: 10px;' alt='" & txtHomeTopic1.Text & "' align='right' width='" & nmrHomeImage1Width.Value.ToString & "' ")
             ' A built page refers to images relative to Web\, where the .htm files are written.
             ' The preview refers to the absolute local path instead, because it is written
@@ -311,7 +311,7 @@ Partial Public Class frmSiteBuilder
         stModal.AppendLine("<br/><br/>")
         stModal.AppendLine("<h2>" & txtHomeTopic2.Text & "</h2>")
         stModal.AppendLine("<p>")
-        If IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage2.jpg") Then
+        If chkShowHomeImage2.Checked AndAlso IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage2.jpg") Then
             stModal.AppendLine("<a><img style='margin-left: 10px;' alt='" & txtHomeTopic2.Text & "' align='right' width='" & nmrHomeImage2Width.Value.ToString & "' ")
             If bIsBuild Then
                 stModal.AppendLine(" src='Image/HomeImage2.jpg' /></a>")
@@ -336,7 +336,7 @@ Partial Public Class frmSiteBuilder
             ' Product cell index is row * columns + column. With 4 columns, row 1 column 2 reads
             ' product 6. The "+ 1 <= Count" test below turns any cell past the last product into a
             ' blank cell instead of reading past the table.
-            For iRow = 0 To CInt(Math.Ceiling(dtProduct.Rows.Count / nmrProductMaxColumn.Value))
+            For iRow = 0 To CInt(Math.Ceiling(dtProduct.Rows.Count / nmrProductMaxColumn.Value)) - 1
                 stModal.Append("<tr>")
                 ' Columns run from 0 to the column count minus 1, matching the index formula
                 ' above.
@@ -415,7 +415,7 @@ Partial Public Class frmSiteBuilder
         stModal.AppendLine("<div style='width: " & (nmrPageWidth.Value - 20).ToString & "px; height: " & CType(nmrPageHeight.Value * 0.85, Double).ToString & "px; background-color: " & txtPageBGColor.Text & "; text-align: justify; padding: 10px;'>")
         stModal.AppendLine("<h2>" & txtAboutTopic1.Text & "</h2>")
         stModal.AppendLine("<p>")
-        If IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage1.jpg") Then
+        If chkShowAboutImage1.Checked AndAlso IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage1.jpg") Then
             stModal.AppendLine("<a><img style='margin-left: 10px;' alt='" & txtAboutTopic1.Text & "' align='right' width='" & nmrAboutImage1Width.Value.ToString & "' ")
             If bIsBuild Then
                 stModal.AppendLine(" src='Image/AboutImage1.jpg' /></a>")
@@ -427,7 +427,7 @@ Partial Public Class frmSiteBuilder
         stModal.AppendLine("<br/><br/>")
         stModal.AppendLine("<h2>" & txtAboutTopic2.Text & "</h2>")
         stModal.AppendLine("<p>")
-        If IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage2.jpg") Then
+        If chkShowAboutImage2.Checked AndAlso IO.File.Exists(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage2.jpg") Then
             stModal.AppendLine("<a><img style='margin-left: 10px;' alt='" & txtAboutTopic2.Text & "' align='right' width='" & nmrAboutImage2Width.Value.ToString & "' ")
             If bIsBuild Then
                 stModal.AppendLine(" src='Image/AboutImage2.jpg' /></a>")
@@ -622,7 +622,9 @@ Partial Public Class frmSiteBuilder
                 If .ShowDialog() = DialogResult.OK Then
                     ' The file is re-encoded as PNG whatever the source format, because the page
                     ' and the size checks look only for Logo.png.
-                    Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(.FileName))).Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\Logo.png", System.Drawing.Imaging.ImageFormat.Png)
+                    Using imgLogo As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(.FileName)))
+                        imgLogo.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\Logo.png", System.Drawing.Imaging.ImageFormat.Png)
+                    End Using
                 End If
             End With
         End If
@@ -651,6 +653,7 @@ Partial Public Class frmSiteBuilder
             .FilterIndex = 1
             If .ShowDialog() = DialogResult.OK Then
                 bmpHomeImage1 = New Bitmap(.FileName)
+                Dim bmpSource As Bitmap = bmpHomeImage1
                 Select Case CType(sender, Button).Name
                     Case btnHomeImage1.Name
                         Dim iWidth As Integer = nmrHomeImage1Width.Value
@@ -686,6 +689,8 @@ Partial Public Class frmSiteBuilder
                         End If
                         bmpHomeImage1.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage2.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                 End Select
+                bmpHomeImage1.Dispose()
+                bmpSource.Dispose()
             End If
         End With
 
