@@ -9,7 +9,8 @@ Namespace Forms
     ''' entry over a switch to its Communication tab; Product's Correct and Employee's Add store the photo as saved;
     ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
     ''' no content while its product list is empty; the first account of an organization starts in the
-    ''' default currency; Material's Add after a name typed over a picked item adds a new item.
+    ''' default currency; Material's Add after a name typed over a picked item adds a new item; Signature
+    ''' closes without asking after a cancelled Load Image; Site Builder leaves out an image whose Show Image is cleared.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -280,6 +281,52 @@ Namespace Forms
             For Each sName As String In {sOld, sNew}
                 Assert.Equal(If(sName = sNew, 1, 0), CInt(FormRun.Scalar("SELECT count(*) FROM Material m JOIN Item i ON i.ItemID = m.ItemID WHERE i.ItemName = N'" & sName & "'")))
             Next
+        End Sub
+
+        <Fact>
+        Public Sub Signature_LoadImageCancelled_ClosesWithoutAsking()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Signer ")
+            clsEagle.增通訊("1 Harbour Road", "10000", 0, 0, 0, "", "", "", "", "", "", 0, EagleClass.ePOP.NONE)
+            clsEagle.增人物(clsEagle.piCommunicationID, 0, 0, sName, sName, "", sName, "", False, EagleClass.ePOP.NONE)
+            clsEagle.增員工(clsEagle.piPersonID, FormRun.ORG, sName, Today, Today, Today, "", "", "", False, New Byte() {}, New Byte() {}, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "employee")
+            Dim iOldEmployeeID As Integer = mdiBusinessSuite2.EMPLOYEE_ID
+            mdiBusinessSuite2.EMPLOYEE_ID = clsEagle.piEmployeeID
+            Try
+                Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmSignature = FormRun.Open(Of frmSignature)()
+                    ' The file dialog's form has no name; closing it cancels the dialog.
+                    drv.Handlers("") = Sub(dlgForm) dlgForm.Close()
+                    FormRun.Click(frm, "btnLoadImage")
+                    frm.Close()
+                    Assert.Empty(drv.Messages)
+                End Using
+            Finally
+                mdiBusinessSuite2.EMPLOYEE_ID = iOldEmployeeID
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub SiteBuilder_BuildWithShowImageCleared_LeavesTheImageOut()
+            FormRun.Eagle()
+            Dim sOldDirectory As String = mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY
+            Dim sDir As String = mdiBusinessSuite2.DOCUMENT_DIRECTORY
+            Try
+                mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY = sDir
+                IO.Directory.CreateDirectory(IO.Path.Combine(sDir, "Web", "Image"))
+                Using bmp As New Drawing.Bitmap(4, 4)
+                    bmp.Save(IO.Path.Combine(sDir, "Web", "Image", "HomeImage1.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
+                Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmSiteBuilder = FormRun.Open(Of frmSiteBuilder)()
+                    FormRun.Find(Of TabControl)(frm, "tbcMain").SelectedTab = FormRun.Find(Of TabPage)(frm, "tabHome")
+                    FormRun.Find(Of CheckBox)(frm, "chkShowHomeImage1").Checked = False
+                    FormRun.Click(frm, "btnBuild")
+                    frm.Close()
+                End Using
+                Assert.DoesNotContain("HomeImage1.jpg", IO.File.ReadAllText(IO.Path.Combine(sDir, "Web", "Index.htm")))
+            Finally
+                mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY = sOldDirectory
+            End Try
         End Sub
     End Class
 End Namespace
