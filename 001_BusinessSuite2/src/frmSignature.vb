@@ -144,6 +144,7 @@ Public Class frmSignature
                 If .rbReverse Then clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
             End If
 
+            .Dispose()
         End With
 
     End Sub
@@ -159,6 +160,7 @@ Public Class frmSignature
             .pnlName.Text = clsEagle.psFullName & " (" & clsEagle.psEmployeeNo & ")"
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
