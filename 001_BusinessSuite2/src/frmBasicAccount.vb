@@ -266,6 +266,7 @@ Public Class frmBasicAccount
                     clsMDI.翻譯表格所有物件(Me, TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -278,6 +279,7 @@ Public Class frmBasicAccount
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
