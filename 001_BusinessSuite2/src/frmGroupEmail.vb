@@ -310,6 +310,7 @@ Public Class frmGroupEmail
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -324,6 +325,7 @@ Public Class frmGroupEmail
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
