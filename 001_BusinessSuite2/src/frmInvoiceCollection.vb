@@ -335,6 +335,7 @@ Public Class frmInvoiceCollection
                     Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -378,6 +379,7 @@ Public Class frmInvoiceCollection
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -512,6 +514,7 @@ Public Class frmInvoiceCollection
                     Call batReload_grdInvoiceCollectionByCustomer()
                     Call sbrToText_InvoiceCollectionGrid()
                     Call batCalculateSummaryToTextBox()
+                    .Dispose()
                 End With
             Else
                 ' Unlicensed path: records the typed amount dated on the Due By date. Collect is
