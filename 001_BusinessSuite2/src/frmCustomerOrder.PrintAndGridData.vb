@@ -76,6 +76,7 @@ Partial Public Class frmCustomerOrder
                     ' The deposit shown is the sum of the debit and credit totals returned by the
                     ' dialog.
                     numOrderInstDeposit.Text = Format((.rdTotalInstDebit + .rdTotalInstCredit), mdiBusinessSuite2.FORMAT_CURRENCY)
+                    .Dispose()
                 End With
                 ' The deposit can change what is allowed, so button states and variables are
                 ' refreshed.
@@ -118,6 +119,7 @@ Partial Public Class frmCustomerOrder
             End With
             sbrToText_CustomerOrderGrid()
         End If
+        frmChildForm.Dispose()
 
         With clsEagle
             .讀客戶訂單指示(iOrderInstID)
