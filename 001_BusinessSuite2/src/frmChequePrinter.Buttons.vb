@@ -51,6 +51,7 @@ Partial Public Class frmChequePrinter
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -64,6 +65,7 @@ Partial Public Class frmChequePrinter
             Dim lstItems As ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -456,6 +458,7 @@ Partial Public Class frmChequePrinter
             sbrDataGuard()
             sbrVariable()
         End If
+        frmaBasicAccount.Dispose()
     End Sub
 #End Region
 
