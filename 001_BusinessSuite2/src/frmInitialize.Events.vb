@@ -265,6 +265,7 @@ Partial Public Class frmInitialize
                 ' change.
                 clsEagle.Translate = TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(sender As Object, e As EventArgs) Handles cmnHelp.Click
@@ -290,6 +291,7 @@ Partial Public Class frmInitialize
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
