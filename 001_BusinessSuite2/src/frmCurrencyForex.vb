@@ -269,6 +269,7 @@ Public Class frmCurrencyForex
 					clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
 				End If
 			End If
+			.Dispose()
 		End With
 	End Sub
 
@@ -292,6 +293,7 @@ Public Class frmCurrencyForex
 				End With
 			End If
 			.ShowDialog()
+			.Dispose()
 		End With
 	End Sub
 
@@ -537,6 +539,7 @@ Public Class frmCurrencyForex
 			fcbCountryName.LoadDataSet()
 			fcbCountryName.SelectedValue = iLastCountryID
 		End If
+		dialog.Dispose()
 	End Sub
 
 	Private Function fxCurrencyDataError() As Boolean
