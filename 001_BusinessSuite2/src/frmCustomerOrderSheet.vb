@@ -338,6 +338,7 @@ Public Class frmCustomerOrderSheet
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -350,6 +351,7 @@ Public Class frmCustomerOrderSheet
             Dim lstObjectCollection As ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
