@@ -381,6 +381,7 @@ Public Class frmDeliveryClearance
                 End If
 
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -424,6 +425,7 @@ Public Class frmDeliveryClearance
 
             End If
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
