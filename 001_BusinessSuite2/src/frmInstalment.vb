@@ -827,6 +827,7 @@ Public Class frmInstalment
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -888,6 +889,7 @@ Public Class frmInstalment
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -1404,6 +1406,7 @@ Public Class frmInstalment
                 sbrDataGuard()
                 sbrVariable()
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -1500,6 +1503,7 @@ Public Class frmInstalment
                         End If
                     End With
                 End If
+                frmChqPrinting.Dispose()
             Case eTransactType.COLLECT
                 frmChqReceiving = New frmChequeBankIn
                 With frmChqReceiving
@@ -1562,6 +1566,7 @@ Public Class frmInstalment
                         End If
                     End With
                 End If
+                frmChqReceiving.Dispose()
         End Select
 
     End Sub
@@ -1596,6 +1601,7 @@ Public Class frmInstalment
             .numVoucherAmount.ReadOnly = True
             .btnNext.Enabled = False
             .ShowDialog()
+            .Dispose()
         End With
 
         sbrToText_InstalmentGrid()
