@@ -419,6 +419,7 @@ Public Class frmCustomerInvoiceSheet
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -434,6 +435,7 @@ Public Class frmCustomerInvoiceSheet
 
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
