@@ -567,6 +567,7 @@ Public Class frmEmployee
                     Me.batShowColumn_Translate()
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -606,6 +607,7 @@ Public Class frmEmployee
             End If
 
             .ShowDialog()
+            .Dispose()
 
         End With
 
@@ -912,6 +914,7 @@ Public Class frmEmployee
                 Me.fcbCityName.LoadDataSet()
                 Me.fcbCityName.SelectedValue = Me.iLastCityID
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -936,6 +939,7 @@ Public Class frmEmployee
                 Me.fcbStateName.LoadDataSet()
                 Me.fcbStateName.SelectedValue = Me.iLastStateID
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -960,6 +964,7 @@ Public Class frmEmployee
                 Me.fcbCountryName.LoadDataSet()
                 Me.fcbCountryName.SelectedValue = Me.iLastCountryID
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -984,6 +989,7 @@ Public Class frmEmployee
                 Me.fcbSaluteName.LoadDataSet()
                 Me.fcbSaluteName.SelectedValue = Me.iLastSaluteID
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -1008,6 +1014,7 @@ Public Class frmEmployee
                 Me.fcbGenderName.LoadDataSet()
                 Me.fcbGenderName.SelectedValue = Me.iLastGenderID
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -1033,6 +1040,7 @@ Public Class frmEmployee
                 Me.btnNext.PerformClick()
                 Me.sbrImportToText(.rsGroup, .riCompanyID, .riMasterID, .rbIsIndividual)
             End If
+            .Dispose()
         End With
         Me.bImport = False
 
@@ -1069,6 +1077,7 @@ Public Class frmEmployee
         End With
 
         frmNew.ShowDialog()
+        frmNew.Dispose()
 
         '將帳戶資料顯示在本單內
         Me.sbrToText_EmployeeGrid()
