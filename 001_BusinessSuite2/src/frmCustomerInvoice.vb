@@ -714,6 +714,7 @@ Public Class frmCustomerInvoice
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -747,6 +748,7 @@ Public Class frmCustomerInvoice
                 .ToolTipText = clsEagle.譯句子("Can't Edit if start Collection")
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -1271,6 +1273,7 @@ Public Class frmCustomerInvoice
                 ' The dialog's received total is copied back after it closes, and sbrDataGuard
                 ' then re-evaluates the buttons.
                 numInvoiceInstReceived.Text = .numInvoiceInstReceived.Text
+                .Dispose()
             End With
         End With
 
@@ -1314,6 +1317,7 @@ Public Class frmCustomerInvoice
                 batReload_grdCustomerInvoice_ViewDeliveryOrderNo()
                 sbrToText_CustomerInvoiceGrid()
             End If
+            frmCIS.Dispose()
 
             ' Re-reads the instruction so a free-text attention (no person ID) is shown as stored.
             With clsEagle
