@@ -416,6 +416,7 @@ Public Class frmBank
                 ' new labels.
                 If .rbReverse Then batShowColumn_Translate()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -461,6 +462,7 @@ Public Class frmBank
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -746,6 +748,7 @@ Public Class frmBank
             fcbCityName.LoadDataSet()
             fcbCityName.SelectedValue = iLastCityID
         End If
+        TheEditor.Dispose()
     End Sub
 
     'Name    : btnEditStateName_Click
@@ -766,6 +769,7 @@ Public Class frmBank
             fcbStateName.LoadDataSet()
             fcbStateName.SelectedValue = iLastStateID
         End If
+        TheEditor.Dispose()
     End Sub
 
     'Name    : btnEditCountryName_Click
@@ -786,6 +790,7 @@ Public Class frmBank
             fcbCountryName.LoadDataSet()
             fcbCountryName.SelectedValue = iLastCountryID
         End If
+        TheEditor.Dispose()
     End Sub
 
     'Name    : btnEditFieldName_Click
@@ -806,6 +811,7 @@ Public Class frmBank
             fcbFieldName.LoadDataSet()
             fcbFieldName.SelectedValue = iLastFieldID
         End If
+        TheEditor.Dispose()
     End Sub
 
 #End Region
@@ -830,6 +836,7 @@ Public Class frmBank
                 btnNext.PerformClick()
                 sbrImportToText(.rsGroup, .riCompanyID, .riMasterID, .rbIsIndividual)
             End If
+            .Dispose()
         End With
         bImport = False
         ' The buttons are rechecked only after bImport is cleared, because sbrDataGuard does
@@ -855,6 +862,7 @@ Public Class frmBank
             .pnlName.Text = clsEagle.譯句子("Bank : ") & grdBank.psCompanyName
             .pnlBranch.Text = clsEagle.譯句子("Branch / Division : ") & grdBank.psCompanyBranch
             .ShowDialog()
+            .Dispose()
         End With
         ' The row is reread because the In Charge dialog may have changed it.
         sbrToText_BankGrid()                'New Incharge Establish, let's see the change
