@@ -344,6 +344,7 @@ Public Class frmDeliveryOrderSheet
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = MDI.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -358,6 +359,7 @@ Public Class frmDeliveryOrderSheet
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
