@@ -681,6 +681,7 @@ Public Class frmDeliveryOrder
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -738,6 +739,7 @@ Public Class frmDeliveryOrder
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -1375,6 +1377,7 @@ Public Class frmDeliveryOrder
                 End With
                 sbrToText_DeliveryOrderGrid()
             End If
+            .Dispose()
         End With
 
         ' Re-read after printing. An attention typed as free text (no person ID) is copied back
