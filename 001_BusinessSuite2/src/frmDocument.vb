@@ -321,6 +321,7 @@ Public Class frmDocument
                 ' change.
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -358,6 +359,7 @@ Public Class frmDocument
         End If
 
         frmNew.ShowDialog()
+        frmNew.Dispose()
     End Sub
 
 #End Region
