@@ -352,6 +352,7 @@ Public Class frmItem
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
                 If .rbReverse Then clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -394,6 +395,7 @@ Public Class frmItem
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -577,6 +579,7 @@ Public Class frmItem
             fcbCategoryName.LoadDataSet()                    'Reload the Combo Box to get the actual ID
             fcbCategoryName.SelectedValue = iLastCategoryID  'Identity Raise Start from 1
         End If
+        NewEditor.Dispose()
     End Sub
 
     Private Sub btnEditUnit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditUnit.Click
@@ -593,6 +596,7 @@ Public Class frmItem
             fcbUnitSign.LoadDataSet()                        'Reload the Combo Box to get the actual ID
             fcbUnitSign.SelectedValue = iLastUnitID          'Identity Raise Start from 1
         End If
+        NewEditor.Dispose()
     End Sub
 #End Region
 
