@@ -435,6 +435,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                 ' Column headers come from the grid reload, so a reverse change reloads the grid.
                 If .rbReverse Then batShowColumn_Translate()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -457,6 +458,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                 .pnlStatus4.ToolTipText = clsEagle.譯句子("Can't change Currency if Offer issued")
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -730,6 +732,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
             fcbCityName.LoadDataSet()
             fcbCityName.SelectedValue = iLastCityID
         End If
+        fEditor.Dispose()
     End Sub
 
     Private Sub btnEditStateName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditStateName.Click
@@ -747,6 +750,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
             fcbStateName.LoadDataSet()
             fcbStateName.SelectedValue = iLastStateID
         End If
+        fEditor.Dispose()
     End Sub
 
     Private Sub btnEditCountryName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditCountryName.Click
@@ -764,6 +768,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
             fcbCountryName.LoadDataSet()
             fcbCountryName.SelectedValue = iLastCountryID
         End If
+        fEditor.Dispose()
     End Sub
 
     Private Sub btnEditFieldName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditFieldName.Click
@@ -781,6 +786,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
             fcbFieldName.LoadDataSet()
             fcbFieldName.SelectedValue = iLastFieldID
         End If
+        fEditor.Dispose()
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
@@ -799,6 +805,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
                 btnNext.PerformClick()
                 sbrImportToText(.rsGroup, .riCompanyID, .riMasterID, .rbIsIndividual)
             End If
+            .Dispose()
         End With
         bImport = False
         sbrDataGuard()
@@ -816,6 +823,7 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
             .pnlName.Text = clsEagle.譯句子("Customer : ") & grdCustomer.psCompanyName
             .pnlBranch.Text = clsEagle.譯句子("Branch / Division : ") & grdCustomer.psCompanyBranch
             .ShowDialog()
+            .Dispose()
         End With
         ' The in-charge dialog may change related data, so the current row is re-read.
         sbrToText_CustomerGrid()
