@@ -361,6 +361,7 @@ Public Class frmAccount
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -384,6 +385,7 @@ Public Class frmAccount
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -564,6 +566,7 @@ Public Class frmAccount
             sbrDataGuard()
             sbrVariable()
         End If
+        frmBasicCompany.Dispose()
     End Sub
 
     Private Sub btnEditAccountTypeName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditAccountTypeName.Click
@@ -582,6 +585,7 @@ Public Class frmAccount
                 fcbAccountTypeName.LoadDataSet()
                 fcbAccountTypeName.SelectedValue = iLastAccountTypeID
             End If
+            .Dispose()
         End With
     End Sub
 
