@@ -318,6 +318,7 @@ Public Class frmBillPayment
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -356,6 +357,7 @@ Public Class frmBillPayment
                 .pnlStatus1.ToolTipText = ""
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     Private Sub batReload_grdBillPaymentBySupplier()
@@ -486,6 +488,7 @@ Public Class frmBillPayment
                     batReload_grdBillPaymentBySupplier()
                     sbrToText_BillPaymentGrid()
                     batCalculateSummaryToTextBox()
+                    .Dispose()
                 End With
             Else
                 With clsEagle
