@@ -284,6 +284,7 @@ Public Class frmBasicItem
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -296,6 +297,7 @@ Public Class frmBasicItem
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     '----------------------------------------------------------------------------------------------------
@@ -473,6 +475,7 @@ Public Class frmBasicItem
             fcbUnitSign.LoadDataSet()
             fcbUnitSign.SelectedValue = iLastUnitID
         End If
+        infoForm.Dispose()
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
