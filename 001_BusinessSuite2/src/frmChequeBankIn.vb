@@ -370,6 +370,7 @@ Public Class frmChequeBankIn
                 'Refresh the 譯句子 dataset
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
 
         End With
     End Sub
@@ -382,6 +383,7 @@ Public Class frmChequeBankIn
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -512,6 +514,7 @@ Public Class frmChequeBankIn
             sbrDataGuard()
             sbrVariable()
         End If
+        frm.Dispose()
 
     End Sub
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
