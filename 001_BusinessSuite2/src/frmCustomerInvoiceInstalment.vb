@@ -426,6 +426,7 @@ Public Class frmCustomerInvoiceInstalment
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -451,6 +452,7 @@ Public Class frmCustomerInvoiceInstalment
             End With
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
