@@ -387,6 +387,7 @@ Public Class frmBasicCompany
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
                 If .rbReverse Then clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -397,6 +398,7 @@ Public Class frmBasicCompany
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             Dim lstBox As ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
