@@ -356,6 +356,7 @@ Public Class frmMaterial
                     Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -405,6 +406,7 @@ Public Class frmMaterial
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -684,6 +686,7 @@ Public Class frmMaterial
             fcbCategoryName.LoadDataSet()
             fcbCategoryName.SelectedValue = iLastCategoryID
         End If
+        obj.Dispose()
     End Sub
 
     Private Sub btnEditUnit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditUnit.Click
@@ -707,6 +710,7 @@ Public Class frmMaterial
                 End If
             End With
         End If
+        obj.Dispose()
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
@@ -733,6 +737,7 @@ Public Class frmMaterial
                     Call sbrToText_MaterialGrid()
                 End If
             End If
+            .Dispose()
         End With
         bImport = False
         Call sbrDataGuard()
