@@ -361,6 +361,7 @@ Partial Public Class frmMaterialBuy
             sbrVariable()
             btnNew.Focus()
         End If
+        frmCom.Dispose()
     End Sub
 
     Private Sub btnPay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -395,6 +396,7 @@ Partial Public Class frmMaterialBuy
                 ' The paid amount becomes the dialog's total debit and is then stored.
                 numBuyInstPaid.Text = Format(.rdTotalInstDebit, FORMAT_CURRENCY)
                 clsEagle.更材料購買指示付錢_驗已付錢(iBuyInstID, txtPaymentNo.Text, numBuyInstPaid.Text, EagleClass.ePOP.ALL)
+                .Dispose()
             End With
         Else
             With clsEagle
