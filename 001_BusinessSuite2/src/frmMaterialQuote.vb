@@ -693,6 +693,7 @@ Public Class frmMaterialQuote
                     Call clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -720,6 +721,7 @@ Public Class frmMaterialQuote
                 End With
             End If
             Call .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -1071,6 +1073,7 @@ Public Class frmMaterialQuote
             Call sbrVariable()
             grdMaterial.Focus()
         End If
+        frmBasicItem.Dispose()
     End Sub
 
     Private Sub btnEditCompany_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditCompany.Click
@@ -1097,6 +1100,7 @@ Public Class frmMaterialQuote
             Call sbrVariable()
             btnNew.Focus()
         End If
+        frmBasicCompany.Dispose()
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
