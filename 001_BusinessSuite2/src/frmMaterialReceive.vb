@@ -481,6 +481,7 @@ Public Class frmMaterialReceive
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -543,6 +544,7 @@ Public Class frmMaterialReceive
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
