@@ -521,6 +521,7 @@ Partial Public Class frmOption
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -532,6 +533,7 @@ Partial Public Class frmOption
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             .pnlName.Text = clsEagle.取字串_依證(EagleClass.eTable.ORGANIZATION, mdiBusinessSuite2.ORGANIZATION_ID, EagleClass.eGetString.COMPANY_NAME)
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
