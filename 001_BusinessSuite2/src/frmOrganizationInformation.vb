@@ -397,6 +397,7 @@ Public Class frmOrganizationInformation
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -409,6 +410,7 @@ Public Class frmOrganizationInformation
             Dim tempList As ListBox.ObjectCollection = .lstStatus.Items
             tempList = Nothing
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -601,6 +603,7 @@ Public Class frmOrganizationInformation
             fcbCityName.LoadDataSet()
             fcbCityName.SelectedValue = iLastCityID
         End If
+        FCBEditor.Dispose()
     End Sub
 
 
@@ -621,6 +624,7 @@ Public Class frmOrganizationInformation
             fcbStateName.LoadDataSet()
             fcbStateName.SelectedValue = iLastStateID
         End If
+        FCBEditor.Dispose()
     End Sub
 
     Private Sub btnEditCountryName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditCountryName.Click
@@ -640,6 +644,7 @@ Public Class frmOrganizationInformation
             fcbCountryName.LoadDataSet()
             fcbCountryName.SelectedValue = iLastCountryID
         End If
+        FCBEditor.Dispose()
     End Sub
 
 
@@ -660,6 +665,7 @@ Public Class frmOrganizationInformation
             fcbFieldName.LoadDataSet()
             fcbFieldName.SelectedValue = iLastFieldID
         End If
+        FCBEditor.Dispose()
     End Sub
 #End Region
 
