@@ -210,6 +210,7 @@ Public Class frmPayment
                     End If
 
                End If
+               .Dispose()
           End With
      End Sub
 
@@ -228,6 +229,7 @@ Public Class frmPayment
                End If
 
                .ShowDialog()
+               .Dispose()
           End With
      End Sub
 
