@@ -436,6 +436,7 @@ Public Class frmPerson
 					Call batShowColumn_Translate()
 				End If
 			End If
+			.Dispose()
 		End With
 	End Sub
 
@@ -481,6 +482,7 @@ Public Class frmPerson
 
 			End If
 			.ShowDialog()
+			.Dispose()
 		End With
 	End Sub
 
@@ -846,6 +848,7 @@ Public Class frmPerson
 			fcbSaluteName.LoadDataSet()
 			fcbSaluteName.SelectedValue = iLastSaluteID
 		End If
+		frmCommonEditorForm.Dispose()
 	End Sub
 
 	Private Sub btnEditGenderName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditGenderName.Click
@@ -863,6 +866,7 @@ Public Class frmPerson
 			fcbGenderName.LoadDataSet()
 			fcbGenderName.SelectedValue = iLastGenderID
 		End If
+		frmCommonEditorForm.Dispose()
 	End Sub
 
 	Private Sub btnEditCityName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditCityName.Click
@@ -880,6 +884,7 @@ Public Class frmPerson
 			fcbCityName.LoadDataSet()
 			fcbCityName.SelectedValue = iLastCityID
 		End If
+		frmCommonEditorForm.Dispose()
 	End Sub
 
 	Private Sub btnEditStateName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditStateName.Click
@@ -897,6 +902,7 @@ Public Class frmPerson
 			fcbStateName.LoadDataSet()
 			fcbStateName.SelectedValue = iLastStateID
 		End If
+		frmCommonEditorForm.Dispose()
 	End Sub
 
 	Private Sub btnEditCountryName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditCountryName.Click
@@ -914,6 +920,7 @@ Public Class frmPerson
 			fcbCountryName.LoadDataSet()
 			fcbCountryName.SelectedValue = iLastCountryID
 		End If
+		frmCommonEditorForm.Dispose()
 	End Sub
 
 	Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
@@ -931,6 +938,7 @@ Public Class frmPerson
 				Call btnNext.PerformClick()
 				Call sbrImportToText(.rsGroup, .riCompanyID, .riMasterID, .rbIsIndividual)
 			End If
+			.Dispose()
 		End With
 		bImport = False '取消失活
 		Call sbrDataGuard() '如無資料用按鈕管制
