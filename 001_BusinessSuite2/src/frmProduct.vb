@@ -721,6 +721,7 @@ Public Class frmProduct
                 .SelectedValue = Me.iLastCategoryID                                                                         'Code_Required
             End With
         End If
+        frm.Dispose()
     End Sub 'btnEditCategoryName_Click
     ''' <summary>
     ''' Besides restoring the unit selection, the grid reloads when it has rows, and the current row
@@ -747,6 +748,7 @@ Public Class frmProduct
                 End If
             End With
         End If
+        frm.Dispose()
     End Sub 'btnEditUnit_Click
     ''' <summary>
     ''' bImport is True only while this runs. A riImportFromOrgID of -1 skips the import, but the
@@ -776,6 +778,7 @@ Public Class frmProduct
                 Me.sbrToText_ProductGrid()
             End If                                                                                                          'Code_Required
         End If                                                                                                              'Code_Required
+        frmImport.Dispose()
         Me.bImport = False
         Me.sbrDataGuard()
         Me.sbrVariable()                                                                    'Code_Only
