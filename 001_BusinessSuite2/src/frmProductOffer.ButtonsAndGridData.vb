@@ -106,6 +106,7 @@ Partial Public Class frmProductOffer
             sbrVariable()
             grdProduct.Focus()
         End If
+        frmItem.Dispose()
     End Sub
     ''' <summary>
     ''' Opens customer maintenance. If anything changed, the list is reloaded and the customer
@@ -134,6 +135,7 @@ Partial Public Class frmProductOffer
             sbrVariable()
             btnNew.Focus()
         End If
+        frmCompany.Dispose()
     End Sub
     Private Sub btnImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Dim frmIdentity As New frmIdentitySelecter
@@ -215,6 +217,7 @@ Partial Public Class frmProductOffer
                 sbrVariable()
             End If
         End With
+        frmIdentity.Dispose()
     End Sub
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         ' There is nothing to print without price rows.
@@ -245,6 +248,7 @@ Partial Public Class frmProductOffer
                 ' The sheet is bound to the current offer.
                 .fcbOfferNo.Enabled = False
                 .ShowDialog()
+                .Dispose()
             End With
 
             With clsEagle
