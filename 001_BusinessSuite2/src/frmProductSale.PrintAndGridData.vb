@@ -35,6 +35,7 @@ Partial Public Class frmProductSale
             sbrVariable()
             btnNew.Focus()
         End If
+        lfrmNew.Dispose()
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
@@ -67,6 +68,7 @@ Partial Public Class frmProductSale
 
             sbrToText_ProductSaleGrid()
         End If
+        lfrmNew.Dispose()
 
         With clsEagle
             .讀產品銷售指示(iSaleInstID)
@@ -121,6 +123,7 @@ Partial Public Class frmProductSale
                 ' Received amount is taken from the instalments' total credit.
                 numSaleInstReceived.Text = Format(.rdTotalInstCredit, mdiBusinessSuite2.FORMAT_CURRENCY)
                 clsEagle.更產品銷售指示收錢_驗已收錢(iSaleInstID, txtCollectionNo.Text, numSaleInstReceived.Text, EagleClass.ePOP.ALL)
+                .Dispose()
             End With
         Else
             With clsEagle
