@@ -206,6 +206,7 @@ Public Class frmProductStore
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -217,6 +218,7 @@ Public Class frmProductStore
             .txtHelpNote.Text = clsEagle.psHelpTipNote
             .pnlName.Text = grdProduct.psItemNameNo
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
