@@ -434,6 +434,7 @@ Partial Public Class frmPurchaseOrder
 
                         'display deposit after ShowDialog
                         numPurchaseInstDeposit.Text = Format(.rdTotalInstDebit + .rdTotalInstCredit, FORMAT_CURRENCY)
+                        .Dispose()
 
                     End With
 
@@ -477,6 +478,7 @@ Partial Public Class frmPurchaseOrder
         ' bPurchaseInstPrint is set here only when the sheet reports printing; it is never cleared
         ' in this handler.
         If frm.rbPrinted Then bPurchaseInstPrint = True
+        frm.Dispose()
 
         With clsEagle
             ' Reloaded after the sheet closes. Where no person ID is stored for an attention
