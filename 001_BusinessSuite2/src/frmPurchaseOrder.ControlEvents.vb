@@ -257,6 +257,7 @@ Partial Public Class frmPurchaseOrder
                     ' The dialog result is written back to the text box. Its TextChanged event
                     ' then runs the normal item recalculation and the bill check.
                     numPurchaseCost.Text = Format(.rdToAmount, FORMAT_UNIT_COST)
+                    .Dispose()
                 End With
             End If
         End If
@@ -282,6 +283,7 @@ Partial Public Class frmPurchaseOrder
                     .rsAmountFormat = FORMAT_CURRENCY
                     .ShowDialog()
                     numPurchaseFee.Text = Format(.rdToAmount, FORMAT_CURRENCY)
+                    .Dispose()
                 End With
             End If
         End If
@@ -494,6 +496,7 @@ Partial Public Class frmPurchaseOrder
                     clsMDI.翻譯表格所有物件(Me, TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
 
         End With
 
@@ -569,6 +572,7 @@ Partial Public Class frmPurchaseOrder
             End If
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
