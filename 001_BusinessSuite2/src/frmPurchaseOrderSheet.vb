@@ -414,6 +414,7 @@ Public Class frmPurchaseOrderSheet
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -427,6 +428,7 @@ Public Class frmPurchaseOrderSheet
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
