@@ -479,6 +479,7 @@ fcbDiscrepancyAttention.SelectedIndexChanged ' 選擇聯絡人姓名
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -504,6 +505,7 @@ fcbDiscrepancyAttention.SelectedIndexChanged ' 選擇聯絡人姓名
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -763,6 +765,7 @@ fcbDiscrepancyAttention.SelectedIndexChanged ' 選擇聯絡人姓名
             .aynDiscrepancyClear.Enabled = False
             .aynDiscrepancyPrint.Enabled = False
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
