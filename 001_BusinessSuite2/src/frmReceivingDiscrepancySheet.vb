@@ -448,6 +448,7 @@ Public Class frmReceivingDiscrepancySheet
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -461,6 +462,7 @@ Public Class frmReceivingDiscrepancySheet
             Dim lsiStatus As ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
+            .Dispose()
 
         End With
     End Sub
