@@ -765,6 +765,7 @@ Public Class frmRemittance
                 End If
 
             End If
+            .Dispose()
 
         End With
 
@@ -828,6 +829,7 @@ Public Class frmRemittance
             End If 'If iFromTransactID > 0 Then
 
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -1480,6 +1482,7 @@ Public Class frmRemittance
             fcbFromAccountNo.Focus()
 
         End If
+        frmBasicCompany.Dispose()
     End Sub
 
     Private Sub btnEditAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditAccount.Click
@@ -1504,6 +1507,7 @@ Public Class frmRemittance
             Call sbrDataGuard()
             Call sbrVariable()
         End If
+        frmBasicAccount.Dispose()
 
     End Sub
 
@@ -1602,6 +1606,7 @@ Public Class frmRemittance
                 Call sbrVariable()
                 btnNext.Focus()
             End If
+            frmChequePrinter.Dispose()
 
         Else
             Dim frmChequeBankIn As New frmChequeBankIn
@@ -1655,6 +1660,7 @@ Public Class frmRemittance
                 Call sbrVariable()
                 btnNext.Focus()
             End If
+            frmChequeBankIn.Dispose()
         End If
 
     End Sub
