@@ -160,6 +160,7 @@ Public Class frmReportImporter
                 ' change.
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -172,6 +173,7 @@ Public Class frmReportImporter
             With .lstStatus.Items
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
