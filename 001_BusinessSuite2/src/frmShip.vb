@@ -193,6 +193,7 @@ Public Class frmShip
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
@@ -206,6 +207,7 @@ Public Class frmShip
                 .pnlName.Text = grdShip.psShipMethod
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
