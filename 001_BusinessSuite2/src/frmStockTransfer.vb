@@ -405,6 +405,7 @@ Public Class frmStockTransfer
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -424,6 +425,7 @@ Public Class frmStockTransfer
                 End If
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
