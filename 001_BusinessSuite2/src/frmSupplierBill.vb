@@ -679,6 +679,7 @@ Public Class frmSupplierBill
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -706,6 +707,7 @@ Public Class frmSupplierBill
                 End With
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -912,6 +914,7 @@ Public Class frmSupplierBill
             ' The paid total is read back from the dialog after it closes, whether or not a
             ' deposit was applied.
             numBillInstPaid.Text = .numBillInstPaid.Text
+            .Dispose()
         End With
 
         Call sbrDataGuard()
