@@ -333,6 +333,7 @@ Public Class frmSupplierBillInstalment : Inherits System.Windows.Forms.Form
                     clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -352,6 +353,7 @@ Public Class frmSupplierBillInstalment : Inherits System.Windows.Forms.Form
                 End If
             End With
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
