@@ -169,6 +169,7 @@ Public Class frmUnit
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -191,6 +192,7 @@ Public Class frmUnit
 
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
