@@ -410,6 +410,7 @@ Public Class frmUser
                     clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -585,6 +586,7 @@ Public Class frmUser
             .Icon = Me.Icon
             .Text = clsEagle.譯句子("User List")
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
