@@ -524,6 +524,7 @@ Public Class frmVoucher
                     clsMDI.翻譯表格所有物件(Me, TRANSLATE_DATASET)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -550,6 +551,7 @@ Public Class frmVoucher
             End If
 
             .ShowDialog()
+            .Dispose()
 
         End With
 
@@ -815,6 +817,7 @@ Public Class frmVoucher
             sbrDataGuard()
             btnNext.Focus()
         End If
+        frmVoucherSheet.Dispose()
 
     End Sub
 
