@@ -477,6 +477,7 @@ Partial Public Class mdiBusinessSuite2
             End If
 
         End With
+        frm.Dispose()
 
     End Sub
 
@@ -516,6 +517,7 @@ Partial Public Class mdiBusinessSuite2
                         ' Only the person's password changed: PASSWORD stays the password of the program's
                         ' SQL login (USER_ID), which every later connection uses.
                     End If
+                    .Dispose()
                 End With
             Else
                 MsgBox("Please close all open form(s) before change password.")
@@ -537,6 +539,7 @@ Partial Public Class mdiBusinessSuite2
                 .rbLoggedOn = bLoggedOn
                 .ShowDialog()
                 sbrDataPeriodPanel(DATA_PERIOD)
+                .Dispose()
             End With
         Else
             MsgBox("Please close all open form(s) before change User Option.")
