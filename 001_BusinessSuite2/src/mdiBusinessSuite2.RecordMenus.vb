@@ -47,6 +47,7 @@ Partial Public Class mdiBusinessSuite2
                     ' visible.
                     Call sbrTranslateMenu()  '選單成英語
                 End If
+                .Dispose()
             End With
         Else
             ' Nothing is opened or changed here. The user has to close every listed window and
