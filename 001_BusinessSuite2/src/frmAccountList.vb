@@ -134,6 +134,10 @@ Public Class frmAccountList
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        sbrReleaseReport()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' The width floor never acts because MinimumSize already holds the width at 1024. The
         ' height floor of 656 is stricter than MinimumSize's 527.
