@@ -212,6 +212,11 @@ Public Class frmCompanyList : Inherits System.Windows.Forms.Form
 
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         'set  the minimize value of the form
         If Me.Width < 1016 Then
