@@ -231,6 +231,11 @@ Public Class frmCustomerInvoiceList
 
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, _
                     ByVal e As System.EventArgs) Handles Me.SizeChanged
 
