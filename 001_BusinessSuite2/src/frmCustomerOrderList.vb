@@ -204,6 +204,11 @@ Public Class frmCustomerOrderList
         ' The form's name is removed from FORM_OPEN_ARRAYLIST when the form closes.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
+
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' Every resize enforces a floor of 1016 x 656, independent of MinimumSize.
         If Me.Width < 1016 Then
