@@ -167,6 +167,11 @@ Public Class frmOrganizationList
 
     End Sub
 
+    Private Sub Form_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(sender As Object, e As System.EventArgs) Handles MyBase.SizeChanged
 
         If Me.Width < 1016 Then
