@@ -137,6 +137,11 @@ Public Class frmProductList
         FORM_OPEN_ARRAYLIST.Remove(Me.Name)    'Remove from arraylist
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Keeps the form at least 1016 x 656 whenever it is resized.
     ''' </summary>
