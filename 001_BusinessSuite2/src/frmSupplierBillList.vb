@@ -168,6 +168,11 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' This keeps the window at least 1016 x 656, larger than the height MinimumSize allows.
         If Me.Width < 1016 Then
