@@ -143,6 +143,11 @@ Public Class frmSupplierList
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub Form_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' The height floor of 656 is above the designer MinimumSize height of 527.
         If Width < 1016 Then Width = 1016
