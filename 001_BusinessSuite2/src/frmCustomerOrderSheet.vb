@@ -232,6 +232,11 @@ Public Class frmCustomerOrderSheet
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        If rptTargetReport.IsLoaded Then rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub fcbCustomerName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbCustomerWithOfferOrder.SelectedIndexChanged
         ' A customer value of 0 is passed to the order list as -2. The same mapping is used when
         ' the lists are reloaded, and the two places must agree.
