@@ -224,6 +224,11 @@ Public Class frmDeliveryOrderSheet
         MDI.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub fcbCustomerName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbCustomerWithDelivery.SelectedIndexChanged
 
         If IsNumeric(fcbCustomerWithDelivery.SelectedValue) And fcbCustomerWithDelivery.NotLoadDataSet Then
