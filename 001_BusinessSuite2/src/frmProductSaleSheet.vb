@@ -190,6 +190,11 @@ Public Class frmProductSaleSheet : Inherits System.Windows.Forms.Form
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     '===========================================================
 
     Private Sub fcbCustomer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbCustomerWithSale.SelectedIndexChanged
