@@ -296,6 +296,11 @@ Public Class frmPurchaseOrderSheet
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Me.rptTargetReport.Close()
+        Me.rptTargetReport.Dispose()
+    End Sub
+
     Private Sub fcbSupplierName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbSupplierWithQuotePurchase.SelectedIndexChanged
         ' NotLoadDataSet skips selection changes raised while the list is loading. Choosing a
         ' supplier clears the order, which disables preview and print through sbrDataGuard.
