@@ -263,6 +263,11 @@ Public Class frmReceivingDiscrepancySheet
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub fcbSupplierWithDiscrepancy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbSupplierWithDiscrepancy.SelectedIndexChanged
         ' A supplier value of 0 maps each document list to ViewBySupplierID -2. Any other value
         ' filters by that supplier, and SelectedValue -1 clears the old pick. Both conditions are
