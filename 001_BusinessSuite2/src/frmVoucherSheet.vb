@@ -153,6 +153,11 @@ Public Class frmVoucherSheet
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
+    End Sub
+
     Private Sub txtReportTitle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReportTitle.TextChanged
         If bNotInitialize Then bTitleChanged = True
     End Sub
