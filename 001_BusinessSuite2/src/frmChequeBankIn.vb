@@ -538,6 +538,8 @@ Public Class frmChequeBankIn
                 rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prChequeBack.rpt")
             Else
                 ' Otherwise the built-in prChequeBack report is used.
+                rptTargetReport.Close()
+                rptTargetReport.Dispose()
                 rptTargetReport = New prChequeBack
             End If
         End With
