@@ -526,6 +526,7 @@ Partial Public Class frmChequePrinter
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
                     Else
                         'Did not install yet.
+                        sbrReleaseReport()
                         rptTargetReport = New prCheque
                     End If
                     ' Report 1 takes the first-line width from stored settings; report 0 below
@@ -536,15 +537,23 @@ Partial Public Class frmChequePrinter
                         rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
                     Else
                         'Did not install yet.
+                        sbrReleaseReport()
                         rptTargetReport = New prCheque
                     End If
                     iLine1Length = rptTargetReport.ReportDefinition.ReportObjects("infSentence1").Width
                 Case Else
+                    sbrReleaseReport()
                     rptTargetReport = New rpError
                     If Not htReportObjectSetting Is Nothing Then
                     End If
             End Select
         End With
+    End Sub
+
+    Private Sub sbrReleaseReport()
+        If rptTargetReport Is Nothing Then Exit Sub
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
     End Sub
 
     Friend WithEvents crvReportViewer As RalleTro.ReportViewer
