@@ -15,6 +15,7 @@ Partial Class frmChequePrinter
         ' The handlers below carry no Handles clause; they are wired here with the controls.
         AddHandler Me.Load, AddressOf frmChequePrinter_Load
         AddHandler Me.Closing, AddressOf frmChequePrinter_Closing
+        AddHandler Me.FormClosed, AddressOf frmChequePrinter_FormClosed
         AddHandler cmnChangeLabel.Click, AddressOf cmnChangeLabel_Click
         AddHandler cmnHelp.Click, AddressOf cmnHelp_Click
         AddHandler btnPreview.Click, AddressOf btnPreview_Click

@@ -321,6 +321,10 @@ Partial Public Class frmChequePrinter
 
     End Sub
 
+    Private Sub frmChequePrinter_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        sbrReleaseReport()
+    End Sub
+
     Private Sub grdReportSetting_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdReportSetting.CurrentCellChanged
 
         ' This is skipped while the grid is loading its data set. bCellChange tells the
