@@ -223,6 +223,7 @@ Public Class frmEnvelopePrinter
     Private Sub sbrPreview()
         Dim sCustomFile As String = mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & mdiBusinessSuite2.ORGANIZATION_ID.ToString.PadLeft(2, "0"c) & fxReportName() & ".rpt"
         htReportObjectSetting.Clear()
+        sbrReleaseReport()
         If IO.File.Exists(sCustomFile) Then
             rptTargetReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             rptTargetReport.Load(sCustomFile)
@@ -249,6 +250,12 @@ Public Class frmEnvelopePrinter
             .ReportName = rptTargetReport
             .CrystalReportSetting()
         End With
+    End Sub
+
+    Private Sub sbrReleaseReport()
+        If rptTargetReport Is Nothing Then Exit Sub
+        rptTargetReport.Close()
+        rptTargetReport.Dispose()
     End Sub
 
     ''' <summary>
