@@ -92,6 +92,10 @@ Public Class frmEnvelopePrinter
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 
+    Private Sub frmEnvelopePrinter_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        sbrReleaseReport()
+    End Sub
+
     Private Sub radGroup_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radAllCompany.CheckedChanged, radBank.CheckedChanged, radSupplier.CheckedChanged, radCustomer.CheckedChanged, radPerson.CheckedChanged
         If bNotInitialize And CType(sender, RadioButton).Checked Then
             sGroup = CType(sender, RadioButton).Name
