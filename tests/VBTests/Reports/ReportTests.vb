@@ -8,7 +8,7 @@ Namespace Reports
     ''' <summary>
     ''' Supplier List's Preview shows in its report viewer only the suppliers its filters select;
     ''' Purchase Order Sheet exports the chosen order with its lines to PDF; a list's second Preview
-    ''' closes the report its first one showed.
+    ''' closes the report its first one showed, and closing the list closes the last one.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class ReportTests
@@ -139,6 +139,36 @@ Namespace Reports
                 Assert.False(rptFirst.IsLoaded)
                 Assert.Same(FormRun.GetField(frm, "rptTargetReport"), FormRun.Find(Of Global.RalleTro.ReportViewer)(frm, "crvReportViewer").ReportSource)
                 frm.Close()
+                Assert.Empty(drv.Messages)
+            End Using
+        End Sub
+
+        ''' <summary>Closing a list closes the report document its Preview showed.</summary>
+        <Theory>
+        <InlineData("frmAccountList")>
+        <InlineData("frmCompanyList")>
+        <InlineData("frmCustomerInvoiceList")>
+        <InlineData("frmCustomerOrderList")>
+        <InlineData("frmMaterialList")>
+        <InlineData("frmMaterialReceiveList")>
+        <InlineData("frmMaterialStockList")>
+        <InlineData("frmOrganizationList")>
+        <InlineData("frmProductList")>
+        <InlineData("frmProductPriceList")>
+        <InlineData("frmProductSaleList")>
+        <InlineData("frmProductStockList")>
+        <InlineData("frmPurchaseOrderList")>
+        <InlineData("frmSupplierBillList")>
+        <InlineData("frmSupplierList")>
+        <InlineData("frmTransactList")>
+        Public Sub List_Close_ClosesTheReport(ByVal sForm As String)
+            FormRun.Eagle()
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
+                FormRun.Click(frm, "btnPreview")
+                Dim rptShown As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                Assert.True(rptShown.IsLoaded)
+                frm.Close()
+                Assert.False(rptShown.IsLoaded)
                 Assert.Empty(drv.Messages)
             End Using
         End Sub
