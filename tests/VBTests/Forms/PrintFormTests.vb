@@ -4,7 +4,8 @@ Imports BusinessSuite2
 Namespace Forms
 
     ''' <summary>
-    ''' Envelope Printer fills the envelope from the chosen master and previews the chosen size;
+    ''' Envelope Printer fills the envelope from the chosen master and previews the chosen size, and
+    ''' closes each envelope report it no longer shows;
     ''' Voucher Sheet exports the voucher (PDF) and marks it printed, as frmVoucher's Print expects;
     ''' Reprint Product Sale, after releasing a sale made without a customer, lists the other such sales.
     ''' </summary>
@@ -29,6 +30,23 @@ Namespace Forms
                 FormRun.Click(frm, "btnPreview")
                 Assert.IsType(Of prEnvelope_C5)(FormRun.Find(Of Global.RalleTro.ReportViewer)(frm, "crvReportViewer").ReportSource)
                 frm.Close()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub Envelope_PreviewAgainAndClose_ClosesItsReports()
+            FormRun.Eagle()
+            Using frm As frmEnvelopePrinter = FormRun.Open(Of frmEnvelopePrinter)()
+                FormRun.Find(Of TextBox)(frm, "txtCompany").Text = "Harbour Supplies"
+                FormRun.Find(Of TextBox)(frm, "txtAddress").Text = "1 Harbour Road"
+                FormRun.Click(frm, "btnPreview")
+                Dim rptFirst As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                FormRun.Click(frm, "btnPreview")
+                Dim rptLast As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                Assert.False(rptFirst.IsLoaded)
+                Assert.True(rptLast.IsLoaded)
+                frm.Close()
+                Assert.False(rptLast.IsLoaded)
             End Using
         End Sub
 
