@@ -117,7 +117,7 @@ Namespace Reports
             Assert.True(CBool(FormRun.Scalar("SELECT PurchaseInstPrint FROM PurchaseOrderInstruction WHERE PurchaseInstID = " & iPurchaseInstID)))
         End Sub
 
-        ''' <summary>A second Preview closes the report document the first one showed.</summary>
+        ''' <summary>A second Preview closes the report document the first one showed, and closing the list the second.</summary>
         <Theory>
         <InlineData("frmAccountList")>
         <InlineData("frmBankList")>
@@ -137,16 +137,16 @@ Namespace Reports
                 Dim rptFirst As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
                 FormRun.Click(frm, "btnPreview")
                 Assert.False(rptFirst.IsLoaded)
-                Assert.Same(FormRun.GetField(frm, "rptTargetReport"), FormRun.Find(Of Global.RalleTro.ReportViewer)(frm, "crvReportViewer").ReportSource)
+                Dim rptSecond As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(FormRun.GetField(frm, "rptTargetReport"), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                Assert.Same(rptSecond, FormRun.Find(Of Global.RalleTro.ReportViewer)(frm, "crvReportViewer").ReportSource)
                 frm.Close()
+                Assert.False(rptSecond.IsLoaded)
                 Assert.Empty(drv.Messages)
             End Using
         End Sub
 
-        ''' <summary>Closing a list closes the report document its Preview showed.</summary>
+        ''' <summary>Closing a list closes the report document its Preview showed; the lists of the theory above are checked by it.</summary>
         <Theory>
-        <InlineData("frmAccountList")>
-        <InlineData("frmCompanyList")>
         <InlineData("frmCustomerInvoiceList")>
         <InlineData("frmCustomerOrderList")>
         <InlineData("frmMaterialList")>
@@ -156,11 +156,6 @@ Namespace Reports
         <InlineData("frmProductList")>
         <InlineData("frmProductPriceList")>
         <InlineData("frmProductSaleList")>
-        <InlineData("frmProductStockList")>
-        <InlineData("frmPurchaseOrderList")>
-        <InlineData("frmSupplierBillList")>
-        <InlineData("frmSupplierList")>
-        <InlineData("frmTransactList")>
         Public Sub List_Close_ClosesTheReport(ByVal sForm As String)
             FormRun.Eagle()
             Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = FormRun.Open(sForm)
