@@ -1355,14 +1355,14 @@ namespace CalvaFen
         /// its own line after sBullet. For example, "a;;b" split on ';' with "- " gives "- a\n- b".
         /// A blank sentence gives "".
         /// </summary>
-        public static String 組分行句子(String sSentence, string sBullet, params char[] aSpliter)
+        public static String 組分行句子(String sSentence, string sBullet, params char[] aSplitter)
         {
             if (!String.IsNullOrEmpty(sSentence.Trim()))
             {
                 string[] aSplit;
                 String sResult = "";
 
-                aSplit = sSentence.Split(aSpliter);
+                aSplit = sSentence.Split(aSplitter);
                 foreach (String sSpl in aSplit)
                 {
                     if (!String.IsNullOrEmpty(sSpl.Trim()))

@@ -329,7 +329,7 @@ namespace CalvaFen
         (
           String sWholeSentence,
           int iWordPlace,
-          params char[] aSpliter
+          params char[] aSplitter
         )
         {
             String[] aSegment = null;
@@ -339,7 +339,7 @@ namespace CalvaFen
                 return "";
             }
 
-            aSegment = sWholeSentence.Trim().Split(aSpliter);
+            aSegment = sWholeSentence.Trim().Split(aSplitter);
 
             // iWordPlace is zero-based. A position past the last segment gives "".
             if (aSegment.GetUpperBound(0) < iWordPlace)
@@ -358,7 +358,7 @@ namespace CalvaFen
           String sWholeSentence,
           int iWordStart,
           int iWordEnd,
-          char chrSpliter
+          char chrSplitter
         )
         {
             String[] aSegment = null;
@@ -370,7 +370,7 @@ namespace CalvaFen
                 return "";
             }
 
-            aSegment = sWholeSentence.Trim().Split(chrSpliter);
+            aSegment = sWholeSentence.Trim().Split(chrSplitter);
 
             if (aSegment.GetUpperBound(0) < iWordEnd)
             {
@@ -381,7 +381,7 @@ namespace CalvaFen
             {
                 // Each segment is followed by the separator, and Trim removes only whitespace. So
                 // ("a,b,c", 0, 1, ',') returns "a,b," with the trailing comma.
-                sSet = sSet + aSegment[iWord] + chrSpliter;
+                sSet = sSet + aSegment[iWord] + chrSplitter;
             }
 
             return sSet.Trim();
@@ -481,7 +481,7 @@ namespace CalvaFen
         static public String 取最後資料
         (
           String sWholeSentence,
-          params char[] aSpliter
+          params char[] aSplitter
         )
         {
             String[] aSegment = null;
@@ -491,7 +491,7 @@ namespace CalvaFen
                 return "";
             }
 
-            aSegment = sWholeSentence.Trim().Split(aSpliter);
+            aSegment = sWholeSentence.Trim().Split(aSplitter);
 
             if (aSegment.GetUpperBound(0) >= 0)
             {
@@ -509,43 +509,43 @@ namespace CalvaFen
         static public String 取往後資料
         (
           String sWholeSentence,
-          params Char[] aSpliter
+          params Char[] aSplitter
         )
         {
-            int iSpliterPlace_Start = 0;
-            int iSpliterPlace_Temp = 0;
-            int iSpliterPlace_End = 0;
+            int iSplitterPlace_Start = 0;
+            int iSplitterPlace_Temp = 0;
+            int iSplitterPlace_End = 0;
 
             if (String.IsNullOrEmpty(sWholeSentence))
             {
                 return "";
             }
 
-            foreach (Char chrLoopChar in aSpliter)
+            foreach (Char chrLoopChar in aSplitter)
             {
                 // Keeps the smallest separator position found. IndexOf gives -1 for an absent
                 // separator, which then wins the comparison and makes the result "". For example,
                 // "a.b.c" with '.' finds 1 and returns "b.c".
-                iSpliterPlace_Temp = sWholeSentence.IndexOf(chrLoopChar);
+                iSplitterPlace_Temp = sWholeSentence.IndexOf(chrLoopChar);
 
                 // 此判斷 取得的是  "." 最先出現的字母位置
-                if (iSpliterPlace_Start > iSpliterPlace_Temp || (iSpliterPlace_Start == 0 && iSpliterPlace_Temp > 0))
+                if (iSplitterPlace_Start > iSplitterPlace_Temp || (iSplitterPlace_Start == 0 && iSplitterPlace_Temp > 0))
                 {
-                    iSpliterPlace_Start = iSpliterPlace_Temp;
+                    iSplitterPlace_Start = iSplitterPlace_Temp;
                 }
             }
 
-            iSpliterPlace_End = sWholeSentence.Length;
+            iSplitterPlace_End = sWholeSentence.Length;
 
             // 假如檔名中沒有取到".", 應該是用來判斷此檔案不是我們認定的檔名格式
-            if (iSpliterPlace_Start < 0 || iSpliterPlace_Start == (iSpliterPlace_End + 1))
+            if (iSplitterPlace_Start < 0 || iSplitterPlace_Start == (iSplitterPlace_End + 1))
             {
                 return "";
             }
 
             // Takes everything after the separator to the end. The length is Length - 1 - start,
             // so "x.y" yields "y".
-            return sWholeSentence.Substring(iSpliterPlace_Start + 1, iSpliterPlace_End - 1 - iSpliterPlace_Start).Trim();
+            return sWholeSentence.Substring(iSplitterPlace_Start + 1, iSplitterPlace_End - 1 - iSplitterPlace_Start).Trim();
         }
 
         //****** 取得[取往後資料] ***
@@ -556,22 +556,22 @@ namespace CalvaFen
           Int16 iStartIndex
         )
         {
-            int iSpliterPlace_End = 0;
+            int iSplitterPlace_End = 0;
 
             if (String.IsNullOrEmpty(sWholeSentence))
             {
                 return "";
             }
 
-            iSpliterPlace_End = sWholeSentence.Length;
+            iSplitterPlace_End = sWholeSentence.Length;
 
-            if (iStartIndex < 0 || iStartIndex == (iSpliterPlace_End + 1))
+            if (iStartIndex < 0 || iStartIndex == (iSplitterPlace_End + 1))
             {
                 return "";
             }
 
             // Returns from character iStartIndex to the end, so ("hello", 2) gives "llo".
-            return sWholeSentence.Substring(iStartIndex, iSpliterPlace_End - iStartIndex).Trim();
+            return sWholeSentence.Substring(iStartIndex, iSplitterPlace_End - iStartIndex).Trim();
         }
 
         //****** 取得[取往後資料] ***
@@ -579,7 +579,7 @@ namespace CalvaFen
         static public String 取往後資料
         (
           String sWholeSentence,
-          char chrSpliter,
+          char chrSplitter,
           int iStartIndex
         )
         {
@@ -592,7 +592,7 @@ namespace CalvaFen
                 return "";
             }
 
-            // Segments always come from '.'. chrSpliter is only used to join them again, and
+            // Segments always come from '.'. chrSplitter is only used to join them again, and
             // iStartIndex counts segments, not characters. For example, ("a.b.c", '.', 1) gives
             // "b.c".
             arryCode = sWholeSentence.Split('.');
@@ -611,7 +611,7 @@ namespace CalvaFen
                     }
                     else
                     {
-                        sTemp = sTemp + arryCode[iIndex] + Convert.ToString(chrSpliter);
+                        sTemp = sTemp + arryCode[iIndex] + Convert.ToString(chrSplitter);
                     }
                 }
             }

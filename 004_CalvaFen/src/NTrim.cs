@@ -168,12 +168,12 @@ namespace CalvaFen
         /// 除句間符號
         /// </summary>
         /// <param name="sWholeSentence">完整句子</param>
-        /// <param name="chrSpliter">分字元</param>
+        /// <param name="chrSplitter">分字元</param>
         /// <returns>除句間符號後的句子</returns>
         /// <remarks>
         /// 開發日期：2012/06/01
         /// </remarks>
-        public static String 除句間符號(String sWholeSentence, Char chrSpliter)
+        public static String 除句間符號(String sWholeSentence, Char chrSplitter)
         {
             if (sWholeSentence == null)
             {
@@ -185,7 +185,7 @@ namespace CalvaFen
                 string trimSentence = "";
                 // Splitting and then concatenating the pieces drops every separator. Only the
                 // outer ends are trimmed.
-                split = Convert.ToString(sWholeSentence.Trim()).Split(chrSpliter);
+                split = Convert.ToString(sWholeSentence.Trim()).Split(chrSplitter);
                 foreach (var s in split)
                 {
                     trimSentence = trimSentence + s;

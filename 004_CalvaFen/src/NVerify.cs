@@ -65,9 +65,9 @@ namespace CalvaFen {
         /// The keywords arrive as one string split on the given separators, and each piece is
         /// trimmed before matching. With "red, blue" and ',' the keywords are "red" and "blue".
         /// </summary>
-        public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSpliter) {
+        public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSplitter) {
             string[] aKeyword = null;
-            aKeyword = sKeywordSet.Split(cSpliter);
+            aKeyword = sKeywordSet.Split(cSplitter);
 
             bool b = false;
 
@@ -631,10 +631,10 @@ namespace CalvaFen {
         /// sentence. When nothing is found, it returns the number of keywords, one past the last
         /// index.
         /// </summary>
-        public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSpliter) {
+        public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSplitter) {
             string[] aKeyword = null;
             int i = -1;
-            aKeyword = sKeywordSet.Split(cSpliter);
+            aKeyword = sKeywordSet.Split(cSplitter);
 
             if (!string.IsNullOrEmpty(sWholeSentence.Trim())) {
                 i = 0;

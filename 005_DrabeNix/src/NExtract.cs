@@ -318,7 +318,7 @@ namespace DrabeNix
 
         }
 
-        public static string 取指定資料(string sWholeSentence, int iWordPlace, params char[] aSpliter)
+        public static string 取指定資料(string sWholeSentence, int iWordPlace, params char[] aSplitter)
         {
             string[] aData = null;
             if (sWholeSentence.Trim() == null) { return ""; }
@@ -326,7 +326,7 @@ namespace DrabeNix
             {
                 // Splitting on several separators treats each one alike; adjacent separators
                 // produce empty parts that still count as positions.
-                aData = sWholeSentence.Trim().Split(aSpliter);
+                aData = sWholeSentence.Trim().Split(aSplitter);
                 // A position beyond the last part gives "" rather than an exception.
                 if (aData.GetUpperBound(0) < iWordPlace)
                 {
@@ -343,11 +343,11 @@ namespace DrabeNix
         /// 以選擇文字後的取得數值
         /// </summary>
         /// <param name="sWholeSentence"></param>
-        /// <param name="chrSpliter"></param>
+        /// <param name="chrSplitter"></param>
         /// <param name="iWordStart"></param>
         /// <param name="iWordEnd"></param>
         /// <returns></returns>
-        public static string 取指定資料(string sWholeSentence, int iWordStart, int iWordEnd, char chrSpliter)
+        public static string 取指定資料(string sWholeSentence, int iWordStart, int iWordEnd, char chrSplitter)
         {
             string[] aData = null;
             string sIndexLine = "";
@@ -356,7 +356,7 @@ namespace DrabeNix
             if (sWholeSentence.Trim() == null) { return ""; }
             else
             {
-                aData = sWholeSentence.Trim().Split(chrSpliter);
+                aData = sWholeSentence.Trim().Split(chrSplitter);
                 // Only iWordEnd is checked against the part count.
                 if (aData.GetUpperBound(0) < iWordEnd)
                 {
@@ -368,7 +368,7 @@ namespace DrabeNix
                     {
                         // Each part is followed by the separator, so the joined text ends with one
                         // separator too.
-                        sIndexLine = sIndexLine + aData[iIndex] + chrSpliter;
+                        sIndexLine = sIndexLine + aData[iIndex] + chrSplitter;
                     }
                     return sIndexLine.Trim();
                 }
@@ -446,7 +446,7 @@ namespace DrabeNix
             }
         }
 
-        public static string 取最後資料(string sWholeSentence, params char[] aSpliter)
+        public static string 取最後資料(string sWholeSentence, params char[] aSplitter)
         {
             string[] aData;
             if (sWholeSentence.Trim() == null)
@@ -455,7 +455,7 @@ namespace DrabeNix
             }
             else
             {
-                aData = sWholeSentence.Trim().Split(aSpliter);
+                aData = sWholeSentence.Trim().Split(aSplitter);
                 if (aData.GetUpperBound(0) >= 0)
                 {
                     // Same as the whitespace version but with the given separators, e.g.
@@ -470,7 +470,7 @@ namespace DrabeNix
             }
         }
 
-        public static string 取往後資料(string sWholeSentence, params char[] aSpliter)
+        public static string 取往後資料(string sWholeSentence, params char[] aSplitter)
         {
             int iIndex = 0;
             int iIndexTemp = 0;
@@ -479,7 +479,7 @@ namespace DrabeNix
             if (string.IsNullOrEmpty(sWholeSentence)) { return ""; }
             else
             {
-                foreach (char chr in aSpliter)
+                foreach (char chr in aSplitter)
                 {
                     iIndexTemp = sWholeSentence.IndexOf(chr);
                     // The smallest separator index is kept; when a separator is not found its
@@ -524,7 +524,7 @@ namespace DrabeNix
             }
         }
 
-        public static string 取往後資料(string sWholeSentence, char chrSpliter, int iStartIndex)
+        public static string 取往後資料(string sWholeSentence, char chrSplitter, int iStartIndex)
         {
             int iIndex = 0;
             string[] aTemp = null;
@@ -533,7 +533,7 @@ namespace DrabeNix
             if (string.IsNullOrEmpty(sWholeSentence)) { return ""; }
             else
             {
-                // The parts are always split on '.'; chrSpliter is used only to join them back,
+                // The parts are always split on '.'; chrSplitter is used only to join them back,
                 // with no separator after the last part.
                 aTemp = sWholeSentence.Split('.');
                 // A start index past the last part returns "".
@@ -551,7 +551,7 @@ namespace DrabeNix
                         }
                         else
                         {
-                            sTemp = sTemp + aTemp[iIndex] + Convert.ToString(chrSpliter);
+                            sTemp = sTemp + aTemp[iIndex] + Convert.ToString(chrSplitter);
                         }
                     }
                 }

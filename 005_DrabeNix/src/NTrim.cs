@@ -130,10 +130,10 @@ namespace DrabeNix
             } // 除最後資料
 
             /// <summary>
-            /// Removes every chrSpliter after trimming the ends. For example, "12-34-56" with '-'
+            /// Removes every chrSplitter after trimming the ends. For example, "12-34-56" with '-'
             /// gives "123456". Null returns "".
             /// </summary>
-            public static string 除句間符號(string sWholeSentence, char chrSpliter)
+            public static string 除句間符號(string sWholeSentence, char chrSplitter)
             {
                   #region 變數宣告
 
@@ -146,7 +146,7 @@ namespace DrabeNix
                   #region 程式內容
                   if (sWholeSentence == null) return "";
                   aSericalNumber_to_String = "";
-                  aSericalNumber = sWholeSentence.Trim().Split(chrSpliter);
+                  aSericalNumber = sWholeSentence.Trim().Split(chrSplitter);
 
                   foreach (string sSingleWord in aSericalNumber)
                   {

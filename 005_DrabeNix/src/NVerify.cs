@@ -84,14 +84,14 @@ namespace DrabeNix
         }
 
         /// <summary>
-        /// sKeywordSet is split on cSpliter and each piece is trimmed before matching, so "a, b"
+        /// sKeywordSet is split on cSplitter and each piece is trimmed before matching, so "a, b"
         /// with ',' looks for "a" and "b". Empty pieces from doubled separators trim to "" and
         /// always match.
         /// </summary>
-        public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSpliter) // NComms.查資包含
+        public static bool 查句子含字組(string sWholeSentence, string sKeywordSet, params char[] cSplitter) // NComms.查資包含
         {
             string[] aKeyword;
-            aKeyword = sKeywordSet.Split(cSpliter);
+            aKeyword = sKeywordSet.Split(cSplitter);
 
             bool oRetVal = false;
 
@@ -788,11 +788,11 @@ namespace DrabeNix
         /// Returns the index of the first keyword found in the sentence. A blank sentence gives -1,
         /// and no match gives the keyword count, one past the last index.
         /// </summary>
-        public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSpliter) // NComms.查資包含
+        public static int 析句子含字組_優先號(string sWholeSentence, string sKeywordSet, params char[] cSplitter) // NComms.查資包含
         {
             string[] aKeyword;
             int RetValue = -1;
-            aKeyword = sKeywordSet.Split(cSpliter);
+            aKeyword = sKeywordSet.Split(cSplitter);
 
             if (!string.IsNullOrEmpty(sWholeSentence.Trim()))
             {
