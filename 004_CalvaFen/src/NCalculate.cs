@@ -21,19 +21,19 @@ namespace CalvaFen
                 case NEnum.TIME_UNIT.MicroSecond:
                     // 10 ticks make 1 μs, 10,000 make 1 ms, 10,000,000 make 1 s, 600,000,000 make
                     // 1 min and 36,000,000,000 make 1 h.
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10);
+                    return (tickEnd.Ticks - tickStart.Ticks) / 10;
                 case NEnum.TIME_UNIT.MilliSecond:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10000);
+                    return (tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMillisecond;
                 case NEnum.TIME_UNIT.Second:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10000000);
+                    return (tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerSecond;
                 case NEnum.TIME_UNIT.Minute:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 600000000);
+                    return (tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMinute;
                 case NEnum.TIME_UNIT.Hour:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 36000000000);
+                    return (tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour;
                 case NEnum.TIME_UNIT.Day:
                     // There is no single day constant. The hour count is divided by 24, so 30
                     // hours gives 1.
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 36000000000 / 24);
+                    return (tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour / 24;
                 default:
                     return (tickEnd.Ticks - tickStart.Ticks);
             }
@@ -57,15 +57,15 @@ namespace CalvaFen
                 case NEnum.TIME_UNIT.MicroSecond:
                     return ((tickEnd.Ticks - tickStart.Ticks) / 10).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " μs";
                 case NEnum.TIME_UNIT.MilliSecond:
-                    return ((tickEnd.Ticks - tickStart.Ticks) / 10000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
+                    return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMillisecond).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
                 case NEnum.TIME_UNIT.Second:
-                    return ((tickEnd.Ticks - tickStart.Ticks) / 10000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
+                    return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerSecond).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
                 case NEnum.TIME_UNIT.Minute:
-                    return ((tickEnd.Ticks - tickStart.Ticks) / 600000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
+                    return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMinute).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
                 case NEnum.TIME_UNIT.Hour:
-                    return ((tickEnd.Ticks - tickStart.Ticks) / 36000000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
+                    return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
                 case NEnum.TIME_UNIT.Day:
-                    return ((tickEnd.Ticks - tickStart.Ticks) / 36000000000 / 24).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
+                    return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour / 24).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
                 default:
                     // Auto picks the largest unit whose value stays under 1,000. For example,
                     // 45,000,000 ticks is under 10,000,000,000 and prints "4 sec". A negative span
@@ -82,23 +82,23 @@ namespace CalvaFen
                     }
                     else if (lNumberOfTicks < 10000000)
                     {
-                        return ((tickEnd.Ticks - tickStart.Ticks) / 10000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
+                        return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMillisecond).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
                     }
                     else if (lNumberOfTicks < 10000000000)
                     {
-                        return ((tickEnd.Ticks - tickStart.Ticks) / 10000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
+                        return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerSecond).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
                     }
                     else if (lNumberOfTicks < 600000000000)
                     {
-                        return ((tickEnd.Ticks - tickStart.Ticks) / 600000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
+                        return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerMinute).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
                     }
                     else if (lNumberOfTicks < 36000000000000)
                     {
-                        return ((tickEnd.Ticks - tickStart.Ticks) / 36000000000).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
+                        return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
                     }
                     else
                     {
-                        return ((tickEnd.Ticks - tickStart.Ticks) / 36000000000 / 24).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
+                        return ((tickEnd.Ticks - tickStart.Ticks) / TimeSpan.TicksPerHour / 24).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
                     }
             }
         }

@@ -22,19 +22,19 @@ namespace DrabeNix
                 case NEnum.TIME_UNIT.MicroSecond:
                     // One tick is 100 ns, so 10 ticks make a microsecond. For example, 25 ticks
                     // give 2.
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10);
+                    return (tickEnd.Ticks - tickStart.Ticks) / 10;
                 case NEnum.TIME_UNIT.MilliSecond:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond);
+                    return (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond;
                 case NEnum.TIME_UNIT.Second:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond);
+                    return (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond;
                 case NEnum.TIME_UNIT.Minute:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute);
+                    return (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute;
                 case NEnum.TIME_UNIT.Hour:
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour);
+                    return (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour;
                 case NEnum.TIME_UNIT.Day:
                     // Dividing by hours and then by 24 gives whole days, the same as TicksPerDay.
                     // For example, 47 hours gives 1.
-                    return Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24);
+                    return (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24;
                 default:
                     return tickEnd.Ticks - tickStart.Ticks;
             }
@@ -63,27 +63,27 @@ namespace DrabeNix
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ticks";
 
                 case NEnum.TIME_UNIT.MicroSecond:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / 10;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " μs";
 
                 case NEnum.TIME_UNIT.MilliSecond:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
 
                 case NEnum.TIME_UNIT.Second:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
 
                 case NEnum.TIME_UNIT.Minute:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
 
                 case NEnum.TIME_UNIT.Hour:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
 
                 case NEnum.TIME_UNIT.Day:
-                    lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24);
+                    lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24;
                     return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
 
                 default:
@@ -99,32 +99,32 @@ namespace DrabeNix
                     }
                     else if (lTime < 10000)
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / 10);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / 10;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " μs";
                     }
                     else if (lTime < 10000000)
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMillisecond;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ms";
                     }
                     else if (lTime < 10000000000)
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerSecond;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " sec";
                     }
                     else if (lTime < 600000000000)
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerMinute;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " mins";
                     }
                     else if (lTime < 36000000000000)
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " hrs";
                     }
                     else
                     {
-                        lValue = Convert.ToInt64((tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24);
+                        lValue = (tickEnd.Ticks - tickStart.Ticks) / System.TimeSpan.TicksPerHour / 24;
                         return lValue.ToString("n" + System.Convert.ToString(iDecimalPoint)) + " days";
                     }
             }
