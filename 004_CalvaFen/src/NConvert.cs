@@ -804,11 +804,11 @@ namespace CalvaFen
                 //CentDigit=2 >>> {.}4566 Only
                 if (dDecimal == 0)
                 {
-                    return (Convert.ToString(sDollarPrefix + "Zero " + sDollarSuffix + sEnd).Trim());
+                    return ((sDollarPrefix + "Zero " + sDollarSuffix + sEnd).Trim());
                 }
                 else
                 {
-                    return (Convert.ToString(sDollarPrefix + "Zero " + sDollarSuffix + fxConvertCent(dDecimal, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix) + sEnd).Trim());
+                    return ((sDollarPrefix + "Zero " + sDollarSuffix + fxConvertCent(dDecimal, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix) + sEnd).Trim());
                 }
             }
             else
@@ -819,11 +819,11 @@ namespace CalvaFen
                 //CentDigit=2 >>> 1434.46}*6hkd
                 if (dDecimal == 0)
                 {
-                    return (Convert.ToString(sDollarPrefix + fxConvertLong(iLong) + sDollarSuffix + sEnd).Trim());
+                    return ((sDollarPrefix + fxConvertLong(iLong) + sDollarSuffix + sEnd).Trim());
                 }
                 else
                 {
-                    return (Convert.ToString(sDollarPrefix + fxConvertLong(iLong) + sDollarSuffix + fxConvertCent(dDecimal, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix) + sEnd).Trim());
+                    return ((sDollarPrefix + fxConvertLong(iLong) + sDollarSuffix + fxConvertCent(dDecimal, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix) + sEnd).Trim());
                 }
             }
         }
@@ -1045,7 +1045,7 @@ namespace CalvaFen
             iDecimalDigit = _CentDigit + _MaxCentDecimal;
             if (_CentDigit > 0)
             {
-                dNumber = Convert.ToDecimal(_Cent * (decimal)System.Math.Pow(10, _CentDigit));
+                dNumber = _Cent * (decimal)System.Math.Pow(10, _CentDigit);
                 if (_MaxCentDecimal == 0)
                 {
                     iIntegerNumber = Convert.ToInt32(dNumber);
@@ -1239,7 +1239,7 @@ namespace CalvaFen
             // iAdjust seconds. For example, a date of 24 May 2014 at 10:15:00 now with iAdjust 30
             // gives "140524101530". A sum past midnight rolls into the next day. The clock is read
             // three times, so a second boundary can fall between the reads.
-            DateTime yClock = yDate.Date.AddSeconds(Convert.ToDateTime(DateTime.Now).Hour * 3600 + System.DateTime.Now.Minute * 60 + System.DateTime.Now.Second + iAdjust);
+            DateTime yClock = yDate.Date.AddSeconds(DateTime.Now.Hour * 3600 + System.DateTime.Now.Minute * 60 + System.DateTime.Now.Second + iAdjust);
             return (yClock.ToString("yyMMddHHmmss"));
         }
         public static String 翻是否為一零(bool bBoolean)

@@ -733,11 +733,11 @@ namespace CalvaFen
             // so a negative amount never reaches the upper branch.
             if ((dAmount % dRoundTo) >= dRoundTo / 2)
             {
-                return Convert.ToDecimal(Math.Floor(dAmount / dRoundTo) * dRoundTo) + dRoundTo;
+                return Math.Floor(dAmount / dRoundTo) * dRoundTo + dRoundTo;
             }
             else
             {
-                return Convert.ToDecimal(Math.Floor(dAmount / dRoundTo) * dRoundTo);
+                return Math.Floor(dAmount / dRoundTo) * dRoundTo;
             }
         }
 

@@ -523,7 +523,7 @@ namespace CalvaFen
                             // parts trimmed. Lines with no bar or with more than one bar are
                             // skipped without notice.
                             if (words.GetUpperBound(0) == 1)
-                            { hashLine.Add(Convert.ToString(words[0]).Trim(), Convert.ToString(words[1]).Trim()); }
+                            { hashLine.Add(words[0].Trim(), words[1].Trim()); }
                         }
                     } while (line != null);
                     // SUCCESS is set only after the whole file has been read. A partial read

@@ -185,7 +185,7 @@ namespace CalvaFen
                 string trimSentence = "";
                 // Splitting and then concatenating the pieces drops every separator. Only the
                 // outer ends are trimmed.
-                split = Convert.ToString(sWholeSentence.Trim()).Split(chrSplitter);
+                split = sWholeSentence.Trim().Split(chrSplitter);
                 foreach (var s in split)
                 {
                     trimSentence = trimSentence + s;
@@ -258,7 +258,7 @@ namespace CalvaFen
                     // Scales by 10, 100, … until the value has no fraction. The number of steps is
                     // the count of significant decimals. For example, 1.2500m becomes integral at
                     // 10^2, so the result is "1.25".
-                    dTrimZeroNumber = Convert.ToDecimal(dNumber * (Decimal)Math.Pow(10.0, (double)iDecimalPoint));
+                    dTrimZeroNumber = dNumber * (Decimal)Math.Pow(10.0, (double)iDecimalPoint);
                 }
                 while ((dTrimZeroNumber % 1) != 0);
                 return dNumber.ToString("f" + Convert.ToString(iDecimalPoint));

@@ -19,7 +19,7 @@ namespace CalvaFen {
         public static bool 查句含字(params string[] aKeyword) {
             bool b = false;
 
-            if (!string.IsNullOrEmpty(System.Convert.ToString(NVar.ptSentence).Trim())) {
+            if (!string.IsNullOrEmpty(NVar.ptSentence.Trim())) {
                 foreach (string s in aKeyword) {
                     // IndexOf returns -1 when absent, so adding 1 and testing above zero means
                     // "found at any position". An empty keyword counts as found at position 0.
@@ -38,7 +38,7 @@ namespace CalvaFen {
         public static bool 查句不含字(params string[] aKeyword) {
             bool b = true;
 
-            if (!string.IsNullOrEmpty(System.Convert.ToString(NVar.ptSentence).Trim())) {
+            if (!string.IsNullOrEmpty(NVar.ptSentence.Trim())) {
                 foreach (string s in aKeyword) {
                     if (NVar.ptSentence.IndexOf(s, StringComparison.OrdinalIgnoreCase) + 1 > 0) {
                         b = false;

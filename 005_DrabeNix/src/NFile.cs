@@ -1231,7 +1231,7 @@ namespace DrabeNix
                             strArr = sLine.Split('|');
                             if (strArr.GetUpperBound(0) == 1)
                             {
-                                htHashtable.Add(Convert.ToString(strArr[0]).Trim(), Convert.ToString(strArr[1]).Trim());
+                                htHashtable.Add(strArr[0].Trim(), strArr[1].Trim());
                             }
                         }
                     }

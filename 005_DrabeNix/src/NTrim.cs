@@ -206,7 +206,7 @@ namespace DrabeNix
                         do
                         {
                               i++;
-                              dCheckZero = Convert.ToDecimal(dNumber * (decimal)Math.Pow(10, i));
+                              dCheckZero = dNumber * (decimal)Math.Pow(10, i);
                         } while (!(dCheckZero % 1 == 0));
                         return dNumber.ToString("f" + Convert.ToString(i));
                   }

@@ -22,9 +22,8 @@ namespace DrabeNix
         {
             bool oRetVal = false;
 
-            // Convert.ToString turns a null sentence into an empty string, so this guard does not
-            // throw; the IndexOf below runs only once the sentence is non-blank.
-            if (!string.IsNullOrEmpty(Convert.ToString(NVar.ptSentence).Trim()))
+            // The IndexOf below runs only once the sentence is non-blank.
+            if (!string.IsNullOrEmpty(NVar.ptSentence.Trim()))
             {
                 foreach (string oKeyword in aKeyword)
                 {
@@ -48,7 +47,7 @@ namespace DrabeNix
         {
             bool oRetVal = true; // 佔不含檢查時，為真
 
-            if (!string.IsNullOrEmpty(Convert.ToString(NVar.ptSentence).Trim()))
+            if (!string.IsNullOrEmpty(NVar.ptSentence.Trim()))
             {
                 foreach (string oKeyword in aKeyword)
                 {
