@@ -15,9 +15,8 @@ namespace DrabeNix
             public static string 除指定資料(string sWholeSentence, params string[] aRemove)
             {
                   #region 變數宣告
-                  int j = 0;
-                  int iLength = 0;
-                  int iRemove = 0;
+                  int iAddress = 0;
+                  int iRemoveLength = 0;
                   #endregion
 
                   #region 程式內容
@@ -25,25 +24,23 @@ namespace DrabeNix
 
                   if (!String.IsNullOrEmpty(sWholeSentence.Trim()))
                   {
-                        iLength = sWholeSentence.Length;
-                        foreach (string curRemove in aRemove)
+                        foreach (string sRemove in aRemove)
                         {
-                              if (!String.IsNullOrEmpty(curRemove))
+                              if (!String.IsNullOrEmpty(sRemove))
                               {
-                                    iRemove = curRemove.Length;
+                                    iRemoveLength = sRemove.Length;
                                     // Searching starts again from the beginning after each
                                     // removal, so joins that form new matches are removed too. For
                                     // example, removing "ab" from "aabb" gives "ab" and then "".
                                     do
                                     {
                                           // The +1 maps IndexOf's -1 to 0, which ends the loop.
-                                          j = sWholeSentence.IndexOf(curRemove, StringComparison.OrdinalIgnoreCase) + 1;
-                                          if (j > 0)
+                                          iAddress = sWholeSentence.IndexOf(sRemove, StringComparison.OrdinalIgnoreCase) + 1;
+                                          if (iAddress > 0)
                                           {
-                                                sWholeSentence = sWholeSentence.Remove(j - 1, iRemove);
-                                                iLength = sWholeSentence.Length;
+                                                sWholeSentence = sWholeSentence.Remove(iAddress - 1, iRemoveLength);
                                           }
-                                    } while (j != 0);
+                                    } while (iAddress != 0);
                               }
                         }
                         return sWholeSentence;
@@ -62,20 +59,18 @@ namespace DrabeNix
             public static string 除往後資料(string sWholeSentence, char cCharacter, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
-                  int j = 0;
-                  int iLength = 0;
+                  int iAddress = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.IndexOf(cCharacter);
-                  iLength = sWholeSentence.Length;
+                  iAddress = sWholeSentence.IndexOf(cCharacter);
                   // When the character is absent, the input comes back unchanged and untrimmed.
-                  if (j < 0) return sWholeSentence;
-                  if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
+                  if (iAddress < 0) return sWholeSentence;
+                  if (bAfterCharacter) return sWholeSentence.Substring(0, iAddress + 1).Trim();
                   else
                   {
-                        return sWholeSentence.Substring(0, j).Trim();
+                        return sWholeSentence.Substring(0, iAddress).Trim();
                   }
                   #endregion
             } // 除往後資料
@@ -86,19 +81,17 @@ namespace DrabeNix
             public static string 除最後往後資料(string sWholeSentence, char cCharacter, Boolean bAfterCharacter = false)
             {
                   #region 變數宣告
-                  int j = 0;
-                  int iLength = 0;
+                  int iAddress = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.LastIndexOf(cCharacter);
-                  iLength = sWholeSentence.Length;
-                  if (j < 0) return sWholeSentence;
-                  if (bAfterCharacter) return sWholeSentence.Substring(0, j + 1).Trim();
+                  iAddress = sWholeSentence.LastIndexOf(cCharacter);
+                  if (iAddress < 0) return sWholeSentence;
+                  if (bAfterCharacter) return sWholeSentence.Substring(0, iAddress + 1).Trim();
                   else
                   {
-                        return sWholeSentence.Substring(0, j).Trim();
+                        return sWholeSentence.Substring(0, iAddress).Trim();
                   }
                   #endregion
             } // 除最後往後資料
@@ -110,17 +103,17 @@ namespace DrabeNix
             public static string 除最後資料(string sWholeSentence, char cCharacter)
             {
                   #region 變數宣告
-                  int j = 0;
+                  int iAddress = 0;
                   int iLength = 0;
                   #endregion
 
                   #region 程式內容
                   if (string.IsNullOrEmpty(sWholeSentence)) return "";
-                  j = sWholeSentence.Trim().LastIndexOf(cCharacter);
+                  iAddress = sWholeSentence.Trim().LastIndexOf(cCharacter);
                   iLength = sWholeSentence.Trim().Length;
-                  if (j >= 0 && j == iLength - 1)
+                  if (iAddress >= 0 && iAddress == iLength - 1)
                   {
-                        return sWholeSentence.Trim().Substring(0, j).Trim();
+                        return sWholeSentence.Trim().Substring(0, iAddress).Trim();
                   }
                   else
                   {
@@ -137,23 +130,21 @@ namespace DrabeNix
             {
                   #region 變數宣告
 
-                  System.String[] aSericalNumber = null;
-                  System.String aSericalNumber_to_String;
-                  System.String sSerialNumber;
+                  System.String[] split = null;
+                  System.String trimSentence;
 
                   #endregion
 
                   #region 程式內容
                   if (sWholeSentence == null) return "";
-                  aSericalNumber_to_String = "";
-                  aSericalNumber = sWholeSentence.Trim().Split(chrSplitter);
+                  trimSentence = "";
+                  split = sWholeSentence.Trim().Split(chrSplitter);
 
-                  foreach (string sSingleWord in aSericalNumber)
+                  foreach (string sSingleWord in split)
                   {
-                        sSerialNumber = sSingleWord;
-                        aSericalNumber_to_String = aSericalNumber_to_String + sSerialNumber;
+                        trimSentence = trimSentence + sSingleWord;
                   }
-                  return aSericalNumber_to_String;
+                  return trimSentence;
                   #endregion
             } //除句間符號
 
@@ -164,20 +155,20 @@ namespace DrabeNix
             {
                   #region 變數宣告
                   Int32 icount;
-                  System.String aSericalNumber_to_String;
+                  System.String sString;
                   #endregion
 
                   #region 程式內容
-                  aSericalNumber_to_String = "";
+                  sString = "";
                   if (sWholeSentence == null) return "";
                   for (icount = 0; icount < sWholeSentence.Length; icount++)
                   {
                         if (sWholeSentence.Substring(icount, 1) != " ")
                         {
-                              aSericalNumber_to_String = aSericalNumber_to_String + sWholeSentence.Substring(icount, 1);
+                              sString = sString + sWholeSentence.Substring(icount, 1);
                         }
                   }
-                  return aSericalNumber_to_String;
+                  return sString;
                   #endregion
             } //除空格
 
@@ -222,12 +213,12 @@ namespace DrabeNix
             {
                   #region 程式內容
                   #region 變數宣告
-                  string[] strUnneededAfix = { "gbx", "tab", "grd", "btn", "lbl", "txt", "inf", "chk", "rad", "frm", "fie", "sum", "spe" };
+                  string[] asControl = { "gbx", "tab", "grd", "btn", "lbl", "txt", "inf", "chk", "rad", "frm", "fie", "sum", "spe" };
                   
                   #endregion
 
                   sControlName = DrabeNix.NExtract.取指定資料(sControlName, 0, '0');
-                  if (Array.IndexOf(strUnneededAfix, sControlName.Substring(0, 3)) >= 0)
+                  if (Array.IndexOf(asControl, sControlName.Substring(0, 3)) >= 0)
                   {
                         return DrabeNix.NExtract.取往後資料(sControlName, 3);
                   }
