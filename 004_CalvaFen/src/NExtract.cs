@@ -223,25 +223,25 @@ namespace CalvaFen
           String iurlURL
         )
         {
-            String[] aDomain_Group1 = { "aero", "asia", "biz", "com", "coop", "edu", "gov", "info", "int", "jobs", "mil", "mobi", "museum", "name", "net", "org", "pro", "tel", "travel", "xxx" };
-            String sReturnResult = null;
-            String[] aDomain_Group2 = null;
+            String[] aAllow = { "aero", "asia", "biz", "com", "coop", "edu", "gov", "info", "int", "jobs", "mil", "mobi", "museum", "name", "net", "org", "pro", "tel", "travel", "xxx" };
+            String sDomain = null;
+            String[] aLabel = null;
 
             // 將 http:// www. 等數據 清除
             iurlURL = System.Text.RegularExpressions.Regex.Replace(iurlURL, "http://|https://|ftp://|ftps://|www.", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
             // 將控制符 "/ ? & :" 等內容以後去掉
-            sReturnResult = NTrim.除往後資料(iurlURL, '/', false);
-            sReturnResult = NTrim.除往後資料(sReturnResult, '?', false);
-            sReturnResult = NTrim.除往後資料(sReturnResult, '&', false);
+            sDomain = NTrim.除往後資料(iurlURL, '/', false);
+            sDomain = NTrim.除往後資料(sDomain, '?', false);
+            sDomain = NTrim.除往後資料(sDomain, '&', false);
             // ':' is cut last, so a port such as "host:8080" leaves only "host".
-            sReturnResult = NTrim.除往後資料(sReturnResult, ':', false);
+            sDomain = NTrim.除往後資料(sDomain, ':', false);
 
             // 拆分 取得的網域名稱 ".com", " .com.au", " .com.tw", " .com.cn" "tw.yahoo.com" 等
 
-            aDomain_Group2 = sReturnResult.Split('.');
+            aLabel = sDomain.Split('.');
 
             // The upper bound equals the number of dots in the host.
-            switch (aDomain_Group2.GetUpperBound(0))
+            switch (aLabel.GetUpperBound(0))
             {
                 case 0:
                     // 網址沒有 "."
@@ -254,9 +254,9 @@ namespace CalvaFen
                 // the generic list, as in "example.com" or "example.tw".
                 case 1:
                     //網址只有一個 "."
-                    if (aDomain_Group2[1].Trim().Length == 2 || NVerify.查句子含字(aDomain_Group2[1].Trim(), aDomain_Group1))
+                    if (aLabel[1].Trim().Length == 2 || NVerify.查句子含字(aLabel[1].Trim(), aAllow))
                     {
-                        return sReturnResult;
+                        return sDomain;
                     }
                     else
                     {
@@ -270,56 +270,56 @@ namespace CalvaFen
                 // other suffix gives "".
                 default:
                     //網址超過一個 "."
-                    if (!NVerify.查是數字(aDomain_Group2[aDomain_Group2.GetUpperBound(0)]))
+                    if (!NVerify.查是數字(aLabel[aLabel.GetUpperBound(0)]))
                     {
                         // "tw.yahoo.com" 是正常的
 
-                        if (NVerify.查句子含字(aDomain_Group2[aDomain_Group2.GetUpperBound(0)], aDomain_Group1))
+                        if (NVerify.查句子含字(aLabel[aLabel.GetUpperBound(0)], aAllow))
                         {
                             // 剝除 後面關鍵名稱
-                            sReturnResult = 取往後資料(sReturnResult, '.', aDomain_Group2.GetUpperBound(0) - 1);
+                            sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 1);
                         }
-                        else if (aDomain_Group2[aDomain_Group2.GetUpperBound(0)].Length == 2) // 這是測試 台灣 或 中國 或其他國家的 網域代碼 字數是 2
+                        else if (aLabel[aLabel.GetUpperBound(0)].Length == 2) // 這是測試 台灣 或 中國 或其他國家的 網域代碼 字數是 2
                         {
                             // 例如 "yahoo.com.ku" 正常
                             // 正常網域 的 非 "com" 或 若 又沒有 co 等的國別字眼時，必須是 3 個點或甚至以上的字母
-                            if (NVerify.查字等於字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], false, aDomain_Group1) ||
-                                NVerify.查字等於字(aDomain_Group2[aDomain_Group2.GetUpperBound(0) - 1], false, "co"))
+                            if (NVerify.查字等於字(aLabel[aLabel.GetUpperBound(0) - 1], false, aAllow) ||
+                                NVerify.查字等於字(aLabel[aLabel.GetUpperBound(0) - 1], false, "co"))
                             {
                                 // 例如 "yahoo.com.tw" 正常
                                 // 剝除 後面關鍵名稱
-                                sReturnResult = 取往後資料(sReturnResult, '.', aDomain_Group2.GetUpperBound(0) - 2);
+                                sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 2);
                             }
                             else
                             {
                                 // 剝除 後面關鍵名稱
-                                sReturnResult = 取往後資料(sReturnResult, '.', aDomain_Group2.GetUpperBound(0) - 1);
+                                sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 1);
                             }
 
                         }
                         else
                         {
                             // 格式有誤時
-                            sReturnResult = "";
+                            sDomain = "";
                         }
                     }
                     else  // 排除 ip (數字型態) 203.0.113.187 IP正常
                     {
                         // A numeric last label is accepted only as four all-numeric parts, as in
                         // 203.0.113.187. Any other count gives "".
-                        if (aDomain_Group2.GetUpperBound(0) == 3)
+                        if (aLabel.GetUpperBound(0) == 3)
                         {
-                            if (!NVerify.查是數字(aDomain_Group2[0]) || !NVerify.查是數字(aDomain_Group2[1]) || !NVerify.查是數字(aDomain_Group2[2]) || !NVerify.查是數字(aDomain_Group2[3]))
+                            if (!NVerify.查是數字(aLabel[0]) || !NVerify.查是數字(aLabel[1]) || !NVerify.查是數字(aLabel[2]) || !NVerify.查是數字(aLabel[3]))
                             {
-                                sReturnResult = "";
+                                sDomain = "";
                             }
                         }
                         else
                         {
-                            sReturnResult = "";
+                            sDomain = "";
                         }
                     }
-                    return sReturnResult;
+                    return sDomain;
             }
         }
 
@@ -584,8 +584,8 @@ namespace CalvaFen
         )
         {
             int iIndex = 0;
-            String[] arryCode = null;
-            String sTemp = "";
+            String[] aLabel = null;
+            String sJoined = "";
 
             if (String.IsNullOrEmpty(sWholeSentence))
             {
@@ -595,28 +595,28 @@ namespace CalvaFen
             // Segments always come from '.'. chrSplitter is only used to join them again, and
             // iStartIndex counts segments, not characters. For example, ("a.b.c", '.', 1) gives
             // "b.c".
-            arryCode = sWholeSentence.Split('.');
+            aLabel = sWholeSentence.Split('.');
 
-            if (iStartIndex > arryCode.GetUpperBound(0))
+            if (iStartIndex > aLabel.GetUpperBound(0))
             {
-                sTemp = "";
+                sJoined = "";
             }
             else
             {
-                for (iIndex = iStartIndex; iIndex <= arryCode.GetUpperBound(0); iIndex++)
+                for (iIndex = iStartIndex; iIndex <= aLabel.GetUpperBound(0); iIndex++)
                 {
-                    if (iIndex == arryCode.GetUpperBound(0))
+                    if (iIndex == aLabel.GetUpperBound(0))
                     {
-                        sTemp = sTemp + arryCode[iIndex];
+                        sJoined = sJoined + aLabel[iIndex];
                     }
                     else
                     {
-                        sTemp = sTemp + arryCode[iIndex] + Convert.ToString(chrSplitter);
+                        sJoined = sJoined + aLabel[iIndex] + Convert.ToString(chrSplitter);
                     }
                 }
             }
 
-            return sTemp;
+            return sJoined;
         }
 
         //****** 取得[取文件夾路徑] ***
@@ -690,18 +690,18 @@ namespace CalvaFen
         )
         {
             char[] aBracket = { '[', ']' };
-            String[] sTemp;
+            String[] aPart;
 
             if (sColor.Trim(' ') == null)
             {
                 return "";
             }
 
-            sTemp = sColor.Split(aBracket);
+            aPart = sColor.Split(aBracket);
 
             // Returns the text between the first '[' and the following ']', so "Color [Red]" gives
             // "Red". The input must contain a '['.
-            return sTemp[1];
+            return aPart[1];
         }
 
 

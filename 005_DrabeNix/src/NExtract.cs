@@ -227,8 +227,8 @@ namespace DrabeNix
         /// <returns></returns>
         public static string 取淨網域(string iurlURL)
         {
-            string sTID = null;
-            string[] aTLD = null;
+            string sDomain = null;
+            string[] aLabel = null;
 
             string[] aAllow =
              { "aero", "asia", "biz", "com", "coop", "edu", "gov", "info", "int", "jobs", "mil", "mobi", "museum", "name", "net", "org", "pro", "tel", "travel", "xxx"};
@@ -236,61 +236,61 @@ namespace DrabeNix
             // Scheme prefixes and "www" text are removed case-insensitively before the host is cut
             // at the first '/', '?', '&' or ':', so any port is dropped.
             iurlURL = System.Text.RegularExpressions.Regex.Replace(iurlURL, "http://|https://|ftp://|ftps://|www.", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
-            sTID = NTrim.除往後資料(iurlURL, '/');
-            sTID = NTrim.除往後資料(sTID, '?');
-            sTID = NTrim.除往後資料(sTID, '&');
-            sTID = NTrim.除往後資料(sTID, ':');
-            aTLD = sTID.Split('.');
+            sDomain = NTrim.除往後資料(iurlURL, '/');
+            sDomain = NTrim.除往後資料(sDomain, '?');
+            sDomain = NTrim.除往後資料(sDomain, '&');
+            sDomain = NTrim.除往後資料(sDomain, ':');
+            aLabel = sDomain.Split('.');
 
             // The part count decides the rule: a single label is rejected, two labels pass only
             // with a two-letter or listed last label, and longer names are cut back to the
             // registrable part.
-            switch (aTLD.GetUpperBound(0))
+            switch (aLabel.GetUpperBound(0))
             {
                 case 0: return "";
                 case 1:
-                    if (aTLD[1].Trim().Length == 2 || NVerify.查句子含字(aTLD[1].Trim(), aAllow))
+                    if (aLabel[1].Trim().Length == 2 || NVerify.查句子含字(aLabel[1].Trim(), aAllow))
                     {
 
-                        return sTID;
+                        return sDomain;
                     }
                     else
                     {
                         return "";
                     }
                 default:
-                    if (NVerify.查是數字(aTLD[aTLD.GetUpperBound(0)]) == false)
+                    if (NVerify.查是數字(aLabel[aLabel.GetUpperBound(0)]) == false)
                     {
-                        if (NVerify.查句子含字(aTLD[aTLD.GetUpperBound(0)], aAllow))
+                        if (NVerify.查句子含字(aLabel[aLabel.GetUpperBound(0)], aAllow))
                         {
 
                             // A listed last label keeps just the last two labels, e.g.
                             // "a.b.example.com" gives "example.com".
-                            sTID = 取往後資料(sTID, '.', aTLD.GetUpperBound(0) - 1);
+                            sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 1);
                             
                         }
                         else
                         {
-                            if (aTLD[aTLD.GetUpperBound(0)].Length == 2)
+                            if (aLabel[aLabel.GetUpperBound(0)].Length == 2)
                             {
-                                if (aAllow.Contains(aTLD[aTLD.GetUpperBound(0) - 1], StringComparer.OrdinalIgnoreCase) || string.Equals(aTLD[aTLD.GetUpperBound(0) - 1], "co", StringComparison.OrdinalIgnoreCase))
+                                if (aAllow.Contains(aLabel[aLabel.GetUpperBound(0) - 1], StringComparer.OrdinalIgnoreCase) || string.Equals(aLabel[aLabel.GetUpperBound(0) - 1], "co", StringComparison.OrdinalIgnoreCase))
                                 {
                                     // Example: "dept.school.edu.tw" splits into 4 parts; "tw" has
                                     // two letters and "edu" is listed, so parts from index 3 - 2 =
                                     // 1 are kept, giving "school.edu.tw".
-                                    sTID = 取往後資料(sTID, '.', aTLD.GetUpperBound(0) - 2);
+                                    sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 2);
                                 }
                                 else
                                 {
                                     // With a two-letter country label after an ordinary label,
                                     // only the last two labels are kept, e.g. "shop.example.de"
                                     // gives "example.de".
-                                    sTID = 取往後資料(sTID, '.', aTLD.GetUpperBound(0) - 1);
+                                    sDomain = 取往後資料(sDomain, '.', aLabel.GetUpperBound(0) - 1);
                                 }
                             }
                             else
                             {
-                                sTID = "";
+                                sDomain = "";
                             }
                         }
                     }
@@ -298,22 +298,22 @@ namespace DrabeNix
                     {
                         // A numeric last label is accepted only as a four-part dotted address
                         // whose parts are all numeric, which is then returned whole.
-                        if (aTLD.GetUpperBound(0) == 3)
+                        if (aLabel.GetUpperBound(0) == 3)
                         {
-                            if (NVerify.查是數字(aTLD[0]) && NVerify.查是數字(aTLD[1]) && NVerify.查是數字(aTLD[2]) && NVerify.查是數字(aTLD[3]))
+                            if (NVerify.查是數字(aLabel[0]) && NVerify.查是數字(aLabel[1]) && NVerify.查是數字(aLabel[2]) && NVerify.查是數字(aLabel[3]))
                             {
                             }
                             else
                             {
-                                sTID = "";
+                                sDomain = "";
                             }
                         }
                         else
                         {
-                            sTID = "";
+                            sDomain = "";
                         }
                     }
-                    return sTID;
+                    return sDomain;
             }
 
         }
@@ -527,35 +527,35 @@ namespace DrabeNix
         public static string 取往後資料(string sWholeSentence, char chrSplitter, int iStartIndex)
         {
             int iIndex = 0;
-            string[] aTemp = null;
-            string sTemp = "";
+            string[] aLabel = null;
+            string sJoined = "";
 
             if (string.IsNullOrEmpty(sWholeSentence)) { return ""; }
             else
             {
                 // The parts are always split on '.'; chrSplitter is used only to join them back,
                 // with no separator after the last part.
-                aTemp = sWholeSentence.Split('.');
+                aLabel = sWholeSentence.Split('.');
                 // A start index past the last part returns "".
-                if (iStartIndex > aTemp.GetUpperBound(0))
+                if (iStartIndex > aLabel.GetUpperBound(0))
                 {
-                    sTemp = "";
+                    sJoined = "";
                 }
                 else
                 {
-                    for (iIndex = iStartIndex; iIndex <= aTemp.GetUpperBound(0); iIndex++)
+                    for (iIndex = iStartIndex; iIndex <= aLabel.GetUpperBound(0); iIndex++)
                     {
-                        if (iIndex == aTemp.GetUpperBound(0))
+                        if (iIndex == aLabel.GetUpperBound(0))
                         {
-                            sTemp = sTemp + aTemp[iIndex];
+                            sJoined = sJoined + aLabel[iIndex];
                         }
                         else
                         {
-                            sTemp = sTemp + aTemp[iIndex] + Convert.ToString(chrSplitter);
+                            sJoined = sJoined + aLabel[iIndex] + Convert.ToString(chrSplitter);
                         }
                     }
                 }
-                return sTemp;
+                return sJoined;
             }
         }
 
