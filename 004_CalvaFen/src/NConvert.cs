@@ -977,11 +977,11 @@ namespace CalvaFen
         /// </summary>
         private static String fxConvertLong(Int64 _Long)
         {
-            Int32 iUnit = 0;
-            Int64 iHundredMillion = 0;
-            Int64 iBillion = 0;
-            Int32 iHundred = 0;
-            Int64 iTenBillion = 0;
+            Int32 iTrillion = 0;
+            Int64 lBillions = 0;
+            Int64 lThousands = 0;
+            Int32 iBillion = 0;
+            Int64 lMillions = 0;
             Int32 iMillion = 0;
             Int32 iThousand = 0;
             Int32 iOne = 0;
@@ -993,21 +993,21 @@ namespace CalvaFen
             // Each step takes the next three digits by division through double. Very large Int64
             // values can lose precision in that conversion.
             iOne = Convert.ToInt16(_Long % 1000);
-            iBillion = Convert.ToInt64(System.Math.Floor((double)_Long / 1000)); //= "Int(_Long/1000)"
-            iThousand = Convert.ToInt32(iBillion % 1000);
-            iTenBillion = Convert.ToInt64(System.Math.Floor((double)iBillion / 1000));
-            iMillion = Convert.ToInt32(iTenBillion % 1000);
-            iHundredMillion = Convert.ToInt64(System.Math.Floor((double)iTenBillion / 1000));
-            iHundred = Convert.ToInt32(iHundredMillion % 1000);
-            iUnit = Convert.ToInt32(System.Math.Floor((double)iHundredMillion / 1000));
+            lThousands = Convert.ToInt64(System.Math.Floor((double)_Long / 1000)); //= "Int(_Long/1000)"
+            iThousand = Convert.ToInt32(lThousands % 1000);
+            lMillions = Convert.ToInt64(System.Math.Floor((double)lThousands / 1000));
+            iMillion = Convert.ToInt32(lMillions % 1000);
+            lBillions = Convert.ToInt64(System.Math.Floor((double)lMillions / 1000));
+            iBillion = Convert.ToInt32(lBillions % 1000);
+            iTrillion = Convert.ToInt32(System.Math.Floor((double)lBillions / 1000));
 
-            if (iUnit > 0)
+            if (iTrillion > 0)
             {
-                sTrillion = fxConvertHundred(iUnit) + "Trillion ";
+                sTrillion = fxConvertHundred(iTrillion) + "Trillion ";
             }
-            if (iHundred > 0)
+            if (iBillion > 0)
             {
-                sBillion = fxConvertHundred(iHundred) + "Billion ";
+                sBillion = fxConvertHundred(iBillion) + "Billion ";
             }
             if (iMillion > 0)
             {
@@ -1090,13 +1090,13 @@ namespace CalvaFen
         /// </summary>
         private static String fxConvertHundred(Int32 _Hundred)
         {
-            Int16 iZero = 0;
+            Int16 iHundred = 0;
             Int16 iTen = 0;
             Int16 iOne = 0;
             Int16 iNumber = 0;
             String sResult = "";
 
-            iZero = Convert.ToInt16(System.Math.Floor((double)_Hundred / 100));
+            iHundred = Convert.ToInt16(System.Math.Floor((double)_Hundred / 100));
             iNumber = Convert.ToInt16(_Hundred % 100);
             if (iNumber > 19)
             {
@@ -1108,9 +1108,9 @@ namespace CalvaFen
                 iTen = iNumber;
                 iOne = 0;
             }
-            if (iZero > 0)
+            if (iHundred > 0)
             {
-                sResult = Convert.ToString(NVar.htNumber_En[Convert.ToString(iZero)]) + "Hundred ";
+                sResult = Convert.ToString(NVar.htNumber_En[Convert.ToString(iHundred)]) + "Hundred ";
             }
             return sResult + Convert.ToString(NVar.htNumber_En[Convert.ToString(iTen)]) + Convert.ToString(NVar.htNumber_En[Convert.ToString(iOne)]);
         }
@@ -1260,7 +1260,7 @@ namespace CalvaFen
         /// </summary>
         public static String 組地址(String sPlace, String sPostalCode, String sCity, String sState, String sCountry, int iAddressFormat, String sComma)
         {
-            String temp = "";
+            String sPostalLine = "";
 
             #region 預處理
             if (sCity.Trim().StartsWith("<"))
@@ -1288,13 +1288,13 @@ namespace CalvaFen
                 case 0:
                     if (String.IsNullOrEmpty(sPostalCode.Trim()) && String.IsNullOrEmpty(sCity.Trim()))
                     {
-                        temp = "";
+                        sPostalLine = "";
                     }
                     else
                     {
                         // Format 0 puts the postal code and city on one line ending in sComma. The
                         // line is left out when both are empty.
-                        temp = (sPostalCode + " " + sCity).Trim() + sComma + "\n";
+                        sPostalLine = (sPostalCode + " " + sCity).Trim() + sComma + "\n";
                     }
                     if (!String.IsNullOrEmpty(sState.Trim()))
                     {
@@ -1315,13 +1315,13 @@ namespace CalvaFen
                     }
                     if (String.IsNullOrEmpty(sPostalCode.Trim()) && String.IsNullOrEmpty(sState.Trim()))
                     {
-                        temp = "";
+                        sPostalLine = "";
                     }
                     else
                     {
                         // Format 1 puts the state and postal code after the city. The city gets a
                         // comma only when a state follows.
-                        temp = (sState + " " + sPostalCode).Trim() + sComma + "\n";
+                        sPostalLine = (sState + " " + sPostalCode).Trim() + sComma + "\n";
                     }
                     break;
             }
@@ -1334,11 +1334,11 @@ namespace CalvaFen
                 //#, ## Str
                 //Post Code, State, City#, Country
                 case 0:
-                    return (sPlace.Trim() + "\n" + temp + sState + sCountry.Trim());
+                    return (sPlace.Trim() + "\n" + sPostalLine + sState + sCountry.Trim());
                 //#, ## Str
                 //Post, State City#, Country
                 case 1:
-                    return (sPlace.Trim() + "\n" + sCity + temp + sCountry.Trim());
+                    return (sPlace.Trim() + "\n" + sCity + sPostalLine + sCountry.Trim());
                 //Country, State#, City Str, #
                 //Post Code Space 
                 case 2:
@@ -1348,7 +1348,7 @@ namespace CalvaFen
                 case 3:
                     return (sPostalCode.Trim() + "\n" + sCountry.Trim() + sState.Trim() + sCity.Trim() + sPlace.Trim());
             }
-            return sPlace.Trim() + temp + sState + sCountry.Trim();
+            return sPlace.Trim() + sPostalLine + sState + sCountry.Trim();
         }
         /// <summary>
         /// Splits the sentence on the given characters and puts each non-blank piece, trimmed, on
