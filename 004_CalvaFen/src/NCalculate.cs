@@ -70,8 +70,7 @@ namespace CalvaFen
                     // Auto picks the largest unit whose value stays under 1,000. For example,
                     // 45,000,000 ticks is under 10,000,000,000 and prints "4 sec". A negative span
                     // is always under 10, so it is shown in ticks.
-                    TimeSpan ts3 = tickEnd - tickStart;
-                    long lNumberOfTicks = ts3.Ticks;
+                    long lNumberOfTicks = (tickEnd - tickStart).Ticks;
                     if (lNumberOfTicks < 10)
                     {
                         return (tickEnd.Ticks - tickStart.Ticks).ToString("n" + System.Convert.ToString(iDecimalPoint)) + " ticks";

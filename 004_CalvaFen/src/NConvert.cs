@@ -1714,8 +1714,7 @@ namespace CalvaFen
             }
             else if (iUpper >= 2)
             {
-                int iCondition = iUpper - 2;
-                for (I = 0; I <= iCondition; I++)
+                for (I = 0; I <= iUpper - 2; I++)
                 {
                     sHolder = sHolder + sArray[I] + ", ";
                 }

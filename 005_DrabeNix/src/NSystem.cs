@@ -326,8 +326,7 @@ namespace DrabeNix
             /// </summary>
             public static Boolean 查是家庭版()
             {
-                  string tOS = DrabeNix.NSystem.取作業系統名稱();
-                  if (DrabeNix.NVerify.查句子含字(tOS, "Home"))
+                  if (DrabeNix.NVerify.查句子含字(DrabeNix.NSystem.取作業系統名稱(), "Home"))
                   {
                         return true;
                   }
@@ -342,8 +341,7 @@ namespace DrabeNix
             /// </summary>
             public static Boolean 查是入門版()
             {
-                  string tOS = DrabeNix.NSystem.取作業系統名稱();
-                  if (DrabeNix.NVerify.查句子含字(tOS, "Starter"))
+                  if (DrabeNix.NVerify.查句子含字(DrabeNix.NSystem.取作業系統名稱(), "Starter"))
                   {
                         return true;
                   }
