@@ -405,20 +405,20 @@ namespace CalvaFen
         }
         public static Image 下載圖像_改尺寸(string iurlImage, int iWidth, int iHeight, bool bPopMessage)
         { NVar.ERROR_MESSAGE = "";
-            Image imageResult = null;
+            Image gDownloadedImg = null;
             try
             {
-                imageResult = 下載圖像(iurlImage, bPopMessage);
+                gDownloadedImg = 下載圖像(iurlImage, bPopMessage);
                 // Both sizes positive give an exact size, and both zero return null. If only the
                 // width is positive, the height keeps the aspect ratio: an 800x600 image at width
                 // 200 becomes 200x150. Otherwise the height is used to scale the width.
                 if (iWidth > 0 && iHeight > 0)
-                { return imageResult.GetThumbnailImage(iWidth, iHeight, null, new IntPtr()); }
+                { return gDownloadedImg.GetThumbnailImage(iWidth, iHeight, null, new IntPtr()); }
                 else if (iWidth == 0 && iHeight == 0) { return null; }
                 else if (iWidth > 0)
-                { return imageResult.GetThumbnailImage(iWidth, Convert.ToInt32(((double)iWidth / imageResult.Width) * imageResult.Height), null, new IntPtr()); }
+                { return gDownloadedImg.GetThumbnailImage(iWidth, Convert.ToInt32(((double)iWidth / gDownloadedImg.Width) * gDownloadedImg.Height), null, new IntPtr()); }
                 else
-                { return imageResult.GetThumbnailImage(Convert.ToInt32(((double)iHeight / imageResult.Height) * imageResult.Width), iHeight, null, new IntPtr()); }
+                { return gDownloadedImg.GetThumbnailImage(Convert.ToInt32(((double)iHeight / gDownloadedImg.Height) * gDownloadedImg.Width), iHeight, null, new IntPtr()); }
             }
             catch (Exception ex)
             {if (bPopMessage)

@@ -776,8 +776,8 @@ namespace DrabeNix
 
             try
             {
-                byte[] sWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
-                return Encoding.UTF8.GetString(sWebpage);
+                byte[] aWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
+                return Encoding.UTF8.GetString(aWebpage);
             }
             catch (Exception ex)
             {
@@ -805,8 +805,8 @@ namespace DrabeNix
 
             try
             {
-                byte[] sWebpage = wc.DownloadData(iurlWebFileName);
-                return Encoding.UTF8.GetString(sWebpage);
+                byte[] aWebpage = wc.DownloadData(iurlWebFileName);
+                return Encoding.UTF8.GetString(aWebpage);
             }
             catch (Exception ex)
             {
@@ -834,8 +834,8 @@ namespace DrabeNix
 
             try
             {
-                byte[] sWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
-                return Regex.Replace(Encoding.UTF8.GetString(sWebpage), "<[^>]*>", "");
+                byte[] aWebpage = wc.DownloadData(idirWebFolder + ifileFileName);
+                return Regex.Replace(Encoding.UTF8.GetString(aWebpage), "<[^>]*>", "");
             }
             catch (Exception ex)
             {
@@ -1052,15 +1052,15 @@ namespace DrabeNix
             NVar.ERROR_MESSAGE = "";
 
             Image gFinalImg = null;
-            Image gTempImg;
+            Image gDownloadedImg;
 
             try
             {
-                gTempImg = 下載圖像(iurlImage, bPopMessage);
+                gDownloadedImg = 下載圖像(iurlImage, bPopMessage);
                 if ((iWidth > 0) && (iHeight > 0))
                 {
                     // resize method: inputImage
-                    gFinalImg = gTempImg.GetThumbnailImage(iWidth, iHeight, null, new System.IntPtr());
+                    gFinalImg = gDownloadedImg.GetThumbnailImage(iWidth, iHeight, null, new System.IntPtr());
                 }
                 else if ((iWidth == 0) && (iHeight == 0))
                 {
@@ -1068,12 +1068,12 @@ namespace DrabeNix
                 }
                 else if (iWidth > 0)
                 {
-                    gFinalImg = gTempImg.GetThumbnailImage(iWidth, Convert.ToInt32((double)iWidth / gTempImg.Width * gTempImg.Height), null, new System.IntPtr());
+                    gFinalImg = gDownloadedImg.GetThumbnailImage(iWidth, Convert.ToInt32((double)iWidth / gDownloadedImg.Width * gDownloadedImg.Height), null, new System.IntPtr());
 
                 }
                 else
                 {
-                    gFinalImg = gTempImg.GetThumbnailImage(Convert.ToInt32((double)iHeight / gTempImg.Height * gTempImg.Width), iHeight, null, new System.IntPtr());
+                    gFinalImg = gDownloadedImg.GetThumbnailImage(Convert.ToInt32((double)iHeight / gDownloadedImg.Height * gDownloadedImg.Width), iHeight, null, new System.IntPtr());
                 }
                 return gFinalImg;
             }
