@@ -24,8 +24,8 @@ namespace CalvaFenExample
             NSQL.寫("INSERT INTO Product VALUES ('1'," + NVar.SQL_N + "Desk', '1200.50'), ('2'," + NVar.SQL_N + "Chair', '234.00')", "Add Product");
             Console.WriteLine("Engine       : " + NVar.DATABASE_ENGINE_NAME + ", write " + (NVar.SUCCESS ? "ok" : NVar.ERROR_MESSAGE));
 
-            foreach (DataRow x in NSQL.選數據表("SELECT ProductName, Price FROM Product ORDER BY ProductID", "Select Product").Rows)
-                Console.WriteLine("  " + Convert.ToString(x["ProductName"]).PadRight(10) + Convert.ToDecimal(x["Price"]).ToString(NVar.FORMAT_CURRENCY));
+            foreach (DataRow rwProduct in NSQL.選數據表("SELECT ProductName, Price FROM Product ORDER BY ProductID", "Select Product").Rows)
+                Console.WriteLine("  " + Convert.ToString(rwProduct["ProductName"]).PadRight(10) + Convert.ToDecimal(rwProduct["Price"]).ToString(NVar.FORMAT_CURRENCY));
 
             decimal mTotal = NSQL.取算數目("SELECT sum(Price) FROM Product", "Total");
             Console.WriteLine("Total        : " + mTotal.ToString(NVar.FORMAT_CURRENCY));
