@@ -1148,20 +1148,20 @@ namespace CalvaFen
         private static String fxClearDecimalZeroBehind(Decimal _Decimal, Int32 _MaxDecimalPoint)
         {
             String sDecimal = null;
-            String[] sGetDecimal = null;
+            String[] aPart = null;
             bool bLoop = true;
 
             sDecimal = _Decimal.ToString("f" + _MaxDecimalPoint);
             if (Convert.ToDecimal(sDecimal) > 0)
             {
-                sGetDecimal = sDecimal.Split(new Char[] { '.' });
+                aPart = sDecimal.Split(new Char[] { '.' });
                 // Walks back from the last digit until it finds one that is not '0'. The loop
                 // relies on the value being above zero, so at least one non-zero digit exists.
                 while (bLoop)
                 {
-                    sDecimal = sGetDecimal[1];
+                    sDecimal = aPart[1];
                     _MaxDecimalPoint = Convert.ToByte(_MaxDecimalPoint - 1);
-                    if (sGetDecimal[1].Substring(_MaxDecimalPoint, 1) == "0")
+                    if (aPart[1].Substring(_MaxDecimalPoint, 1) == "0")
                     {
                         bLoop = true;
                     }
@@ -1170,7 +1170,7 @@ namespace CalvaFen
                         bLoop = false;
                     }
                 }
-                return sGetDecimal[1].Substring(0, _MaxDecimalPoint + 1);
+                return aPart[1].Substring(0, _MaxDecimalPoint + 1);
             }
             else
             {

@@ -376,22 +376,22 @@ namespace CalvaFen {
         }
         public static bool 查網址格式(string iurlURL, bool bRequireLeading = true) {
             if (查非無非空(iurlURL)) {
-                string r = null;
+                string sPattern = null;
 
                 if (bRequireLeading) {
                     // Requires an http, https, ftp or ftps scheme followed by at least one dotted
                     // host label.
-                    r = @"^(ht|f)tp(s)?://([\w-]+\.)+[\w-]+(/[\w- ./?%&=]*)?";
+                    sPattern = @"^(ht|f)tp(s)?://([\w-]+\.)+[\w-]+(/[\w- ./?%&=]*)?";
                 }
                 else {
                     // Not anchored, so any dotted run anywhere in the text matches.
-                    r = @"([\w-]+\.)+[\w-]+(/[\w- ./?%&=]*)?";
+                    sPattern = @"([\w-]+\.)+[\w-]+(/[\w- ./?%&=]*)?";
                     Regex.Replace(iurlURL, "http://|https://|ftp://|ftps://", "", RegexOptions.IgnoreCase);
                 }
 
                 // The query after '?' is removed before matching, so query characters outside the
                 // allowed set do not cause a failure.
-                if (Regex.IsMatch(NTrim.除往後資料(iurlURL.Trim(), '?', false), r, RegexOptions.IgnoreCase)) {
+                if (Regex.IsMatch(NTrim.除往後資料(iurlURL.Trim(), '?', false), sPattern, RegexOptions.IgnoreCase)) {
                     return true;
                 }
                 else {
