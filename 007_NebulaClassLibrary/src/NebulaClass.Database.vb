@@ -74,10 +74,9 @@ Partial Public Class NebulaClass
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
         dbCommand.Parameters.AddWithValue("@DatabaseName", sDatabaseName)
         dbCommand.Parameters.AddWithValue("@DatabaseFile", pathDatabaseFile)
-        Dim dbrAttach As SqlDataReader
         Try
             dbcn.Open()
-            dbrAttach = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "'" & sDatabaseName & "' successfully attached to " & sServerInstanceName
             pbSuccess = True
         Catch Err As Exception
@@ -102,10 +101,9 @@ Partial Public Class NebulaClass
         Dim sSQL As String = "EXEC sp_detach_db @dbname = @DatabaseName"  'ch#1.7.1
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
         dbCommand.Parameters.AddWithValue("@DatabaseName", sDatabaseName)
-        Dim dbrDetach As SqlDataReader
         Try
             dbcn.Open()
-            dbrDetach = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "'" & sDatabaseName & "' successfully detached from " & sServerInstanceName
             pbSuccess = True
         Catch Err As Exception
@@ -130,10 +128,9 @@ Partial Public Class NebulaClass
         ' [a]]b].
         Dim sSQL As String = "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET OFFLINE"   '2015.01.13 ver#1.1.23
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
-        Dim dbr As SqlDataReader
         Try
             dbcn.Open()
-            dbr = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "Database is offline"
             pbSuccess = True
         Catch Err As Exception
@@ -155,10 +152,9 @@ Partial Public Class NebulaClass
         Dim dbcn As New SqlConnection(sConnection)
         Dim sSQL As String = "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET ONLINE"  '2015.01.13 ver#1.1.23
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
-        Dim dbr As SqlDataReader
         Try
             dbcn.Open()
-            dbr = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "Database is online"
             pbSuccess = True
         Catch Err As Exception
@@ -184,10 +180,9 @@ Partial Public Class NebulaClass
         Dim sSQL As String = "BACKUP DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] TO DISK = @BackupFile" 'ch#1.7.1 
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
         dbCommand.Parameters.AddWithValue("@BackupFile", pathBackupFile)
-        Dim dbr As SqlDataReader
         Try
             dbcn.Open()
-            dbr = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "Database had successfully backed up as " & pathBackupFile
             pbSuccess = True
         Catch Err As Exception
@@ -213,10 +208,9 @@ Partial Public Class NebulaClass
         Dim sSQL As String = "RESTORE DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] FROM DISK = @BackupFile" 'ch#1.7.1
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
         dbCommand.Parameters.AddWithValue("@BackupFile", pathBackupFile)
-        Dim dbr As SqlDataReader
         Try
             dbcn.Open()
-            dbr = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "Database had successfully restored from " & pathBackupFile
             pbSuccess = True
         Catch Err As Exception
@@ -246,10 +240,9 @@ Partial Public Class NebulaClass
                              "ALTER DATABASE [" & Replace(sDatabaseName, "]", "]]") & "] SET MULTI_USER"
         Dim dbCommand As New SqlCommand(sSQL, dbcn)
         dbCommand.Parameters.AddWithValue("@BackupFile", pathBackupFile)
-        Dim dbr As SqlDataReader
         Try
             dbcn.Open()
-            dbr = dbCommand.ExecuteReader()
+            dbCommand.ExecuteReader()
             psMessage = "Database had successfully restored from " & pathBackupFile
             pbSuccess = True
         Catch Err As Exception

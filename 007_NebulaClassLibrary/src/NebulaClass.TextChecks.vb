@@ -151,14 +151,11 @@ Partial Public Class NebulaClass
 	''' </summary>
 	Public Function 析句子含字組_優先號(ByVal sWholeSentence As String, ByVal sKeywordSet As String, ByVal ParamArray cSpliter As Char()) As Integer
 		Dim asKeyword() As String
-		Dim bReturn As Boolean
 		Dim iReturn As Integer = -1
 		asKeyword = sKeywordSet.Split(cSpliter)
-		bReturn = False
 		If Trim(sWholeSentence) <> "" Then
 			For iReturn = 0 To UBound(asKeyword)
 				If InStr(sWholeSentence, asKeyword(iReturn).Trim, CompareMethod.Text) > 0 Then
-					bReturn = True
 					Exit For
 				End If
 			Next

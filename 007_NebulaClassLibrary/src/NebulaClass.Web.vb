@@ -307,7 +307,7 @@ Partial Public Class NebulaClass
         Try
             ' The whole body is downloaded. Any exception, including a timeout, counts as not
             ' existing.
-            Dim reply As Byte() = webClient.DownloadData(iurlURL)
+            webClient.DownloadData(iurlURL)
             Return True
         Catch ex As Exception
             Return False

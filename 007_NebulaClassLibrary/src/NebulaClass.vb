@@ -288,7 +288,6 @@ Partial Public Class NebulaClass
     End Function
 
     Public Sub 下載文件檔(ByVal idirWebFolder As String, ByVal ifileFileName As String, ByVal bPopMessage As Boolean)
-        Dim bResult As Boolean = False
         pbSuccess = False
         Dim wcClient As New WebClient
         Try
@@ -314,7 +313,6 @@ Partial Public Class NebulaClass
     End Sub
 
     Public Sub 下載文件檔(ByVal idirWebFolder As String, ByVal ifileFromFileName As String, Optional ByVal idirLocalFolder As String = "", Optional ByVal ifileToFileName As String = "", Optional ByVal bPopMessage As Boolean = True)
-        Dim bResult As Boolean = False
         pbSuccess = False
         ' A blank or whitespace-only target name reuses the remote file name.
         If ifileToFileName.Trim() = "" Then
