@@ -29,7 +29,6 @@ Public Class ReportViewer
     Dim htReportObjectText As Hashtable = New Hashtable
     Dim htReportObjectSetting As Hashtable = New Hashtable
     Dim aType() As String
-    Dim sTemp As String
 
     Dim ParameterFields As New CrystalDecisions.Shared.ParameterFields()
     Dim ParameterField As New CrystalDecisions.Shared.ParameterField()
@@ -72,7 +71,6 @@ Public Class ReportViewer
     Dim iFontSize As Short
     Dim iLineStyleCode As Short
     Dim iFontStyleCode As Byte
-    Dim TEMP As String
     Dim sValue As String
     Dim sKey As String
 
