@@ -276,7 +276,6 @@ Partial Public Class NebulaClass
         Dim u, th, m, b, t As Short
         Dim u1, th1, m1 As Long
         Dim sThousand, sMillion, sBillion, sTrillion As String
-        Dim sTemp As String
         '
         sTrillion = ""
         sBillion = ""
@@ -305,18 +304,17 @@ Partial Public Class NebulaClass
             sThousand = fxConvertHundred(th) & "Thousand "
         End If
         '
-        sTemp = sTrillion & sBillion & sMillion & sThousand & fxConvertHundred(u)
-        Return sTemp
+        Return sTrillion & sBillion & sMillion & sThousand & fxConvertHundred(u)
     End Function
     '
     Private Function fxConvertHundred(ByVal _Hundred As Integer) As String
-        Dim iTen As Short
-        Dim sTemp As String
+        Dim iHundred As Short
+        Dim sHundred As String
         Dim u, ten_u, ten As Short
         '
-        sTemp = ""
+        sHundred = ""
         '
-        iTen = Math.Floor(_Hundred / 100)
+        iHundred = Math.Floor(_Hundred / 100)
         ten_u = _Hundred Mod 100
         If ten_u > 19 Then
             ten = Math.Floor(ten_u / 10) * 10
@@ -326,20 +324,20 @@ Partial Public Class NebulaClass
             u = 0
         End If
         '
-        If iTen > 0 Then
-            sTemp = CStr(htNumber_En(CStr(iTen))) & "Hundred "
+        If iHundred > 0 Then
+            sHundred = CStr(htNumber_En(CStr(iHundred))) & "Hundred "
         End If
         '
-        Return sTemp & CStr(htNumber_En(CStr(ten))) & CStr(htNumber_En(CStr(u)))
+        Return sHundred & CStr(htNumber_En(CStr(ten))) & CStr(htNumber_En(CStr(u)))
     End Function
     '
     Private Function fxConvertDecimal(ByVal _Decimal As Decimal, ByVal _MaxDecimalPoint As Integer) As String
         Dim i As Integer
-        Dim sTemp As String
+        Dim sDigits As String
         Dim sDecimal As String
         Dim sNumber As String
         '
-        sTemp = ""
+        sDigits = ""
         sDecimal = fxClearDecimalZeroBehind(_Decimal, _MaxDecimalPoint)
         '
         For i = 0 To sDecimal.Length - 1
@@ -349,9 +347,9 @@ Partial Public Class NebulaClass
             Else
                 sNumber = htNumber_En(sDecimal.Substring(i, 1))
             End If
-            sTemp = sTemp & sNumber
+            sDigits = sDigits & sNumber
         Next
-        Return sTemp
+        Return sDigits
     End Function
     '
     Private Function fxClearDecimalZeroBehind(ByVal _Decimal As Decimal, ByVal _MaxDecimalPoint As Integer) As String

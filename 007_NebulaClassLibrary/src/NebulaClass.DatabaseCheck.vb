@@ -531,7 +531,7 @@ Partial Public Class NebulaClass
 
     End Function
     Public Function 讀場合資料庫至字串陣列(ByVal sServerInstanceName As String) As String()
-        Dim asUserID(255) As String
+        Dim asDatabase(255) As String
         Dim iRow As Integer
 
         Dim csbServer As New SqlConnectionStringBuilder(fxGetConnectionString)
@@ -552,14 +552,14 @@ Partial Public Class NebulaClass
 
             While ReadSQLServer.Read
                 If Not ReadSQLServer.GetString(0) Is Nothing Then
-                    asUserID(iRow) = ReadSQLServer.GetString(0)
+                    asDatabase(iRow) = ReadSQLServer.GetString(0)
                     iRow += 1
                 End If
             End While
-            Return asUserID
+            Return asDatabase
         Catch expSQL As Exception
             MsgBox(expSQL.Message, , "Read Database")
-            Return asUserID
+            Return asDatabase
         Finally
             ConSQLServer.Close()
         End Try
@@ -569,12 +569,12 @@ Partial Public Class NebulaClass
         ' Trim of Nothing gives "", so Nothing and whitespace-only input both return "".
         If Trim(sWholeSentence) = Nothing Then Return ""
 
-        Dim sTemp() As String = Trim(sWholeSentence).Split(aSpliter)
+        Dim asWord() As String = Trim(sWholeSentence).Split(aSpliter)
 
         ' An index past the last piece returns "". Example: "a|b" split on "|" gives "b" at place
         ' 1 and "" at place 2.
-        If UBound(sTemp) < iWordPlace Then Return ""
-        Return sTemp(iWordPlace).Trim
+        If UBound(asWord) < iWordPlace Then Return ""
+        Return asWord(iWordPlace).Trim
 
     End Function
 End Class

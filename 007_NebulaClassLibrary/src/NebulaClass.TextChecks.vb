@@ -45,13 +45,12 @@ Partial Public Class NebulaClass
     End Function
 
     Public Function 加字間空格(ByVal sString As String, ByVal iSpace As Integer) As String
-        Dim s As String = ""
-        Dim b As Integer = sString.Length
-        For i = 0 To b - 1
-            s = s & sString.Substring(i, 1) & Space(iSpace)
+        Dim sResult As String = ""
+        For i = 0 To sString.Length - 1
+            sResult = sResult & sString.Substring(i, 1) & Space(iSpace)
         Next
         ' Trim drops the spaces added after the last character, so ("ABC", 1) gives "A B C".
-        Return Trim(s)
+        Return Trim(sResult)
     End Function
 
     ''' <summary>
@@ -59,23 +58,23 @@ Partial Public Class NebulaClass
     ''' unchanged.
     ''' </summary>
     Public Function 加字間句號和(ByVal sString As String) As String
-        Dim s() As String
-        Dim u, v As Integer
-        Dim w As String = ""
+        Dim sArray() As String
+        Dim i, iUpper As Integer
+        Dim sHolder As String = ""
         If Trim(sString) = Nothing Then Return ""
-        s = sString.Split(" "c)
-        v = UBound(s)
-        Select Case v
+        sArray = sString.Split(" "c)
+        iUpper = UBound(sArray)
+        Select Case iUpper
             Case 0
                 Return sString
             Case 1
-                Return s(0) & " & " & s(1)
+                Return sArray(0) & " & " & sArray(1)
             Case Is >= 2
-                For u = 0 To v - 2
-                    w = w & s(u) & ", "
+                For i = 0 To iUpper - 2
+                    sHolder = sHolder & sArray(i) & ", "
                 Next
-                w = w & s(v - 1) & " & " & s(v)
-                Return w
+                sHolder = sHolder & sArray(iUpper - 1) & " & " & sArray(iUpper)
+                Return sHolder
             Case Else
                 Return ""
         End Select

@@ -190,21 +190,21 @@ Partial Public Class NebulaClass
     Public Function 開文件檔至散列表(ByVal pathTextFilePath As String, ByVal bPopMessage As Boolean) As Hashtable
         If System.IO.File.Exists(pathTextFilePath) Then
             pbSuccess = False
-            Dim sArray(), sTemp As String
+            Dim sArray(), sLine As String
             Dim htHashTable As New Hashtable
             Try
                 Dim stmTextfile As StreamReader = System.IO.File.OpenText(pathTextFilePath)
                 Do
-                    sTemp = stmTextfile.ReadLine
-                    If Not sTemp Is Nothing Then
-                        sArray = sTemp.Split("|")
+                    sLine = stmTextfile.ReadLine
+                    If Not sLine Is Nothing Then
+                        sArray = sLine.Split("|")
                         If UBound(sArray) = 1 Then
                             With htHashTable
                                 .Add(sArray(0).Trim, sArray(1).Trim)
                             End With
                         End If
                     End If
-                Loop Until sTemp Is Nothing
+                Loop Until sLine Is Nothing
                 stmTextfile.Close()
                 pbSuccess = True
                 Return htHashTable

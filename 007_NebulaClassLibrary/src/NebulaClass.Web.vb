@@ -408,7 +408,7 @@ Partial Public Class NebulaClass
     End Function
     Public Overloads Function 查是IP網域(ByVal iURLRoot As String) As Boolean
         Dim aData() As String
-        Dim bError As Boolean = True
+        Dim bAllNumeric As Boolean = True
         Dim sData As String
         iURLRoot = 除最後往後資料(iURLRoot, ":", False)
         aData = iURLRoot.Trim.Split(".")
@@ -417,10 +417,10 @@ Partial Public Class NebulaClass
         If UBound(aData) = 3 Then
             For Each sData In aData
                 If IsNumeric(sData) = False Then
-                    bError = False
+                    bAllNumeric = False
                 End If
             Next
-            Return bError
+            Return bAllNumeric
         Else
             Return False
         End If
