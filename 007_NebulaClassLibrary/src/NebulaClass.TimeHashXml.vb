@@ -65,7 +65,7 @@ Partial Public Class NebulaClass
             Return #1/1/1920#
         End If
     End Function
-    Function 換日期(ByVal sDate As String, ByVal eFromFormat As eDateArangement) As Date
+    Function 換日期(ByVal sDate As String, ByVal eFromFormat As eDateArrangement) As Date
         Dim sArray() As String, sSeparate() As Char
         sSeparate = "/-.".ToCharArray()
         sArray = sDate.Split(sSeparate)
@@ -73,11 +73,11 @@ Partial Public Class NebulaClass
             If IsNumeric(sArray(0)) And IsNumeric(sArray(1)) And IsNumeric(sArray(2)) Then
                 Try
                     Select Case eFromFormat
-                        Case eDateArangement.YMD
+                        Case eDateArrangement.YMD
                             Return CDate(String.Concat(sArray(1), "/", sArray(2), "/", sArray(0)))
-                        Case eDateArangement.DMY
+                        Case eDateArrangement.DMY
                             Return CDate(String.Concat(sArray(1), "/", sArray(0), "/", sArray(2)))
-                        Case eDateArangement.MDY
+                        Case eDateArrangement.MDY
                             Return CDate(String.Concat(sArray(0), "/", sArray(1), "/", sArray(2)))
                     End Select
                 Catch oe As Exception

@@ -42,7 +42,7 @@ Partial Public Class NebulaClass
         Redirect
     End Enum
     '
-    Enum eDateArangement
+    Enum eDateArrangement
         ''' <summary>
         ''' YMD is 0 and is what an unset value means.
         ''' </summary>
