@@ -491,7 +491,7 @@ Partial Public Class NebulaClass
         End Try
     End Function
 
-    Public Function 讀場合登入至字串陣列xx(ByVal sServerInstanceName As String) As String()
+    Public Function 讀場合登入至字串陣列(ByVal sServerInstanceName As String) As String()
         ' The array has 256 slots (0 to 255), and unused ones stay Nothing, so callers should stop
         ' at the first Nothing. A 257th name throws IndexOutOfRange. The catch then shows a
         ' message and returns the names read so far.

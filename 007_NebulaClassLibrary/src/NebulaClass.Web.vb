@@ -260,7 +260,7 @@ Partial Public Class NebulaClass
         If iurlURL = vbNullString Then Return ""
         Return 取最後資料(iurlURL, "/")
     End Function
-    Public Overloads Function 取網址副網址_含斜線不含網頁xx(ByVal iurlURL As String) As String
+    Public Overloads Function 取網址副網址_含斜線不含網頁(ByVal iurlURL As String) As String
         'Get sub folders less web file name
         If iurlURL = vbNullString Then Return ""
         If 查句子含字(取最後資料(iurlURL, "/"), ".htm", ".asp", ".js", ".cgi", ".php", ".cfm", ".do", "?") = True Then Return iurlURL.Trim.Substring(0, iurlURL.Trim.LastIndexOf("/"c) + 1)
