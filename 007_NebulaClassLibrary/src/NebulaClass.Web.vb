@@ -28,10 +28,8 @@ Partial Public Class NebulaClass
     Public Overloads Function 下載資料(ByVal idirWebFolder As String, ByVal ifileFileName As String, ByVal bPopMessage As Boolean) As String
         'Download file from folder on web. Example: 下載資料("www.cnn.com/folderA/", "fileB.jpg", True)
         Dim client As New WebClient() 'Create a new WebClient instance.
-        Dim gDataFromWeb As [Byte]()
         Try
-            gDataFromWeb = client.DownloadData(idirWebFolder & ifileFileName)
-            Return Encoding.UTF8.GetString(gDataFromWeb)
+            Return Encoding.UTF8.GetString(client.DownloadData(idirWebFolder & ifileFileName))
         Catch ex As Exception
             ' Here the dialog is shown whatever _IsWinForm is, unlike the image methods. The ""
             ' return is reached only after the dialog; otherwise the error is rethrown.
@@ -45,10 +43,8 @@ Partial Public Class NebulaClass
     End Function
     Public Overloads Function 下載資料(ByVal iurlWebFileName As String, ByVal bPopMessage As Boolean) As String
         Dim client As New WebClient() 'Create a new WebClient instance.
-        Dim gDataFromWeb As [Byte]()
         Try
-            gDataFromWeb = client.DownloadData(iurlWebFileName)
-            Return Encoding.ASCII.GetString(gDataFromWeb)
+            Return Encoding.ASCII.GetString(client.DownloadData(iurlWebFileName))
         Catch ex As Exception
             If bPopMessage = True Then
                 MsgBox(ex.Message, , "Download Data")
@@ -61,11 +57,9 @@ Partial Public Class NebulaClass
     Public Overloads Function 下載文字(ByVal idirWebFolder As String, ByVal ifileFileName As String, ByVal bPopMessage As Boolean) As String
         'Example: 下載文字("www.cnn.com/folderA/", "fileB.txt", True)
         Dim client As New WebClient()
-        Dim gData As [Byte]()
         Try
-            gData = client.DownloadData(idirWebFolder & ifileFileName)
             ' Tags are stripped, but entities such as &amp; are left as they are.
-            Return Regex.Replace(Encoding.UTF8.GetString(gData), "<[^>]*>", "")
+            Return Regex.Replace(Encoding.UTF8.GetString(client.DownloadData(idirWebFolder & ifileFileName)), "<[^>]*>", "")
         Catch ex As Exception
             If bPopMessage = True Then
                 MsgBox(ex.Message, , "Download Text")
@@ -490,11 +484,10 @@ Partial Public Class NebulaClass
         End If
     End Function
     Public Function 組HTML電郵廣告() As String
-        Dim sAD As String = "Transfer your .COM domain to <a href='http://registrar.example/?From=DirEmail'>Sample Registrar</a> " & _
+        Return "Transfer your .COM domain to <a href='http://registrar.example/?From=DirEmail'>Sample Registrar</a> " & _
                             "for <a style='color:Red;'>$10.99/year</a> and get 1 free 1GB personalized email (your@yourdomain.com)." & _
                             "<br/>4th Generation Hosting Plan from <a style='color:Red;'>$3.99/mo</a>, with unlimited bandwidth and " & _
                             "100 Email Accounts. <a href='http://registrar.example/Hosting-Plans.aspx?From=DirEmail'>more...</a>"
-        Return sAD
     End Function
 
     Public Overloads Function 翻HTML為文字(ByVal sHTML As String) As String
