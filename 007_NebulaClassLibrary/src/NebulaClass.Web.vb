@@ -493,7 +493,7 @@ Partial Public Class NebulaClass
     Public Overloads Function 翻HTML為文字(ByVal sHTML As String) As String
         'Convert a HTML text to plain text.
         If sHTML.Trim <> "" Then
-            ' Table tags are handled before the general tag strip on 464. Otherwise cells and rows
+            ' Table tags are handled before the general tag strip below. Otherwise cells and rows
             ' would run together with no space or line break.
             sHTML = Regex.Replace(sHTML, "&nbsp|</td>|<tr.+?>", "", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "<td[^>]*>", " ", RegexOptions.IgnoreCase)
