@@ -128,7 +128,7 @@ Public Class NumberUpDown
     ''' Handles TextChanged and EnabledChanged only, so toggling ReadOnly neither repaints nor
     ''' rechecks. It reads Text rather than Value, so the flags follow the typed entry.
     ''' </summary>
-    Private Sub NumberBox_EnabledChanged(sender As Object, e As EventArgs) Handles MyBase.TextChanged, MyBase.EnabledChanged
+    Private Sub NumberUpDown_TextEnabledChanged(sender As Object, e As EventArgs) Handles MyBase.TextChanged, MyBase.EnabledChanged
 
         ' A disabled control stays grey; flags are still computed but no state colour is
         ' shown.

@@ -44,7 +44,7 @@ Public Class ReportDateFormatComboBox
 
     End Sub
 
-    Private Sub DateComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedIndexChanged
+    Private Sub ReportDateFormatComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedIndexChanged
         Select Case SelectedIndex
             Case 0
                 psDateFormat = "d-MMM-yy"
