@@ -334,7 +334,7 @@ Public Class ReportViewer
         Dim pViewer As CrystalDecisions.Windows.Forms.PageView = CType(source, CrystalDecisions.Windows.Forms.PageView)
         ' Skips the tooltip change when the page view has no document loaded.
         If Not (pViewer.ReportDocumentManager Is Nothing) Then
-            SupressToolTips(pViewer, e.NewPageNumber)
+            SuppressToolTips(pViewer, e.NewPageNumber)
         End If
     End Sub
 
@@ -342,7 +342,7 @@ Public Class ReportViewer
     ''' Sets the tooltip of every object on the given page to a tab character, so no tooltip text is
     ''' shown. Only the page asked for is changed.
     ''' </summary>
-    Private Sub SupressToolTips(ByVal pViewer As CrystalDecisions.Windows.Forms.PageView, ByVal pPage As Integer)
+    Private Sub SuppressToolTips(ByVal pViewer As CrystalDecisions.Windows.Forms.PageView, ByVal pPage As Integer)
 
         ' Supress
 
