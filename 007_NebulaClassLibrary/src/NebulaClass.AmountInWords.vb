@@ -52,7 +52,7 @@ Partial Public Class NebulaClass
         Dim int_part As Int64
         Dim decimal_part As Decimal
         Dim iMaxDigit As Integer
-        Dim sTemp(4) As String
+        Dim sPart(4) As String
         '
         sbrFillEn_HashTable()
         ' Must run before fxConvertCent, which reads these instance fields. Concurrent calls on
@@ -75,23 +75,23 @@ Partial Public Class NebulaClass
             If decimal_part = 0 Then
                 Return Trim(sDollarPrefix & "Zero " & sDollarSuffix & sEnd)
             Else
-                sTemp(0) = sDollarPrefix
-                sTemp(1) = "Zero "
-                sTemp(2) = sDollarSuffix
-                sTemp(3) = fxConvertCent(decimal_part, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix)
-                sTemp(4) = sEnd
-                Return Trim(sTemp(0) & sTemp(1) & sTemp(2) & sTemp(3) & sTemp(4))
+                sPart(0) = sDollarPrefix
+                sPart(1) = "Zero "
+                sPart(2) = sDollarSuffix
+                sPart(3) = fxConvertCent(decimal_part, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix)
+                sPart(4) = sEnd
+                Return Trim(sPart(0) & sPart(1) & sPart(2) & sPart(3) & sPart(4))
             End If
         Else
             If decimal_part = 0 Then
                 Return Trim(sDollarPrefix & fxConvertLong(int_part) & sDollarSuffix & sEnd)
             Else
-                sTemp(0) = sDollarPrefix
-                sTemp(1) = fxConvertLong(int_part)
-                sTemp(2) = sDollarSuffix
-                sTemp(3) = fxConvertCent(decimal_part, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix)
-                sTemp(4) = sEnd
-                Return Trim(sTemp(0) & sTemp(1) & sTemp(2) & sTemp(3) & sTemp(4))
+                sPart(0) = sDollarPrefix
+                sPart(1) = fxConvertLong(int_part)
+                sPart(2) = sDollarSuffix
+                sPart(3) = fxConvertCent(decimal_part, _CentDigit, _MaxCentDecimal, _Join, _CentPrefix, _CentSuffix)
+                sPart(4) = sEnd
+                Return Trim(sPart(0) & sPart(1) & sPart(2) & sPart(3) & sPart(4))
             End If
         End If
     End Function
@@ -104,7 +104,7 @@ Partial Public Class NebulaClass
         Dim int_cent As Integer
         Dim decimal_part As Decimal
         Dim iMaxDigit As Integer
-        Dim sTemp(5) As String
+        Dim sPart(5) As String
         '
         If _CentDigit > 2 Then _CentDigit = 2
         If _CentDigit + _MaxCentDecimal > 6 Then _MaxCentDecimal = _MaxCentDecimal - _CentDigit
@@ -125,24 +125,24 @@ Partial Public Class NebulaClass
                 If decimal_part = 0 Then
                     Return sJoin & sCentPrefix & "Zero " & sCentSuffix
                 Else
-                    sTemp(0) = sJoin
-                    sTemp(1) = sCentPrefix
-                    sTemp(2) = "Zero " & "Point "
-                    sTemp(3) = fxConvertDecimal(decimal_part, _MaxCentDecimal)
-                    sTemp(4) = sCentSuffix
-                    Return sTemp(0) & sTemp(1) & sTemp(2) & sTemp(3) & sTemp(4)
+                    sPart(0) = sJoin
+                    sPart(1) = sCentPrefix
+                    sPart(2) = "Zero " & "Point "
+                    sPart(3) = fxConvertDecimal(decimal_part, _MaxCentDecimal)
+                    sPart(4) = sCentSuffix
+                    Return sPart(0) & sPart(1) & sPart(2) & sPart(3) & sPart(4)
                 End If
             Else
                 If decimal_part = 0 Then
                     Return sJoin & sCentPrefix & fxConvertLong(int_cent) & sCentSuffix
                 Else
-                    sTemp(0) = sJoin
-                    sTemp(1) = sCentPrefix
-                    sTemp(2) = fxConvertLong(int_cent)
-                    sTemp(3) = "Point "
-                    sTemp(4) = fxConvertDecimal(decimal_part, _MaxCentDecimal)
-                    sTemp(5) = sCentSuffix
-                    Return sTemp(0) & sTemp(1) & sTemp(2) & sTemp(3) & sTemp(4) & sTemp(5)
+                    sPart(0) = sJoin
+                    sPart(1) = sCentPrefix
+                    sPart(2) = fxConvertLong(int_cent)
+                    sPart(3) = "Point "
+                    sPart(4) = fxConvertDecimal(decimal_part, _MaxCentDecimal)
+                    sPart(5) = sCentSuffix
+                    Return sPart(0) & sPart(1) & sPart(2) & sPart(3) & sPart(4) & sPart(5)
                 End If
 
             End If
