@@ -221,7 +221,7 @@ Partial Public Class NebulaClass
                         ' 是否要進行是否為Administrator的檢查，如果不是的話，則要取得權限放寬
 
                         ' 檢查是否是Replicator
-                        Dim UAC為System As Boolean = wp.IsInRole(System.Security.Principal.WindowsBuiltInRole.Replicator)
+                        Dim UAC為Replicator As Boolean = wp.IsInRole(System.Security.Principal.WindowsBuiltInRole.Replicator)
                         ' 檢查是否是Power User
                         Dim UAC為Power As Boolean = wp.IsInRole(System.Security.Principal.WindowsBuiltInRole.PowerUser)
                         ' 檢查是否是Guest
@@ -229,7 +229,7 @@ Partial Public Class NebulaClass
                         ' On Vista or later, a token outside the Administrators role still counts
                         ' as administrator unless it is in the Replicator, Power Users or Guests
                         ' role.
-                        If False = UAC為System And False = UAC為Power And False = UAC為Guest Then
+                        If False = UAC為Replicator And False = UAC為Power And False = UAC為Guest Then
                             Return True
                         Else
                             Return False
