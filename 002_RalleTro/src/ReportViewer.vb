@@ -380,7 +380,7 @@ Public Class ReportViewer
             For Each robin In sin.ReportObjectInstances
                 ' set the ToolTip text for the report
                 ' object instance to a tab character
-                robin.ToolTip = System.Convert.ToChar(9)
+                robin.ToolTip = ControlChars.Tab
             Next
         Next
 
