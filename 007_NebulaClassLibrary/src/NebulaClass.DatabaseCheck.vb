@@ -116,8 +116,7 @@ Partial Public Class NebulaClass
                 ' Everything before the first "Microsoft SQL Server" is kept. Example: "C:\Program
                 ' Files\Microsoft SQL Server\MSSQL10_50.X\MSSQL\DATA\master.mdf" gives "C:\Program
                 ' Files\". A path without that text comes back whole and trimmed.
-                Dim sValue As String = MasterReader.GetString(0).Replace("Microsoft SQL Server", "|")
-                Return 取指定資料(sValue, 0, "|"c)
+                Return 取指定資料(MasterReader.GetString(0).Replace("Microsoft SQL Server", "|"), 0, "|"c)
             Else
                 Return ""
             End If

@@ -308,8 +308,7 @@ Partial Public Class NebulaClass
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function 取作業系統版本() As String
-        Dim OS As System.OperatingSystem = System.Environment.OSVersion
-        Dim ver As Version = OS.Version
+        Dim ver As Version = System.Environment.OSVersion.Version
         ' All four parts are joined with dots. For example, version 6.1 build 7601 revision 0
         ' gives "6.1.7601.0".
         Return ver.Major.ToString + "." + ver.Minor.ToString + "." + ver.Build.ToString + "." + ver.Revision.ToString

@@ -51,9 +51,8 @@ Partial Public Class NebulaClass
 #End Region
 #Region "Time"
     Function 換日期(ByVal sDate As String) As Date
-        Dim sArray() As String, sSeparate() As Char
-        sSeparate = "/-.".ToCharArray()
-        sArray = sDate.Split(sSeparate)
+        Dim sArray() As String
+        sArray = sDate.Split("/-.".ToCharArray())
         If UBound(sArray) = 2 Then
             Try
                 Return CDate(String.Concat(sArray(1), "/", sArray(0), "/", sArray(2)))
@@ -66,9 +65,8 @@ Partial Public Class NebulaClass
         End If
     End Function
     Function 換日期(ByVal sDate As String, ByVal eFromFormat As eDateArrangement) As Date
-        Dim sArray() As String, sSeparate() As Char
-        sSeparate = "/-.".ToCharArray()
-        sArray = sDate.Split(sSeparate)
+        Dim sArray() As String
+        sArray = sDate.Split("/-.".ToCharArray())
         If UBound(sArray) = 2 Then
             If IsNumeric(sArray(0)) And IsNumeric(sArray(1)) And IsNumeric(sArray(2)) Then
                 Try
