@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' File ▸ Change Password changes the signed-in person's password; the program's SQL login

@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' Jobs that Mono's WinForms stopped: forms that focus an empty read-only grid as they open

@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>Master Data ▸ Document Editor: a scanned form is added for one of the cheque reports it offers.</summary>
     <Collection("BusinessSuite2")>

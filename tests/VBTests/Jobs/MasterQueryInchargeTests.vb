@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' Company/Supplier/Customer/Bank ▸ In Charge (frmIncharge): the person in charge is corrected to

@@ -1,9 +1,9 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
-    ''' Process Record and Print jobs mended by the sweep: Stock Transfer moves a material's stock to
+    ''' Process Record and Print jobs: Stock Transfer moves a material's stock to
     ''' the product of the same item and back, and posts no row the discontinued tick hides; Cheque
     ''' Printer lays out the cheque of the first account chosen that has no print settings yet.
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' The supplier/customer combo boxes of the Query forms list only the masters with documents of

@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Reports
 
     ''' <summary>
     ''' Receiving Discrepancy Sheet: a goods return exported to PDF is marked printed (so Reprint

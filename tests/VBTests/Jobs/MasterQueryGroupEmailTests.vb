@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' Person Query ▸ Group Email with the "Unspecified" group lists the persons who are no employee

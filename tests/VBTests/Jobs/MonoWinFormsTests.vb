@@ -1,6 +1,6 @@
 Imports BusinessSuite2
 
-Namespace Sweep
+Namespace Jobs
 
     ''' <summary>
     ''' Process Record jobs that Mono's WinForms stopped: a form that focuses an empty read-only
