@@ -308,11 +308,11 @@ namespace SqlServerStandIn
                 DbEntry e; dbs.TryGetValue(name, out e);
                 var pg = PgName(name);
                 // Restore into a scratch database first so a bad file leaves the database as it was.
-                var tmp = pg + "_restoring";
-                DropPg(tmp);
-                CreatePg(tmp, file);
+                var scratch = pg + "_restoring";
+                DropPg(scratch);
+                CreatePg(scratch, file);
                 DropPg(pg);
-                using (var c = Open("postgres")) Run(c, "ALTER DATABASE \"" + tmp + "\" RENAME TO \"" + pg + "\"");
+                using (var c = Open("postgres")) Run(c, "ALTER DATABASE \"" + scratch + "\" RENAME TO \"" + pg + "\"");
                 using (var c = Open(pg)) c.ReloadTypes();
                 if (e == null) { TouchFile(Path.Combine(FileDir, name + ".mdf")); AddDbEntry(name, Path.Combine(FileDir, name + ".mdf")); }   // a restored database gets its file
                 ForgetNames(name);
