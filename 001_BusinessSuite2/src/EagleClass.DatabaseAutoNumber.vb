@@ -226,7 +226,7 @@ Partial Public Class EagleClass
                             Optional ePopMessage As ePOP = ePOP.ALL)
         Dim cmdAnyTable As SqlCommand
         Dim cnsAnyConnection As SqlConnection
-        Dim y As StringBuilder
+        Dim sbSQL As StringBuilder
         Dim emException As Exception
         sPopTitle = 譯句子("Correct DBVersion")
 
@@ -235,15 +235,15 @@ Partial Public Class EagleClass
         ' Major must be positive, and Minor and Build must not be negative. Otherwise a message is
         ' shown and pbSuccess stays False.
         If iMajor > 0 And iMinor >= 0 And iBuild >= 0 Then
-            y = New StringBuilder
+            sbSQL = New StringBuilder
             ' There is no WHERE clause, so every DBVersion row gets the new values.
-            y.Append("UPDATE DBVersion SET ")
-            y.Append("Major='" & iMajor.ToString & "', ")
-            y.Append("Minor='" & iMinor.ToString & "', ")
-            y.Append("Build='" & iBuild.ToString & "' ")
+            sbSQL.Append("UPDATE DBVersion SET ")
+            sbSQL.Append("Major='" & iMajor.ToString & "', ")
+            sbSQL.Append("Minor='" & iMinor.ToString & "', ")
+            sbSQL.Append("Build='" & iBuild.ToString & "' ")
 
             cnsAnyConnection = New SqlConnection(fxGetEagleString)
-            cmdAnyTable = New SqlCommand(y.ToString, cnsAnyConnection)
+            cmdAnyTable = New SqlCommand(sbSQL.ToString, cnsAnyConnection)
             Try
                 cnsAnyConnection.Open()
                 cmdAnyTable.ExecuteNonQuery()
@@ -388,7 +388,7 @@ Partial Public Class EagleClass
                           Optional ePopMessage As ePOP = ePOP.ALL)
         Dim cmdAnyTable As SqlCommand
         Dim cnsAnyConnection As SqlConnection
-        Dim y As StringBuilder
+        Dim sbSQL As StringBuilder
         Dim emException As Exception
         sPopTitle = 譯句子("Maintain AutoNumber")
 
@@ -398,7 +398,7 @@ Partial Public Class EagleClass
         ' Try.
         If sNumberName.Trim <> "" Then
 
-            y = New StringBuilder
+            sbSQL = New StringBuilder
             ' A negative result from 取證 leads to an INSERT with a new ID from 取下證. Any other
             ' result is used as the existing NumberID, and that row is updated.
             piNumberID = 取證(eTable.AUTONUMBER, sNumberName, "", ORGANIZATION_ID, 0, 0, 0, #1/1/2000#)
@@ -406,23 +406,23 @@ Partial Public Class EagleClass
                 ' piNumberID is public, so after the call it holds the ID that was updated or
                 ' inserted.
                 piNumberID = 取下證(eTable.AUTONUMBER, 0, eGetInteger.LEAD_ID)
-                y.Append("INSERT INTO AutoNumber (NumberID, OrganizationID, NumberName, FirstNo, PrefixLength, DigitLength) VALUES ")
-                y.Append("('" & piNumberID.ToString & "', ")
-                y.Append("'" & ORGANIZATION_ID.ToString & "', ")
-                y.Append("@NumberName, ")
-                y.Append("@FirstNo, ")
-                y.Append("'" & iPrefixLength.ToString & "', ")
-                y.Append("'" & iDigitLength.ToString & "')")
+                sbSQL.Append("INSERT INTO AutoNumber (NumberID, OrganizationID, NumberName, FirstNo, PrefixLength, DigitLength) VALUES ")
+                sbSQL.Append("('" & piNumberID.ToString & "', ")
+                sbSQL.Append("'" & ORGANIZATION_ID.ToString & "', ")
+                sbSQL.Append("@NumberName, ")
+                sbSQL.Append("@FirstNo, ")
+                sbSQL.Append("'" & iPrefixLength.ToString & "', ")
+                sbSQL.Append("'" & iDigitLength.ToString & "')")
             Else
-                y.Append("UPDATE AutoNumber SET ")
-                y.Append("FirstNo= @FirstNo, ")
-                y.Append("PrefixLength='" & iPrefixLength.ToString & "', ")
-                y.Append("DigitLength='" & iDigitLength.ToString & "' ")
-                y.Append("WHERE NumberID=" & piNumberID.ToString)
+                sbSQL.Append("UPDATE AutoNumber SET ")
+                sbSQL.Append("FirstNo= @FirstNo, ")
+                sbSQL.Append("PrefixLength='" & iPrefixLength.ToString & "', ")
+                sbSQL.Append("DigitLength='" & iDigitLength.ToString & "' ")
+                sbSQL.Append("WHERE NumberID=" & piNumberID.ToString)
             End If
 
             cnsAnyConnection = New SqlConnection(fxGetEagleString)
-            cmdAnyTable = New SqlCommand(y.ToString, cnsAnyConnection)
+            cmdAnyTable = New SqlCommand(sbSQL.ToString, cnsAnyConnection)
             ' Both statements get @NumberName and @FirstNo, but the UPDATE leaves @NumberName
             ' unused.
             cmdAnyTable.Parameters.Add("@NumberName", SqlDbType.NVarChar).Value = sNumberName.Trim

@@ -143,7 +143,7 @@ Partial Public Class EagleClass
         ' The caption is built after the Select so that it names the chosen table. When the table
         ' is not handled, it reads "Get  ID".
         sSubPop = 譯句子("Get " + sTableName + " ID")
-        Dim f As Integer
+        Dim iID As Integer
         ' An empty query means the pair is not handled. This also covers a known table combined
         ' with a field that has no Case for it.
         If selEagle.Trim <> "" Then
@@ -161,21 +161,21 @@ Partial Public Class EagleClass
                     ' A NULL value and a missing row both give -1, so callers cannot tell them
                     ' apart.
                     If drEagle.IsDBNull(0) Then
-                        f = -1
+                        iID = -1
                     Else
                         ' GetInt32 needs an int column. Any other column type throws, and the
                         ' catch block below turns that into -2.
-                        f = drEagle.GetInt32(0)
+                        iID = drEagle.GetInt32(0)
                     End If
                 Else
-                    f = -1
+                    iID = -1
                 End If
             Catch er As Exception
                 MsgBox(er.Message, MsgBoxStyle.OkOnly, sSubPop)
                 加程式錯誤至文件檔(sSubPop, er.Message, False)
                 ' -2 marks a query or connection failure and is distinct from -1 for not found.
                 ' Callers that check for a negative result should accept both values.
-                f = -2
+                iID = -2
             Finally
                 ' Closing in Finally releases the connection even when Open, ExecuteReader or Read
                 ' throws.
@@ -187,7 +187,7 @@ Partial Public Class EagleClass
             MsgBox("Table Not available", MsgBoxStyle.OkOnly, sSubPop)
             Return -2
         End If
-        Return f
+        Return iID
     End Function
 #End Region
 
@@ -253,7 +253,7 @@ Partial Public Class EagleClass
                 selEagle = ""
         End Select
         sSubPop = 譯句子("Get " + sTableName + " ID")
-        Dim d As Decimal
+        Dim dValue As Decimal
         If selEagle.Trim <> "" Then
             Dim sqlEagle As New SqlConnection( _
                         fxGetEagleString())
@@ -264,14 +264,14 @@ Partial Public Class EagleClass
                 drEagle = cmdEagle.ExecuteReader
                 If drEagle.Read Then
                     If drEagle.IsDBNull(0) Then
-                        d = 0
+                        dValue = 0
                     Else
                         ' GetDecimal needs a decimal or money column. Any other type throws, and
                         ' the catch block turns that into 0.
-                        d = drEagle.GetDecimal(0)
+                        dValue = drEagle.GetDecimal(0)
                     End If
                 Else
-                    d = 0
+                    dValue = 0
                 End If
             Catch er As Exception
                 MsgBox(er.Message, MsgBoxStyle.OkOnly, sSubPop)
@@ -279,7 +279,7 @@ Partial Public Class EagleClass
                 ' Zero is returned alike for no row, NULL, an error and an unsupported
                 ' combination. A result of 0 does not by itself show that nothing was paid or
                 ' received.
-                d = 0
+                dValue = 0
             Finally
                 sqlEagle.Close()
             End Try
@@ -287,7 +287,7 @@ Partial Public Class EagleClass
             MsgBox("Table Not available", MsgBoxStyle.OkOnly, sSubPop)
             Return 0
         End If
-        Return d
+        Return dValue
     End Function
 #End Region
 
