@@ -11,14 +11,14 @@ Partial Public Class EagleClass
         ' This is reset before anything runs, so an exception path leaves it False.
         pbSuccess = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         ' This stored procedure takes the bill ID and the new note. Its return code is the only
         ' outcome read back.
         Dim SQLstr As String = "SupplierBill_Debit_Correct"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -31,7 +31,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Debit Item "), "Correct Debit Item", ePopMessage)
@@ -48,7 +48,7 @@ Partial Public Class EagleClass
             End Select
         Finally
             ' The Finally still closes the connection when the exception is rethrown.
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
 
     End Sub
@@ -153,12 +153,12 @@ Partial Public Class EagleClass
     Public Sub 標材料差異索款指示已列印(ByVal iDebitInstID As Integer, ByVal bDebitInstPrint As Boolean)
         pbSuccess = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "SupplierBillInstruction_MarkDebitInstPrint"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -172,14 +172,14 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Debit Note"), "Debit Note", ePOP.SQL)
         Catch ex As Exception
             MsgBox(ex.Message, , 譯整段句子("Debit Note"))
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
     End Sub
 
@@ -196,12 +196,12 @@ Partial Public Class EagleClass
         piReplaceInstID = 0
         pbExist = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplaceInstruction_New"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -223,7 +223,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             ' A return of -100 means the instruction already exists. The existing ID still comes
@@ -249,7 +249,7 @@ Partial Public Class EagleClass
                     Throw ex
             End Select
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
 
     End Sub
@@ -264,12 +264,12 @@ Partial Public Class EagleClass
         pbSuccess = False
         pbExist = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplaceInstruction_Update"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -284,7 +284,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace"), "Update Material Replace", ePopMessage)
@@ -298,7 +298,7 @@ Partial Public Class EagleClass
                     Throw ex
             End Select
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
 
     End Sub
@@ -313,12 +313,12 @@ Partial Public Class EagleClass
         pbSuccess = False
         pbExist = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplaceInstruction_Remove"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -330,7 +330,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace"), "Remove Material Replace", ePopMessage)
@@ -344,7 +344,7 @@ Partial Public Class EagleClass
                     Throw ex
             End Select
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
 
     End Sub
@@ -364,12 +364,12 @@ Partial Public Class EagleClass
         piReceiveID = 0
         pbExist = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplace_Add"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -389,7 +389,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             ' A return of -100 is treated like 0, with pbExist set. Any other nonzero code goes to
@@ -414,7 +414,7 @@ Partial Public Class EagleClass
                     Throw ex
             End Select
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
     End Sub
 
@@ -428,12 +428,12 @@ Partial Public Class EagleClass
 
         pbSuccess = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplace_Correct"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -450,7 +450,7 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Replace Item"), "Correct Replace Item", ePopMessage)
@@ -464,7 +464,7 @@ Partial Public Class EagleClass
                     Throw ex
             End Select
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
     End Sub
 
@@ -479,17 +479,17 @@ Partial Public Class EagleClass
     Public Sub 讀材料補充指示(ByVal iReplaceInstID As Integer)
         pbDataRead = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         ' The ReplaceInstID > 0 condition means an ID of 0 or less never matches. Such a call
         ' takes the Else branch and resets the fields to their defaults.
         Dim SQLstr As String = "SELECT SupplierID, ReplaceDate, ReplaceRemark, ReplaceInstClear" &
                                " FROM MaterialReplaceInstruction" &
                                " WHERE ReplaceInstID >0 AND ReplaceInstID=" & iReplaceInstID.ToString
-        Dim SQLcmd As New SqlCommand(SQLstr, SQLconnetion)
+        Dim SQLcmd As New SqlCommand(SQLstr, SQLconnection)
         Dim SQLDR As SqlDataReader
 
         Try
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLDR = SQLcmd.ExecuteReader
             ' GetString and GetDateTime throw on a NULL column. A row with a NULL remark or date
             ' therefore lands in the Catch, which shows the error and resets the fields.
@@ -518,7 +518,7 @@ Partial Public Class EagleClass
             pbReplaceInstClear = False
             pbDataRead = False
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
     End Sub
 
@@ -531,12 +531,12 @@ Partial Public Class EagleClass
 
         pbSuccess = False
 
-        Dim SQLconnetion As New SqlConnection(fxGetEagleString)
+        Dim SQLconnection As New SqlConnection(fxGetEagleString)
         Dim SQLstr As String = "MaterialReplaceInstruction_VerifyInstClear"
         Dim SQLcmd As New SqlCommand
 
         With SQLcmd
-            .Connection = SQLconnetion
+            .Connection = SQLconnection
             .CommandText = SQLstr
             .CommandType = CommandType.StoredProcedure
         End With
@@ -551,14 +551,14 @@ Partial Public Class EagleClass
                 .Add(New SqlParameter("RETURN", SqlDbType.Int)).Direction = ParameterDirection.ReturnValue
             End With
 
-            SQLconnetion.Open()
+            SQLconnection.Open()
             SQLcmd.ExecuteNonQuery()
 
             資料庫回覆(SQLcmd.Parameters("RETURN").Value, 譯整段句子("Material Replace "), "Material Replace", ePOP.SQL)
         Catch ex As Exception
             MsgBox(ex.Message, , 譯整段句子("Material Replace"))
         Finally
-            SQLconnetion.Close()
+            SQLconnection.Close()
         End Try
     End Sub
 

@@ -1100,22 +1100,22 @@ Public Class clsMDIClass
         End Select
         Dim iCount As Integer
         If sOriginalValue.Trim <> "" Then
-            Dim sTempelate As String = ""
+            Dim sTemplate As String = ""
             sEachPart = sOriginalValue.Split("|")
             ' Each part is copied with a trailing pipe, so a string of n parts yields n pipes
             ' before the last one is trimmed.
             For Each sPart As String In sEachPart
                 If iCount = iObjectLocation Then
-                    sTempelate &= sNewContent & "|"
+                    sTemplate &= sNewContent & "|"
                 Else
-                    sTempelate &= sPart & "|"
+                    sTemplate &= sPart & "|"
                 End If
                 iCount += 1
             Next
             ' Drops the pipe added after the last part. At least one part always exists here
             ' because the original is not blank.
-            sTempelate = sTempelate.Substring(0, sTempelate.Length - 1)
-            Return sTempelate
+            sTemplate = sTemplate.Substring(0, sTemplate.Length - 1)
+            Return sTemplate
         Else
             Return ""
         End If
