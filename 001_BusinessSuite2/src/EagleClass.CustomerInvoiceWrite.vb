@@ -17,8 +17,8 @@ Partial Public Class EagleClass
                 ' pbInvoiceInstReceived is not read here; pmInvoiceInstReceived is read right
                 ' after this call in the comparison below. Keep this call before building the SQL.
                 Call 讀客戶發票指示(iInvoiceInstID)
-                Dim yEagleCmd As SqlCommand
-                Dim yEagleConn As SqlConnection
+                Dim cmdEagle As SqlCommand
+                Dim cnEagle As SqlConnection
                 Dim sbEagle As New System.Text.StringBuilder
                 sbEagle.Append("UPDATE CustomerInvoiceInstruction SET ")
                 sbEagle.Append("InvoiceInstAmount='" & mInvoiceInstAmount.ToString & "', ")
@@ -32,11 +32,11 @@ Partial Public Class EagleClass
                     sbEagle.Append("CollectionDone='0' ")
                 End If
                 sbEagle.Append("WHERE InvoiceInstID=" & iInvoiceInstID.ToString)
-                yEagleConn = New SqlConnection(fxGetEagleString)
-                yEagleCmd = New SqlCommand(sbEagle.ToString, yEagleConn)
+                cnEagle = New SqlConnection(fxGetEagleString)
+                cmdEagle = New SqlCommand(sbEagle.ToString, cnEagle)
                 Try
-                    yEagleConn.Open()
-                    yEagleCmd.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     ' Any ePopMessage other than ALL, SYSTEM or THROW_EX only logs the error, with
@@ -51,7 +51,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("更客戶發票指示總額_驗已收款", ex.Message, False)
                 Finally
-                    yEagleConn.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 ' These validation messages show a dialog whatever ePopMessage is. A THROW_EX
@@ -80,8 +80,8 @@ Partial Public Class EagleClass
                     ' pmInvoiceInstAmount is read right after this call in the comparison below.
                     ' Keep this call before building the SQL.
                     Call 讀客戶發票指示(iInvoiceInstID)
-                    Dim yEagleCmd As SqlCommand
-                    Dim yEagleConn As SqlConnection
+                    Dim cmdEagle As SqlCommand
+                    Dim cnEagle As SqlConnection
                     Dim sbEagle As New System.Text.StringBuilder
                     sbEagle.Append("UPDATE CustomerInvoiceInstruction SET ")
                     sbEagle.Append("InvoiceInstReceived='" & mInvoiceInstReceived.ToString & "', ")
@@ -91,11 +91,11 @@ Partial Public Class EagleClass
                         sbEagle.Append("CollectionDone='0' ")
                     End If
                     sbEagle.Append("WHERE InvoiceInstID=" & iInvoiceInstID.ToString)
-                    yEagleConn = New SqlConnection(fxGetEagleString)
-                    yEagleCmd = New SqlCommand(sbEagle.ToString, yEagleConn)
+                    cnEagle = New SqlConnection(fxGetEagleString)
+                    cmdEagle = New SqlCommand(sbEagle.ToString, cnEagle)
                     Try
-                        yEagleConn.Open()
-                        yEagleCmd.ExecuteNonQuery()
+                        cnEagle.Open()
+                        cmdEagle.ExecuteNonQuery()
                         pbSuccess = True
                     Catch ex As Exception
                         Select Case ePopMessage
@@ -106,7 +106,7 @@ Partial Public Class EagleClass
                         End Select
                         加程式錯誤至文件檔("更客戶發票指示收款_驗已收款", ex.Message, False)
                     Finally
-                        yEagleConn.Close()
+                        cnEagle.Close()
                     End Try
                 Else
                     MessageBox.Show("InvoiceInstID NOT exist.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -116,8 +116,8 @@ Partial Public Class EagleClass
             End If
         ElseIf iCustomerID > 0 Then
             If 查存在(eTable.CUSTOMERINVOICEINSTRUCTION, 0, "", "", iCustomerID, 0, 0, 0, yTillCollectionDate, eExist.LEAD_ID) Then
-                Dim yEagleCmd As SqlCommand
-                Dim yEagleConn As SqlConnection
+                Dim cmdEagle As SqlCommand
+                Dim cnEagle As SqlConnection
                 Dim sbEagle As New System.Text.StringBuilder
                 sbEagle.Append("UPDATE CustomerInvoiceInstruction SET ")
                 ' This marks every instruction for the customer with CollectionDate on or before
@@ -127,11 +127,11 @@ Partial Public Class EagleClass
                 sbEagle.Append("CollectionDone='1' ")
                 sbEagle.Append("WHERE CustomerID=" & iCustomerID.ToString & " AND " &
                                "CollectionDate <='" & yTillCollectionDate.Date.ToString("yyy-MM-dd") & "' ")
-                yEagleConn = New SqlConnection(fxGetEagleString)
-                yEagleCmd = New SqlCommand(sbEagle.ToString, yEagleConn)
+                cnEagle = New SqlConnection(fxGetEagleString)
+                cmdEagle = New SqlCommand(sbEagle.ToString, cnEagle)
                 Try
-                    yEagleConn.Open()
-                    yEagleCmd.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     Select Case ePopMessage
@@ -142,7 +142,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("更客戶發票指示收款_驗已收款", ex.Message, False)
                 Finally
-                    yEagleConn.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 MessageBox.Show("Collection Date '" & Format(yTillCollectionDate, mdiBusinessSuite2.FORMAT_DATE) & "' NOT exist.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -168,12 +168,12 @@ Partial Public Class EagleClass
                 Call 讀客戶發票指示(iInvoiceInstID)
                 If Not pbInvoiceInstPrint And Not pbCollectionDone Then
                     selEagle = "DELETE FROM CustomerInvoiceInstruction WHERE InvoiceInstID=" & iInvoiceInstID.ToString
-                    Dim yEagleCmd As SqlCommand
-                    Dim yEagleConn As New SqlConnection(fxGetEagleString)
-                    yEagleCmd = New SqlCommand(selEagle, yEagleConn)
+                    Dim cmdEagle As SqlCommand
+                    Dim cnEagle As New SqlConnection(fxGetEagleString)
+                    cmdEagle = New SqlCommand(selEagle, cnEagle)
                     Try
-                        yEagleConn.Open()
-                        yEagleCmd.ExecuteNonQuery()
+                        cnEagle.Open()
+                        cmdEagle.ExecuteNonQuery()
                         pbSuccess = True
                     Catch ex As Exception
                         Select Case ePopMessage
@@ -184,7 +184,7 @@ Partial Public Class EagleClass
                         End Select
                         加程式錯誤至文件檔("除客戶發票指示", ex.Message, False)
                     Finally
-                        yEagleConn.Close()
+                        cnEagle.Close()
                     End Try
                 Else
                     MessageBox.Show(譯整段句子("Customer Invoice") & " had issued or collected. " & 譯整段句子("Remove") & " is not allowed.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -223,8 +223,8 @@ Partial Public Class EagleClass
                     If 查客戶發票_可發票(iDeliveryID) Then
                         ' The ID is taken here and written explicitly into the INSERT.
                         piInvoiceID = 取下證(eTable.CUSTOMERINVOICE, 0, eGetInteger.LEAD_ID)
-                        Dim yEagleCmd As SqlCommand
-                        Dim yEagleConn As SqlConnection
+                        Dim cmdEagle As SqlCommand
+                        Dim cnEagle As SqlConnection
                         Dim sbEagle As New System.Text.StringBuilder
                         ' The INSERT and the DeliveryOrder UPDATE are sent as one batch in a
                         ' single ExecuteNonQuery call.
@@ -246,19 +246,19 @@ Partial Public Class EagleClass
                         sbEagle.Append("InvoiceDone='1' ")
                         sbEagle.Append("WHERE DeliveryID=" & iDeliveryID.ToString)
 
-                        yEagleConn = New SqlConnection(fxGetEagleString)
-                        yEagleCmd = New SqlCommand(sbEagle.ToString, yEagleConn)
-                        yEagleCmd.Parameters.Add("@InvoiceNote", SqlDbType.NVarChar).Value = sInvoiceNote
-                        Dim yEagleTrans As SqlTransaction = Nothing
+                        cnEagle = New SqlConnection(fxGetEagleString)
+                        cmdEagle = New SqlCommand(sbEagle.ToString, cnEagle)
+                        cmdEagle.Parameters.Add("@InvoiceNote", SqlDbType.NVarChar).Value = sInvoiceNote
+                        Dim trnEagle As SqlTransaction = Nothing
                         Try
-                            yEagleConn.Open()
-                            yEagleTrans = yEagleConn.BeginTransaction()
-                            yEagleCmd.Transaction = yEagleTrans
-                            yEagleCmd.ExecuteNonQuery()
-                            yEagleTrans.Commit()
+                            cnEagle.Open()
+                            trnEagle = cnEagle.BeginTransaction()
+                            cmdEagle.Transaction = trnEagle
+                            cmdEagle.ExecuteNonQuery()
+                            trnEagle.Commit()
                             pbSuccess = True
                         Catch ex As Exception
-                            If yEagleTrans IsNot Nothing AndAlso yEagleTrans.Connection IsNot Nothing Then yEagleTrans.Rollback()
+                            If trnEagle IsNot Nothing AndAlso trnEagle.Connection IsNot Nothing Then trnEagle.Rollback()
                             ' This resets the ID so a failed insert is not reported as a created
                             ' invoice.
                             piInvoiceID = -1
@@ -270,7 +270,7 @@ Partial Public Class EagleClass
                             End Select
                             加程式錯誤至文件檔("增客戶發票_標產品交貨_已發票及解決", ex.Message, False)
                         Finally
-                            yEagleConn.Close()
+                            cnEagle.Close()
                         End Try
                     Else
                         MessageBox.Show(譯句子("Customer Order required Invoice After all Item Delivered, Add is not allowed."), sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -31,11 +31,11 @@ Partial Public Class EagleClass
         End If
         ' The ID is an Integer, so 42 gives DELETE FROM JobTitle WHERE TitleID=42.
         selEagle = "DELETE FROM JobTitle WHERE TitleID=" & iTitleID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             Me.pbSuccess = True
         Catch ex As System.Exception
             Select Case ePopMessage
@@ -52,7 +52,7 @@ Partial Public Class EagleClass
         Finally
             ' This runs on success, failure and rethrow alike, so every call leaves its connection
             ' closed.
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -83,12 +83,12 @@ Partial Public Class EagleClass
             ' @DepartmentName). The name goes through the parameter, trimmed.
             selEagle = "INSERT INTO Department (DepartmentID, DepartmentName) VALUES ('" _
                         & Me.piDepartmentID.ToString & "', @DepartmentName)"
-            Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-            Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-            Command_result.Parameters.AddWithValue("@DepartmentName", sDepartmentName.Trim)
+            Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+            Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+            cmdEagle.Parameters.AddWithValue("@DepartmentName", sDepartmentName.Trim)
             Try
-                DeptDbConnect.Open()
-                Command_result.ExecuteNonQuery()
+                cnEagle.Open()
+                cmdEagle.ExecuteNonQuery()
                 Me.pbSuccess = True
             Catch ex As System.Exception
                 ' Reset to -1 so a caller never reads an ID whose row was not stored.
@@ -101,7 +101,7 @@ Partial Public Class EagleClass
                 End Select
                 Me.加程式錯誤至文件檔("增部門", ex.Message, False)
             Finally
-                DeptDbConnect.Close()
+                cnEagle.Close()
             End Try
         Else
             ' Zero marks a blank name and -1 a failed insert, so callers can tell the two apart.
@@ -141,12 +141,12 @@ Partial Public Class EagleClass
         ' matched.
         selEagle = "UPDATE Department SET DepartmentName= @DepartmentName" _
                     & " WHERE DepartmentID=" & iDepartmentID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-        Command_result.Parameters.AddWithValue("@DepartmentName", sDepartmentName.Trim)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+        cmdEagle.Parameters.AddWithValue("@DepartmentName", sDepartmentName.Trim)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             Me.pbSuccess = True
         Catch ex As System.Exception
             Select Case ePopMessage
@@ -157,7 +157,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("改部門", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -181,11 +181,11 @@ Partial Public Class EagleClass
             Exit Sub
         End If
         selEagle = "DELETE FROM Department WHERE DepartmentID=" & iDepartmentID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             ' As with the update, success does not depend on a row actually being removed.
             Me.pbSuccess = True
         Catch ex As System.Exception
@@ -197,7 +197,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("刪部門", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -221,12 +221,12 @@ Partial Public Class EagleClass
             ' Same quoted-literal ID as in 增部門, with the trimmed name as a parameter.
             selEagle = "INSERT INTO Category (CategoryID, CategoryName) VALUES ('" _
                         & Me.piCategoryID.ToString & "', @CategoryName)"
-            Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-            Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-            Command_result.Parameters.AddWithValue("@CategoryName", sCategoryName.Trim)
+            Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+            Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+            cmdEagle.Parameters.AddWithValue("@CategoryName", sCategoryName.Trim)
             Try
-                DeptDbConnect.Open()
-                Command_result.ExecuteNonQuery()
+                cnEagle.Open()
+                cmdEagle.ExecuteNonQuery()
                 Me.pbSuccess = True
             Catch ex As System.Exception
                 ' Reset to -1 so a failed insert leaves no unstored ID.
@@ -239,7 +239,7 @@ Partial Public Class EagleClass
                 End Select
                 Me.加程式錯誤至文件檔("增種類", ex.Message, False)
             Finally
-                DeptDbConnect.Close()
+                cnEagle.Close()
             End Try
         Else
             ' Zero marks a blank name, distinct from -1 for a failed insert.
@@ -273,12 +273,12 @@ Partial Public Class EagleClass
         End If
         selEagle = "UPDATE Category SET CategoryName= @CategoryName" _
                     & " WHERE CategoryID=" & iCategoryID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-        Command_result.Parameters.AddWithValue("@CategoryName", sCategoryName.Trim)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+        cmdEagle.Parameters.AddWithValue("@CategoryName", sCategoryName.Trim)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             ' Set even when no row matched, since the row count is not read.
             Me.pbSuccess = True
         Catch ex As System.Exception
@@ -290,7 +290,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("改種類", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -313,11 +313,11 @@ Partial Public Class EagleClass
             Exit Sub
         End If
         selEagle = "DELETE FROM Category WHERE CategoryID=" & iCategoryID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             Me.pbSuccess = True
         Catch ex As System.Exception
             Select Case ePopMessage
@@ -328,7 +328,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("刪種類", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -351,12 +351,12 @@ Partial Public Class EagleClass
             Me.piFieldID = Me.取下證(EagleClass.eTable.FIELD, 0, EagleClass.eGetInteger.LEAD_ID)
             selEagle = "INSERT INTO Field (FieldID, FieldName) VALUES ('" _
                         & Me.piFieldID.ToString & "', @FieldName)"
-            Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-            Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-            Command_result.Parameters.AddWithValue("@FieldName", sFieldName.Trim)
+            Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+            Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+            cmdEagle.Parameters.AddWithValue("@FieldName", sFieldName.Trim)
             Try
-                DeptDbConnect.Open()
-                Command_result.ExecuteNonQuery()
+                cnEagle.Open()
+                cmdEagle.ExecuteNonQuery()
                 Me.pbSuccess = True
             Catch ex As System.Exception
                 ' Reset to -1 so a failed insert leaves no unstored ID.
@@ -369,7 +369,7 @@ Partial Public Class EagleClass
                 End Select
                 Me.加程式錯誤至文件檔("增領域", ex.Message, False)
             Finally
-                DeptDbConnect.Close()
+                cnEagle.Close()
             End Try
         Else
             ' Zero marks a blank name, distinct from -1 for a failed insert.
@@ -402,12 +402,12 @@ Partial Public Class EagleClass
         End If
         selEagle = "UPDATE Field SET FieldName= @FieldName" _
                     & " WHERE FieldID=" & iFieldID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-        Command_result.Parameters.AddWithValue("@FieldName", sFieldName.Trim)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+        cmdEagle.Parameters.AddWithValue("@FieldName", sFieldName.Trim)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             Me.pbSuccess = True
         Catch ex As System.Exception
             Select Case ePopMessage
@@ -418,7 +418,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("改領域", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -441,11 +441,11 @@ Partial Public Class EagleClass
             Exit Sub
         End If
         selEagle = "DELETE FROM Field WHERE FieldID=" & iFieldID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             Me.pbSuccess = True
         Catch ex As System.Exception
             Select Case ePopMessage
@@ -456,7 +456,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("刪領域", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -479,12 +479,12 @@ Partial Public Class EagleClass
             Me.piCountryID = Me.取下證(EagleClass.eTable.COUNTRY, 0, EagleClass.eGetInteger.LEAD_ID)
             selEagle = "INSERT INTO Country (CountryID, CountryName) VALUES ('" _
                         & Me.piCountryID.ToString & "', @CountryName)"
-            Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-            Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-            Command_result.Parameters.AddWithValue("@CountryName", sCountryName.Trim)
+            Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+            Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+            cmdEagle.Parameters.AddWithValue("@CountryName", sCountryName.Trim)
             Try
-                DeptDbConnect.Open()
-                Command_result.ExecuteNonQuery()
+                cnEagle.Open()
+                cmdEagle.ExecuteNonQuery()
                 Me.pbSuccess = True
             Catch ex As System.Exception
                 ' Reset to -1 so a failed insert leaves no unstored ID.
@@ -497,7 +497,7 @@ Partial Public Class EagleClass
                 End Select
                 Me.加程式錯誤至文件檔("增國家", ex.Message, False)
             Finally
-                DeptDbConnect.Close()
+                cnEagle.Close()
             End Try
         Else
             ' Zero marks a blank name, distinct from -1 for a failed insert.
@@ -530,12 +530,12 @@ Partial Public Class EagleClass
         End If
         selEagle = "UPDATE Country SET CountryName= @CountryName" _
                     & " WHERE CountryID=" & iCountryID.ToString
-        Dim DeptDbConnect As New SqlConnection(Me.fxGetEagleString)
-        Dim Command_result As New SqlCommand(selEagle, DeptDbConnect)
-        Command_result.Parameters.AddWithValue("@CountryName", sCountryName.Trim)
+        Dim cnEagle As New SqlConnection(Me.fxGetEagleString)
+        Dim cmdEagle As New SqlCommand(selEagle, cnEagle)
+        cmdEagle.Parameters.AddWithValue("@CountryName", sCountryName.Trim)
         Try
-            DeptDbConnect.Open()
-            Command_result.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             ' Set even when no row matched, since the row count is not read.
             Me.pbSuccess = True
         Catch ex As System.Exception
@@ -547,7 +547,7 @@ Partial Public Class EagleClass
             End Select
             Me.加程式錯誤至文件檔("改國家", ex.Message, False)
         Finally
-            DeptDbConnect.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
