@@ -56,13 +56,13 @@ Partial Public Class EagleClass
                 selEagle.Append("N'" & tVoucherAddress.Replace("'", "''").Trim & "', ")
                 selEagle.Append("N'" & tVoucherNote.Replace("'", "''").Trim & "', ")
                 selEagle.Append("'" & fxBoolToBit(bIsReceipt) & "')")
-                Dim Trim As System.Data.SqlClient.SqlConnection
-                Dim UserCommand As System.Data.SqlClient.SqlCommand
-                Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-                UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+                Dim cnEagle As System.Data.SqlClient.SqlConnection
+                Dim cmdEagle As System.Data.SqlClient.SqlCommand
+                cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+                cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
                 Try
-                    Trim.Open()
-                    UserCommand.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     ' Reset so piVoucherID does not keep the ID taken for a row that was not
@@ -80,7 +80,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("增憑單", ex.Message, False)
                 Finally
-                    Trim.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 ' pbExist is set only when ePopMessage is NONE. With any other value the duplicate
@@ -137,13 +137,13 @@ Partial Public Class EagleClass
                 selEagle.Append("VoucherNote= N'" & tVoucherNote.Replace("'", "''").Trim & "' ")
                 selEagle.Append("WHERE VoucherID=" & iVoucherID.ToString)
 
-                Dim Trim As System.Data.SqlClient.SqlConnection
-                Dim UserCommand As System.Data.SqlClient.SqlCommand
-                Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-                UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+                Dim cnEagle As System.Data.SqlClient.SqlConnection
+                Dim cmdEagle As System.Data.SqlClient.SqlCommand
+                cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+                cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
                 Try
-                    Trim.Open()
-                    UserCommand.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     Select Case ePopMessage
@@ -154,7 +154,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("改憑單", ex.Message, False)
                 Finally
-                    Trim.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 MessageBox.Show("VoucherID NOT exist.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -181,13 +181,13 @@ Partial Public Class EagleClass
                 selEagle.Append("VoucherPrint='" & fxBoolToBit(bVoucherPrint) & "' ")
                 selEagle.Append("WHERE VoucherID=" & iVoucherID.ToString)
 
-                Dim Trim As System.Data.SqlClient.SqlConnection
-                Dim UserCommand As System.Data.SqlClient.SqlCommand
-                Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-                UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+                Dim cnEagle As System.Data.SqlClient.SqlConnection
+                Dim cmdEagle As System.Data.SqlClient.SqlCommand
+                cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+                cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
                 Try
-                    Trim.Open()
-                    UserCommand.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     Select Case ePopMessage
@@ -198,7 +198,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("改憑單_已列印", ex.Message, False)
                 Finally
-                    Trim.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 MessageBox.Show("VoucherID NOT exist.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -246,13 +246,13 @@ Partial Public Class EagleClass
             selEagle.Append("WHERE VoucherID=" & iVoucherID.ToString)
         End If
 
-        Dim Trim As System.Data.SqlClient.SqlConnection
-        Dim UserCommand As System.Data.SqlClient.SqlCommand
-        Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-        UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+        Dim cnEagle As System.Data.SqlClient.SqlConnection
+        Dim cmdEagle As System.Data.SqlClient.SqlCommand
+        cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+        cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
         Try
-            Trim.Open()
-            UserCommand.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             pbSuccess = True
         Catch ex As Exception
             Select Case ePopMessage
@@ -263,7 +263,7 @@ Partial Public Class EagleClass
             End Select
             加程式錯誤至文件檔("刪憑單", ex.Message, False)
         Finally
-            Trim.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -282,18 +282,18 @@ Partial Public Class EagleClass
         pbVoucherPrint = False
         pbDataRead = False
 
-        Dim Trim As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+        Dim cnEagle As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
         Dim sSQL As String
         ' The VoucherID >0 condition means a zero or negative ID never returns a row.
         sSQL = "SELECT TransactID, VoucherDate, VoucherNo, VoucherAttention, VoucherTo, VoucherAddress, VoucherNote, VoucherPrint FROM Voucher WHERE VoucherID >0 AND VoucherID=" & iVoucherID.ToString
-        Dim UserCommand As New System.Data.SqlClient.SqlCommand(sSQL, Trim)
+        Dim cmdEagle As New System.Data.SqlClient.SqlCommand(sSQL, cnEagle)
         Try
-            Trim.Open()
-            Dim UserReader As System.Data.SqlClient.SqlDataReader
-            UserReader = UserCommand.ExecuteReader
+            cnEagle.Open()
+            Dim drEagle As System.Data.SqlClient.SqlDataReader
+            drEagle = cmdEagle.ExecuteReader
 
-            If UserReader.Read Then
-                With UserReader
+            If drEagle.Read Then
+                With drEagle
                     piTransactID = .GetInt32(0)
                     pyVoucherDate = .GetDateTime(1)
                     ' GetString throws on a NULL column. The catch then shows the error, fields
@@ -310,7 +310,7 @@ Partial Public Class EagleClass
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, 譯句子("Read Voucher"))
         Finally
-            Trim.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -319,20 +319,20 @@ Partial Public Class EagleClass
     ''' iFromTransactID alone.
     ''' </summary>
     Public Function 查交易_已憑單(ByVal iFromTransactID As Integer, Optional ByVal iToTransactID As Integer = 0) As Boolean
-        Dim Trim As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+        Dim cnEagle As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
         If iToTransactID = 0 Then
             ' Uses the class-level selEagle string, not a local builder.
             selEagle = "SELECT TOP 1 VoucherID FROM Voucher WHERE TransactID=" & iFromTransactID.ToString
         Else
             selEagle = "SELECT TOP 1 VoucherID FROM Voucher WHERE TransactID=" & iFromTransactID.ToString & " OR TransactID=" & iToTransactID.ToString
         End If
-        Dim UserCommand As New System.Data.SqlClient.SqlCommand(selEagle, Trim)
+        Dim cmdEagle As New System.Data.SqlClient.SqlCommand(selEagle, cnEagle)
         Try
-            Trim.Open()
-            Dim UserReader As System.Data.SqlClient.SqlDataReader
-            UserReader = UserCommand.ExecuteReader
+            cnEagle.Open()
+            Dim drEagle As System.Data.SqlClient.SqlDataReader
+            drEagle = cmdEagle.ExecuteReader
 
-            If UserReader.Read Then
+            If drEagle.Read Then
                 Return True
             Else
                 Return False
@@ -344,7 +344,7 @@ Partial Public Class EagleClass
             ' found voucher.
             Return True
         Finally
-            Trim.Close()
+            cnEagle.Close()
         End Try
     End Function
 #End Region
@@ -381,13 +381,13 @@ Partial Public Class EagleClass
                 selEagle.Append("WHERE RemitID=" & piRemitID.ToString)
             End If
 
-            Dim Trim As System.Data.SqlClient.SqlConnection
-            Dim UserCommand As System.Data.SqlClient.SqlCommand
-            Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-            UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+            Dim cnEagle As System.Data.SqlClient.SqlConnection
+            Dim cmdEagle As System.Data.SqlClient.SqlCommand
+            cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+            cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
             Try
-                Trim.Open()
-                UserCommand.ExecuteNonQuery()
+                cnEagle.Open()
+                cmdEagle.ExecuteNonQuery()
                 pbSuccess = True
             Catch ex As Exception
                 Select Case ePopMessage
@@ -398,7 +398,7 @@ Partial Public Class EagleClass
                 End Select
                 加程式錯誤至文件檔("維匯款", ex.Message, False)
             Finally
-                Trim.Close()
+                cnEagle.Close()
             End Try
 
         Else
@@ -429,13 +429,13 @@ Partial Public Class EagleClass
                 selEagle.Append("'" & iToTransactID.ToString & "', ")
                 selEagle.Append("N'" & sRemitNote.Replace("'", "''").Trim & "')")
 
-                Dim Trim As System.Data.SqlClient.SqlConnection
-                Dim UserCommand As System.Data.SqlClient.SqlCommand
-                Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-                UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+                Dim cnEagle As System.Data.SqlClient.SqlConnection
+                Dim cmdEagle As System.Data.SqlClient.SqlCommand
+                cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+                cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
                 Try
-                    Trim.Open()
-                    UserCommand.ExecuteNonQuery()
+                    cnEagle.Open()
+                    cmdEagle.ExecuteNonQuery()
                     pbSuccess = True
                 Catch ex As Exception
                     ' Cleared so piRemitID does not keep the ID taken for the row that failed to
@@ -449,7 +449,7 @@ Partial Public Class EagleClass
                     End Select
                     加程式錯誤至文件檔("增匯款", ex.Message, False)
                 Finally
-                    Trim.Close()
+                    cnEagle.Close()
                 End Try
             Else
                 ' As in 增憑單, pbExist is set only with ePOP.NONE. Otherwise the duplicate is shown
@@ -489,13 +489,13 @@ Partial Public Class EagleClass
                     selEagle.Append("RemitNote= N'" & sRemitNote.Replace("'", "''").Trim & "' ")
                     selEagle.Append("WHERE RemitID=" & iRemitID.ToString)
 
-                    Dim Trim As System.Data.SqlClient.SqlConnection
-                    Dim UserCommand As System.Data.SqlClient.SqlCommand
-                    Trim = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-                    UserCommand = New System.Data.SqlClient.SqlCommand(selEagle.ToString, Trim)
+                    Dim cnEagle As System.Data.SqlClient.SqlConnection
+                    Dim cmdEagle As System.Data.SqlClient.SqlCommand
+                    cnEagle = New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+                    cmdEagle = New System.Data.SqlClient.SqlCommand(selEagle.ToString, cnEagle)
                     Try
-                        Trim.Open()
-                        UserCommand.ExecuteNonQuery()
+                        cnEagle.Open()
+                        cmdEagle.ExecuteNonQuery()
                         pbSuccess = True
                     Catch ex As Exception
                         Select Case ePopMessage
@@ -506,7 +506,7 @@ Partial Public Class EagleClass
                         End Select
                         加程式錯誤至文件檔("改匯款", ex.Message, False)
                     Finally
-                        Trim.Close()
+                        cnEagle.Close()
                     End Try
                 Else
                     MessageBox.Show(譯整段句子("Remittance") & " existed.", sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -533,11 +533,11 @@ Partial Public Class EagleClass
         End If
 
         selEagle = "DELETE FROM Remittance WHERE RemitID=" & iRemitID.ToString
-        Dim Trim As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
-        Dim UserCommand As New System.Data.SqlClient.SqlCommand(selEagle, Trim)
+        Dim cnEagle As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+        Dim cmdEagle As New System.Data.SqlClient.SqlCommand(selEagle, cnEagle)
         Try
-            Trim.Open()
-            UserCommand.ExecuteNonQuery()
+            cnEagle.Open()
+            cmdEagle.ExecuteNonQuery()
             pbSuccess = True
         Catch ex As Exception
             Select Case ePopMessage
@@ -548,7 +548,7 @@ Partial Public Class EagleClass
             End Select
             加程式錯誤至文件檔("刪匯款", ex.Message, False)
         Finally
-            Trim.Close()
+            cnEagle.Close()
         End Try
     End Sub
 
@@ -556,16 +556,16 @@ Partial Public Class EagleClass
     ''' True when any remittance row has this ToTransactID.
     ''' </summary>
     Public Function 查交易_是匯款至(ByVal iToTransactID As Integer) As Boolean
-        Dim Trim As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
+        Dim cnEagle As New System.Data.SqlClient.SqlConnection(fxGetEagleString())
         Dim sSQL As String
         sSQL = "SELECT * FROM Remittance WHERE ToTransactID=" & iToTransactID.ToString
-        Dim UserCommand As New System.Data.SqlClient.SqlCommand(sSQL, Trim)
+        Dim cmdEagle As New System.Data.SqlClient.SqlCommand(sSQL, cnEagle)
         Try
-            Trim.Open()
-            Dim UserReader As System.Data.SqlClient.SqlDataReader
-            UserReader = UserCommand.ExecuteReader
+            cnEagle.Open()
+            Dim drEagle As System.Data.SqlClient.SqlDataReader
+            drEagle = cmdEagle.ExecuteReader
 
-            If UserReader.Read Then
+            If drEagle.Read Then
                 Return True
             Else
                 Return False
@@ -576,7 +576,7 @@ Partial Public Class EagleClass
             ' As in 查交易_已憑單, an error returns True after the message box.
             Return True
         Finally
-            Trim.Close()
+            cnEagle.Close()
         End Try
     End Function
 #End Region
