@@ -56,8 +56,8 @@ Partial Public Class DistinctComboBox
         Get
             Return _Mandatory
         End Get
-        Set(ByVal strSet As Boolean)
-            _Mandatory = strSet
+        Set(ByVal Value As Boolean)
+            _Mandatory = Value
             If _Mandatory Then
                 Me.BackColor = Color.LightYellow
             Else
@@ -106,8 +106,8 @@ Partial Public Class DistinctComboBox
         Get
             Return _AllowEdit
         End Get
-        Set(ByVal strSet As Boolean)
-            _AllowEdit = strSet
+        Set(ByVal Value As Boolean)
+            _AllowEdit = Value
             If _AllowEdit Then
                 Me.ForeColor = SystemColors.WindowText
             Else
@@ -217,8 +217,8 @@ Partial Public Class DistinctComboBox
     ''' negative ones included, becomes an exact match; 7 gives " FieldID = 7 ".
     ''' </summary>
     Public WriteOnly Property FindByFieldID() As Integer
-        Set(ByVal strSet As Integer)
-            Select Case strSet
+        Set(ByVal Value As Integer)
+            Select Case Value
                 Case 0
                     fsFindFieldID = " FieldID >= 0 "
                 Case -2 'Only 0
@@ -226,13 +226,13 @@ Partial Public Class DistinctComboBox
                 Case -3 'Only > 0
                     fsFindFieldID = " FieldID > 0 "
                 Case Else
-                    fsFindFieldID = " FieldID = " & strSet
+                    fsFindFieldID = " FieldID = " & Value
             End Select
         End Set
     End Property
     Public WriteOnly Property FindByCategoryID() As Integer
-        Set(ByVal strSet As Integer)
-            Select Case strSet
+        Set(ByVal Value As Integer)
+            Select Case Value
                 Case 0
                     fsFindCategoryID = " CategoryID >= 0 "
                 Case -2 'Only 0
@@ -240,7 +240,7 @@ Partial Public Class DistinctComboBox
                 Case -3 'Only > 0
                     fsFindCategoryID = " CategoryID > 0 "
                 Case Else
-                    fsFindCategoryID = " CategoryID = " & strSet
+                    fsFindCategoryID = " CategoryID = " & Value
             End Select
         End Set
     End Property
@@ -250,14 +250,14 @@ Partial Public Class DistinctComboBox
     ''' result as -2.
     ''' </summary>
     Public WriteOnly Property FindByORGANIZATION_ID() As Integer
-        Set(ByVal strSet As Integer)
-            Select Case strSet
+        Set(ByVal Value As Integer)
+            Select Case Value
                 Case -2 'Find None
                     fsFindORGANIZATION_ID = ""
                 Case -3 'Find > 0
                     fsFindORGANIZATION_ID = " AND OrganizationID >0 "
                 Case Else
-                    fsFindORGANIZATION_ID = " AND OrganizationID = " & strSet
+                    fsFindORGANIZATION_ID = " AND OrganizationID = " & Value
             End Select
         End Set
     End Property
