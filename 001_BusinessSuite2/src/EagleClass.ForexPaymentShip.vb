@@ -222,7 +222,7 @@ Partial Public Class EagleClass
     ''' rate 7.8 give 0.01*5*7.8 = 0.39. With rate 0.1 the value 0.005 rounds to 0.00
     ''' (round-half-even), so the floor of 0.01 is returned. A rate of zero or less gives 0.
     ''' </summary>
-    Public Function 算兌換率調整值xx(ByVal mExchangeRate As Decimal, ByVal iCurrencyDecimal As Integer, _
+    Public Function 算兌換率調整值(ByVal mExchangeRate As Decimal, ByVal iCurrencyDecimal As Integer, _
                                       ByVal iAllowance As Integer) As Decimal
 
         If mExchangeRate > 0 Then

@@ -177,7 +177,7 @@ Partial Public Class EagleClass
     End Sub
 #End Region
 #Region "PurchaseOrder Insert & Update & Delete 購令項增加更新與刪除"
-    Public Sub 增採購訂單xx(ByVal iPurchaseInstID As Integer, ByVal iCostID As Integer, ByVal dPurchaseQuantity As Decimal,
+    Public Sub 增採購訂單(ByVal iPurchaseInstID As Integer, ByVal iCostID As Integer, ByVal dPurchaseQuantity As Decimal,
                             ByVal mPurchaseCost As Decimal, ByVal mPurchaseFee As Decimal, ByVal cPurchaseCharge As Decimal,
                             ByVal yPurchaseETA As Date, ByVal tPurchaseNote As String,
                             Optional ByVal ePopMessage As ePOP = ePOP.ALL)
