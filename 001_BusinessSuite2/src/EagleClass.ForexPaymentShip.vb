@@ -101,9 +101,9 @@ Partial Public Class EagleClass
         Dim SQLcomm As SqlCommand
         Dim SQLdr As SqlDataReader
 
-        Dim eSel As String = "SELECT ExchangeRate FROM Forex WHERE OldRate=0 AND " _
+        Dim sSelect As String = "SELECT ExchangeRate FROM Forex WHERE OldRate=0 AND " _
             & "CurrencyID=" & iCurrencyID.ToString
-        SQLcomm = New SqlCommand(eSel, SQLconn)
+        SQLcomm = New SqlCommand(sSelect, SQLconn)
         Try
             SQLconn.Open()
             SQLdr = SQLcomm.ExecuteReader()
@@ -133,11 +133,11 @@ Partial Public Class EagleClass
         Dim SQLcomm As SqlCommand
         Dim SQLdr As SqlDataReader
 
-        Dim eSel As String = "SELECT ExchangeRate FROM Forex WHERE " _
+        Dim sSelect As String = "SELECT ExchangeRate FROM Forex WHERE " _
             & "CurrencyID=" & iCurrencyID.ToString _
             & " AND RateWEFrom <='" & yRateAsAt.Date.ToString("yyy-MM-dd") _
             & "' AND RateWETill >='" & yRateAsAt.Date.ToString("yyy-MM-dd") & "' "
-        SQLcomm = New SqlCommand(eSel, SQLconn)
+        SQLcomm = New SqlCommand(sSelect, SQLconn)
         Try
             SQLconn.Open()
             SQLdr = SQLcomm.ExecuteReader()
@@ -167,10 +167,10 @@ Partial Public Class EagleClass
         Dim SQLcomm As SqlCommand
         Dim SQLdr As SqlDataReader
 
-        Dim eSel As String = "SELECT RateWEFrom FROM Forex WHERE RateID=" _
+        Dim sSelect As String = "SELECT RateWEFrom FROM Forex WHERE RateID=" _
             & "(SELECT max(RateID) FROM Forex WHERE OldRate=1 AND CurrencyID=" _
             & iCurrencyID.ToString & ")"
-        SQLcomm = New SqlCommand(eSel, SQLconn)
+        SQLcomm = New SqlCommand(sSelect, SQLconn)
         Try
             SQLconn.Open()
             SQLdr = SQLcomm.ExecuteReader()
@@ -241,10 +241,10 @@ Partial Public Class EagleClass
         Dim SQLcomm As SqlCommand
         Dim SQLdr As SqlDataReader
 
-        Dim eSel As String = "SELECT count(RateID) FROM Forex WHERE " _
+        Dim sSelect As String = "SELECT count(RateID) FROM Forex WHERE " _
             & "CurrencyID=" & iCurrencyID.ToString
 
-        SQLcomm = New SqlCommand(eSel, SQLconn)
+        SQLcomm = New SqlCommand(sSelect, SQLconn)
         Try
             SQLconn.Open()
             SQLdr = SQLcomm.ExecuteReader()
@@ -445,9 +445,9 @@ Partial Public Class EagleClass
         Dim SQLcomm As SqlCommand
         Dim SQLdr As SqlDataReader
 
-        Dim eSel As String = "SELECT PaymentMode, PaymentTerm, PaymentFee, PaymentCharge, PaymentNote FROM Payment WHERE PaymentID= " & iPaymentID.ToString
+        Dim sSelect As String = "SELECT PaymentMode, PaymentTerm, PaymentFee, PaymentCharge, PaymentNote FROM Payment WHERE PaymentID= " & iPaymentID.ToString
 
-        SQLcomm = New SqlCommand(eSel, SQLconn)
+        SQLcomm = New SqlCommand(sSelect, SQLconn)
         Try
             SQLconn.Open()
             SQLdr = SQLcomm.ExecuteReader()
