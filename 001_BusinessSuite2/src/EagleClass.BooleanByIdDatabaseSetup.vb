@@ -130,7 +130,6 @@ Partial Public Class EagleClass
         ' sTableName and sBooleanName are used only to build this message title.
         sSubPop = 譯句子("Get " & sTableName & "'s " & sBooleanName)
 
-        Dim boolToGet As Boolean
         ' An empty selEagle means the table and flag pair has no query. A message is shown and
         ' False is returned without connecting.
         If selEagle.Trim <> "" Then
@@ -146,8 +145,7 @@ Partial Public Class EagleClass
                     If drReader.IsDBNull(0) Then
                         Return False
                     Else
-                        boolToGet = drReader.GetBoolean(0)
-                        Return boolToGet
+                        Return drReader.GetBoolean(0)
                     End If
                 Else
                     Return False
@@ -253,13 +251,11 @@ Partial Public Class EagleClass
         Dim connErrLog As New SqlClient.SqlConnection(sEagleClassString)
         Dim comErrLog As New SqlClient.SqlCommand(sbSQLScript.ToString, connErrLog)
         Try
-            Dim bGetBoolean As Boolean
             Dim drGetBoolean As SqlClient.SqlDataReader
             connErrLog.Open()
             drGetBoolean = comErrLog.ExecuteReader
             If drGetBoolean.Read Then
-                bGetBoolean = drGetBoolean.GetBoolean(0)
-                Return bGetBoolean
+                Return drGetBoolean.GetBoolean(0)
             Else
                 Return False
             End If

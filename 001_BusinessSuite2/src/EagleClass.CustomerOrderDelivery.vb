@@ -16,7 +16,6 @@ Partial Public Class EagleClass
                         & " WHERE OrderInstID=" & iOrderInstID.ToString
         Dim cmd As SqlCommand = New SqlCommand(str, cn)
         Dim rd As SqlDataReader
-        Dim dGrandTotal As Decimal
 
         Try
             cn.Open()
@@ -27,8 +26,7 @@ Partial Public Class EagleClass
                 If rd.IsDBNull(0) Then
                     Return 0
                 Else
-                    dGrandTotal = rd.GetDecimal(0)
-                    Return dGrandTotal
+                    Return rd.GetDecimal(0)
                 End If
             End If
             Return 0

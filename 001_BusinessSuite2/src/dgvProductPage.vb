@@ -405,8 +405,7 @@ Public Class dgvProductPage
     ''' </summary>
     Public WriteOnly Property FindByORGANIZATION_ID() As Integer
         Set(ByVal value As Integer)
-            Dim iValue As Integer = value
-            Select Case iValue
+            Select Case value
                 Case Is >= 0
                     fsFindORGANIZATION_ID = " OrganizationID = " & value
                 Case -2 ' ลบ filter
@@ -473,8 +472,7 @@ Public Class dgvProductPage
     End Sub
 
     Private Sub Me_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
-        Dim row As DataGridViewRow = Me.CurrentRow
-        With row
+        With Me.CurrentRow
             Try
             Catch ex As Exception
                 MsgBox(ex.Message)
