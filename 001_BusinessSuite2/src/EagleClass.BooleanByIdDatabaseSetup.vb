@@ -248,12 +248,12 @@ Partial Public Class EagleClass
         sbSQLScript.Append("OR (SELECT count(PersonID) FROM UserLevel) >0 ")
         sbSQLScript.Append(" SELECT CAST(1 AS bit) ELSE SELECT CAST(0 AS bit) ")
 
-        Dim connErrLog As New SqlClient.SqlConnection(sEagleClassString)
-        Dim comErrLog As New SqlClient.SqlCommand(sbSQLScript.ToString, connErrLog)
+        Dim conEagle As New SqlClient.SqlConnection(sEagleClassString)
+        Dim comEagle As New SqlClient.SqlCommand(sbSQLScript.ToString, conEagle)
         Try
             Dim drGetBoolean As SqlClient.SqlDataReader
-            connErrLog.Open()
-            drGetBoolean = comErrLog.ExecuteReader
+            conEagle.Open()
+            drGetBoolean = comEagle.ExecuteReader
             If drGetBoolean.Read Then
                 Return drGetBoolean.GetBoolean(0)
             Else
@@ -264,7 +264,7 @@ Partial Public Class EagleClass
             加程式錯誤至文件檔("Verify Initial Setup done", excError.Message, False)
             Return False
         Finally
-            connErrLog.Close()
+            conEagle.Close()
         End Try
     End Function
 
@@ -372,7 +372,7 @@ Partial Public Class EagleClass
     Public Function 維散列表_報告物件設定(ByVal htReportObjectSetting As Hashtable _
                 , ByVal ORGANIZATION_ID As Integer, ByVal sReportFile As String, ByVal iDocumentID As Integer _
                 , ByVal iDotLeftOffset As Integer, ByVal iDotTopOffset As Integer, ByVal bBackPage As Boolean) As Hashtable
-        Dim conorg As New SqlClient.SqlConnection(fxGetEagleString)
+        Dim conPrintSetting As New SqlClient.SqlConnection(fxGetEagleString)
         Try
 
             ' A report file whose ReportID is 0 has no settings to read, so the table is returned
@@ -382,12 +382,12 @@ Partial Public Class EagleClass
             Dim sPrintSetting_SQL As String = "SELECT * FROM PrintSetting WHERE OrganizationID=" & CStr(ORGANIZATION_ID) _
                         & " AND ReportID=" & 取報告證(sReportFile) _
                         & " AND DocumentID=" & iDocumentID
-            Dim comorg As New SqlClient.SqlDataAdapter(sPrintSetting_SQL, conorg)
-            Dim dtsorg As New DataSet
-            comorg.Fill(dtsorg, "dtPrintSetting")
+            Dim adpPrintSetting As New SqlClient.SqlDataAdapter(sPrintSetting_SQL, conPrintSetting)
+            Dim dtsPrintSetting As New DataSet
+            adpPrintSetting.Fill(dtsPrintSetting, "dtPrintSetting")
             Dim drPrintSetting As DataRow
 
-            For Each drPrintSetting In dtsorg.Tables("dtPrintSetting").Rows
+            For Each drPrintSetting In dtsPrintSetting.Tables("dtPrintSetting").Rows
                 If Not htReportObjectSetting Is Nothing Then
                     ' Any entry the caller already has for this ReportObject is removed first, so
                     ' the Add calls below never meet a duplicate key and the database row replaces
@@ -462,7 +462,7 @@ Partial Public Class EagleClass
             ' Errors are only shown here; the table is still returned, possibly partly filled.
             MsgBox(excError.Message, MsgBoxStyle.OkOnly, 譯句子("Maintain Print Setting Object Setting"))
         Finally
-            conorg.Close()
+            conPrintSetting.Close()
         End Try
         Return htReportObjectSetting
     End Function
