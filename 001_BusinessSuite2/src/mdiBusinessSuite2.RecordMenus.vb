@@ -15,8 +15,8 @@ Partial Public Class mdiBusinessSuite2
         ' Switching is allowed only when this list is empty. Any name still listed counts as an
         ' open window and blocks the switch.
         If FORM_OPEN_ARRAYLIST.Count = 0 Then 'close all form
-            Dim FROMswitchOrganization As New frmSwitchOrganization
-            With FROMswitchOrganization
+            Dim frmSwitch As New frmSwitchOrganization
+            With frmSwitch
                 ' The switch dialog goes into the same list as the child windows. While its name
                 ' stays there, the zero-count check above treats it as an open window.
                 FORM_OPEN_ARRAYLIST.Add(.Name)
