@@ -404,26 +404,26 @@ Partial Public Class EagleClass
         Dim sqlConnection As SqlConnection
         Dim dscmdEagle As SqlDataAdapter
         Dim dsDataset As DataSet
-        Dim sEA_ID As String
+        Dim sWhereWebID As String
 
         ' Row selector for the export: 0 gives every row with WebID above 0, -2 only the row with
         ' WebID 0, -3 all rows including 0, and any other value that one WebID, so -1 asks for
         ' WebID = -1.
         Select Case iWebID
             Case 0 ' 全部資料
-                sEA_ID = "WebID >0"
+                sWhereWebID = "WebID >0"
             Case -2
-                sEA_ID = "WebID =0"
+                sWhereWebID = "WebID =0"
             Case -3
-                sEA_ID = "WebID >=0"
+                sWhereWebID = "WebID >=0"
             Case Else
-                sEA_ID = "WebID =" & iWebID.ToString
+                sWhereWebID = "WebID =" & iWebID.ToString
         End Select
 
         sqlConnection = New SqlConnection(fxGetEagleString)
         Dim selEagle As String = "SELECT * " + _
                    "FROM DirectoryContent " + _
-                   "WHERE " & sEA_ID
+                   "WHERE " & sWhereWebID
 
         dscmdEagle = New SqlDataAdapter(selEagle, sqlConnection)
         ' A new DataSet on every call; the class field of the same name is not touched.

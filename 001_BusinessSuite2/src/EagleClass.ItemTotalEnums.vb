@@ -230,23 +230,23 @@ Partial Public Class EagleClass
     End Function
 
     Public Sub 加程式錯誤至文件檔(ByVal sObjectName As String, ByVal tLogContain As String, Optional ByVal bPopMessage As Boolean = False)
-        Dim mSW As System.IO.StreamWriter
+        Dim swErrorLog As System.IO.StreamWriter
 
         ' There is one file per year, named from UTC+8 rather than local time, and "yyy" prints
         ' the full four-digit year. _APPLICATION_DATA_DIRECTORY must end with a separator, and the
         ' Error folder must exist. AppendText is outside the Try, so a failure to open the file
         ' reaches the caller whatever bPopMessage is.
-        mSW = System.IO.File.AppendText(_APPLICATION_DATA_DIRECTORY & "Error\ErrorLog" & DateTime.UtcNow.AddHours(8).ToString("yyy") & ".txt")
+        swErrorLog = System.IO.File.AppendText(_APPLICATION_DATA_DIRECTORY & "Error\ErrorLog" & DateTime.UtcNow.AddHours(8).ToString("yyy") & ".txt")
         Try
             ' Each entry is one line: "yyyy-MM-dd HH:mm|object|text".
-            mSW.Write(DateTime.UtcNow.AddHours(8).ToString("yyy-MM-dd HH:mm") & "|" & sObjectName & "|" & tLogContain & vbCrLf)
-            mSW.Close()
+            swErrorLog.Write(DateTime.UtcNow.AddHours(8).ToString("yyy-MM-dd HH:mm") & "|" & sObjectName & "|" & tLogContain & vbCrLf)
+            swErrorLog.Close()
         Catch ex As Exception
             If bPopMessage Then
                 MsgBox(ex.Message & vbCrLf & "Fail to save Error Log file")
             End If
         Finally
-            mSW.Dispose()
+            swErrorLog.Dispose()
         End Try
     End Sub
 
