@@ -322,7 +322,7 @@ Partial Public Class EagleClass
           If sqlReader.IsDBNull(0) Then
             Return -1
           Else
-            Return CInt(sqlReader.GetInt32(0))
+            Return sqlReader.GetInt32(0)
           End If
         Else  '" 執行時出錯! 沒有所需的資料!"
           Return -1
@@ -401,7 +401,7 @@ Partial Public Class EagleClass
           If sqlReader.IsDBNull(0) Then
             Return -1
           Else
-            Return CInt(sqlReader.GetInt32(0))
+            Return sqlReader.GetInt32(0)
           End If
         Else  '" 執行時出錯! 沒有所需的資料!"
           Return -1

@@ -268,7 +268,7 @@ Partial Public Class EagleClass
                     dMOQ = 1
                     Return dMOQ
                 End If
-                dMOQ = CDec(drSource.GetDecimal(0))
+                dMOQ = drSource.GetDecimal(0)
             Else
                 dMOQ = 1
             End If
@@ -310,7 +310,7 @@ Partial Public Class EagleClass
                     dAveragePrice = 0
                     Return dAveragePrice
                 End If
-                dAveragePrice = CDec(drSource.GetDecimal(0))
+                dAveragePrice = drSource.GetDecimal(0)
             Else
                 dAveragePrice = 0
             End If
