@@ -165,7 +165,7 @@ Partial Public Class EagleClass
             "WHERE TransactCredit=0 AND PurchaseInstID=" & iPurchaseInstID.ToString & " AND FromAccID=" & iAccountID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
@@ -174,12 +174,12 @@ Partial Public Class EagleClass
                 ' convert SystemDebit at their own FromTransactDate. Example: a row of 100 in the
                 ' instruction currency plus a foreign row adds 100 plus the converted SystemDebit.
                 If iInstCurrencyID = CInt(drEagle!FromCurID) Then
-                    décRet += CDec(drEagle!TransactDebit)
+                    decRet += CDec(drEagle!TransactDebit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             ' Any failure, including a NULL that CInt, CDec or CDate cannot convert, returns 0 for
             ' the whole total. Callers cannot tell this from "no rows".
@@ -200,18 +200,18 @@ Partial Public Class EagleClass
             "WHERE PurchaseInstID=" & iPurchaseInstID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
             For Each drEagle As DataRow In dscEagle.Tables("dtInstalment_Transact").Rows
                 If iInstCurrencyID = CInt(drEagle!FromCurID) Then
-                    décRet += CDec(drEagle!TransactCredit)
+                    decRet += CDec(drEagle!TransactCredit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             加程式錯誤至文件檔("算採購訂單指示_指示貨幣_已使用攤付", ex.Message, False)
             Return 0
@@ -229,18 +229,18 @@ Partial Public Class EagleClass
             "WHERE PurchaseInstID=" & iPurchaseInstID.ToString & " AND FromAccID=" & iAccountID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
             For Each drEagle As DataRow In dscEagle.Tables("dtInstalment_Transact").Rows
                 If iInstCurrencyID = CInt(drEagle!FromCurID) Then
-                    décRet += CDec(drEagle!TransactCredit)
+                    decRet += CDec(drEagle!TransactCredit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!FromCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!FromTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             Return 0
         Finally
@@ -258,18 +258,18 @@ Partial Public Class EagleClass
             "WHERE TransactCredit =0 AND BillInstID=" & iBillInstID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtPurchaseOrder_Instalment")
             For Each drEagle As DataRow In dscEagle.Tables("dtPurchaseOrder_Instalment").Rows
                 If iInstCurrencyID = CInt(drEagle!CurrencyID) Then
-                    décRet += CDec(drEagle!TransactDebit)
+                    decRet += CDec(drEagle!TransactDebit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!CurrencyID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!TransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!CurrencyID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!TransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             加程式錯誤至文件檔("算供應商帳單指示_指示貨幣_總攤付", ex.Message, False)
             Return 0
@@ -288,18 +288,18 @@ Partial Public Class EagleClass
             "WHERE TransactDebit=0 AND OrderInstID=" & iOrderInstID.ToString & " AND ToAccID=" & iAccountID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
             For Each drEagle As DataRow In dscEagle.Tables("dtInstalment_Transact").Rows
                 If iInstCurrencyID = CInt(drEagle!ToCurID) Then
-                    décRet += CDec(drEagle!TransactCredit)
+                    decRet += CDec(drEagle!TransactCredit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             Return 0
         Finally
@@ -316,18 +316,18 @@ Partial Public Class EagleClass
             "WHERE OrderInstID=" & iOrderInstID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
             For Each drEagle As DataRow In dscEagle.Tables("dtInstalment_Transact").Rows
                 If iInstCurrencyID = CInt(drEagle!ToCurID) Then
-                    décRet += CDec(drEagle!TransactDebit)
+                    decRet += CDec(drEagle!TransactDebit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             Return 0
         Finally
@@ -344,18 +344,18 @@ Partial Public Class EagleClass
             "WHERE OrderInstID=" & iOrderInstID.ToString & " AND ToAccID=" & iAccountID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtInstalment_Transact")
             For Each drEagle As DataRow In dscEagle.Tables("dtInstalment_Transact").Rows
                 If iInstCurrencyID = CInt(drEagle!ToCurID) Then
-                    décRet += CDec(drEagle!TransactDebit)
+                    decRet += CDec(drEagle!TransactDebit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!ToCurID), CDec(drEagle!SystemDebit), iInstCurrencyID, CDate(drEagle!ToTransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             Return 0
         Finally
@@ -373,18 +373,18 @@ Partial Public Class EagleClass
             "WHERE TransactDebit =0 AND InvoiceInstID=" & iInvoiceInstID.ToString
         Dim dacEagle As New SqlDataAdapter(strSQL, conEagle)
         Dim dscEagle As New DataSet
-        Dim décRet As Decimal = 0
+        Dim decRet As Decimal = 0
 
         Try
             dacEagle.Fill(dscEagle, "dtCustomerOrder_Instalment")
             For Each drEagle As DataRow In dscEagle.Tables("dtCustomerOrder_Instalment").Rows
                 If iInstCurrencyID = CInt(drEagle!CurrencyID) Then
-                    décRet += CDec(drEagle!TransactCredit)
+                    decRet += CDec(drEagle!TransactCredit)
                 Else
-                    décRet += 算日期之貨幣兌換(CInt(drEagle!CurrencyID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!TransactDate))
+                    decRet += 算日期之貨幣兌換(CInt(drEagle!CurrencyID), CDec(drEagle!SystemCredit), iInstCurrencyID, CDate(drEagle!TransactDate))
                 End If
             Next
-            Return décRet
+            Return decRet
         Catch ex As Exception
             加程式錯誤至文件檔("算客戶發票指示_指示貨幣_總攤付", ex.Message, False)
             Return 0
