@@ -133,11 +133,11 @@ Partial Public Class EagleClass
         ' An empty selEagle means the table and flag pair has no query. A message is shown and
         ' False is returned without connecting.
         If selEagle.Trim <> "" Then
-            Dim coneEagle As New SqlConnection(fxGetEagleString)
-            Dim comEagle As New SqlCommand(selEagle, coneEagle)
+            Dim conEagle As New SqlConnection(fxGetEagleString)
+            Dim comEagle As New SqlCommand(selEagle, conEagle)
             Try
                 Dim drReader As SqlDataReader
-                coneEagle.Open()
+                conEagle.Open()
                 drReader = comEagle.ExecuteReader
                 ' A missing row and a NULL column both give False, so the caller cannot tell them
                 ' apart from a flag that is off.
@@ -155,7 +155,7 @@ Partial Public Class EagleClass
                 加程式錯誤至文件檔(sSubPop, excError.Message, False)
                 Return False
             Finally
-                coneEagle.Close()
+                conEagle.Close()
             End Try
         Else
             MsgBox("Table Not available", vbOKOnly, sSubPop)
@@ -184,17 +184,17 @@ Partial Public Class EagleClass
         sSubPop = 譯句子("Remove all " & sTableName & "'s data")
 
         If selEagle.Trim <> "" Then
-            Dim coneEagle As New SqlConnection(fxGetEagleString)
-            Dim comEagle As New SqlCommand(selEagle, coneEagle)
+            Dim conEagle As New SqlConnection(fxGetEagleString)
+            Dim comEagle As New SqlCommand(selEagle, conEagle)
             Try
-                coneEagle.Open()
+                conEagle.Open()
                 comEagle.ExecuteNonQuery()
                 pbSuccess = True
             Catch excError As Exception
                 MsgBox(excError.Message, vbOKOnly, sSubPop)
                 加程式錯誤至文件檔(sSubPop, excError.Message, False)
             Finally
-                coneEagle.Close()
+                conEagle.Close()
             End Try
         Else
             MsgBox("Table Not available", vbOKOnly, sSubPop)
@@ -211,16 +211,16 @@ Partial Public Class EagleClass
         pbSuccess = False
 
         selEagle = "DELETE FROM " & sTableName
-        Dim coneEagle As New SqlConnection(fxGetEagleString)
-        Dim comEagle As New SqlCommand(selEagle, coneEagle)
+        Dim conEagle As New SqlConnection(fxGetEagleString)
+        Dim comEagle As New SqlCommand(selEagle, conEagle)
         Try
-            coneEagle.Open()
+            conEagle.Open()
             comEagle.ExecuteNonQuery()
             pbSuccess = True
         Catch excError As Exception
             Throw excError
         Finally
-            coneEagle.Close()
+            conEagle.Close()
         End Try
 
     End Sub
@@ -279,10 +279,10 @@ Partial Public Class EagleClass
         If sSQLScript Is Nothing Or sSQLScript = "" Then
             Throw New NullReferenceException("SQL Script not supplied.")
         Else
-            Dim coneEagle As New SqlConnection(fxGetEagleString)
-            Dim comEagle As New SqlCommand(sSQLScript, coneEagle)
+            Dim conEagle As New SqlConnection(fxGetEagleString)
+            Dim comEagle As New SqlCommand(sSQLScript, conEagle)
             Try
-                coneEagle.Open()
+                conEagle.Open()
                 comEagle.ExecuteNonQuery()
                 pbSuccess = True
             Catch excError As Exception
@@ -297,7 +297,7 @@ Partial Public Class EagleClass
                     Throw excError
                 End If
             Finally
-                coneEagle.Close()
+                conEagle.Close()
             End Try
         End If
     End Sub

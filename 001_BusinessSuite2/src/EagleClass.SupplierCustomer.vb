@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Text
 
 Imports Microsoft.Win32
-Imports NebulaCLassLibrary.NebulaGeneralClass
+Imports NebulaClassLibrary.NebulaGeneralClass
 Imports NebulaClassLibrary.NebulaClass
 
 

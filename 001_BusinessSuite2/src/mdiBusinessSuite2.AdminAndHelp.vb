@@ -9,7 +9,7 @@ Partial Public Class mdiBusinessSuite2
     'Variable for single module
     'Variable for Message Box
 
-    Private Sub mitReprintDescrepancyReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitReprintDiscrepancyReturn.Click
+    Private Sub mitReprintDiscrepancyReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitReprintDiscrepancyReturn.Click
         With New frmReprintDiscrepancyReturn
             ' One instance per form type, keyed by form Name. While the name stays in the list,
             ' this item only reports that the form is already open.
