@@ -350,9 +350,7 @@ Partial Public Class FieldComboBox
 #Region " Public Sub "
 
     Dim dvEagle As New DataView
-    Private dsTempDataSet As New DataSet
     Private rwRow As DataRow
-    Private rwTempRow As DataRow
     Private iIndex As Integer
     Private iColumnCount As Integer
 
@@ -403,7 +401,6 @@ Partial Public Class FieldComboBox
             End If
 
             Dim cnnEagleControl As New SqlConnection(sEagleControlString)
-            Dim cmdEagleControl As New SqlCommand
 
             Try
 

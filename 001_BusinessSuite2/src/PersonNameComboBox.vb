@@ -90,7 +90,6 @@ Partial Public Class PersonNameComboBox
             EagleControlString = "SELECT DISTINCT FullName, FullNameIdentity, SaluteSurname, SaluteFullName, SurnameSalute, FullNameSalute, GivenName, GivenNameSurname, SurnameGivenName, GivenNameFullName " & _
             "FROM vPerson_Incharge_Employee WHERE " & fsFindPersonID & fsFindMasterORGANIZATION_ID
 
-            Dim EagleControlDataAdapter As New SqlDataAdapter(EagleControlString, EagleControlConn)
             Dim EagleControlCommand As New SqlCommand(EagleControlString, EagleControlConn)
             Dim EagleControlReader As SqlDataReader
 

@@ -558,7 +558,6 @@ Public Class dgvProductPage
     End Sub
 
     Private Sub txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim key As Char = e.KeyChar
         Dim col As DataGridViewColumn = Me.Columns(CurrentCell.ColumnIndex)
 
         col = Nothing
@@ -578,7 +577,6 @@ Public Class dgvProductPage
 
         If Me.IsCurrentCellDirty Then
             With clsNebula
-                Dim str As String = Me.Columns(e.ColumnIndex).Name
             End With
         End If
 
