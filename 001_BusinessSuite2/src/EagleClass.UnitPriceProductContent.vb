@@ -18,7 +18,6 @@ Partial Public Class EagleClass
         pbSuccess = False
 
         Dim conSource As New SqlConnection(fxGetEagleString)
-        Dim comSource As New SqlCommand
 
         Dim selEagle As String = "SELECT " _
                  & " ProductID, ItemID, OrganizationID, CurrencyID, Price, ProductFee, ProductCharge, DeliveryIn, " _
