@@ -191,20 +191,20 @@ Partial Public Class EagleClass
 
         '不存在, add
         piMaterialID = 取下證(eTable.MATERIAL, 0, eGetInteger.LEAD_ID)
-        Dim sbTMP As New StringBuilder
+        Dim sbSQL As New StringBuilder
         Dim cmd As SqlCommand
 
-        sbTMP.Append("INSERT INTO Material (MaterialID, ItemID, OrganizationID, LeadTime, MaterialNote, DisconMaterial) VALUES ")
+        sbSQL.Append("INSERT INTO Material (MaterialID, ItemID, OrganizationID, LeadTime, MaterialNote, DisconMaterial) VALUES ")
         ' Numbers are written as quoted literals, so SQL Server converts them to the column types.
-        sbTMP.Append("('" & piMaterialID.ToString & "', ")
-        sbTMP.Append("'" & iItemID.ToString & "', ")
-        sbTMP.Append("'" & ORGANIZATION_ID.ToString & "', ")
-        sbTMP.Append("'" & iLeadTime.ToString & "', ")
-        sbTMP.Append("@MaterialNote, ")
-        sbTMP.Append("'" & fxBoolToBit(bDisconMaterial) & "')")
+        sbSQL.Append("('" & piMaterialID.ToString & "', ")
+        sbSQL.Append("'" & iItemID.ToString & "', ")
+        sbSQL.Append("'" & ORGANIZATION_ID.ToString & "', ")
+        sbSQL.Append("'" & iLeadTime.ToString & "', ")
+        sbSQL.Append("@MaterialNote, ")
+        sbSQL.Append("'" & fxBoolToBit(bDisconMaterial) & "')")
 
         Dim sqlconnection1 As New SqlConnection(fxGetEagleString)
-        cmd = New SqlCommand(sbTMP.ToString, sqlconnection1)
+        cmd = New SqlCommand(sbSQL.ToString, sqlconnection1)
         ' The note is the only value sent as a parameter; it is trimmed first. tMaterialNote must
         ' not be Nothing, because Trim runs before the Try block.
         cmd.Parameters.AddWithValue("@MaterialNote", tMaterialNote.Trim)
@@ -253,19 +253,19 @@ Partial Public Class EagleClass
         End If
 
         '修改
-        Dim sbTMP As New StringBuilder
+        Dim sbSQL As New StringBuilder
         Dim cmd As SqlCommand
 
-        sbTMP.Append("UPDATE Material" & " SET ")
-        sbTMP.Append("ItemID='" & iItemID.ToString & "', ")
-        sbTMP.Append("OrganizationID='" & ORGANIZATION_ID.ToString & "', ")
-        sbTMP.Append("LeadTime='" & iLeadTime.ToString & "', ")
-        sbTMP.Append("MaterialNote= @MaterialNote, ")
-        sbTMP.Append("DisconMaterial='" & fxBoolToBit(bDisconMaterial) & "' ")
-        sbTMP.Append("WHERE MaterialID=" & iMaterialID.ToString)
+        sbSQL.Append("UPDATE Material" & " SET ")
+        sbSQL.Append("ItemID='" & iItemID.ToString & "', ")
+        sbSQL.Append("OrganizationID='" & ORGANIZATION_ID.ToString & "', ")
+        sbSQL.Append("LeadTime='" & iLeadTime.ToString & "', ")
+        sbSQL.Append("MaterialNote= @MaterialNote, ")
+        sbSQL.Append("DisconMaterial='" & fxBoolToBit(bDisconMaterial) & "' ")
+        sbSQL.Append("WHERE MaterialID=" & iMaterialID.ToString)
 
         Dim sqlconnection1 As New SqlConnection(fxGetEagleString)
-        cmd = New SqlCommand(sbTMP.ToString, sqlconnection1)
+        cmd = New SqlCommand(sbSQL.ToString, sqlconnection1)
         cmd.Parameters.AddWithValue("@MaterialNote", tMaterialNote.Trim)
         Try
             sqlconnection1.Open()
@@ -447,19 +447,19 @@ Partial Public Class EagleClass
 
         '不存在, add
         piProductID = 取下證(eTable.PRODUCT, 0, eGetInteger.LEAD_ID)
-        Dim sbTMP As New StringBuilder
+        Dim sbSQL As New StringBuilder
         Dim cmd As SqlCommand
 
-        sbTMP.Append("INSERT INTO Product (ProductID, ItemID, OrganizationID, ProduceTime, ProductNote, DisconProduct) VALUES ")
-        sbTMP.Append("('" & piProductID.ToString & "', ")
-        sbTMP.Append("'" & iItemID.ToString & "', ")
-        sbTMP.Append("'" & ORGANIZATION_ID.ToString & "', ")
-        sbTMP.Append("'" & iProduceTime.ToString & "', ")
-        sbTMP.Append("@ProductNote, ")
-        sbTMP.Append("'" & fxBoolToBit(bDisconProduct) & "')")
+        sbSQL.Append("INSERT INTO Product (ProductID, ItemID, OrganizationID, ProduceTime, ProductNote, DisconProduct) VALUES ")
+        sbSQL.Append("('" & piProductID.ToString & "', ")
+        sbSQL.Append("'" & iItemID.ToString & "', ")
+        sbSQL.Append("'" & ORGANIZATION_ID.ToString & "', ")
+        sbSQL.Append("'" & iProduceTime.ToString & "', ")
+        sbSQL.Append("@ProductNote, ")
+        sbSQL.Append("'" & fxBoolToBit(bDisconProduct) & "')")
 
         Dim sqlconnection1 As New SqlConnection(fxGetEagleString)
-        cmd = New SqlCommand(sbTMP.ToString, sqlconnection1)
+        cmd = New SqlCommand(sbSQL.ToString, sqlconnection1)
         ' tProductNote must not be Nothing, because Trim runs outside the Try block.
         cmd.Parameters.AddWithValue("@ProductNote", tProductNote.Trim)
         Try
@@ -507,19 +507,19 @@ Partial Public Class EagleClass
         End If
 
         '修改
-        Dim sbTMP As New StringBuilder
+        Dim sbSQL As New StringBuilder
         Dim cmd As SqlCommand
 
-        sbTMP.Append("UPDATE Product" & " SET ")
-        sbTMP.Append("ItemID='" & iItemID.ToString & "', ")
-        sbTMP.Append("OrganizationID='" & ORGANIZATION_ID.ToString & "', ")
-        sbTMP.Append("ProduceTime='" & iProduceTime.ToString & "', ")
-        sbTMP.Append("ProductNote= @ProductNote, ")
-        sbTMP.Append("DisconProduct='" & fxBoolToBit(bDisconProduct) & "' ")
-        sbTMP.Append("WHERE ProductID=" & iProductID.ToString)
+        sbSQL.Append("UPDATE Product" & " SET ")
+        sbSQL.Append("ItemID='" & iItemID.ToString & "', ")
+        sbSQL.Append("OrganizationID='" & ORGANIZATION_ID.ToString & "', ")
+        sbSQL.Append("ProduceTime='" & iProduceTime.ToString & "', ")
+        sbSQL.Append("ProductNote= @ProductNote, ")
+        sbSQL.Append("DisconProduct='" & fxBoolToBit(bDisconProduct) & "' ")
+        sbSQL.Append("WHERE ProductID=" & iProductID.ToString)
 
         Dim sqlconnection1 As New SqlConnection(fxGetEagleString)
-        cmd = New SqlCommand(sbTMP.ToString, sqlconnection1)
+        cmd = New SqlCommand(sbSQL.ToString, sqlconnection1)
         cmd.Parameters.AddWithValue("@ProductNote", tProductNote.Trim)
         Try
             sqlconnection1.Open()

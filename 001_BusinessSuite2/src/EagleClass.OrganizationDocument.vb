@@ -23,9 +23,9 @@ Partial Public Class EagleClass
         Dim sqlConnect As SqlConnection = New SqlConnection(fxGetEagleString)
         Dim sqlReader As SqlDataReader
         Dim sqlCmd As SqlCommand
-        Dim sTmp As String
-        sTmp = "SELECT ShipMethod, ShipFee, ShipCharge, ShipNote FROM Ship WHERE ShipID= " & iShipID.ToString
-        sqlCmd = New SqlCommand(sTmp, sqlConnect)
+        Dim sSQL As String
+        sSQL = "SELECT ShipMethod, ShipFee, ShipCharge, ShipNote FROM Ship WHERE ShipID= " & iShipID.ToString
+        sqlCmd = New SqlCommand(sSQL, sqlConnect)
         Try
             sqlConnect.Open()
             sqlReader = sqlCmd.ExecuteReader
@@ -67,28 +67,28 @@ Partial Public Class EagleClass
                 piOrganizationID = 取下證(EagleClass.eTable.ORGANIZATION, 0, EagleClass.eGetInteger.LEAD_ID)
                 Dim sqlConnect As SqlConnection
                 Dim sqlCmd As SqlCommand
-                Dim sTmp As StringBuilder = New StringBuilder
-                sTmp.Append("INSERT INTO Organization (OrganizationID, CompanyID, CurrencyID, OrganizationNote, LocationContact, Logo, ArtisticName, Accreditor, " +
+                Dim sbSQL As StringBuilder = New StringBuilder
+                sbSQL.Append("INSERT INTO Organization (OrganizationID, CompanyID, CurrencyID, OrganizationNote, LocationContact, Logo, ArtisticName, Accreditor, " +
                                                       "CertificationBody, TradeMark, LogoWidth, LogoHeight, ArtisticNameWidth, ArtisticNameHeight, " +
                                                       "AccreditorWidth, AccreditorHeight, CertificationBodyWidth, CertificationBodyHeight, TradeMarkWidth, TradeMarkHeight) VALUES ")
-                sTmp.Append("('" & piOrganizationID.ToString & "', ")
-                sTmp.Append("'" & iCompanyID.ToString & "', ")
-                sTmp.Append("'" & iCurrencyID.ToString & "', ")
-                sTmp.Append("@OrganizationNote, ")
-                sTmp.Append("@LocationContact, ")
-                sTmp.Append("@Logo, @ArtisticName, @Accreditor, @CertificationBody, @TradeMark, ")
-                sTmp.Append("'" & iLogoWidth.ToString & "', ")
-                sTmp.Append("'" & iLogoHeight.ToString & "', ")
-                sTmp.Append("'" & iArtisticNameWidth.ToString & "', ")
-                sTmp.Append("'" & iArtisticNameHeight.ToString & "', ")
-                sTmp.Append("'" & iAccreditorWidth.ToString & "', ")
-                sTmp.Append("'" & iAccreditorHeight.ToString & "', ")
-                sTmp.Append("'" & iCertificationBodyWidth.ToString & "', ")
-                sTmp.Append("'" & iCertificationBodyHeight.ToString & "', ")
-                sTmp.Append("'" & iTradeMarkWidth.ToString & "', ")
-                sTmp.Append("'" & iTradeMarkHeight.ToString & "')")
+                sbSQL.Append("('" & piOrganizationID.ToString & "', ")
+                sbSQL.Append("'" & iCompanyID.ToString & "', ")
+                sbSQL.Append("'" & iCurrencyID.ToString & "', ")
+                sbSQL.Append("@OrganizationNote, ")
+                sbSQL.Append("@LocationContact, ")
+                sbSQL.Append("@Logo, @ArtisticName, @Accreditor, @CertificationBody, @TradeMark, ")
+                sbSQL.Append("'" & iLogoWidth.ToString & "', ")
+                sbSQL.Append("'" & iLogoHeight.ToString & "', ")
+                sbSQL.Append("'" & iArtisticNameWidth.ToString & "', ")
+                sbSQL.Append("'" & iArtisticNameHeight.ToString & "', ")
+                sbSQL.Append("'" & iAccreditorWidth.ToString & "', ")
+                sbSQL.Append("'" & iAccreditorHeight.ToString & "', ")
+                sbSQL.Append("'" & iCertificationBodyWidth.ToString & "', ")
+                sbSQL.Append("'" & iCertificationBodyHeight.ToString & "', ")
+                sbSQL.Append("'" & iTradeMarkWidth.ToString & "', ")
+                sbSQL.Append("'" & iTradeMarkHeight.ToString & "')")
                 sqlConnect = New SqlConnection(fxGetEagleString())
-                sqlCmd = New SqlCommand(sTmp.ToString, sqlConnect)
+                sqlCmd = New SqlCommand(sbSQL.ToString, sqlConnect)
                 Try
                     With sqlCmd.Parameters
                         .Clear()
@@ -155,32 +155,32 @@ Partial Public Class EagleClass
                 If 查存在(EagleClass.eTable.ORGANIZATION, ORGANIZATION_ID, "", "", iCompanyID, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID) = False Then
                     Dim sqlConnect As SqlConnection
                     Dim sqlCmd As SqlCommand
-                    Dim sTmp As StringBuilder = New StringBuilder
-                    sTmp.Append("UPDATE Organization SET ")
-                    sTmp.Append("CompanyID='" & iCompanyID.ToString & "', ")
-                    sTmp.Append("CurrencyID='" & iCurrencyID.ToString & "', ")
-                    sTmp.Append("OrganizationNote=@OrganizationNote, ")
-                    sTmp.Append("LocationContact=@LocationContact, ")
+                    Dim sbSQL As StringBuilder = New StringBuilder
+                    sbSQL.Append("UPDATE Organization SET ")
+                    sbSQL.Append("CompanyID='" & iCompanyID.ToString & "', ")
+                    sbSQL.Append("CurrencyID='" & iCurrencyID.ToString & "', ")
+                    sbSQL.Append("OrganizationNote=@OrganizationNote, ")
+                    sbSQL.Append("LocationContact=@LocationContact, ")
                     ' 增組織 does not write DisconOrganization, so this update is the only place in
                     ' this class that sets it.
-                    sTmp.Append("DisconOrganization='" & fxBoolToBit(bDisconOrganization) & "', ")
+                    sbSQL.Append("DisconOrganization='" & fxBoolToBit(bDisconOrganization) & "', ")
                     ' All five images are overwritten on every call. To keep an image unchanged,
                     ' the caller must pass its current bytes, such as the pg fields filled by
                     ' 讀組織標誌尺寸, together with its width and height.
-                    sTmp.Append("Logo=@Logo, ArtisticName=@ArtisticName, Accreditor=@Accreditor, CertificationBody=@CertificationBody, TradeMark=@TradeMark, ")
-                    sTmp.Append("LogoWidth='" & iLogoWidth.ToString & "', ")
-                    sTmp.Append("LogoHeight='" & iLogoHeight.ToString & "', ")
-                    sTmp.Append("ArtisticNameWidth='" & iArtisticNameWidth.ToString & "', ")
-                    sTmp.Append("ArtisticNameHeight='" & iArtisticNameHeight.ToString & "', ")
-                    sTmp.Append("AccreditorWidth='" & iAccreditorWidth.ToString & "', ")
-                    sTmp.Append("AccreditorHeight='" & iAccreditorHeight.ToString & "', ")
-                    sTmp.Append("CertificationBodyWidth='" & iCertificationBodyWidth.ToString & "', ")
-                    sTmp.Append("CertificationBodyHeight='" & iCertificationBodyHeight.ToString & "', ")
-                    sTmp.Append("TradeMarkWidth='" & iTradeMarkWidth.ToString & "', ")
-                    sTmp.Append("TradeMarkHeight='" & iTradeMarkHeight.ToString & "' ")
-                    sTmp.Append("WHERE OrganizationID=" & ORGANIZATION_ID.ToString)
+                    sbSQL.Append("Logo=@Logo, ArtisticName=@ArtisticName, Accreditor=@Accreditor, CertificationBody=@CertificationBody, TradeMark=@TradeMark, ")
+                    sbSQL.Append("LogoWidth='" & iLogoWidth.ToString & "', ")
+                    sbSQL.Append("LogoHeight='" & iLogoHeight.ToString & "', ")
+                    sbSQL.Append("ArtisticNameWidth='" & iArtisticNameWidth.ToString & "', ")
+                    sbSQL.Append("ArtisticNameHeight='" & iArtisticNameHeight.ToString & "', ")
+                    sbSQL.Append("AccreditorWidth='" & iAccreditorWidth.ToString & "', ")
+                    sbSQL.Append("AccreditorHeight='" & iAccreditorHeight.ToString & "', ")
+                    sbSQL.Append("CertificationBodyWidth='" & iCertificationBodyWidth.ToString & "', ")
+                    sbSQL.Append("CertificationBodyHeight='" & iCertificationBodyHeight.ToString & "', ")
+                    sbSQL.Append("TradeMarkWidth='" & iTradeMarkWidth.ToString & "', ")
+                    sbSQL.Append("TradeMarkHeight='" & iTradeMarkHeight.ToString & "' ")
+                    sbSQL.Append("WHERE OrganizationID=" & ORGANIZATION_ID.ToString)
                     sqlConnect = New SqlConnection(fxGetEagleString())
-                    sqlCmd = New SqlCommand(sTmp.ToString, sqlConnect)
+                    sqlCmd = New SqlCommand(sbSQL.ToString, sqlConnect)
                     Try
                         With sqlCmd.Parameters
                             .Clear()
@@ -284,11 +284,11 @@ Partial Public Class EagleClass
         Dim sqlConnect As SqlConnection = New SqlConnection(fxGetEagleString)
         Dim sqlReader As SqlDataReader
         Dim sqlCmd As SqlCommand
-        Dim sTmp As String
-        sTmp = "SELECT FieldID, CurrencyID, CompanyID, CommunicationID, CompanyCode, CompanyName, CompanyBranch, RegistrationNo, OrganizationNote, LocationContact, MailAddress, DisconOrganization " +
+        Dim sSQL As String
+        sSQL = "SELECT FieldID, CurrencyID, CompanyID, CommunicationID, CompanyCode, CompanyName, CompanyBranch, RegistrationNo, OrganizationNote, LocationContact, MailAddress, DisconOrganization " +
                "FROM vOrganization_Communication " +
                "WHERE OrganizationID= " & ORGANIZATION_ID.ToString
-        sqlCmd = New SqlCommand(sTmp, sqlConnect)
+        sqlCmd = New SqlCommand(sSQL, sqlConnect)
 
         Try
             sqlConnect.Open()
@@ -344,13 +344,13 @@ Partial Public Class EagleClass
         Dim sqlConnect As SqlConnection = New SqlConnection(fxGetEagleString)
         Dim sqlReader As SqlDataReader
         Dim sqlCmd As SqlCommand
-        Dim sTmp As String
-        sTmp = "SELECT LogoWidth, LogoHeight, ArtisticNameWidth, ArtisticNameHeight, AccreditorWidth, AccreditorHeight, " +
+        Dim sSQL As String
+        sSQL = "SELECT LogoWidth, LogoHeight, ArtisticNameWidth, ArtisticNameHeight, AccreditorWidth, AccreditorHeight, " +
                "CertificationBodyWidth, CertificationBodyHeight, TradeMarkWidth, TradeMarkHeight, " +
                "Logo, ArtisticName, Accreditor, CertificationBody, TradeMark " +
                "FROM Organization " +
                "WHERE OrganizationID=" & ORGANIZATION_ID.ToString
-        sqlCmd = New SqlCommand(sTmp, sqlConnect)
+        sqlCmd = New SqlCommand(sSQL, sqlConnect)
 
         Try
             sqlConnect.Open()
@@ -399,14 +399,14 @@ Partial Public Class EagleClass
                 piDocumentID = 取下證(EagleClass.eTable.DOCUMENT, 0, EagleClass.eGetInteger.LEAD_ID)
                 Dim sqlConnect As SqlConnection
                 Dim sqlCmd As SqlCommand
-                Dim sTmp As StringBuilder = New StringBuilder
-                sTmp.Append("INSERT INTO Document (DocumentID, ReportID, DocumentName, DocumentImageFront, DocumentImageBack, DisconDocument) VALUES ")
-                sTmp.Append("('" & piDocumentID.ToString & "', ")
-                sTmp.Append("'" & iReportID.ToString & "', ")
-                sTmp.Append("@DocumentName, ")
-                sTmp.Append("@DocumentImageFront, @DocumentImageBack, '0')")
+                Dim sbSQL As StringBuilder = New StringBuilder
+                sbSQL.Append("INSERT INTO Document (DocumentID, ReportID, DocumentName, DocumentImageFront, DocumentImageBack, DisconDocument) VALUES ")
+                sbSQL.Append("('" & piDocumentID.ToString & "', ")
+                sbSQL.Append("'" & iReportID.ToString & "', ")
+                sbSQL.Append("@DocumentName, ")
+                sbSQL.Append("@DocumentImageFront, @DocumentImageBack, '0')")
                 sqlConnect = New SqlConnection(fxGetEagleString())
-                sqlCmd = New SqlCommand(sTmp.ToString, sqlConnect)
+                sqlCmd = New SqlCommand(sbSQL.ToString, sqlConnect)
                 Try
                     With sqlCmd.Parameters
                         .Clear()
@@ -457,17 +457,17 @@ Partial Public Class EagleClass
                 If 查存在(EagleClass.eTable.DOCUMENT, iDocumentID, sDocumentName, "", 0, 0, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID) = False Then
                     Dim sqlConnect As SqlConnection
                     Dim sqlCmd As SqlCommand
-                    Dim sTmp As StringBuilder = New StringBuilder
-                    sTmp.Append("UPDATE Document SET ")
-                    sTmp.Append("ReportID='" & iReportID.ToString & "', ")
-                    sTmp.Append("DocumentName=@DocumentName, ")
+                    Dim sbSQL As StringBuilder = New StringBuilder
+                    sbSQL.Append("UPDATE Document SET ")
+                    sbSQL.Append("ReportID='" & iReportID.ToString & "', ")
+                    sbSQL.Append("DocumentName=@DocumentName, ")
                     ' Both images are replaced on every call, so unchanged images must be passed
                     ' back in.
-                    sTmp.Append("DocumentImageFront=@DocumentImageFront, DocumentImageBack=@DocumentImageBack, ")
-                    sTmp.Append("DisconDocument='" & fxBoolToBit(bDisconDocument) & "' ")
-                    sTmp.Append("WHERE DocumentID=" & iDocumentID.ToString)
+                    sbSQL.Append("DocumentImageFront=@DocumentImageFront, DocumentImageBack=@DocumentImageBack, ")
+                    sbSQL.Append("DisconDocument='" & fxBoolToBit(bDisconDocument) & "' ")
+                    sbSQL.Append("WHERE DocumentID=" & iDocumentID.ToString)
                     sqlConnect = New SqlConnection(fxGetEagleString())
-                    sqlCmd = New SqlCommand(sTmp.ToString, sqlConnect)
+                    sqlCmd = New SqlCommand(sbSQL.ToString, sqlConnect)
                     Try
                         With sqlCmd.Parameters
                             .Clear()
@@ -517,14 +517,14 @@ Partial Public Class EagleClass
                 If 查存在(EagleClass.eTable.DOCUMENT, 0, "", "", iOldReportID, iNewReportID, 0, 0, #1/1/2000#, EagleClass.eExist.LEAD_ID) = False Then
                     Dim sqlConnect As SqlConnection
                     Dim sqlCmd As SqlCommand
-                    Dim sTmp As StringBuilder = New StringBuilder
-                    sTmp.Append("UPDATE Document SET ")
-                    sTmp.Append("ReportID='" & iNewReportID.ToString & "' ")
+                    Dim sbSQL As StringBuilder = New StringBuilder
+                    sbSQL.Append("UPDATE Document SET ")
+                    sbSQL.Append("ReportID='" & iNewReportID.ToString & "' ")
                     ' This command has no parameters. Both report IDs are numbers turned to text,
                     ' so they need no quoting.
-                    sTmp.Append("WHERE ReportID=" & iOldReportID.ToString)
+                    sbSQL.Append("WHERE ReportID=" & iOldReportID.ToString)
                     sqlConnect = New SqlConnection(fxGetEagleString())
-                    sqlCmd = New SqlCommand(sTmp.ToString, sqlConnect)
+                    sqlCmd = New SqlCommand(sbSQL.ToString, sqlConnect)
                     Try
                         sqlConnect.Open()
                         sqlCmd.ExecuteNonQuery()
