@@ -191,7 +191,7 @@ Partial Public Class EagleClass
 
         ' Open end for the latest rate. 刪兌換 writes the same value when a rate becomes latest
         ' again.
-        Dim dEndDate As String = "2078-12-31"
+        Dim sEndDate As String = "2078-12-31"
         Dim sOld As String = "0"
         讀兌換(eRow.Previous, iCurrencyID, yRateWEFrom)
         ' 讀兌換 returns its result through piRateID and pyRateWEFrom, so each neighbour must be
@@ -210,10 +210,10 @@ Partial Public Class EagleClass
             ' the previous rate runs till D-1 and the new one till N-1.
             slSQL.Append("UPDATE Forex SET RateWETill='" & DateAdd(DateInterval.Day, -1, yRateWEFrom).Date.ToString("yyy-MM-dd") & "' ")
             slSQL.Append("WHERE RateID=" & iPreRateID.ToString & " ")
-            dEndDate = DateAdd(DateInterval.Day, -1, yNextRate).Date.ToString("yyy-MM-dd")
+            sEndDate = DateAdd(DateInterval.Day, -1, yNextRate).Date.ToString("yyy-MM-dd")
             sOld = "1"
         ElseIf iNextRateID > 0 Then
-            dEndDate = DateAdd(DateInterval.Day, -1, yNextRate).Date.ToString("yyy-MM-dd")
+            sEndDate = DateAdd(DateInterval.Day, -1, yNextRate).Date.ToString("yyy-MM-dd")
             sOld = "1"
         Else
             ' The new rate becomes the latest one. The previous rate is closed the day before it
@@ -231,7 +231,7 @@ Partial Public Class EagleClass
         slSQL.Append("'" & iCurrencyID.ToString & "', ")
         slSQL.Append("'" & dExchangeRate.ToString(System.Globalization.CultureInfo.InvariantCulture) & "', ")
         slSQL.Append("'" & yRateWEFrom.Date.ToString("yyy-MM-dd") & "', ")
-        slSQL.Append("'" & dEndDate & "', ")
+        slSQL.Append("'" & sEndDate & "', ")
         slSQL.Append("'" & sOld & "')")
 
         Dim cnEagle As New SqlConnection(fxGetEagleString)

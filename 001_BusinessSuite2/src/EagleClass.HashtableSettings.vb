@@ -18,8 +18,8 @@ Partial Public Class EagleClass
         Dim iWidth As Int32
         Dim iHeight As Int32
         Dim sCommandText As String
-        Dim dataCommand As SqlDataAdapter
-        Dim sTable As DataSet
+        Dim dataAdapter As SqlDataAdapter
+        Dim dsTable As DataSet
         Dim dataRow As DataRow
 
         ' Fill opens the connection and closes it again itself. The Close in Finally does no harm
@@ -31,11 +31,11 @@ Partial Public Class EagleClass
         Try
             Try
                 sCommandText = "SELECT * FROM PrintSetting WHERE OrganizationID=@OrganizationID AND ReportID =3000"
-                dataCommand = New SqlDataAdapter(sCommandText, DBConnection)
-                dataCommand.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
-                sTable = New DataSet
-                dataCommand.Fill(sTable, "dtLetterHead")
-                For Each dataRow In sTable.Tables("dtLetterHead").Rows
+                dataAdapter = New SqlDataAdapter(sCommandText, DBConnection)
+                dataAdapter.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
+                dsTable = New DataSet
+                dataAdapter.Fill(dsTable, "dtLetterHead")
+                For Each dataRow In dsTable.Tables("dtLetterHead").Rows
                     ' The five image objects take their size from the pi fields, and every other
                     ' object uses the stored DotWidth and DotHeight.
                     Select Case CStr(dataRow("ReportObject"))
@@ -162,8 +162,8 @@ Partial Public Class EagleClass
     Public Sub 寫至字串文件_列印設定(ByVal ORGANIZATION_ID As Int32, ByVal iReportID As Int32, ByVal iDocumentID As Int32, _
                                     ByVal pathTextFile As String, ByVal sVersion As String)
         Dim sCommandText As String
-        Dim dataCommand As SqlDataAdapter
-        Dim sTable As DataSet
+        Dim dataAdapter As SqlDataAdapter
+        Dim dsTable As DataSet
         Dim dataRow As DataRow
         Dim sLineEntity As String
 
@@ -175,25 +175,25 @@ Partial Public Class EagleClass
         sCommandText = "SELECT * FROM PrintSetting WHERE OrganizationID=@OrganizationID" & _
             " AND ReportID=@ReportID" & _
             " AND DocumentID=@DocumentID"
-        dataCommand = New SqlDataAdapter(sCommandText, DBConnection)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@ReportID", iReportID)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@DocumentID", iDocumentID)
-        sTable = New DataSet
+        dataAdapter = New SqlDataAdapter(sCommandText, DBConnection)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@ReportID", iReportID)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@DocumentID", iDocumentID)
+        dsTable = New DataSet
 
         Dim swText As System.IO.StreamWriter       '檔案串流寫入器的參照  
 
         Try
-            dataCommand.Fill(sTable, "dtPrintSetting")
+            dataAdapter.Fill(dsTable, "dtPrintSetting")
             ' With no rows, an existing file at the path is left untouched.
-            If sTable.Tables("dtPrintSetting").Rows.Count > 0 Then
+            If dsTable.Tables("dtPrintSetting").Rows.Count > 0 Then
                 If System.IO.File.Exists(pathTextFile) = True Then
                     System.IO.File.Delete(pathTextFile)
                 End If
                 swText = System.IO.File.CreateText(pathTextFile)
                 swText.WriteLine("Version : " & sVersion)   '寫入一般文件  
 
-                For Each dataRow In sTable.Tables("dtPrintSetting").Rows
+                For Each dataRow In dsTable.Tables("dtPrintSetting").Rows
                     ' Printer rows are not exported. Every other row becomes one line of 17
                     ' pipe-separated fields after the version header line.
                     If CStr(dataRow("ReportObject")) <> "cbxPrinter" Then
@@ -222,20 +222,20 @@ Partial Public Class EagleClass
     End Sub
     Public Function 讀至散列表_選擇(ByVal ORGANIZATION_ID As Int32) As Hashtable
         Dim sCommandText As String
-        Dim dataCommand As SqlDataAdapter
-        Dim sTable As DataSet
+        Dim dataAdapter As SqlDataAdapter
+        Dim dsTable As DataSet
         Dim dataRow As DataRow
 
         Dim htOptional As New Hashtable
 
         Dim DBConnection As New SqlConnection(fxGetEagleString)
         sCommandText = "SELECT * FROM Optional WHERE OrganizationID=@OrganizationID"
-        dataCommand = New SqlDataAdapter(sCommandText, DBConnection)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
-        sTable = New DataSet
+        dataAdapter = New SqlDataAdapter(sCommandText, DBConnection)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
+        dsTable = New DataSet
         Try
-            dataCommand.Fill(sTable, "dtOptional")
-            For Each dataRow In sTable.Tables("dtOptional").Rows
+            dataAdapter.Fill(dsTable, "dtOptional")
+            For Each dataRow In dsTable.Tables("dtOptional").Rows
                 ' OptionKey values must be unique per organization. A duplicate makes Add throw,
                 ' the error is shown, and only the options read before it are returned.
                 htOptional.Add(dataRow("OptionKey"), dataRow("OptionValue"))
@@ -338,8 +338,8 @@ Partial Public Class EagleClass
     Public Function 讀至散列表_登入級別菜單(ByVal iPurchasing As Int32, ByVal iInvoicing As Int32, ByVal iInventory As Int32, _
                      ByVal iProductSale As Int32, ByVal iFinanceTool As Int32, ByVal iContact As Int32, ByVal bIsGlobal As Boolean) As Hashtable
         Dim sCommandText As String
-        Dim dataCommand As SqlDataAdapter
-        Dim sTable As DataSet
+        Dim dataAdapter As SqlDataAdapter
+        Dim dsTable As DataSet
         Dim dataRow As DataRow
 
         Dim htMenu As New Hashtable
@@ -363,17 +363,17 @@ Partial Public Class EagleClass
                           " OR FinanceTool <=@FinanceTool" & _
                           " OR Contact <=@Contact" & " )"
         End If
-        dataCommand = New SqlDataAdapter(sCommandText, DBConnection)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@Purchasing", iPurchasing)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@Invoicing", iInvoicing)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@Inventory", iInventory)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@ProductSale", iProductSale)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@FinanceTool", iFinanceTool)
-        dataCommand.SelectCommand.Parameters.AddWithValue("@Contact", iContact)
-        sTable = New DataSet
+        dataAdapter = New SqlDataAdapter(sCommandText, DBConnection)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@Purchasing", iPurchasing)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@Invoicing", iInvoicing)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@Inventory", iInventory)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@ProductSale", iProductSale)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@FinanceTool", iFinanceTool)
+        dataAdapter.SelectCommand.Parameters.AddWithValue("@Contact", iContact)
+        dsTable = New DataSet
         Try
-            dataCommand.Fill(sTable, "dtMenu")
-            For Each dataRow In sTable.Tables("dtMenu").Rows
+            dataAdapter.Fill(dsTable, "dtMenu")
+            For Each dataRow In dsTable.Tables("dtMenu").Rows
                 ' A FormFile on two rows makes Add throw, and the returned menu then holds only
                 ' the rows read before it.
                 htMenu.Add(dataRow("FormFile"), dataRow("MenuText"))
@@ -388,8 +388,8 @@ Partial Public Class EagleClass
     End Function
     Public Function 讀至散列表_用戶翻譯(ByVal ORGANIZATION_ID As Int32) As Hashtable
         Dim sCommandText As String
-        Dim dataCommand As SqlDataAdapter
-        Dim sTable As DataSet
+        Dim dataAdapter As SqlDataAdapter
+        Dim dsTable As DataSet
         Dim dataRow As DataRow
 
         Dim htTranslate As New Hashtable
@@ -400,11 +400,11 @@ Partial Public Class EagleClass
             ' Keys get the "lbl" prefix so they match label control names, so ControlName "Total"
             ' becomes "lblTotal".
             sCommandText = "SELECT 'lbl' + ControlName AS TextObjectName, UserText FROM Translate WHERE OrganizationID=@OrganizationID"
-            dataCommand = New SqlDataAdapter(sCommandText, DBConnection)
-            dataCommand.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
-            sTable = New DataSet
-            dataCommand.Fill(sTable, "dtUserTranslate")
-            For Each dataRow In sTable.Tables("dtUserTranslate").Rows
+            dataAdapter = New SqlDataAdapter(sCommandText, DBConnection)
+            dataAdapter.SelectCommand.Parameters.AddWithValue("@OrganizationID", ORGANIZATION_ID)
+            dsTable = New DataSet
+            dataAdapter.Fill(dsTable, "dtUserTranslate")
+            For Each dataRow In dsTable.Tables("dtUserTranslate").Rows
                 ' A NULL UserText makes CStr throw, which ends the load at that row just as a
                 ' duplicate key does.
                 htTranslate.Add(dataRow("TextObjectName"), CStr(dataRow("UserText")))
