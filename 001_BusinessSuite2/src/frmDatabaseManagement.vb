@@ -17,7 +17,6 @@ Public Class frmDatabaseManagement
     Dim sBlank As String
     Dim sFilePrefix As String
     Dim sDBFileSuffix As String
-    Dim sTEMP As String
 
     Dim mbrYesNo As MsgBoxResult
     Dim mbrOkCancel As MsgBoxResult

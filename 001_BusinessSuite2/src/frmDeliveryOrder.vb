@@ -19,7 +19,6 @@ Public Class frmDeliveryOrder
     Dim sProductNameNo As String
     Dim sDeliveryNo As String
     Dim sDeliveryAttention As String
-    Dim sTEMP As String
 
     Dim dQuantityOut As Decimal
     Dim dProductStock As Decimal

@@ -28,7 +28,6 @@ Public Class frmDocument
     'String variable
     Private sTargetPicture As String
     Private sDocumentName As String
-    Private sTEMP As String
 
     'Numeric variable
     Private gBlankImage() As Byte

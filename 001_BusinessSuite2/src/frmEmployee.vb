@@ -9,7 +9,7 @@ Public Class frmEmployee
     '宣告變數
     Private iLastSaluteID, iLastGenderID, iLastDepartmentID, iLastTitleID, iLastCountryID, iLastStateID, iLastCityID As Integer
     Private iEmployeeID, iPersonID, iPositionID, iCommunicationID As Integer
-    Private iCountAdd, iTEMP As Integer
+    Private iCountAdd As Integer
     Private sRadioButton, sNextEmployeeNo, sTargetPicture, tMailAddress As String
     Private sSupportName, tPersonNote As String
     Private bDisconPerson As Boolean

@@ -12,7 +12,6 @@ Public Class frmMaterialQuote
     Private MDI As New mdiBusinessSuite2
 
     Private iSecondAdd As Integer
-    Private iTemp As Integer
     Private iQuoteID As Integer
     Private iCurrencyID As Integer
     Private iLastShipID As Integer
@@ -23,7 +22,6 @@ Public Class frmMaterialQuote
     Private yQuoteWETill As Date = #12/31/2078#
     Private sQuoteNo As String
     Private sCurrencySymbol As String
-    Private sTEMP As String
     Private dGSTedCost As Decimal
     Private mExchangeRate As Decimal
     Private bMaterialInQuote As Boolean

@@ -11,7 +11,6 @@ Public Class frmMaterialReceive
     Private iReceiveID As Integer, iReceiveInstID As Integer
     Private iMaterialID As Integer
     Private sMaterialNameNo As String, sReceiveNo As String
-    Private sTemp As String
     Private dReceiveQuantity As Decimal, dQuantityOut As Decimal
     Private dMaterialStock As Decimal, cMaterialTolerance As Decimal
     Private dPurchaseBalance As Decimal

@@ -56,8 +56,6 @@ Partial Public Class frmOption
     ''' These fields live at form level, so a value left by one method is still there when another
     ''' method runs.
     ''' </summary>
-    Private iTEMP As Integer
-    Private sTEMP As String
 
     Private gbxGroupBox As GroupBox
     Private chkCheckBox As CheckBox
