@@ -315,8 +315,6 @@ Public Class frmEmployeeList
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim oCol As ListBox.ObjectCollection = .lstStatus.Items
-            oCol = Nothing
             .ShowDialog()
         End With
         ShowHelp.Dispose()

@@ -255,9 +255,6 @@ Public Class frmExchangeRateQuery
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim s As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
-
-            s = Nothing
 
             .ShowDialog()
             .Dispose()

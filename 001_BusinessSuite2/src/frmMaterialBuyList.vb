@@ -585,9 +585,6 @@ Public Class frmMaterialBuyList
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim lstItems As ListBox.ObjectCollection
-            lstItems = .lstStatus.Items
-            lstItems = Nothing
 
             .ShowDialog()
         End With

@@ -385,8 +385,6 @@ Public Class frmMaterialBuyQuery
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
-            Dim clW As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
-
             .ShowDialog()
             .Dispose()
         End With

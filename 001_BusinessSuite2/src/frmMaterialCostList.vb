@@ -276,9 +276,6 @@ Public Class frmMaterialCostList
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim zListBoxBinding As ListBox.ObjectCollection
-            zListBoxBinding = .lstStatus.Items()
-            zListBoxBinding = Nothing
             .ShowDialog()
             .Dispose()
         End With

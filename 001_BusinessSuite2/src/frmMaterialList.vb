@@ -205,8 +205,6 @@ Public Class frmMaterialList
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim objcol As ListBox.ObjectCollection = .lstStatus.Items
-            objcol = Nothing
             .ShowDialog()
             .Dispose()
         End With

@@ -253,7 +253,6 @@ Public Class frmMaterialQuery
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim c As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
         End With
         frmHelp.Dispose()

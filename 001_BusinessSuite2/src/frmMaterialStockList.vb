@@ -404,11 +404,6 @@ Public Class frmMaterialStockList
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
-            Dim lstItem As Windows.Forms.ListBox.ObjectCollection
-
-            lstItem = .lstStatus.Items
-
-
             .ShowDialog()
 
             .Dispose()

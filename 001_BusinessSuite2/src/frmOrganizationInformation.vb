@@ -407,8 +407,6 @@ Public Class frmOrganizationInformation
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim tempList As ListBox.ObjectCollection = .lstStatus.Items
-            tempList = Nothing
             .ShowDialog()
             .Dispose()
         End With

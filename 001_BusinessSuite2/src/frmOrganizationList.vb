@@ -227,13 +227,11 @@ Public Class frmOrganizationList
 
     Private Sub cmnHelp_Click(sender As Object, e As EventArgs) Handles cmnHelp.Click
         Dim mfrmHelp As New frmHelp
-        Dim mlstList As ListBox.ObjectCollection
 
         With mfrmHelp
             Call clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            mlstList = .lstStatus.Items
 
             .ShowDialog()
             .Dispose()
