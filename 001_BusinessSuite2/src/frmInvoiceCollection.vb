@@ -320,8 +320,8 @@ Public Class frmInvoiceCollection
     End Sub
 
     Private Sub cmnChangeLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnChangeLabel.Click
-        Dim h As New frmChangeLabel
-        With h
+        Dim frmChangeLabel As New frmChangeLabel
+        With frmChangeLabel
             .rfrmScannedForm = Me
             .ShowDialog()
             If .rsNewText <> "" Then
@@ -340,8 +340,8 @@ Public Class frmInvoiceCollection
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
-        Dim h As New frmHelp
-        With h
+        Dim frmHelp As New frmHelp
+        With frmHelp
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
@@ -493,8 +493,8 @@ Public Class frmInvoiceCollection
             If bFinanceToolLic Then
                 clsEagle.讀客戶(CInt(fcbCustomerWithInvoice.SelectedValue))
 
-                Dim h As New frmInstalment
-                With h
+                Dim frmInstal As New frmInstalment
+                With frmInstal
                     .Icon = Me.Icon
                     .riInvoiceInstID = iInvoiceInstID
                     .riFromCompanyID = clsEagle.piCompanyID

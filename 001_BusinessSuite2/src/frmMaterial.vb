@@ -341,8 +341,8 @@ Public Class frmMaterial
 
 #Region "Function Menu"
     Private Sub cmnChangeLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnChangeLabel.Click
-        Dim obj As New frmChangeLabel
-        With obj
+        Dim frmChangeLabel As New frmChangeLabel
+        With frmChangeLabel
             .rfrmScannedForm = Me
             .ShowDialog()
             If .rsNewText <> "" Then
@@ -361,8 +361,8 @@ Public Class frmMaterial
 
     End Sub
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
-        Dim obj As New frmHelp
-        With obj
+        Dim frmHelp As New frmHelp
+        With frmHelp
             Call clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
@@ -673,8 +673,8 @@ Public Class frmMaterial
         ' The selection is saved before the dialog because LoadDataSet rebinds the list. It is
         ' restored afterwards.
         iLastCategoryID = fcbCategoryName.SelectedValue
-        Dim obj As New frmCommonEditor
-        With obj
+        Dim frmEditor As New frmCommonEditor
+        With frmEditor
             .Icon = Me.Icon
             .riIdentity = fcbCategoryName.SelectedValue
             .rsFormText = clsEagle.譯句子("Category Editor ")
@@ -682,22 +682,22 @@ Public Class frmMaterial
             .EditColumn = frmCommonEditor.eColumnName.CategoryName
             .ShowDialog()
         End With
-        If obj.rbChanged = True Then
+        If frmEditor.rbChanged = True Then
             fcbCategoryName.LoadDataSet()
             fcbCategoryName.SelectedValue = iLastCategoryID
         End If
-        obj.Dispose()
+        frmEditor.Dispose()
     End Sub
 
     Private Sub btnEditUnit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditUnit.Click
         iLastUnitID = fcbUnitSign.SelectedValue
-        Dim obj As New frmUnit
-        With obj
+        Dim frmUnitEditor As New frmUnit
+        With frmUnitEditor
             .Icon = Me.Icon
             .riUnitID = fcbUnitSign.SelectedValue
             .ShowDialog()
         End With
-        If obj.rbChanged = True Then
+        If frmUnitEditor.rbChanged = True Then
             fcbUnitSign.LoadDataSet()
             fcbUnitSign.SelectedValue = iLastUnitID
             ' Grid rows show unit signs, so the grid is reloaded after a unit edit. This happens
@@ -710,7 +710,7 @@ Public Class frmMaterial
                 End If
             End With
         End If
-        obj.Dispose()
+        frmUnitEditor.Dispose()
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click

@@ -512,8 +512,8 @@ Partial Public Class frmOption
     End Sub
 
     Private Sub cmnChangeLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnChangeLabel.Click
-        Dim q As New frmChangeLabel
-        With q
+        Dim frmChangeLabel As New frmChangeLabel
+        With frmChangeLabel
             .rfrmScannedForm = Me
             .ShowDialog()
             ' An empty rsNewText means no new label was given, so nothing is relabelled.
@@ -526,8 +526,8 @@ Partial Public Class frmOption
     End Sub
 
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
-        Dim q As New frmHelp
-        With q
+        Dim frmHelp As New frmHelp
+        With frmHelp
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
