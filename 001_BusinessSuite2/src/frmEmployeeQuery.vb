@@ -393,8 +393,7 @@ Public Class frmEmployeeQuery
     Private Sub sbrToText_PositionGrid()
         ' This must run after a position load, because it reads the current position row through
         ' TransferToVariable.
-        Dim mgrdPosition As PositionGrid = grdPosition
-        With mgrdPosition
+        With grdPosition
             .TransferToVariable()
             .CaptionText = clsEagle.譯句子("Position as at ") & dtePositionAsAt.Value.Date
             txtJobDescription.Text = .ptJobDescription

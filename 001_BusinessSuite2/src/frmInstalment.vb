@@ -760,8 +760,6 @@ Public Class frmInstalment
     End Sub
     Private Sub numPayCollect_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numPayCollect.TextChanged
 
-        Dim sName As String = CType(sender, RalleTro.NumberBox).Name
-
         ' CDec in batConvertDebitCredit throws on text that is not a number, so this box and both
         ' rates must hold numbers first.
         If Me.bNotInitialize = True And bToTextSub = False And _

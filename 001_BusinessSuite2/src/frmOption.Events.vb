@@ -63,12 +63,11 @@ Partial Public Class frmOption
         Next
     End Sub
     Private Sub sbrScanControl(ByVal ctlAllControl As System.Windows.Forms.Control)
-        Dim Q As Control = ctlAllControl
-        ToolTip1.SetToolTip(ctlAllControl, clsEagle.譯句子(clsMDI.載幫助(Me.Name, Q.Name)))
+        ToolTip1.SetToolTip(ctlAllControl, clsEagle.譯句子(clsMDI.載幫助(Me.Name, ctlAllControl.Name)))
         ' Only exact types listed in ContainerType are descended; a control derived from a listed
         ' type does not match and its children get no tooltip.
-        If Array.IndexOf(clsMDI.ContainerType, Q.GetType) >= 0 Then
-            For Each ctlContainer In Q.Controls
+        If Array.IndexOf(clsMDI.ContainerType, ctlAllControl.GetType) >= 0 Then
+            For Each ctlContainer In ctlAllControl.Controls
                 Call sbrScanControl(ctlContainer)
             Next ctlContainer
         End If
