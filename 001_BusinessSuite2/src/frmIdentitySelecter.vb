@@ -193,7 +193,7 @@ Public Class frmIdentitySelecter
                 , mdiBusinessSuite2.DECIMAL_EXCHANGE_RATE)
 
             pnlFromCurrency.Text = .譯句子("From: ") & .取字串_依證(EagleClass.eTable.CURRENCY, 0, EagleClass.eGetString.KEY)
-            pnlExchangeRate.Text = .譯句子("Rate: ") & CStr(Format(rmExchangeRate, mdiBusinessSuite2.FORMAT_EXCHANGE_RATE))
+            pnlExchangeRate.Text = .譯句子("Rate: ") & Format(rmExchangeRate, mdiBusinessSuite2.FORMAT_EXCHANGE_RATE)
         End With
 
         sbrDataGuard()
@@ -301,7 +301,7 @@ Public Class frmIdentitySelecter
                     , mdiBusinessSuite2.DECIMAL_EXCHANGE_RATE)
 
                 pnlFromCurrency.Text = .譯句子("From: ") & .取字串_依證(EagleClass.eTable.CURRENCY, riFromCurID, EagleClass.eGetString.KEY)
-                pnlExchangeRate.Text = .譯句子("Rate: ") & CStr(Format(rmExchangeRate, mdiBusinessSuite2.FORMAT_EXCHANGE_RATE))
+                pnlExchangeRate.Text = .譯句子("Rate: ") & Format(rmExchangeRate, mdiBusinessSuite2.FORMAT_EXCHANGE_RATE)
 
             End With
 

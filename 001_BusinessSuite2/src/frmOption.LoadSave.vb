@@ -68,7 +68,7 @@ Partial Public Class frmOption
                 ' Decimals come from whatever nudCurrencyDecimal holds at this moment. For
                 ' example, 1234.5 with 2 decimals shows as "1,234.50", with separators following
                 ' the current culture. CDec throws if the value is not numeric.
-                ctlControl.Text = Format(CDec(clsEagle.取選擇值(ctlControl.Name, mdiBusinessSuite2.ORGANIZATION_ID)), "n" & CType(nudCurrencyDecimal, NumericUpDown).Value.ToString)
+                ctlControl.Text = Format(CDec(clsEagle.取選擇值(ctlControl.Name, mdiBusinessSuite2.ORGANIZATION_ID)), "n" & nudCurrencyDecimal.Value.ToString)
             End If
             If ctlControl.GetType Is GetType(RalleTro.NumberUpDown) Then
                 ctlControl.Text = clsEagle.取選擇值(ctlControl.Name, mdiBusinessSuite2.ORGANIZATION_ID)
