@@ -111,7 +111,7 @@ Partial Public Class frmOrganization
     ''' </summary>
     Private Sub sbrCreateLocationContact()
         Dim sCommunication As String
-        Dim sPhoneInviriable As String
+        Dim sTelHandPhone As String
 
         If bNotInitialize = True And bSupportAdd = False Then
             tMailAddress = clsNebula.組地址(txtPlace.Text, txtPostalCode.Text, fcbCityName.Text, fcbStateName.Text, fcbCountryName.Text, afbAddressFormat.SelectedIndex, mdiBusinessSuite2.COMMA)
@@ -125,23 +125,23 @@ Partial Public Class frmOrganization
                 sCommunication = clsEagle.譯句子("Email: ") & Trim(txtEmail.Text) & vbCrLf
             End If
             If Trim(txtPhoneNo.Text) <> "" And Trim(txtHandphone.Text) <> "" Then
-                sPhoneInviriable = clsEagle.譯句子("Tel No.: ") & Trim(txtPhoneNo.Text) & ", " & Trim(txtHandphone.Text)
+                sTelHandPhone = clsEagle.譯句子("Tel No.: ") & Trim(txtPhoneNo.Text) & ", " & Trim(txtHandphone.Text)
             ElseIf Trim(txtPhoneNo.Text) = "" And Trim(txtHandphone.Text) = "" Then
-                sPhoneInviriable = ""
+                sTelHandPhone = ""
             ElseIf Trim(txtPhoneNo.Text) <> "" Then
-                sPhoneInviriable = clsEagle.譯句子("Tel No.: ") & Trim(txtPhoneNo.Text)
+                sTelHandPhone = clsEagle.譯句子("Tel No.: ") & Trim(txtPhoneNo.Text)
             Else
-                sPhoneInviriable = clsEagle.譯句子("Handphone: ") & Trim(txtHandphone.Text)
+                sTelHandPhone = clsEagle.譯句子("Handphone: ") & Trim(txtHandphone.Text)
             End If
             If Trim(txtFaxNo.Text) <> "" Then
                 ' The fax number is added as typed, without trimming. With no phone numbers the
                 ' text starts with a space, which the Trim below removes.
-                sPhoneInviriable = sPhoneInviriable & clsEagle.譯句子(" Fax No.: ") & txtFaxNo.Text
+                sTelHandPhone = sTelHandPhone & clsEagle.譯句子(" Fax No.: ") & txtFaxNo.Text
             End If
             ' Example: web "a.com", no email, phone "123", handphone "456", fax "789" gives the
             ' address line, then "Web Site: a.com", then "Tel No.: 123, 456 Fax No.: 789". The
             ' address is always followed by a line break, even when nothing comes after it.
-            txtLocationContact.Text = tMailAddress & vbCrLf & sCommunication & Trim(sPhoneInviriable)
+            txtLocationContact.Text = tMailAddress & vbCrLf & sCommunication & Trim(sTelHandPhone)
         End If
     End Sub
 
