@@ -214,7 +214,7 @@ Public Class frmEmployeeQuery
     End Sub
     Private Sub chkShowDisconEmployee_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDisconEmployee.CheckedChanged
         If Not bReset Then
-            batLoad_grdEmployeeByDiscon_ViewCcountryFullName()
+            batLoad_grdEmployeeByDiscon_ViewCountryFullName()
             batLoad_grdPositionByEmployee()
             sbrDataGuard()
             sbrVariable()
@@ -310,7 +310,7 @@ Public Class frmEmployeeQuery
     '========================================================================
     ' SUBROUTINE BUTTON EVENT
     '------------------------------------------------------------------------
-    Private Sub batLoad_grdEmployeeByDiscon_ViewCcountryFullName()
+    Private Sub batLoad_grdEmployeeByDiscon_ViewCountryFullName()
         With grdEmployee
             If chkShowDisconEmployee.Checked Then
                 .FindByDisconEmployee = EmployeeGrid.eBoolean.Yes
@@ -378,7 +378,7 @@ Public Class frmEmployeeQuery
         fcbCountryWithEmployee.SelectedValue = 0
         txtSearchFullName.ResetText()
 
-        batLoad_grdEmployeeByDiscon_ViewCcountryFullName()
+        batLoad_grdEmployeeByDiscon_ViewCountryFullName()
         batLoad_grdPositionByEmployee()
         sbrDataGuard()
         sbrVariable()

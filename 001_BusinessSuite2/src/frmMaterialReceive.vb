@@ -177,7 +177,7 @@ Public Class frmMaterialReceive
         fcbPurchaseNo.ViewBySupplierID = -1
         fcbReceiveNo.ViewBySupplierID = -1
 
-        batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+        batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
         batReload_grdMaterialReceiveByReceiveInst()
 
         ' Handlers and sbrDataGuard do nothing until this is set. The two reloads above therefore
@@ -289,7 +289,7 @@ Public Class frmMaterialReceive
                     .SelectedValue = 0
                 End If
             End With
-            batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+            batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
             sbrToText_PurchaseOrderGrid()
 
             fcbPurchaseNo.ViewBySupplierID = -1
@@ -325,7 +325,7 @@ Public Class frmMaterialReceive
                 If Not bKeyUpEvent Then .SelectedValue = 0
             End With
 
-            Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+            Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
             Me.sbrToText_PurchaseOrderGrid()
 
             bInstructionChanged = False
@@ -357,7 +357,7 @@ Public Class frmMaterialReceive
             If clsEagle.pbDataRead Then
                 fcbSupplierWithPurchaseUnBill.SelectedValue = clsEagle.piSupplierID
                 fcbPurchaseNo.SelectedValue = clsEagle.piPurchaseInstID
-                batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                 sbrToText_PurchaseOrderGrid()
                 sbrDataGuard()
                 sbrVariable()
@@ -582,7 +582,7 @@ Public Class frmMaterialReceive
             .Digit = Format(0, mdiBusinessSuite2.FORMAT_MATERIAL_QUANTITY)
         End With
 
-        Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+        Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
         Me.batReload_grdMaterialReceiveByReceiveInst()
 
         Me.sbrToText_MaterialReceive()
@@ -596,7 +596,7 @@ Public Class frmMaterialReceive
         Me.bReset = False
     End Sub
 
-    Private Sub batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+    Private Sub batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
         With Me.grdPurchaseOrder
             ' Supplier 0 is passed as -1, the same mapping used for fcbPurchaseNo and
             ' fcbReceiveNo.
@@ -785,7 +785,7 @@ Public Class frmMaterialReceive
                             End If
 
                             batReload_fcbPurchaseNo_ViewSupplierID()
-                            Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                            Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                             Me.sbrToText_PurchaseOrderGrid()
                             Me.batReload_grdMaterialReceiveByReceiveInst()
 
@@ -843,7 +843,7 @@ Public Class frmMaterialReceive
                     End If
                 End With                                                           '1.2.4 end
                 Me.sbrToText_MaterialReceive()
-                Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                 Me.sbrToText_PurchaseOrderGrid()
                 Me.bItemChanged = False
                 Me.sbrDataGuard()
@@ -878,7 +878,7 @@ Public Class frmMaterialReceive
                 .驗採購訂單指示_已收清(Me.fcbPurchaseNo.SelectedValue, EagleClass.ePOP.ALL) '1.4.4
 
                 Me.batReload_fcbPurchaseNo_ViewSupplierID() '1.0.1
-                Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                 Me.sbrToText_PurchaseOrderGrid()
                 Me.batReload_grdMaterialReceiveByReceiveInst()
 
@@ -941,7 +941,7 @@ Public Class frmMaterialReceive
                         .驗採購訂單指示_已收清(Me.iPurchaseInstID, EagleClass.ePOP.ALL)
 
                         Me.batReload_fcbPurchaseNo_ViewSupplierID() '1.0.1
-                        Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                        Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                         Me.sbrToText_PurchaseOrderGrid()
                         Me.batReload_grdMaterialReceiveByReceiveInst()
 
@@ -982,7 +982,7 @@ Public Class frmMaterialReceive
                                 .驗採購訂單指示_已收清(Me.iPurchaseInstID, EagleClass.ePOP.ALL)
 
                                 Me.batReload_fcbPurchaseNo_ViewSupplierID() '1.0.1
-                                Me.batReloadView_grdPurchaseOrderBySypplier_ViewPurchaseInst()
+                                Me.batReloadView_grdPurchaseOrderBySupplier_ViewPurchaseInst()
                                 Me.sbrToText_PurchaseOrderGrid()
                                 Me.batReload_grdMaterialReceiveByReceiveInst()
                                 If grdMaterialReceive.VisibleRowCount > 0 Then Me.sbrToText_MaterialReceive()

@@ -260,7 +260,7 @@ Public Class frmMenu
     ''' <summary>
     ''' Close goes through the Closing handler, so Exit also prompts about unsaved edits.
     ''' </summary>
-    Private Sub btnConcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Me.Close()
     End Sub
 
