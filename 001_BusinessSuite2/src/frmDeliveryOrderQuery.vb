@@ -207,7 +207,7 @@ Public Class frmDeliveryOrderQuery
 
     End Sub
 
-    Private Sub frmCustomerOrderMonitor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmDeliveryOrderQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Removes this form's name from the MDI list of open forms when it closes.
         MDI.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

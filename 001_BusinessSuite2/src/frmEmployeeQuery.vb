@@ -245,7 +245,7 @@ Public Class frmEmployeeQuery
     ''' This fires on every key release, navigation keys included. It needs no bReset guard because
     ''' ResetText does not raise KeyUp.
     ''' </summary>
-    Private Sub txtSearchMaterial_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearchFullName.KeyUp
+    Private Sub txtSearchFullName_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearchFullName.KeyUp
         With grdEmployee
             .ViewByCountryID = fcbCountryWithEmployee.SelectedValue
             .ViewByFullName = txtSearchFullName.Text

@@ -207,7 +207,7 @@ Public Class frmMaterialBuyQuery
 
     End Sub
 
-    Private Sub frmSupplierOrderMonitor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmMaterialBuyQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
 

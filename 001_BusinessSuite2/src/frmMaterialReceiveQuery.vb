@@ -202,7 +202,7 @@ Public Class frmMaterialReceiveQuery
     End Sub
 
 
-    Private Sub frmSupplierOrderMonitor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialReceiveQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Removes this form's name from FORM_OPEN_ARRAYLIST when it closes.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)        'Use to remove the Form_Name that store in the MDI Variable
     End Sub

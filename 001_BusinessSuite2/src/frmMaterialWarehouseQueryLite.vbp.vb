@@ -191,7 +191,7 @@ Public Class frmMaterialWarehouseQuery
 
         bCellChange = False
     End Sub
-    Private Sub grdWarehouseStockInOut_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdWarehouseInOut.Leave
+    Private Sub grdWarehouseInOut_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdWarehouseInOut.Leave
         ' Clears the flag when focus leaves, so a stale True cannot swallow the next MouseUp on
         ' the in-out grid.
         bCellChange = False
@@ -244,7 +244,7 @@ Public Class frmMaterialWarehouseQuery
     ''' <summary>
     ''' This handles TextChanged, so every keystroke or paste reloads both grids.
     ''' </summary>
-    Private Sub txtSearchMaterial_KeyUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearchMaterialNameNo.TextChanged
+    Private Sub txtSearchMaterialNameNo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearchMaterialNameNo.TextChanged
         If bNotInitialize And Not bReset Then
             batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
             sbrToText_WarehouseStockGrid()

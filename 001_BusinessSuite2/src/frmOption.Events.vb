@@ -427,29 +427,29 @@ Partial Public Class frmOption
 #End Region
 
 #Region "Lock Price Setting"
-    Private Sub lblFee_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkProductFee.TextChanged
+    Private Sub chkFee_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkProductFee.TextChanged
         ' Caption changes made before bNotInitialize is set, such as those during loading, are not
         ' copied to the lock box.
         If bNotInitialize Then
             chkLockFee.Text = clsEagle.譯句子("Lock ") & chkProductFee.Text
         End If
     End Sub
-    Private Sub lblCharge_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkProductCharge.TextChanged
+    Private Sub chkCharge_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkProductCharge.TextChanged
         If bNotInitialize Then
             chkLockCharge.Text = clsEagle.譯句子("Lock ") & chkProductCharge.Text
         End If
     End Sub
-    Private Sub lblTax_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOfferTax.TextChanged
+    Private Sub chkTax_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOfferTax.TextChanged
         If bNotInitialize Then
             chkLockTax.Text = clsEagle.譯句子("Lock ") & chkOfferTax.Text
         End If
     End Sub
-    Private Sub lblGST_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOfferGST.TextChanged
+    Private Sub chkGST_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOfferGST.TextChanged
         If bNotInitialize Then
             chkLockGST.Text = clsEagle.譯句子("Lock ") & chkOfferGST.Text
         End If
     End Sub
-    Private Sub lblDiscount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrderDiscount.TextChanged
+    Private Sub chkDiscount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrderDiscount.TextChanged
         If bNotInitialize Then
             chkLockDiscount.Text = clsEagle.譯句子("Lock ") & chkOrderDiscount.Text
         End If

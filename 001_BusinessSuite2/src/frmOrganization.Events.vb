@@ -196,7 +196,7 @@ Partial Public Class frmOrganization
 
     End Sub
 
-    Private Sub frmOrganizationLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmOrganization_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' The form is removed from FORM_OPEN_ARRAYLIST only when it really closes. Answering No
         ' cancels the close and leaves the entry in place.
         If bDataChanged = True Then
@@ -379,7 +379,7 @@ Partial Public Class frmOrganization
 
 #Region " Output "
 
-    Private Sub tbcCustomer_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcOrganization.SelectedIndexChanged
+    Private Sub tbcOrganization_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcOrganization.SelectedIndexChanged
         If bNotInitialize Then
             batShowColumn_Translate()
         End If
