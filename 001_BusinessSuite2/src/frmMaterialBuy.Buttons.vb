@@ -8,21 +8,21 @@ Partial Public Class frmMaterialBuy
         With clsEagle
             ' A far-future bound means that when dteBuyDate is disabled, every buying date passes
             ' the check below.
-            Dim aBefore As DateTime = #12/31/2078#
+            Dim dyBefore As DateTime = #12/31/2078#
             If iBuyInstID > 0 And Trim(fcbBuyNo.Text) <> "" Then
                 If dteBuyDate.Enabled Then
-                    Dim aDirect As Date = .取材料購買指示_最早直接入庫日(iBuyInstID)
-                    Dim aPayment As Date = .取材料購買指示_最早付錢日(iBuyInstID)
+                    Dim dyDirect As Date = .取材料購買指示_最早直接入庫日(iBuyInstID)
+                    Dim dyPayment As Date = .取材料購買指示_最早付錢日(iBuyInstID)
                     ' The earlier of the first direct-to-stock date and the first payment date is
                     ' the latest allowed buying date. An equal date is accepted.
-                    If aDirect < aPayment Then
-                        aBefore = aDirect
+                    If dyDirect < dyPayment Then
+                        dyBefore = dyDirect
                     Else
-                        aBefore = aPayment
+                        dyBefore = dyPayment
                     End If
                 End If
-                If dteBuyDate.Value.Date <= aBefore Then
-                    Dim bExit As Boolean = False
+                If dteBuyDate.Value.Date <= dyBefore Then
+                    Dim bProceed As Boolean = False
                     If grdMaterialBuy.VisibleRowCount > 0 Then
                         ' Percent fields are divided by 100 before use. A discount of 5 becomes
                         ' 0.05.
@@ -36,16 +36,16 @@ Partial Public Class frmMaterialBuy
                             If Not CBool(CONFIG_HASHTABLE("FinanceTool2Lic")) And (cWholeGrand < CDec(numBuyInstPaid.Text)) Or CBool(CONFIG_HASHTABLE("FinanceTool2Lic")) And cWholeGrand < .pmBuyInstPaid Then
                                 MsgBox(clsEagle.譯句子("Grand Total ") & sCurrencySymbol & " " & Format(cWholeGrand, FORMAT_CURRENCY) & clsEagle.譯句子(" will less than Paid amount ") & sCurrencySymbol & " " & Format(CDec(numBuyInstPaid.Text), FORMAT_CURRENCY) & clsEagle.譯句子(" after Update."), MsgBoxStyle.OkOnly, clsEagle.譯句子("Update Material Buying"))
                             Else
-                                bExit = True
+                                bProceed = True
                             End If
                         Else
                             MsgBox(clsEagle.譯句子("Grand Total ") & sCurrencySymbol & " " & Format(cWholeGrand, FORMAT_CURRENCY) & clsEagle.譯句子(" is lesser than zero."), MsgBoxStyle.OkOnly, clsEagle.譯句子("Update Material Buying"))
                         End If
                     Else
                         ' With no lines there is no total to check, so the update goes ahead.
-                        bExit = True
+                        bProceed = True
                     End If
-                    If bExit Then
+                    If bProceed Then
                         .更材料購買指示(iBuyInstID, fcbSupplier.SelectedValue, fcbShipMethod.SelectedValue, fcbPaymentMode.SelectedValue, EMPLOYEE_ID, sBuyFrom, fcbBuyNo.Text.Trim, dteBuyDate.Value.Date, nudBuyTax.Value / 100, nudBuyGST.Value / 100, numBuySurcharge.Text, nudBuyDiscount.Value / 100, iReceptionOrgID, fcbReceptionAttention.SelectedValue, sReceptionAttention, txtReceivedBy.Text, txtReceptionAddress.Text, txtPaymentNo.Text, txtBuyRemark.Text, chkSupplierQuote.Checked, EagleClass.ePOP.ALL)
                         If .pbSuccess Then
                             .更改材料倉庫參考_依材料購買指示(iBuyInstID, fcbBuyNo.Text.Trim, EagleClass.ePOP.ALL)
@@ -70,7 +70,7 @@ Partial Public Class frmMaterialBuy
                         End If
                     End If
                 Else
-                    MsgBox(.譯句子("Buying Date ") & Format(dteBuyDate.Value.Date, FORMAT_DATE) & .譯句子(" MUST earlier than Ship to Stock or Payment Date " & Format(aBefore, FORMAT_DATE)), MsgBoxStyle.OkOnly, .譯句子("Update Material Buying"))
+                    MsgBox(.譯句子("Buying Date ") & Format(dteBuyDate.Value.Date, FORMAT_DATE) & .譯句子(" MUST earlier than Ship to Stock or Payment Date " & Format(dyBefore, FORMAT_DATE)), MsgBoxStyle.OkOnly, .譯句子("Update Material Buying"))
                 End If
             Else
                 MsgBox(.譯句子("Supplier Sale No NUST NOT blank."), MsgBoxStyle.OkOnly, .譯句子("Update Material Buying"))
