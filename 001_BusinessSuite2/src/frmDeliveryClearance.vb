@@ -186,7 +186,7 @@ Public Class frmDeliveryClearance
 
 #Region "                       表單執行時之動作（已套用過設定）"
 
-    Private Sub frmCustomerInvoiceLite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDeliveryClearance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' sbrScanControl and the translation step rely on the clsEagle and clsMDI connection
         ' settings, so the options must be applied first.
         sbrApplyOption()
@@ -221,7 +221,7 @@ Public Class frmDeliveryClearance
 
 #Region "                       表單關閉時之動作（已套用過設定）"
 
-    Private Sub frmCustomerInvoiceLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmDeliveryClearance_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'Then this code will run before Me.close
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
 

@@ -239,7 +239,7 @@ Public Class frmDeliveryOrder
     ''' Options come before config, because bLockShip is read in sbrApplyOption and used in
     ''' sbrApplyConfig.
     ''' </summary>
-    Private Sub frmProductDeliveryOrder_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDeliveryOrder_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()
         sbrApplyConfig()
         sbrApplyInitialize()
@@ -276,7 +276,7 @@ Public Class frmDeliveryOrder
         fcbCustomerWithOrderUnPrint.Focus()
     End Sub
 
-    Private Sub frmProductDeliveryOrder_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmDeliveryOrder_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         With clsEagle
             ' Removal is offered only when the DO is empty and is the one returned by 取最後證, so
             ' removing it leaves no gap in the numbering.

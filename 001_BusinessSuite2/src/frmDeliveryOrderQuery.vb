@@ -181,7 +181,7 @@ Public Class frmDeliveryOrderQuery
         End With
     End Sub
 
-    Private Sub frmCustomerOrderMonitor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDeliveryOrderQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Must run before sbrApplyConfig, which reads clsEagle for the grid caption and expects
         ' the pickers already set.
         sbrApplyOption()

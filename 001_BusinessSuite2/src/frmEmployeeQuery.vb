@@ -107,7 +107,7 @@ Public Class frmEmployeeQuery
         End With
         ctlControl = Nothing
     End Sub
-    Private Sub frmMaterialEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEmployeeQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyConfig()
 
         If (mdiBusinessSuite2.SHOW_TOOL_TIP = True) Then
@@ -136,7 +136,7 @@ Public Class frmEmployeeQuery
 
     End Sub
     ' BEFORE FORM IS CLOSING
-    Private Sub frmMaterialEditor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmEmployeeQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' ArrayList.Remove does nothing when the name is absent, so closing never fails here.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

@@ -112,7 +112,7 @@ Public Class frmExchangeRateQuery
 
     End Sub
 
-    Private Sub frmBankRecordQueryLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmExchangeRateQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Connection and translation settings must be in place before sbrApplyConfig, which
         ' translates the grid captions.
         sbrApplyOption()
@@ -140,7 +140,7 @@ Public Class frmExchangeRateQuery
         sbrVariable()
     End Sub
 
-    Private Sub frmBankRecordQueryLite_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmExchangeRateQuery_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Frees this form's name in the open-form list so the form can be opened again.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

@@ -132,7 +132,7 @@ Public Class frmGroupEmail
         End With
     End Sub
 
-    Private Sub frmFormTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmGroupEmail_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The connection and translation settings must be copied into clsEagle and clsMDI before
         ' the tool tip, translation and e-mail queries below use them.
@@ -210,7 +210,7 @@ Public Class frmGroupEmail
 
     End Sub
 
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmGroupEmail_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' The form is removed from FORM_OPEN_ARRAYLIST on every path that lets the close go ahead.
         ' A cancelled close keeps the entry.

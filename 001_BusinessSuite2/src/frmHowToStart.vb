@@ -40,7 +40,7 @@ Public Class frmHowToStart
         End With
     End Sub
 
-    Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmHowToStart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Tooltips are assigned only when the global switch is on; otherwise the designer tooltip
         ' stays in place.
         If mdiBusinessSuite2.SHOW_TOOL_TIP = True Then

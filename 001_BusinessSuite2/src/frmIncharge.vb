@@ -133,7 +133,7 @@ Public Class frmIncharge
         End With
     End Sub
 
-    Private Sub frmIncharge_Lite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmIncharge_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '/// apply EagleClass options
         Call sbrApplyOption()
 

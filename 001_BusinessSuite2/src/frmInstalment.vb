@@ -484,7 +484,7 @@ Public Class frmInstalment
     ''' The form name stays in FORM_OPEN_ARRAYLIST while a close is cancelled. It is removed on
     ''' every path that lets the form close.
     ''' </summary>
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmInstalment_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If bDataChanged = True Then
             mbrYesNo = MsgBox(clsEagle.譯句子("Some change had made, are you sure you want to quit without save?"), MsgBoxStyle.YesNo, clsEagle.譯句子("Exit " & Me.Text))

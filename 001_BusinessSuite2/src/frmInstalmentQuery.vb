@@ -251,7 +251,7 @@ Public Class frmInstalmentQuery
 
 #Region " 表單事件 " ' 表單事件
 
-    Private Sub frmFormTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmInstalmentQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Options come first. pcbPeriod, the date pickers and the clsEagle settings must be in
         ' place before sbrApplyConfig and the reloads read them.
@@ -283,7 +283,7 @@ Public Class frmInstalmentQuery
 
     End Sub
 
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmInstalmentQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         'Release Open Array List
         MDI.FORM_OPEN_ARRAYLIST.Remove(Me.Name)

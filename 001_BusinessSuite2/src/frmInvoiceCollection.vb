@@ -145,7 +145,7 @@ Public Class frmInvoiceCollection
 
 #End Region
 
-    Private Sub frmInvoiceCollectionLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmInvoiceCollection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Server, user and translation settings go onto clsEagle and clsMDI before any other call
         ' in this form uses them.
@@ -174,7 +174,7 @@ Public Class frmInvoiceCollection
     ''' The form is removed from FORM_OPEN_ARRAYLIST only when it really closes. Answering No
     ''' cancels the close and leaves it registered.
     ''' </summary>
-    Private Sub frmInvoiceCollectionLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmInvoiceCollection_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If bDataChanged Then
             mbrYesNo = MsgBox(clsEagle.譯句子("Some change had made, are you sure you want to quit without save?"), MsgBoxStyle.YesNo, clsEagle.譯句子("Exit " & Me.Text))
             If mbrYesNo = MsgBoxResult.No Then

@@ -41,7 +41,7 @@ Public Class frmItem
     ''' Connection settings must be applied before sbrApplyInitialize, which reads the numbering
     ''' setup through clsEagle.
     ''' </summary>
-    Private Sub frmFormTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmItem_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()                           'Give this Form option
         sbrApplyConfig()                           'Give this Form datasets
         sbrApplyInitialize()                       'Give this Form initial setting
@@ -167,7 +167,7 @@ Public Class frmItem
     ''' Asks before discarding unsaved changes. The form is taken out of FORM_OPEN_ARRAYLIST only
     ''' when the close goes ahead.
     ''' </summary>
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmItem_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If bDataChanged Then
             mbrYesNo = MsgBox(clsEagle.譯句子("Some change had made, are you sure you want to quit without save?"), MsgBoxStyle.YesNo, clsEagle.譯句子("Exit " & Me.Text))
             If mbrYesNo = MsgBoxResult.No Then

@@ -134,7 +134,7 @@ Public Class frmMaterial
 
 
 #End Region
-    Private Sub frmMaterialEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterial_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call sbrApplyOption()
         Call sbrApplyConfig()
         Call sbrApplyInitialize()
@@ -162,7 +162,7 @@ Public Class frmMaterial
 
     End Sub
 
-    Private Sub frmMaterialEditor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterial_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The form stays registered in FORM_OPEN_ARRAYLIST when closing is cancelled. It is
         ' removed only when the form really closes.
         If bDataChanged = True Then

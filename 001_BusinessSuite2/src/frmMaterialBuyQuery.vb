@@ -190,7 +190,7 @@ Public Class frmMaterialBuyQuery
     ''' Order matters: connection and translation settings, then the lists, then tips and
     ''' translation, then one grid load, and only then bNotInitialize.
     ''' </summary>
-    Private Sub frmSupplierOrderMonitor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialBuyQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call sbrApplyOption()
 
         Call sbrApplyConfig()

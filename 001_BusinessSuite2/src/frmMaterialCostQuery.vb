@@ -172,7 +172,7 @@ Public Class frmMaterialCostQuery
     ''' grid filters). The material grid loads before the history grid, which reads the current
     ''' quote row. bNotInitialize is set last so events raised during setup are ignored.
     ''' </summary>
-    Private Sub frmMaterialQuotationQueryLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialCostQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         sbrApplyOption()
         sbrApplyConfig()
@@ -193,7 +193,7 @@ Public Class frmMaterialCostQuery
         sbrVariable()
     End Sub
 
-    Private Sub frmMaterialQuotationQueryLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialCostQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
 

@@ -111,7 +111,7 @@ Public Class frmMaterialQuery
         ctlCurControls = Nothing
     End Sub
 
-    Private Sub frmMaterialEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyConfig()
         ' Tooltips are built only when enabled, and before the form is translated.
         If mdiBusinessSuite2.SHOW_TOOL_TIP = True Then
@@ -136,7 +136,7 @@ Public Class frmMaterialQuery
         Call sbrVariable()
     End Sub
 
-    Private Sub frmMaterialEditor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The entry is keyed by the form's Name.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

@@ -170,7 +170,7 @@ Public Class frmMaterialQuote
 
 #End Region
 
-    Private Sub frmMaterialQuotation_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialQuote_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Options come first so clsEagle and clsMDI are set up before any call to them below.
         Call sbrApplyOption()
         Call sbrApplyConfig()
@@ -197,7 +197,7 @@ Public Class frmMaterialQuote
         fcbSupplier.Focus()
     End Sub
 
-    Private Sub frmMaterialQuotation_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialQuote_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         With clsEagle
             ' A quote left with no cost rows asks whether to remove it. Cancel keeps the form
             ' open. Every path that closes also removes the form from FORM_OPEN_ARRAYLIST.

@@ -167,7 +167,7 @@ Public Class frmMaterialReceive
     End Sub
 #End Region
 
-    Private Sub frmMaterialReceiveLite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialReceive_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()                                                                'read config
         sbrApplyConfig()
 
@@ -197,7 +197,7 @@ Public Class frmMaterialReceive
         fcbSupplierWithPurchaseUnBill.Focus()
     End Sub
 
-    Private Sub frmMaterialReceiveLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialReceive_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         With clsEagle
             ' A DO with no items triggers a prompt. Yes runs 除材料接收指示, No keeps it, Cancel keeps
             ' the form open.

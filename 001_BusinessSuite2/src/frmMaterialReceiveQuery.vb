@@ -175,7 +175,7 @@ Public Class frmMaterialReceiveQuery
 #End Region
 
 #Region " Private Sub Handle for docking and form database "
-    Private Sub frmSupplierOrderMonitor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialReceiveQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' sbrApplyOption must run first: it gives clsEagle the Translate data set that
         ' sbrApplyConfig uses for the grid caption.
         sbrApplyOption()                                            'Call the Sub Routine to apply the Option

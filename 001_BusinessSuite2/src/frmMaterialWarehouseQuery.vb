@@ -124,7 +124,7 @@ Public Class frmMaterialWarehouseQuery
         End With
     End Sub
 
-    Private Sub frmMaterialWarehouseQueryLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMaterialWarehouseQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()
         sbrApplyConfig()
 
@@ -147,7 +147,7 @@ Public Class frmMaterialWarehouseQuery
 
         sbrVariable()
     End Sub
-    Private Sub frmMaterialWarehouseQueryLite_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMaterialWarehouseQuery_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The shared open-forms list holds form names, and this form's entry is removed when it
         ' closes.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)

@@ -99,7 +99,7 @@ Public Class frmMenu
     ''' bNotInitialize is set only after LoadForm, so the initial load is not counted as a user edit
     ''' in Data_Changed.
     ''' </summary>
-    Private Sub frmFormTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMenu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()
         sbrApplyConfig()
         If mdiBusinessSuite2.SHOW_TOOL_TIP Then sbrControlSetting()
@@ -116,7 +116,7 @@ Public Class frmMenu
     ''' Only grid changes trigger the prompt. Answering No cancels the close and keeps Me.Name in
     ''' FORM_OPEN_ARRAYLIST; the entry is removed only when the form really closes.
     ''' </summary>
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMenu_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If grdForm.DataSet.HasChanges Then
             mbrYesNo = MsgBox(clsEagle.譯句子("Some change had made, are you sure you want to quit without save?"), MsgBoxStyle.YesNo, clsEagle.譯句子("Exit " & Me.Text))
             If mbrYesNo = MsgBoxResult.No Then

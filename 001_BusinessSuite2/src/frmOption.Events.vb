@@ -72,7 +72,7 @@ Partial Public Class frmOption
             Next ctlContainer
         End If
     End Sub
-    Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call sbrApplyConfig()
         If mdiBusinessSuite2.SHOW_TOOL_TIP = True Then
             sbrControlSetting()

@@ -162,7 +162,7 @@ Partial Public Class frmOrganization
 
 #Region " Form Function & Subroutine "
 
-    Private Sub frmOrganizationLite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOrganization_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         sbrApplyOption()
         sbrApplyConfig()

@@ -141,7 +141,7 @@ Public Class frmOrganizationInformation
         End With
     End Sub
 
-    Private Sub frmOrganizationLite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOrganizationInformation_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()
         sbrApplyConfig()
         ' Tooltips are loaded only when the global option is on.
