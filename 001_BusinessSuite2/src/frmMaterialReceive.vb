@@ -705,23 +705,23 @@ Public Class frmMaterialReceive
                 If Not .查已開始(EagleClass.eTable.MATERIALRECEIVEINSTRUCTION, iReceiveInstID, EagleClass.eStarted.BILL) Then
                     ' The default matches the pickers' MaxDate, so the date check always passes
                     ' while the receive date picker is disabled.
-                    Dim dLimit As Date = #12/31/2078#, dWarehouse As Date, dStart As Date
+                    Dim dyLimit As Date = #12/31/2078#, dyWarehouse As Date, dyStart As Date
                     If Me.dteReceiveDate.Enabled Then
-                        dWarehouse = .取材料接收指示_最早直接入庫日(Me.iReceiveInstID)
-                        dStart = .取材料接收指示_最早帳單日(Me.iReceiveInstID)
+                        dyWarehouse = .取材料接收指示_最早直接入庫日(Me.iReceiveInstID)
+                        dyStart = .取材料接收指示_最早帳單日(Me.iReceiveInstID)
 
                         ' The limit is the earlier of the two returned dates. Example: day 5 and
                         ' day 10 give day 5, so a receive date of day 6 is refused.
-                        If dWarehouse < dStart Then
-                            dLimit = dWarehouse
+                        If dyWarehouse < dyStart Then
+                            dyLimit = dyWarehouse
                         Else
-                            dLimit = dStart
+                            dyLimit = dyStart
                         End If
                     End If
 
                     ' Equal dates pass. The message says the date MUST be earlier, but the code
                     ' allows the same day.
-                    If Me.dteReceiveDate.Value.Date <= dLimit Then
+                    If Me.dteReceiveDate.Value.Date <= dyLimit Then
                         .更材料接收指示(Me.iReceiveInstID, Me.fcbSupplierWithPurchaseUnBill.SelectedValue, MDI.EMPLOYEE_ID, _
                                          Me.fcbReceiveNo.Text, Me.dteReceiveDate.Value.Date, Me.txtReceiveRemark.Text, EagleClass.ePOP.ALL)
                         If .pbSuccess Then
@@ -743,7 +743,7 @@ Public Class frmMaterialReceive
                             Me.grdPurchaseOrder.Focus()
                         End If
                     Else
-                        MsgBox(.譯句子("Receive Date ") & Format(dteReceiveDate.Value.Date, mdiBusinessSuite2.FORMAT_DATE) & .譯句子(" MUST earlier than Ship to Stock or Billing Date " & Format(dLimit, mdiBusinessSuite2.FORMAT_DATE)), MsgBoxStyle.OkOnly, .譯句子("Update Material Receive"))
+                        MsgBox(.譯句子("Receive Date ") & Format(dteReceiveDate.Value.Date, mdiBusinessSuite2.FORMAT_DATE) & .譯句子(" MUST earlier than Ship to Stock or Billing Date " & Format(dyLimit, mdiBusinessSuite2.FORMAT_DATE)), MsgBoxStyle.OkOnly, .譯句子("Update Material Receive"))
                     End If
                 Else
                     MsgBox(.譯句子("Some or all receive item had billed. Update is not allow."), MsgBoxStyle.OkOnly, .譯句子("Update Material Receive"))

@@ -164,21 +164,21 @@ Partial Public Class frmOrganization
     End Sub
 
     Private Function fxReadPictureBoxToImage(ByVal _PictureBox As PictureBox) As Byte()
-        Dim iMemory As System.IO.MemoryStream
+        Dim MS As System.IO.MemoryStream
 
         ' An empty picture box yields gBlankImage rather than Nothing.
         If _PictureBox.Image Is Nothing Then
             Return gBlankImage
         Else
-            iMemory = New System.IO.MemoryStream
+            MS = New System.IO.MemoryStream
             ' Saving in RawFormat keeps the loaded file's own encoding.
-            _PictureBox.Image.Save(iMemory, _PictureBox.Image.RawFormat)
-            Return iMemory.ToArray
+            _PictureBox.Image.Save(MS, _PictureBox.Image.RawFormat)
+            Return MS.ToArray
         End If
     End Function
 
     Private Sub sbrPutImageToPictureBox(ByVal _PictureBox As PictureBox, ByVal _Image() As Byte)
-        Dim iMemory As System.IO.MemoryStream
+        Dim MS As System.IO.MemoryStream
 
         ' Missing or zero-length data falls back to gBlankImage, so Image.FromStream always
         ' receives bytes.
@@ -189,9 +189,9 @@ Partial Public Class frmOrganization
         End If
         ' The stream is left open because GDI+ needs it for the lifetime of an image made with
         ' Image.FromStream.
-        iMemory = New System.IO.MemoryStream(_Image)
+        MS = New System.IO.MemoryStream(_Image)
         Dim gOldImage As Image = _PictureBox.Image
-        _PictureBox.Image = Image.FromStream(iMemory)
+        _PictureBox.Image = Image.FromStream(MS)
         If gOldImage IsNot Nothing Then gOldImage.Dispose()
     End Sub
 
