@@ -181,7 +181,7 @@ Public Class frmMaterialCostQuery
 
         clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
 
-        batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+        batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
         sbrToText_MaterialCostGrid()
 
         batReload_grdCostHistoryByPeriodSupplierMaterial()
@@ -240,7 +240,7 @@ Public Class frmMaterialCostQuery
             ' During a reset only the filter cascade runs. btnReset_Click reloads the grids once
             ' itself.
             If Not bReset Then
-                batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+                batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
                 sbrToText_MaterialCostGrid()
                 batReload_grdCostHistoryByPeriodSupplierMaterial()
             End If
@@ -251,7 +251,7 @@ Public Class frmMaterialCostQuery
 
     Private Sub fcbSupplierWithQuote_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbSupplierWithQuote.SelectedIndexChanged
         If IsNumeric(fcbSupplierWithQuote.SelectedValue) And fcbSupplierWithQuote.NotLoadDataSet And Not bFieldSelect And Not bReset Then
-            batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+            batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
             sbrToText_MaterialCostGrid()
             batReload_grdCostHistoryByPeriodSupplierMaterial()
             sbrVariable()
@@ -269,7 +269,7 @@ Public Class frmMaterialCostQuery
             End With
 
             If Not bReset Then
-                batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+                batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
                 sbrToText_MaterialCostGrid()
                 batReload_grdCostHistoryByPeriodSupplierMaterial()
             End If
@@ -280,7 +280,7 @@ Public Class frmMaterialCostQuery
 
     Private Sub fcbMaterialNameNo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbMaterialNameNo.SelectedIndexChanged
         If IsNumeric(fcbMaterialNameNo.SelectedValue) And fcbMaterialNameNo.NotLoadDataSet And Not bCategorySelect And Not bReset Then
-            batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+            batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
             sbrToText_MaterialCostGrid()
             batReload_grdCostHistoryByPeriodSupplierMaterial()
             sbrVariable()
@@ -304,7 +304,7 @@ Public Class frmMaterialCostQuery
             dteQuoteDateFrom.Value = pcbPeriod.pyDateFrom
             dteQuoteDateTill.Value = pcbPeriod.pyDateTill
 
-            batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+            batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
             sbrToText_MaterialCostGrid()
             batReload_grdCostHistoryByPeriodSupplierMaterial()
             sbrVariable()
@@ -324,7 +324,7 @@ Public Class frmMaterialCostQuery
                 If dteQuoteDateFrom.Value.Date > dteQuoteDateTill.Value.Date Then dteQuoteDateFrom.Value = dteQuoteDateTill.Value.Date
             End If
 
-            batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+            batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
             sbrToText_MaterialCostGrid()
             batReload_grdCostHistoryByPeriodSupplierMaterial()
             sbrVariable()
@@ -374,7 +374,7 @@ Public Class frmMaterialCostQuery
                 .LoadDataSet()
             End With
             If Not bReset Then
-                batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+                batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
                 sbrToText_MaterialCostGrid()
                 batReload_grdCostHistoryByPeriodSupplierMaterial()
                 sbrVariable()
@@ -384,7 +384,7 @@ Public Class frmMaterialCostQuery
 
     Private Sub chkAllSupplier_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAllSupplier.CheckedChanged
         If bNotInitialize And Not bReset Then
-            batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+            batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
             sbrToText_MaterialCostGrid()
             batReload_grdCostHistoryByPeriodSupplierMaterial()
             sbrVariable()
@@ -428,7 +428,7 @@ Public Class frmMaterialCostQuery
         End With
     End Sub
 
-    Private Sub batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+    Private Sub batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
         With grdMaterialCost
             .FindFromQuoteDate = dteQuoteDateFrom.Value.Date
             .FindTillQuoteDate = dteQuoteDateTill.Value.Date
@@ -520,7 +520,7 @@ Public Class frmMaterialCostQuery
         dteHistoryFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
         dteHistoryTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
 
-        batReloadView_grdMaterialCostByPeriodSupplierViewByCatergoryMaterial()
+        batReloadView_grdMaterialCostByPeriodSupplierViewByCategoryMaterial()
         sbrToText_MaterialCostGrid()
         batReload_grdCostHistoryByPeriodSupplierMaterial()
 

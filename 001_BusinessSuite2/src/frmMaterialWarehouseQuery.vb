@@ -134,7 +134,7 @@ Public Class frmMaterialWarehouseQuery
 
         clsMDI.翻譯表格所有物件(Me, mdiBusinessSuite2.TRANSLATE_DATASET)
 
-        batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
+        batReloadView_grdWarehouseStockByPeriodCategoryMaterial()
         sbrToText_WarehouseStockGrid()
         batReload_grdWarehouseInOutByPeriod()
 
@@ -200,7 +200,7 @@ Public Class frmMaterialWarehouseQuery
         ' IsNumeric guards the CInt done in the reload. The handler also acts only when
         ' NotLoadDataSet is True and no reset is in progress.
         If IsNumeric(fcbCategoryWithMaterial.SelectedValue) And fcbCategoryWithMaterial.NotLoadDataSet And Not bReset Then
-            batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
+            batReloadView_grdWarehouseStockByPeriodCategoryMaterial()
             sbrToText_WarehouseStockGrid()
             batReload_grdWarehouseInOutByPeriod()
             sbrToText_WarehouseInOutGrid()
@@ -246,7 +246,7 @@ Public Class frmMaterialWarehouseQuery
     ''' </summary>
     Private Sub txtSearchMaterialNameNo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearchMaterialNameNo.TextChanged
         If bNotInitialize And Not bReset Then
-            batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
+            batReloadView_grdWarehouseStockByPeriodCategoryMaterial()
             sbrToText_WarehouseStockGrid()
             batReload_grdWarehouseInOutByPeriod()
             sbrToText_WarehouseInOutGrid()
@@ -295,7 +295,7 @@ Public Class frmMaterialWarehouseQuery
         End With
     End Sub
 
-    Private Sub batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
+    Private Sub batReloadView_grdWarehouseStockByPeriodCategoryMaterial()
         With grdWarehouseStock
             .LoadWarehouseStock()
 
@@ -340,7 +340,7 @@ Public Class frmMaterialWarehouseQuery
         dteIODateFrom.Value = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
         dteIODateTill.Value = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
 
-        batReloadView_grdWarehouseStockByPeriodCatergoryMaterial()
+        batReloadView_grdWarehouseStockByPeriodCategoryMaterial()
         sbrToText_WarehouseStockGrid()
         batReload_grdWarehouseInOutByPeriod()
         sbrToText_WarehouseInOutGrid()
