@@ -742,7 +742,7 @@ Public Class dgvProductPage
 
     Dim aData() As String
     Dim sData As String
-    Dim aSpliter() As Char
+    Dim aSplitter() As Char
     Dim IsHandleAdded As Boolean
     Dim iItemID As Integer
     Dim sItem As String

@@ -900,19 +900,19 @@ Public Class ReportViewer
         Next
     End Sub
     ''' <summary>
-    ''' Returns field iSequent, counted from 0, of sWholeSentence split on chrSpliter. Nothing and
+    ''' Returns field iSequent, counted from 0, of sWholeSentence split on chrSplitter. Nothing and
     ''' "" both give "", because VB compares Nothing as equal to an empty string. Example: for
     ''' "100|200|1500|300|Arial|9|1|Red|LeftAlign|2|True" split on "|", index 4 gives "Arial" and
     ''' index 10 gives "True". An index past the last field raises an exception instead of returning
     ''' "".
     ''' </summary>
-    Public Function fxGetSelectedWord(ByVal sWholeSentence As String, ByVal chrSpliter As Char, ByVal iSequent As Byte) As String
+    Public Function fxGetSelectedWord(ByVal sWholeSentence As String, ByVal chrSplitter As Char, ByVal iSequent As Byte) As String
         If sWholeSentence = Nothing Then
             fxGetSelectedWord = ""
             Exit Function
         End If
 
-        Dim delimiter As Char() = {chrSpliter}
+        Dim delimiter As Char() = {chrSplitter}
 
         fxGetSelectedWord = sWholeSentence.Split(delimiter)(iSequent)
     End Function

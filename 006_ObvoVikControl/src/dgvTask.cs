@@ -535,7 +535,7 @@ namespace ObvoVikControl
 
         #region " DISPLAY COLUMN "
 
-        private char[] aSpliter = { ' ', ',', ';' }; // CONSTANT DONT'T TOUCH
+        private char[] aSplitter = { ' ', ',', ';' }; // CONSTANT DONT'T TOUCH
         private dgvGridStyle clsStyle = new dgvGridStyle();
         public void InitiateColumn()
         {

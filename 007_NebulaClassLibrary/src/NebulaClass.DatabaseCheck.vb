@@ -564,11 +564,11 @@ Partial Public Class NebulaClass
         End Try
 
     End Function
-    Public Function 取指定資料(ByVal sWholeSentence As String, ByVal iWordPlace As Integer, ByVal ParamArray aSpliter() As Char) As String
+    Public Function 取指定資料(ByVal sWholeSentence As String, ByVal iWordPlace As Integer, ByVal ParamArray aSplitter() As Char) As String
         ' Trim of Nothing gives "", so Nothing and whitespace-only input both return "".
         If Trim(sWholeSentence) = Nothing Then Return ""
 
-        Dim asWord() As String = Trim(sWholeSentence).Split(aSpliter)
+        Dim asWord() As String = Trim(sWholeSentence).Split(aSplitter)
 
         ' An index past the last piece returns "". Example: "a|b" split on "|" gives "b" at place
         ' 1 and "" at place 2.

@@ -13,20 +13,20 @@ Partial Public Class NebulaClass
         Return CalvaFen.NExtract.取最後資料(sWholeSentence)
     End Function
 
-    Public Shared Function 取最後資料(ByVal sWholeSentence As String, ByVal ParamArray aSpliter As Char()) As String
-        Return CalvaFen.NExtract.取最後資料(sWholeSentence, aSpliter)
+    Public Shared Function 取最後資料(ByVal sWholeSentence As String, ByVal ParamArray aSplitter As Char()) As String
+        Return CalvaFen.NExtract.取最後資料(sWholeSentence, aSplitter)
     End Function
 
     ''' <summary>
     ''' A separator given as a String ("." or "\") is taken character by character. This form
     ''' keeps a String argument from being ambiguous between the Char and the start-index forms.
     ''' </summary>
-    Public Shared Function 取往後資料(ByVal sWholeSentence As String, ByVal sSpliter As String) As String
-        Return CalvaFen.NExtract.取往後資料(sWholeSentence, sSpliter.ToCharArray)
+    Public Shared Function 取往後資料(ByVal sWholeSentence As String, ByVal sSplitter As String) As String
+        Return CalvaFen.NExtract.取往後資料(sWholeSentence, sSplitter.ToCharArray)
     End Function
 
-    Public Shared Function 取往後資料(ByVal sWholeSentence As String, ByVal ParamArray aSpliter As Char()) As String
-        Return CalvaFen.NExtract.取往後資料(sWholeSentence, aSpliter)
+    Public Shared Function 取往後資料(ByVal sWholeSentence As String, ByVal ParamArray aSplitter As Char()) As String
+        Return CalvaFen.NExtract.取往後資料(sWholeSentence, aSplitter)
     End Function
 
     Public Shared Function 取往後資料(ByVal sWholeSentence As String, ByVal iStartIndex As Integer) As String
@@ -61,8 +61,8 @@ Partial Public Class NebulaClass
         Return CalvaFen.NTrim.除物件名重複種類碼(sControlName)
     End Function
 
-    Public Shared Function 除句間符號(ByVal sWholeSentence As String, ByVal chrSpliter As Char) As String
-        Return CalvaFen.NTrim.除句間符號(sWholeSentence, chrSpliter)
+    Public Shared Function 除句間符號(ByVal sWholeSentence As String, ByVal chrSplitter As Char) As String
+        Return CalvaFen.NTrim.除句間符號(sWholeSentence, chrSplitter)
     End Function
 
 #End Region

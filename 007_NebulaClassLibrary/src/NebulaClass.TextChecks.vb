@@ -130,11 +130,11 @@ Partial Public Class NebulaClass
 	''' <summary>
 	''' Keywords are trimmed after splitting, so "red, blue" split on "," also finds "blue".
 	''' </summary>
-	Public Function 查句子含字組(ByVal sWholeSentence As String, ByVal sKeywordSet As String, ByVal ParamArray cSpliter As Char()) As Boolean
+	Public Function 查句子含字組(ByVal sWholeSentence As String, ByVal sKeywordSet As String, ByVal ParamArray cSplitter As Char()) As Boolean
 		Dim asKeyword() As String
 		Dim bReturn As Boolean
 
-		asKeyword = sKeywordSet.Split(cSpliter)
+		asKeyword = sKeywordSet.Split(cSplitter)
 
 		bReturn = False
 		If Trim(sWholeSentence) <> "" Then
@@ -148,10 +148,10 @@ Partial Public Class NebulaClass
 	''' Keyword order is priority: the index of the first keyword found is returned. A blank
 	''' sentence gives -1. If no keyword matches, the loop ends at the keyword count.
 	''' </summary>
-	Public Function 析句子含字組_優先號(ByVal sWholeSentence As String, ByVal sKeywordSet As String, ByVal ParamArray cSpliter As Char()) As Integer
+	Public Function 析句子含字組_優先號(ByVal sWholeSentence As String, ByVal sKeywordSet As String, ByVal ParamArray cSplitter As Char()) As Integer
 		Dim asKeyword() As String
 		Dim iReturn As Integer = -1
-		asKeyword = sKeywordSet.Split(cSpliter)
+		asKeyword = sKeywordSet.Split(cSplitter)
 		If Trim(sWholeSentence) <> "" Then
 			For iReturn = 0 To UBound(asKeyword)
 				If InStr(sWholeSentence, asKeyword(iReturn).Trim, CompareMethod.Text) > 0 Then
