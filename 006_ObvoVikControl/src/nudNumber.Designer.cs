@@ -22,8 +22,8 @@ namespace ObvoVikControl
             // 
             // nudNumber
             // 
-            this.TextChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
-            this.EnabledChanged += new System.EventHandler(this.NumberBox_EnabledChanged);
+            this.TextChanged += new System.EventHandler(this.nudNumber_TextEnabledChanged);
+            this.EnabledChanged += new System.EventHandler(this.nudNumber_TextEnabledChanged);
             ((System.ComponentModel.ISupportInitialize)(this)).EndInit();
             this.ResumeLayout(false);
         }

@@ -191,7 +191,7 @@ namespace ObvoVikControl
         /// every text change, not only when Enabled flips. A disabled box gets the Control colour
         /// and its flags but no error colour.
         /// </summary>
-        private void NumberBox_EnabledChanged(object sender, EventArgs e)
+        private void nudNumber_TextEnabledChanged(object sender, EventArgs e)
         {
             if (!this.Enabled)//change to disable
             {
