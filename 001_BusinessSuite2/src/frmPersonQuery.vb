@@ -244,12 +244,9 @@ Public Class frmPersonQuery
 
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
         With New frmHelp
-            Dim ItemsTemp As ListBox.ObjectCollection
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            ItemsTemp = .lstStatus.Items
-            ItemsTemp = Nothing
             .ShowDialog()
             .Dispose()
         End With

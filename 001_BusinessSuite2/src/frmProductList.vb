@@ -177,7 +177,6 @@ Public Class frmProductList
             clsEagle.讀幫助(Me.Name, Me.Name)   ' Read from database
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim hhFS As ListBox.ObjectCollection = (.lstStatus.Items) : hhFS = Nothing
             .ShowDialog()
         End With
         End Using

@@ -374,12 +374,10 @@ Public Class frmProductSaleList
 
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
         Dim frmNewHelp As New frmHelp
-        Dim lstAllItems As ListBox.ObjectCollection
         With frmNewHelp
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            lstAllItems = .lstStatus.Items
             .ShowDialog()
             .Dispose()
         End With

@@ -408,9 +408,6 @@ Public Class frmPurchaseOrderQuery
 			clsEagle.讀幫助(Me.Name, Me.Name)
 			.txtHelpTitle.Text = clsEagle.psHelpTipTitle
 			.txtHelpNote.Text = clsEagle.psHelpTipNote
-			Dim objLang As Object = .lstStatus.Items
-
-			objLang = Nothing
 			.ShowDialog()
 			.Dispose()
 		End With

@@ -464,8 +464,6 @@ Public Class frmReceivingDiscrepancySheet
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim lsiStatus As ListBox.ObjectCollection = .lstStatus.Items
-
             .ShowDialog()
             .Dispose()
 

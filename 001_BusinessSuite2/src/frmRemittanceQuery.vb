@@ -352,12 +352,9 @@ Public Class frmRemittanceQuery
     Private Sub cmnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
         Dim frmHelp As New frmHelp
         With frmHelp
-            Dim lstMoreItems As ListBox.ObjectCollection
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            lstMoreItems = .lstStatus.Items
-            lstMoreItems = Nothing
             .ShowDialog()
         End With
         frmHelp.Dispose()

@@ -256,10 +256,6 @@ Private MDI As New mdiBusinessSuite2
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
-            Dim lstItem As ListBox.ObjectCollection
-            lstItem = .lstStatus.Items
-            lstItem = Nothing
-
             .ShowDialog()
         End With
         frmHelp.Dispose()

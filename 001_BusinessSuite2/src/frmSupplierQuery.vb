@@ -268,8 +268,6 @@ Public Class frmSupplierQuery
             .txtHelpTitle.Text = Me.clsEagle.psHelpTipTitle
             .txtHelpNote.Text = Me.clsEagle.psHelpTipNote
 
-            Dim lstStatus As System.Windows.Forms.ListBox.ObjectCollection = .lstStatus.Items
-
             .ShowDialog()
             .Dispose()
         End With

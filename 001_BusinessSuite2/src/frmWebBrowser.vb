@@ -215,14 +215,12 @@ Public Class frmWebBrowser
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
         Dim frmHelpTip As frmHelp
 
-        Dim lstForm As ListBox.ObjectCollection
         frmHelpTip = New frmHelp()
         With frmHelpTip
             'Read the help from the database first
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            lstForm = .lstStatus.Items
             .ShowDialog()
             .Dispose()
         End With
