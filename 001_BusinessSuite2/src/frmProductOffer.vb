@@ -32,7 +32,6 @@ Partial Public Class frmProductOffer
 
     Private sCurrencySymbol As String
     Private sOfferNo, sOfferAttention As String
-    Private sTEMP As String
     Private mPaymentFee, cPaymentCharge As Decimal
     Private mShipFee, cShipCharge As Decimal
     Private mProductFee, cProductCharge As Decimal

@@ -198,7 +198,6 @@ Partial Public Class frmProductSale
     Private sCurrencySymbol As String               ' String      :   Currency Symbol
     Private sSaleAttention As String                ' String      :   Sale Attention
     Private sSendAttention As String                ' String      :   Send Attention
-    Private sTEMP As String                         ' String      :   Temporary String
 
     ''' <summary>
     ''' In one Private statement, a single As Decimal applies to every name in the list, so mPrice,

@@ -101,7 +101,6 @@ Partial Public Class frmPurchaseOrder
     Private sPurchaseAttention As String
     Private sShipAttention As String
     Private sBillAttention As String
-    Private sTEMP As String
     ''' <summary>
     ''' Both names take the type in the As clause. Decimal keeps base-10 amounts exact, so 0.1 + 0.2
     ''' equals 0.3 with no binary rounding.

@@ -7,7 +7,7 @@ Public Class frmRemittance
 #Region "Variable"
     Private iSecondAdd, iOrganizationCompanyID, iRemitID, iPersonID, iFromTransactID, iToTransactID As Integer
     Private mToBalance As Decimal
-    Private sTEMP, sGroup As String
+    Private sGroup As String
     ''' <summary>
     ''' These flags steer the change handlers. bNotInitialize stays False until the first load is
     ''' done. bReset is True while Next clears the form. bToTextSub is True while a grid row is

@@ -20,7 +20,6 @@ Partial Public Class frmSupplier
     Dim tMailAddress As String
     Dim sSupportName As String
     Dim tCompanyNote As String
-    Dim TEMP As String
 
     ''' <summary>
     ''' This stays False until form load has filled the first row, and every change handler tests

@@ -19,7 +19,6 @@ Public Class frmUser
     Private sLicenseName As String
     Private sGroup As String
     Private sLastLoginUserName As String
-    Private sTEMP As String
     Private bNotInitialize As Boolean
     Private bCellChange As Boolean
     Private bDataChanged As Boolean
@@ -629,7 +628,6 @@ Public Class frmUser
     Private Sub sbrConvertAccessLevel()
         With clsEagle
             .讀用戶權限(iPersonID)
-            sTEMP = CStr(.piOrganizationID)
             '採購-訂單收貨發票發貨財務覓貨客戶員工
             Select Case sGroup
                 Case "radOrganizationNameBranch"
