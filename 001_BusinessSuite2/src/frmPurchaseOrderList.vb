@@ -399,10 +399,10 @@ Public Class frmPurchaseOrderList
                         rptTargetReport.Dispose()
                         rptTargetReport = New lsPurchaseOrderBySupplier
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
-                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, CType(rptTargetReport, ReportDocument), mdiBusinessSuite2.FONT_REPORT)
-                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, CType(rptTargetReport, ReportDocument))
+                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
+                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, rptTargetReport)
                         htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, clsNebula.取最後資料(rptTargetReport.ToString, "."), 0, 0, 0, False)
-                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, CType(rptTargetReport, ReportDocument), "secDetail", Not chkHideDetail.Checked)
+                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, rptTargetReport, "secDetail", Not chkHideDetail.Checked)
                         .ReportObjectSetting = htReportObjectSetting
                     End If
                     sbrGetSelectString()
@@ -428,10 +428,10 @@ Public Class frmPurchaseOrderList
                         rptTargetReport.Dispose()
                         rptTargetReport = New lsPurchaseOrderByCategory
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
-                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, CType(rptTargetReport, ReportDocument), mdiBusinessSuite2.FONT_REPORT)
-                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, CType(rptTargetReport, ReportDocument))
+                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
+                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, rptTargetReport)
                         htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, clsNebula.取最後資料(rptTargetReport.ToString, "."), 0, 0, 0, False)
-                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, CType(rptTargetReport, ReportDocument), "secDetail", Not chkHideDetail.Checked)
+                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, rptTargetReport, "secDetail", Not chkHideDetail.Checked)
                         .ReportObjectSetting = htReportObjectSetting
                     End If
                     ' The filter strings are rebuilt from the current controls just before use.
@@ -452,10 +452,10 @@ Public Class frmPurchaseOrderList
                         rptTargetReport.Dispose()
                         rptTargetReport = New lsPurchaseOrderSummary
                         .ReportObjectText = clsEagle.讀至散列表_用戶翻譯(mdiBusinessSuite2.ORGANIZATION_ID)
-                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, CType(rptTargetReport, ReportDocument), mdiBusinessSuite2.FONT_REPORT)
-                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, CType(rptTargetReport, ReportDocument))
+                        htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
+                        htReportObjectSetting = clsMDI.換數目報告物件小數點(htReportObjectSetting, rptTargetReport)
                         htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, mdiBusinessSuite2.ORGANIZATION_ID, clsNebula.取最後資料(rptTargetReport.ToString, "."), 0, 0, 0, False)
-                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, CType(rptTargetReport, ReportDocument), "secDetail", Not chkHideDetail.Checked)
+                        htReportObjectSetting = clsMDI.維散列表_改報告區域設定(htReportObjectSetting, rptTargetReport, "secDetail", Not chkHideDetail.Checked)
                         .ReportObjectSetting = htReportObjectSetting
                     End If
                     sbrGetSelectString()

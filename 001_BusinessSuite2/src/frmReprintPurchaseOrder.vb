@@ -176,7 +176,7 @@ Public Class frmReprintPurchaseOrder
         '               disabled the search by mouse
         '===============================================================================
 
-        If CStr(Trim(fcbPurchaseNo.Text)).Length <> iPurchaseNoLen Then Exit Sub
+        If Trim(fcbPurchaseNo.Text).Length <> iPurchaseNoLen Then Exit Sub
 
 
         ' This is reached only when the trimmed text is exactly iPurchaseNoLen long, so partly

@@ -437,11 +437,11 @@ Public Class frmStockTransfer
             ' this one sets pbSuccess. On failure nothing else is posted and the panel keeps its
             ' input.
             .增材料倉庫(iMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
-                       CDate(dteTransferDate.Value.Date), 0, CDec(numMaterialToTransfer.Text), _
+                       dteTransferDate.Value.Date, 0, CDec(numMaterialToTransfer.Text), _
                        txtReferenceNo.Text, txtWarehouseNote.Text, EagleClass.ePOP.ALL)
             If .pbSuccess Then
                 .增產品貨倉(iToProductID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
-                           CDate(dteTransferDate.Value.Date), CDec(numMaterialToTransfer.Text), 0, _
+                           dteTransferDate.Value.Date, CDec(numMaterialToTransfer.Text), 0, _
                            txtReferenceNo.Text, txtProductStoreNote.Text, EagleClass.ePOP.ALL)
                 Dim bPosted As Boolean = .pbSuccess
                 If Not bPosted Then MsgBox(.譯句子("The second part of the transfer was not posted. Please check both stocks."), _
@@ -489,11 +489,11 @@ Public Class frmStockTransfer
             ' Mirror of btnTransferToProduct_Click: product stock goes out first, and the material
             ' side is posted only if pbSuccess is set.
             .增產品貨倉(iProductID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
-                       CDate(dteTransferDate.Value.Date), 0, CDec(numProductToTransfer.Text), _
+                       dteTransferDate.Value.Date, 0, CDec(numProductToTransfer.Text), _
                            txtReferenceNo.Text, txtProductStoreNote.Text, EagleClass.ePOP.ALL)
             If .pbSuccess Then
                 .增材料倉庫(iToMaterialID, mdiBusinessSuite2.EMPLOYEE_ID, mdiBusinessSuite2.ORGANIZATION_ID, _
-                       CDate(dteTransferDate.Value.Date), CDec(numProductToTransfer.Text), 0, _
+                       dteTransferDate.Value.Date, CDec(numProductToTransfer.Text), 0, _
                            txtReferenceNo.Text, txtWarehouseNote.Text, EagleClass.ePOP.ALL)
                 Dim bPosted As Boolean = .pbSuccess
                 If Not bPosted Then MsgBox(.譯句子("The second part of the transfer was not posted. Please check both stocks."), _

@@ -103,7 +103,7 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
 
     Private Sub sbrControlSetting() 'Check the controls belonged to this form and its tooltip.
         For Each ctlForm In Me.Controls
-            Call sbrScanControl(CType(ctlForm, Control))
+            Call sbrScanControl(ctlForm)
         Next ctlForm
     End Sub
 
@@ -117,7 +117,7 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
             If Array.IndexOf(clsMDI.ContainerType, .GetType) >= 0 Then
                 'Detected container control such as panel, groupbox as they are containing object
                 For Each ctlContainer In .Controls
-                    Call sbrScanControl(CType(ctlContainer, Control))
+                    Call sbrScanControl(ctlContainer)
                 Next ctlContainer
             End If
         End With

@@ -401,7 +401,7 @@ Public Class frmUser
         With frmChgLabel
             .rfrmScannedForm = Me
             .ShowDialog()
-            If CStr(.rsNewText) <> "" Then
+            If .rsNewText <> "" Then
                 clsMDI.翻譯影響的物件(Me, .rsAffectedControl, .rsNewText, .rsShortForm, .rbReverse)
                 clsEagle.Translate = mdiBusinessSuite2.TRANSLATE_DATASET
                 If .rbReverse = True Then
