@@ -14,7 +14,7 @@ Partial Public Class frmSiteBuilder
     Private clsMDI As New clsMDIClass
     Private EventForm As frmEvent
     Private iRow, iColumn As Integer
-    Private bSaveSuceeded As Boolean
+    Private bSaveSucceeded As Boolean
     Private bIsBuild As Boolean
 
     Private gbxGroupBox As GroupBox
@@ -155,7 +155,7 @@ Partial Public Class frmSiteBuilder
                     End If
 
                 Catch ex As Exception
-                    bSaveSuceeded = False
+                    bSaveSucceeded = False
                     EventForm.Display("Error saving " & ctlAllControl.Text, False)
                     EventForm.Display("Reason: " & ex.Message, False)
                 End Try
@@ -724,12 +724,12 @@ Partial Public Class frmSiteBuilder
         EventForm = New frmEvent
         ' This must be set to True before the scan. Any control that fails to save sets it to
         ' False.
-        bSaveSuceeded = True
+        bSaveSucceeded = True
         For Each tabTabPage In tbcMain.TabPages
             sbrScanAllMaintainPage(tabTabPage)
         Next
 
-        If bSaveSuceeded Then
+        If bSaveSucceeded Then
             EventForm.Display("All pages and styles saved.", True)
             ' The unsaved-change flag is cleared only when every control saved.
             bDataChanged = False
