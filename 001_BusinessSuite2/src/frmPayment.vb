@@ -343,7 +343,7 @@ Public Class frmPayment
 #Region "輸出至螢幕的副程式"
 
      Private Sub sbrToText_PaymentGrid()
-          Dim dblPaymentCharge As Decimal
+          Dim cPaymentCharge As Decimal
 
           ' Stops the change handler and sbrDataGuard from reacting while the fields are filled.
           ' Callers run sbrDataGuard afterwards.
@@ -359,9 +359,9 @@ Public Class frmPayment
                Me.numPaymentFee.Text = Format(.pmPaymentFee, FORMAT_CURRENCY)
 
                ' Stored fractions are shown as percents, e.g. 0.025 is shown as 2.5.
-               dblPaymentCharge = grdPayment.pcPaymentCharge * 100
+               cPaymentCharge = grdPayment.pcPaymentCharge * 100
                Me.nudPaymentCharge.Text = 0
-               Me.nudPaymentCharge.Value = dblPaymentCharge
+               Me.nudPaymentCharge.Value = cPaymentCharge
                Me.txtPaymentNote.Text = .ptPaymentNote
           End With
 

@@ -2,7 +2,7 @@ Partial Public Class frmProductSale
     Inherits System.Windows.Forms.Form
 
     Private Sub btnNext_Click(sender As Object, e As System.EventArgs) Handles btnNext.Click
-        Dim mbvContinue As Boolean = True
+        Dim bContinue As Boolean = True
         With clsEagle
             ' if no sale item, ask remove
             If iSaleInstID > 0 And grdProductSale.RowCount = 0 And iSaleInstID = .取最後證( _
@@ -22,11 +22,11 @@ Partial Public Class frmProductSale
                         .除產品銷售指示(iSaleInstID, EagleClass.ePOP.All)
                     Case MsgBoxResult.No
                     Case Else
-                        mbvContinue = False
+                        bContinue = False
                 End Select
             End If
 
-            If mbvContinue Then
+            If bContinue Then
                 batReset()
                 sbrDataGuard()
                 sbrVariable()

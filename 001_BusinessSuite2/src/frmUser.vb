@@ -657,7 +657,7 @@ Public Class frmUser
     End Sub
 
     Private Function fxTotalAccessID() As Integer
-        Dim I As Integer
+        Dim iMaxAccessID As Integer
         '每拿一個ctlControl
         For Each ctlControl In gbxAccessLevel.Controls
             '如該ctlControl 是fcb
@@ -666,11 +666,11 @@ Public Class frmUser
                 If ctlControl.Name.Substring(0, 3) = "ual" Then
                     '此Control => ualComboBox
                     ualComboBox = ctlControl
-                    I = Math.Max(I, CInt(ualComboBox.SelectedValue))
+                    iMaxAccessID = Math.Max(iMaxAccessID, CInt(ualComboBox.SelectedValue))
                 End If
             End If
         Next
-        Return I
+        Return iMaxAccessID
     End Function
 
     Private Sub sbrDataGuard()
