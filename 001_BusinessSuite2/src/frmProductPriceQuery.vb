@@ -209,7 +209,7 @@ Public Class frmProductPriceQuery
             sbrControlSetting()
         End If
         clsMDI.翻譯表格所有物件(Me, MDI.TRANSLATE_DATASET)
-        batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+        batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
         ' This has to run before the history reload. It calls grdProductPrice.TransferToVariable,
         ' and batReload_grdPriceHistoryByPeriod then reads piCustomerID and piProductID. Every
         ' handler keeps this order.
@@ -260,7 +260,7 @@ Public Class frmProductPriceQuery
                 If CInt(fcbFieldWithCustomer.SelectedValue) > 0 Then .SelectedValue = 0
             End With
             If Not bReset Then
-                batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+                batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
                 sbrToText_ProductPriceGrid()
                 batReload_grdPriceHistoryByPeriod()
             End If
@@ -271,7 +271,7 @@ Public Class frmProductPriceQuery
 
     Private Sub fcbCustomerName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbCustomerWithOffer.SelectedIndexChanged
         If IsNumeric(fcbCustomerWithOffer.SelectedValue()) And fcbCustomerWithOffer.NotLoadDataSet And Not bFieldSelect And Not bReset Then
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -289,7 +289,7 @@ Public Class frmProductPriceQuery
                 If CInt(fcbCategoryWithProduct.SelectedValue) > 0 Then .SelectedValue = 0
             End With
             If Not bReset Then
-                batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+                batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
                 sbrToText_ProductPriceGrid()
                 batReload_grdPriceHistoryByPeriod()
             End If
@@ -300,7 +300,7 @@ Public Class frmProductPriceQuery
 
     Private Sub fcbProductNameNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbProductNameNo.SelectedIndexChanged
         If IsNumeric(fcbProductNameNo.SelectedValue()) And fcbProductNameNo.NotLoadDataSet And Not bCategorySelect And Not bReset Then
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -324,7 +324,7 @@ Public Class frmProductPriceQuery
             bPeriodChange = True
             dteOfferDateFrom.Value = pcbPeriod.pyDateFrom
             dteOfferDateTill.Value = pcbPeriod.pyDateTill
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -345,7 +345,7 @@ Public Class frmProductPriceQuery
             If CType(sender, DateTimePicker).Name = "dteOfferDateTill" Then
                 If dteOfferDateFrom.Value.Date > dteOfferDateTill.Value.Date Then dteOfferDateFrom.Value = dteOfferDateTill.Value.Date
             End If
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -388,7 +388,7 @@ Public Class frmProductPriceQuery
                 .LoadDataSet()
             End With
             If Not bReset Then
-                batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+                batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
                 sbrToText_ProductPriceGrid()
                 batReload_grdPriceHistoryByPeriod()
             End If
@@ -398,7 +398,7 @@ Public Class frmProductPriceQuery
 
     Private Sub chkAllCustomer_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAllCustomer.CheckedChanged
         If bNotInitialize And Not bReset Then
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -407,7 +407,7 @@ Public Class frmProductPriceQuery
 
     Private Sub txtSearchProduct_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If bNotInitialize And Not bReset Then
-            batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+            batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
             sbrToText_ProductPriceGrid()
             batReload_grdPriceHistoryByPeriod()
             sbrVariable()
@@ -455,7 +455,7 @@ Public Class frmProductPriceQuery
     ''' the picker dates with 1 Jan 2000 to 31 Dec 2078 and sets the customer filter to -2. In that
     ''' case the offer date pickers have no effect on the grid.
     ''' </summary>
-    Private Sub batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+    Private Sub batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
         With grdProductPrice
             .FindFromOfferDate = dteOfferDateFrom.Value.Date
             .FindTillOfferDate = dteOfferDateTill.Value.Date
@@ -538,7 +538,7 @@ Public Class frmProductPriceQuery
         dteHistoryFrom.Value = clsNebula.取時期之開始日(MDI.DATA_PERIOD)
         dteHistoryTill.Value = clsNebula.取時期之結束日(MDI.DATA_PERIOD)
 
-        batReloadView_grdProductPriceByPeriodCustomerViewByCatergoryProduct()
+        batReloadView_grdProductPriceByPeriodCustomerViewByCategoryProduct()
         sbrToText_ProductPriceGrid()
         batReload_grdPriceHistoryByPeriod()
         ' Overwrites the customer name just written by sbrToText_ProductPriceGrid, leaving only

@@ -108,7 +108,7 @@ Public Class frmProductStoreQuery
 
         ' The stock grid must load and iProductID must be read from it before the In-Out reload,
         ' because that reload filters by iProductID.
-        batReloadView_grdProductStoreStockByPeriodCatergoryProduct()
+        batReloadView_grdProductStoreStockByPeriodCategoryProduct()
         sbrToText_ProductStoreStockGrid()
         batReload_grdProductStoreInOutByPeriodProduct()
 
@@ -176,7 +176,7 @@ Public Class frmProductStoreQuery
         ' IsNumeric keeps the CInt conversion in the stock reload from failing on a non-numeric
         ' selected value.
         If IsNumeric(fcbCategoryWithProduct.SelectedValue) And fcbCategoryWithProduct.NotLoadDataSet Then
-            batReloadView_grdProductStoreStockByPeriodCatergoryProduct()
+            batReloadView_grdProductStoreStockByPeriodCategoryProduct()
             sbrToText_ProductStoreStockGrid()
 
             batReload_grdProductStoreInOutByPeriodProduct()
@@ -229,7 +229,7 @@ Public Class frmProductStoreQuery
 #Region " TextBox Event Handles "
     Private Sub txtSearchProduct_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearchProduct.TextChanged
         If bNotInitialize And Not bReset Then
-            batReloadView_grdProductStoreStockByPeriodCatergoryProduct()
+            batReloadView_grdProductStoreStockByPeriodCategoryProduct()
             sbrToText_ProductStoreStockGrid()
             batReload_grdProductStoreInOutByPeriodProduct()
             sbrToText_ProductStoreInOutGrid()
@@ -279,7 +279,7 @@ Public Class frmProductStoreQuery
 #End Region
 
 #Region " Internal Function "
-    Private Sub batReloadView_grdProductStoreStockByPeriodCatergoryProduct()
+    Private Sub batReloadView_grdProductStoreStockByPeriodCategoryProduct()
         With grdProductStoreStock
             .LoadProductStoreStock()
             .TransferToVariable()
@@ -324,7 +324,7 @@ Public Class frmProductStoreQuery
         End With
         dteIODateFrom.Value = clsNebula.取時期之開始日(MDI.DATA_PERIOD)
         dteIODateTill.Value = clsNebula.取時期之結束日(MDI.DATA_PERIOD)
-        batReloadView_grdProductStoreStockByPeriodCatergoryProduct()
+        batReloadView_grdProductStoreStockByPeriodCategoryProduct()
         sbrToText_ProductStoreStockGrid()
         batReload_grdProductStoreInOutByPeriodProduct()
         sbrToText_ProductStoreInOutGrid()

@@ -295,7 +295,7 @@ Public Class frmReceivingDiscrepancySheet
     End Sub
 
     Private Sub fcbDiscrepancyNo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbDiscrepancyNo.SelectedIndexChanged
-        ' bAllYesNoSelect is True while batReload_fcbSupplierDiscripancyNoByPrint_ViewSupplier
+        ' bAllYesNoSelect is True while batReload_fcbSupplierDiscrepancyNoByPrint_ViewSupplier
         ' reloads and resets the lists, so those resets do not count as a pick. And does not
         ' short-circuit: all three conditions are always evaluated.
         If IsNumeric(fcbDiscrepancyNo.SelectedValue) And Not bAllYesNoSelect And fcbDiscrepancyNo.NotLoadDataSet Then
@@ -399,7 +399,7 @@ Public Class frmReceivingDiscrepancySheet
     Private Sub aynDiscrepancyPrint_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aynDiscrepancyPrint.SelectedIndexChanged
         If bNotInitialize Then
             bAllYesNoSelect = True
-            batReload_fcbSupplierDiscripancyNoByPrint_ViewSupplier()
+            batReload_fcbSupplierDiscrepancyNoByPrint_ViewSupplier()
             bAllYesNoSelect = False
             sbrDataGuard()
             sbrVariable()
@@ -409,7 +409,7 @@ Public Class frmReceivingDiscrepancySheet
     Private Sub aynDiscrepancyClear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aynDiscrepancyClear.SelectedIndexChanged
         If bNotInitialize Then
             bAllYesNoSelect = True
-            batReload_fcbSupplierDiscripancyNoByPrint_ViewSupplier()
+            batReload_fcbSupplierDiscrepancyNoByPrint_ViewSupplier()
             bAllYesNoSelect = False
             sbrDataGuard()
             sbrVariable()
@@ -476,7 +476,7 @@ Public Class frmReceivingDiscrepancySheet
     ''' lists. Only the exact texts "Yes" and "No" map to a filter; any other text, translated
     ''' labels included, gives None.
     ''' </summary>
-    Private Sub batReload_fcbSupplierDiscripancyNoByPrint_ViewSupplier()
+    Private Sub batReload_fcbSupplierDiscrepancyNoByPrint_ViewSupplier()
         With Me.fcbSupplierWithDiscrepancy
             Select Case aynDiscrepancyClear.Text
                 Case "Yes" : .FindByClear = FieldComboBox.eBoolean.Yes

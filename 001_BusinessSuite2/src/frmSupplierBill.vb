@@ -1119,7 +1119,7 @@ Public Class frmSupplierBill
     Private Sub btnAddByPurchase_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddByPurchase.Click
         With clsEagle
 
-            If fxPuchaseInstIDIn_grdMaterialReceive() = True Then
+            If fxPurchaseInstIDIn_grdMaterialReceive() = True Then
                 .增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(iBillInstID, fcbPurchaseNoToBill.SelectedValue, "", EagleClass.ePOP.ALL)          'Just Selected item are processing, item is not fully yet
                 If .pbSuccess = True Then
                     .驗材料接收指示_已帳單_依採購訂單指示(fcbPurchaseNoToBill.SelectedValue)
@@ -1196,7 +1196,7 @@ Public Class frmSupplierBill
 
     Private Sub btnDeleteByPurchase_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteByPurchase.Click
         With clsEagle
-            If fxPuchaseInstIDIn_grdSupplierBill() = True Then          'check either exist (already paid or unpaid)
+            If fxPurchaseInstIDIn_grdSupplierBill() = True Then          'check either exist (already paid or unpaid)
                 ' This is the same paid-amount rule, looked up by PO instruction ID.
                 If .取數值_依證(EagleClass.eTable.SUPPLIERBILLINSTRUCTION, EagleClass.eGetDecimal.INST_PAID, EagleClass.eByInteger.PURHASE_INST_ID, fcbPurchaseNoToBill.SelectedValue) = 0 Then
                     mbrOkCancel = MsgBox(.譯句子("PO No '") & fcbPurchaseNoToBill.Text & "' will be deleted from '" & fcbBillNo.Text & "' permanently!", MsgBoxStyle.OkCancel, .譯句子("Delete Bill Item By Purchase Order"))
@@ -1311,7 +1311,7 @@ Public Class frmSupplierBill
         fxReceiveInstIDIn_grdMaterialReceive = bContainInDataSet
     End Function
 
-    Private Function fxPuchaseInstIDIn_grdMaterialReceive() As Boolean
+    Private Function fxPurchaseInstIDIn_grdMaterialReceive() As Boolean
         bContainInDataSet = False
         If bNotInitialize = True And grdMaterialReceive.RowCount > 0 Then
             If CInt(fcbPurchaseNoToBill.SelectedValue) > 0 Then
@@ -1322,7 +1322,7 @@ Public Class frmSupplierBill
                 Next
             End If
         End If
-        fxPuchaseInstIDIn_grdMaterialReceive = bContainInDataSet
+        fxPurchaseInstIDIn_grdMaterialReceive = bContainInDataSet
     End Function
 
     Private Function fxReceiveInstIDIn_grdSupplierBill() As Boolean
@@ -1339,7 +1339,7 @@ Public Class frmSupplierBill
         fxReceiveInstIDIn_grdSupplierBill = bContainInDataSet
     End Function
 
-    Private Function fxPuchaseInstIDIn_grdSupplierBill() As Boolean
+    Private Function fxPurchaseInstIDIn_grdSupplierBill() As Boolean
         bContainInDataSet = False
         If bNotInitialize = True And grdSupplierBill.RowCount > 0 Then
             If CInt(fcbPurchaseNoToBill.SelectedValue) > 0 Then
@@ -1350,7 +1350,7 @@ Public Class frmSupplierBill
                 Next
             End If
         End If
-        fxPuchaseInstIDIn_grdSupplierBill = bContainInDataSet
+        fxPurchaseInstIDIn_grdSupplierBill = bContainInDataSet
     End Function
 
     Private Function fxSupplierBillInstGrandTotal() As Decimal

@@ -92,7 +92,7 @@ Public Class frmVoucherQuery
         End With
     End Sub
 
-    Private Sub frmReceiptionQueryLite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmVoucherQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Options come first because the config step translates the caption with clsEagle, and the
         ' tooltip step reads help tips through clsMDI. Both are set up in the options step.
         sbrApplyOption()
