@@ -559,8 +559,8 @@ Public Class frmPurchaseOrderSheet
             ' Set after the reload, so sbrDataGuard below locks the sheet.
             bPurchaseInstPrint = True
 
-        Catch exExce As Exception
-            MsgBox(exExce.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         sbrDataGuard()
         Call sbrVariable()

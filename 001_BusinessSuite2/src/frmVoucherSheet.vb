@@ -218,8 +218,8 @@ Public Class frmVoucherSheet
             ' Marked printed only after the output went out; frmVoucher then locks the voucher.
             clsEagle.改憑單_已列印(riVoucherID, True, EagleClass.ePOP.ALL)
             bVoucherPrint = True
-        Catch myErro As Exception
-            MsgBox(myErro.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         sbrDataGuard()
         sbrVariable()
