@@ -520,7 +520,7 @@ Public Class frmPerson
 	Private Sub batReload_grdPerson()
 		With grdPerson
 			If chkAllOrganization.Checked Then
-				.FindByMasterORGANIZATION_IDs = -2 'All Organization
+				.FindByMasterORGANIZATION_IDs = PersonGrid.eORGANIZATION_ID.All
 			Else
 				.FindByMasterORGANIZATION_IDs = mdiBusinessSuite2.ORGANIZATION_ID
 			End If

@@ -269,7 +269,7 @@ Public Class frmPersonQuery
             Else : .FindByDisconPerson = BusinessSuite2.PersonGrid.eBoolean.No
             End If
             If chkAllOrganization.Checked Then
-                .FindByMasterORGANIZATION_IDs = -2
+                .FindByMasterORGANIZATION_IDs = PersonGrid.eORGANIZATION_ID.All
             Else : .FindByMasterORGANIZATION_IDs = mdiBusinessSuite2.ORGANIZATION_ID
             End If
             ' sGroup holds a control Name, so these strings must match the radio Names exactly.
@@ -311,7 +311,7 @@ Public Class frmPersonQuery
             Else : .FindByDisconPerson = BusinessSuite2.PersonGrid.eBoolean.No
             End If
             If chkAllOrganization.Checked Then
-                .FindByMasterORGANIZATION_IDs = -2
+                .FindByMasterORGANIZATION_IDs = PersonGrid.eORGANIZATION_ID.All
             Else : .FindByMasterORGANIZATION_IDs = mdiBusinessSuite2.ORGANIZATION_ID
             End If
 

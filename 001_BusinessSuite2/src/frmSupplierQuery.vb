@@ -76,7 +76,7 @@ Public Class frmSupplierQuery
         End With
         With Me.grdIncharge
             .ShowColumn = InchargeGrid.eGridStyle.Incharge_Auto
-            .FindByMasterORGANIZATION_IDs = -2
+            .FindByMasterORGANIZATION_IDs = InchargeGrid.eORGANIZATION_ID.All
             .ShowColumn = InchargeGrid.eGridStyle.Incharge_Auto
             .CaptionText = clsEagle.譯句子("Person In Charge: ")
 
