@@ -538,11 +538,11 @@ Partial Public Class frmProductOffer
 
             ' The till date is copied before any control is set, so that the check below still
             ' sees the value the user entered.
-            Dim dteTmp As Date = dteOfferWETill.Value 'Save the OfferWETill before calculation to prevent dteOfferWETill.ValueChanged
+            Dim yEnteredOfferWETill As Date = dteOfferWETill.Value 'Save the OfferWETill before calculation to prevent dteOfferWETill.ValueChanged
 
             ' A till date earlier than the offer date skips the customer order date check and goes
             ' to the message below.
-            If dteTmp.Date >= dteOfferDate.Value.Date Then
+            If yEnteredOfferWETill.Date >= dteOfferDate.Value.Date Then
 
                 '****************  START 先重讀並檢查客戶訂單日  \_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_/_
                 'If Order Date Range had changed.

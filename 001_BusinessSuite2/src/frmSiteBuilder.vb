@@ -635,7 +635,7 @@ Partial Public Class frmSiteBuilder
     End Sub
     Private Sub btnImportImage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHomeImage1.Click, btnHomeImage2.Click, btnAboutImage1.Click, btnAboutImage2.Click
 
-        Dim bmpHomeImage1 As Bitmap
+        Dim bmpImage As Bitmap
         clsNebula.檢增文件夾(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\", False)
         With OpenFileDialog1
             .Reset()
@@ -652,8 +652,8 @@ Partial Public Class frmSiteBuilder
             .Filter = "Image file|*.bmp; *.tif; *.png; *.jpg|Bitmaps|*.bmp|TIFFs|*.tif|PNGs|*.png|JPEGs|*.jpg"
             .FilterIndex = 1
             If .ShowDialog() = DialogResult.OK Then
-                bmpHomeImage1 = New Bitmap(.FileName)
-                Dim bmpSource As Bitmap = bmpHomeImage1
+                bmpImage = New Bitmap(.FileName)
+                Dim bmpSource As Bitmap = bmpImage
                 Select Case CType(sender, Button).Name
                     Case btnHomeImage1.Name
                         Dim iWidth As Integer = nmrHomeImage1Width.Value
@@ -661,35 +661,35 @@ Partial Public Class frmSiteBuilder
                         ' Only wider images are scaled down. Narrower ones are saved at their own
                         ' size. The width box value at import time fixes the stored file; later
                         ' changes affect only the width attribute in the HTML.
-                        If bmpHomeImage1.Width > nmrHomeImage1Width.Value Then
-                            bmpHomeImage1 = clsNebula.改圖像_尺寸(bmpHomeImage1, iWidth, 0, True)
+                        If bmpImage.Width > nmrHomeImage1Width.Value Then
+                            bmpImage = clsNebula.改圖像_尺寸(bmpImage, iWidth, 0, True)
                         End If
                         ' The image is always saved as JPEG under a fixed name, replacing any
                         ' earlier import for the same slot.
-                        bmpHomeImage1.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmpImage.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                     Case btnHomeImage2.Name
                         Dim iWidth As Integer = nmrHomeImage2Width.Value
 
-                        If bmpHomeImage1.Width > nmrHomeImage2Width.Value Then
-                            bmpHomeImage1 = clsNebula.改圖像_尺寸(bmpHomeImage1, iWidth, 0, True)
+                        If bmpImage.Width > nmrHomeImage2Width.Value Then
+                            bmpImage = clsNebula.改圖像_尺寸(bmpImage, iWidth, 0, True)
                         End If
-                        bmpHomeImage1.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage2.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmpImage.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\HomeImage2.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                     Case btnAboutImage1.Name
                         Dim iWidth As Integer = nmrAboutImage1Width.Value
 
-                        If bmpHomeImage1.Width > nmrAboutImage1Width.Value Then
-                            bmpHomeImage1 = clsNebula.改圖像_尺寸(bmpHomeImage1, iWidth, 0, True)
+                        If bmpImage.Width > nmrAboutImage1Width.Value Then
+                            bmpImage = clsNebula.改圖像_尺寸(bmpImage, iWidth, 0, True)
                         End If
-                        bmpHomeImage1.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmpImage.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                     Case btnAboutImage2.Name
                         Dim iWidth As Integer = nmrAboutImage2Width.Value
 
-                        If bmpHomeImage1.Width > nmrAboutImage2Width.Value Then
-                            bmpHomeImage1 = clsNebula.改圖像_尺寸(bmpHomeImage1, iWidth, 0, True)
+                        If bmpImage.Width > nmrAboutImage2Width.Value Then
+                            bmpImage = clsNebula.改圖像_尺寸(bmpImage, iWidth, 0, True)
                         End If
-                        bmpHomeImage1.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage2.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmpImage.Save(mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY & "Web\Image\AboutImage2.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                 End Select
-                bmpHomeImage1.Dispose()
+                bmpImage.Dispose()
                 bmpSource.Dispose()
             End If
         End With

@@ -292,8 +292,8 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
     ''' passed to clsEagle again.
     ''' </summary>
     Private Sub cmnChangeLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnChangeLabel.Click
-        Dim sFormName As New frmChangeLabel
-        With sFormName
+        Dim frmLabel As New frmChangeLabel
+        With frmLabel
             .rfrmScannedForm = Me
             .ShowDialog()
             Select Case .rsNewText
@@ -309,8 +309,8 @@ Public Class frmSupplierBillList : Inherits System.Windows.Forms.Form
 
 
     Private Sub cmnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnHelp.Click
-        Dim sFormName As New frmHelp
-        With sFormName
+        Dim frmHelpTip As New frmHelp
+        With frmHelpTip
             Call clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
