@@ -978,15 +978,15 @@ Public Class frmSupplierBill
     End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
-        Dim rdLastPayDate As Date
+        Dim yEarliestPayDate As Date
         With clsEagle
             If Trim(fcbBillNo.Text) <> "" Then
 
-                rdLastPayDate = .取供應商帳單指示_最早付款日(iBillInstID)
+                yEarliestPayDate = .取供應商帳單指示_最早付款日(iBillInstID)
                 ' The update is refused unless the bill date is on or before both the earliest
                 ' payment date and the payment date. For example, a bill date on the 10th, a
                 ' payment date on the 20th and an earliest payment on the 5th is refused.
-                If dteBillDate.Value.Date <= rdLastPayDate And dteBillDate.Value.Date <= dtePaymentDate.Value.Date Then
+                If dteBillDate.Value.Date <= yEarliestPayDate And dteBillDate.Value.Date <= dtePaymentDate.Value.Date Then
                     .更供應商帳單指示(iBillInstID, fcbSupplierWithReceiveUnPaid.SelectedValue, fcbPaymentMode.SelectedValue, MDI.EMPLOYEE_ID, fcbBillNo.Text, dteBillDate.Value.Date, dtePaymentDate.Value.Date, txtBillRemark.Text, EagleClass.ePOP.ALL)
                     If .pbSuccess = True Then
 
@@ -1010,13 +1010,13 @@ Public Class frmSupplierBill
                         grdMaterialReceive.Focus()
                     End If
                 Else
-                    MsgBox(.譯句子("Bill Date ") & Format(dteBillDate.Value.Date, MDI.FORMAT_DATE) & .譯句子(" MUST earlier than Bill Payment Date or date of use deposit " & Format(rdLastPayDate, MDI.FORMAT_DATE)), , .譯句子("Update Supplier Bill"))
+                    MsgBox(.譯句子("Bill Date ") & Format(dteBillDate.Value.Date, MDI.FORMAT_DATE) & .譯句子(" MUST earlier than Bill Payment Date or date of use deposit " & Format(yEarliestPayDate, MDI.FORMAT_DATE)), , .譯句子("Update Supplier Bill"))
                     ' The bill date is only pulled back when the payment-date rule still holds,
                     ' meaning the earliest payment date was the rule that failed. Setting
                     ' dteBillDate fires its ValueChanged handler, which recomputes the payment
                     ' date from the term and marks the instruction as changed.
                     If dteBillDate.Value.Date <= dtePaymentDate.Value.Date Then
-                        dteBillDate.Value = rdLastPayDate
+                        dteBillDate.Value = yEarliestPayDate
                     End If
                 End If
             Else
