@@ -197,7 +197,7 @@ Public Class frmStockTransfer
 #End Region
 
 #Region "Grid"
-    Private Sub grdWarehouseStock_CurrentCellChanged1(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub grdWarehouseStock_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles grdWarehouseStock.CurrentCellChanged
         'Actions::Personal Function
         '1. Set the Warehouse infomation to Material Transfer Panel;

@@ -189,7 +189,7 @@ Public Class frmSupplierQuery
         End If
     End Sub
 
-    Private Sub chkShowDisconPerson_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDisconPerson.CheckedChanged
+    Private Sub chkShowDisconPerson_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDisconPerson.CheckedChanged
         If Not Me.bReset Then
             Call Me.batLoad_grdInchargeBySupplier()
         End If

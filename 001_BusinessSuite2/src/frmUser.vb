@@ -527,7 +527,7 @@ Public Class frmUser
         Return sb.ToString()
     End Function
 
-    Private Sub btnUpdate_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
+    Private Sub btnUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         Dim sPassword As String
         sPassword = fxNewTemporaryPassword()
         If CStr(mdiBusinessSuite2.CONFIG_HASHTABLE("Edition")) = "Basic" Then
