@@ -139,7 +139,7 @@ Public Class frmProductContentQuery
 
 #Region "3. Control Action-Form"
 
-    Private Sub frmProductContent_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProductContentQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The Translate dataset and connection settings are assigned here before sbrApplyConfig
         ' calls 譯句子 and loads the combo data.
@@ -184,7 +184,7 @@ Public Class frmProductContentQuery
 
     End Sub
 
-    Private Sub frmProductContent_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmProductContentQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' This keeps the shared open-form list in step. Without it, the form name stays listed
         ' after the form closes.

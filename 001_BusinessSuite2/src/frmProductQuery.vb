@@ -105,7 +105,7 @@ Public Class frmProductQuery
 
     End Sub
 
-    Private Sub frmProductEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProductQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Configuration must come first, because tooltip and translation lookups use the
         ' connection settings set here.
@@ -140,7 +140,7 @@ Public Class frmProductQuery
 
     End Sub
 
-    Private Sub frmProductEditor_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmProductQuery_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Removes this form's name from the shared open-form list when it closes.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

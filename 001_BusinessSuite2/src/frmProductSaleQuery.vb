@@ -181,7 +181,7 @@ Public Class frmProductSaleQuery
 
 #Region " Event: Form Load "
 
-    Private Sub frmCustomerOrderMonitor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProductSaleQuery_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Default Filter before Searching
         Call sbrApplyOption()
         Call sbrApplyConfig()
@@ -200,7 +200,7 @@ Public Class frmProductSaleQuery
         Call sbrVariable()
     End Sub
 
-    Private Sub frmCustomerOrderMonitor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmProductSaleQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Removes this form's name from the open-form list when it closes.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

@@ -227,7 +227,7 @@ Public Class frmRemittance
 
     End Sub
 
-    Private Sub frmFormTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmRemittance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The options must be applied first, because sbrApplyConfig uses iPersonID.
         Call sbrApplyOption()
@@ -261,7 +261,7 @@ Public Class frmRemittance
 
     End Sub
 
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmRemittance_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' The form is removed from FORM_OPEN_ARRAYLIST only when the close is not cancelled.
         If bDataChanged = True Then

@@ -97,7 +97,7 @@ Public Class frmShip
         sbrVariable()
         txtShipMethod.Focus()
     End Sub
-    Private Sub frmPaymentMethodEditor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmShip_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' The form leaves FORM_OPEN_ARRAYLIST only when the close goes ahead, so a cancelled close
         ' keeps it listed as open.
         If bDataChanged Then

@@ -199,7 +199,7 @@ Public Class frmSupplierBillQuery
     End Sub
 #End Region
 
-    Private Sub frmSupplierOrderMonitor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSupplierBillQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The clsEagle and clsMDI settings must be in place before sbrApplyConfig and the tooltip
         ' scan, which call clsEagle.譯句子 and clsMDI.載幫助.
@@ -227,7 +227,7 @@ Public Class frmSupplierBillQuery
         Call sbrVariable()
 
     End Sub
-    Private Sub frmSupplierOrderMonitor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmSupplierBillQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

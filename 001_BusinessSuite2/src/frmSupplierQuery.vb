@@ -109,7 +109,7 @@ Public Class frmSupplierQuery
         End With
     End Sub
 
-    Private Sub frmMaterialEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSupplierQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call sbrApplyConfig()
 
         '==========================
@@ -136,7 +136,7 @@ Public Class frmSupplierQuery
         Call Me.sbrVariable()
     End Sub
 
-    Private Sub frmMaterialEditor_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmSupplierQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' ArrayList.Remove does nothing if the name is not in the list.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

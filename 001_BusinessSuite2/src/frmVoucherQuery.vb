@@ -111,7 +111,7 @@ Public Class frmVoucherQuery
         sbrVariable()
     End Sub
 
-    Private Sub frmReceiptQueryLite_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmVoucherQuery_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Removes this form's name from the shared open-form list.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub

@@ -95,7 +95,7 @@ Public Class frmWebBrowser
     ''' sbrApplyOption must run first because it sets the server, database, user and password on
     ''' clsEagle and clsMDI, which the tooltip scan and translation below then use.
     ''' </summary>
-    Private Sub frmFormTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmWebBrowser_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         sbrApplyOption()
         sbrApplyConfig()
         ' Tooltips are loaded only when SHOW_TOOL_TIP is set. Translation still runs either way.
@@ -115,7 +115,7 @@ Public Class frmWebBrowser
 #End Region
 
 #Region " Form Closing "
-    Private Sub frmFormTemplate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmWebBrowser_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The entry is removed by Me.Name, so it must have been added under the same name.
         mdiBusinessSuite2.FORM_OPEN_ARRAYLIST.Remove(Me.Name)
     End Sub
