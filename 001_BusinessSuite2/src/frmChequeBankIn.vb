@@ -35,7 +35,7 @@ Public Class frmChequeBankIn
     Friend rbPrinted As Boolean
 
     Friend rbFromCaller As Boolean
-    Friend riOrganitionID As Integer
+    Friend riOrganizationID As Integer
     Friend riToAccountID As Integer
     Friend riToTransactID As Integer
     Friend rsDescription As String
@@ -56,7 +56,7 @@ Public Class frmChequeBankIn
             .Translate = mdiBusinessSuite2.TRANSLATE_DATASET
             ' sMeasurement is either "mm" or "Inch". The offset boxes keep their ±550 range with
             ' one decimal in both units.
-            bmm = CBool(.取選擇值("radmm", riOrganitionID))
+            bmm = CBool(.取選擇值("radmm", riOrganizationID))
             If bmm Then
                 sMeasurement = "mm"
             Else
@@ -79,7 +79,7 @@ Public Class frmChequeBankIn
         ' Populate Account Type
         With fcbAccountTypeWithAccount
             .DisplayField = FieldComboBox.eField.AccountTypeWithAccount
-            .FindByORGANIZATION_ID = riOrganitionID
+            .FindByORGANIZATION_ID = riOrganizationID
             .FindByDiscon = FieldComboBox.eBoolean.No
             .DisplayField = FieldComboBox.eField.AccountTypeWithAccount
             .LoadDataSet()
@@ -89,7 +89,7 @@ Public Class frmChequeBankIn
         With fcbToAccountNo
             'AccountNo Field Combo Box
             .DisplayField = FieldComboBox.eField.AccountNo
-            .FindByORGANIZATION_ID = riOrganitionID
+            .FindByORGANIZATION_ID = riOrganizationID
             'Condition for Professional Version
             If CStr(mdiBusinessSuite2.CONFIG_HASHTABLE("Edition")) = "Professional" Then
                 .FindByCurrencyID = -2
@@ -108,7 +108,7 @@ Public Class frmChequeBankIn
             ' Without the global right, descriptions are limited to this organization. Either way
             ' they cover only the DATA_PERIOD date range.
             If Not mdiBusinessSuite2.RIGHT_GLOBAL Then
-                .FindByORGANIZATION_ID = riOrganitionID
+                .FindByORGANIZATION_ID = riOrganizationID
             End If
             .FindFromDate = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
             .FindTillDate = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
@@ -127,7 +127,7 @@ Public Class frmChequeBankIn
             .Database = mdiBusinessSuite2.DATABASE
             .UserID = mdiBusinessSuite2.USER_ID
             .Password = mdiBusinessSuite2.PASSWORD
-            .DateFormat = CInt(clsEagle.取選擇值("rfbReportDateFormat|Index", riOrganitionID))
+            .DateFormat = CInt(clsEagle.取選擇值("rfbReportDateFormat|Index", riOrganizationID))
         End With
     End Sub
 
@@ -155,7 +155,7 @@ Public Class frmChequeBankIn
             With clsMDI
                 ' Saved settings are keyed by organization, form, report name and account text, so
                 ' each account keeps its own offsets and options.
-                .用表格物件最後設定值(riOrganitionID, Me, clsNebula.取最後資料(rptTargetReport.ToString, "."c), fcbToAccountNo.Text, mdiBusinessSuite2.PARAMETER_HASHTABLE)
+                .用表格物件最後設定值(riOrganizationID, Me, clsNebula.取最後資料(rptTargetReport.ToString, "."c), fcbToAccountNo.Text, mdiBusinessSuite2.PARAMETER_HASHTABLE)
                 'Add after print = True
                 If rbFromCaller Then
                     chkAddAfterPrint.Checked = True
@@ -169,11 +169,11 @@ Public Class frmChequeBankIn
             If Not rptTargetReport Is Nothing And Not bPreviewClick Then
                 ' Both offsets go through the same conversion with sMeasurement as in sbrPreview,
                 ' so the saved values match what the preview used.
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, .取最後資料(rptTargetReport.ToString, "."c), fcbToAccountNo.Text), clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, nudAccountSpace.Name, fcbToAccountNo.Text), CStr(nudAccountSpace.Value))
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, chkIncludeLabel.Name, fcbToAccountNo.Text), CStr(chkIncludeLabel.Checked))
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, chkAddAfterPrint.Name, fcbToAccountNo.Text), CStr(chkAddAfterPrint.Checked))
-                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganitionID, Me.Name, chkSideLoading.Name, fcbToAccountNo.Text), CStr(chkSideLoading.Checked))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganizationID, Me.Name, .取最後資料(rptTargetReport.ToString, "."c), fcbToAccountNo.Text), clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganizationID, Me.Name, nudAccountSpace.Name, fcbToAccountNo.Text), CStr(nudAccountSpace.Value))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganizationID, Me.Name, chkIncludeLabel.Name, fcbToAccountNo.Text), CStr(chkIncludeLabel.Checked))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganizationID, Me.Name, chkAddAfterPrint.Name, fcbToAccountNo.Text), CStr(chkAddAfterPrint.Checked))
+                .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, clsEagle.編散列表匙(riOrganizationID, Me.Name, chkSideLoading.Name, fcbToAccountNo.Text), CStr(chkSideLoading.Checked))
                 ' The whole parameter table is written to file on every save.
                 .存散列表至二元檔(mdiBusinessSuite2.PARAMETER_PATH, mdiBusinessSuite2.PARAMETER_HASHTABLE, True)
             End If
@@ -183,10 +183,10 @@ Public Class frmChequeBankIn
 
 #Region " KeyEventHander "
     Private Sub frmChequeBankInLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' A caller sets riOrganitionID before the form loads. It must be set before
+        ' A caller sets riOrganizationID before the form loads. It must be set before
         ' sbrApplyOption, which reads the radmm option for that organization.
         If Not rbFromCaller Then
-            riOrganitionID = mdiBusinessSuite2.ORGANIZATION_ID
+            riOrganizationID = mdiBusinessSuite2.ORGANIZATION_ID
         End If
 
         sbrApplyOption()
@@ -201,7 +201,7 @@ Public Class frmChequeBankIn
             With fcbToAccountNo
             End With
             With clsEagle
-                .讀組織(riOrganitionID)
+                .讀組織(riOrganizationID)
                 If .pbDataRead Then
                     iCompanyID = .piCompanyID
                     iOrganizationCurID = .piCurrencyID
@@ -532,15 +532,15 @@ Public Class frmChequeBankIn
         ' The font is applied first and the offset settings are then added to the same table, so
         ' this order is kept.
         htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
-        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganitionID, clsNebula.取最後資料(rptTargetReport.ToString, "."c), 0, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), False)
+        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganizationID, clsNebula.取最後資料(rptTargetReport.ToString, "."c), 0, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), False)
         sbrLoadReport()
     End Sub
     Private Sub sbrDeclareReport()
         With crvReportViewer
             ' A per-organization report file is used when present. The id is padded to two digits,
             ' e.g. organization 3 gives "03prChequeBack.rpt"; ids of 100 or more are not padded.
-            If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prChequeBack.rpt") Then
-                rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prChequeBack.rpt")
+            If System.IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prChequeBack.rpt") Then
+                rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prChequeBack.rpt")
             Else
                 ' Otherwise the built-in prChequeBack report is used.
                 rptTargetReport.Close()
@@ -553,12 +553,12 @@ Public Class frmChequeBankIn
             ' On first use for an organization, the viewer is hidden and the report's own object
             ' settings are stored. A second preview then shows the report with those stored
             ' settings.
-            If Not .查列印設定是否已設(riOrganitionID, clsNebula.取最後資料(rptTargetReport.ToString, "."c)) Then   'Check if not yet arrange "no of print" in report setting
+            If Not .查列印設定是否已設(riOrganizationID, clsNebula.取最後資料(rptTargetReport.ToString, "."c)) Then   'Check if not yet arrange "no of print" in report setting
                 crvReportViewer.Visible = False
                 sbrPreview()
                 ' save default data from crystal report to report setting
                 With clsMDI
-                    .維所有報告物件列印設定(rptTargetReport, riOrganitionID, clsEagle.取報告證(clsNebula.取最後資料(rptTargetReport.ToString, "."c)), 0, clsMDIClass.eReport.General)
+                    .維所有報告物件列印設定(rptTargetReport, riOrganizationID, clsEagle.取報告證(clsNebula.取最後資料(rptTargetReport.ToString, "."c)), 0, clsMDIClass.eReport.General)
                     crvReportViewer.Refresh()
                 End With
                 sbrPreview()

@@ -31,7 +31,7 @@ Partial Public Class frmChequePrinter
     ''' </summary>
     Friend rbPrinted As Boolean
     Friend riFromTransactID As Integer, riToTransactID As Integer
-    Friend riOrganitionID As Integer, riPayCurID As Integer, rmAmount As Decimal
+    Friend riOrganizationID As Integer, riPayCurID As Integer, rmAmount As Decimal
 #End Region
 
 #Region "Menu Drop Down"
@@ -100,7 +100,7 @@ Partial Public Class frmChequePrinter
                 ' -2 is passed when all organizations are wanted.
                 .FindByMasterORGANIZATION_IDs = -2
             Else
-                .FindByMasterORGANIZATION_IDs = riOrganitionID
+                .FindByMasterORGANIZATION_IDs = riOrganizationID
             End If
             If chkDiscontinued.Checked Then
                 .FindByDisconMasters = FieldComboBox.eBoolean.Yes
@@ -161,7 +161,7 @@ Partial Public Class frmChequePrinter
                         .FindByORGANIZATION_ID = clsEagle.取證_依證(EagleClass.eTable.ORGANIZATION, fcbCompany.SelectedValue, 0, EagleClass.eGetInteger.ORGANIZATION_ID)
                     End If
                 Else
-                    .FindByORGANIZATION_ID = riOrganitionID
+                    .FindByORGANIZATION_ID = riOrganizationID
                 End If
                 If chkDiscontinued.Checked Then
                     .FindByDiscon = FieldComboBox.eBoolean.Yes
@@ -196,7 +196,7 @@ Partial Public Class frmChequePrinter
                 If chkAllOrganization.Checked Then
                     .FindByMasterORGANIZATION_IDs = -2
                 Else
-                    .FindByMasterORGANIZATION_IDs = riOrganitionID
+                    .FindByMasterORGANIZATION_IDs = riOrganizationID
                 End If
                 Select Case sGroup
                     Case "radAll"
@@ -268,7 +268,7 @@ Partial Public Class frmChequePrinter
         htReportObjectSetting.Clear()
         crvReportViewer.Visible = False
         sbrPreview()
-        clsMDI.維所有報告物件列印設定(rptTargetReport, riOrganitionID, iReportID, iDocumentID, clsMDIClass.eReport.Cheque2Side)
+        clsMDI.維所有報告物件列印設定(rptTargetReport, riOrganizationID, iReportID, iDocumentID, clsMDIClass.eReport.Cheque2Side)
         batReload_grdReportSettingByReportDocument()
         ' Throws if the report has no object named infSentence1.
         iLine1Length = rptTargetReport.ReportDefinition.ReportObjects("infSentence1").Width
@@ -402,7 +402,7 @@ Partial Public Class frmChequePrinter
                     sbrPreview()
                     ' After saving, the first-line width comes from the stored setting rather than
                     ' from the report design.
-                    iLine1Length = clsEagle.取列印物件寬度設定(riOrganitionID, iReportID, iDocumentID, "infSentence1")
+                    iLine1Length = clsEagle.取列印物件寬度設定(riOrganizationID, iReportID, iDocumentID, "infSentence1")
                     sbrDataGuard()
                     sbrVariable()
                 End If
@@ -423,7 +423,7 @@ Partial Public Class frmChequePrinter
         sbrToText_ReportSettingGrid()
         sbrDeclareReport()
         sbrPreview()
-        iLine1Length = clsEagle.取列印物件寬度設定(riOrganitionID, iReportID, iDocumentID, "infSentence1")
+        iLine1Length = clsEagle.取列印物件寬度設定(riOrganizationID, iReportID, iDocumentID, "infSentence1")
         sbrDataGuard()
         sbrVariable()
     End Sub
@@ -522,8 +522,8 @@ Partial Public Class frmChequePrinter
         With crvReportViewer
             Select Case iReportID
                 Case 1
-                    If IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt") Then
-                        rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
+                    If IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prCheque.rpt") Then
+                        rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
                     Else
                         'Did not install yet.
                         sbrReleaseReport()
@@ -531,10 +531,10 @@ Partial Public Class frmChequePrinter
                     End If
                     ' Report 1 takes the first-line width from stored settings; report 0 below
                     ' takes it from the report design.
-                    iLine1Length = clsEagle.取列印物件寬度設定(riOrganitionID, iReportID, iDocumentID, "infSentence1")
+                    iLine1Length = clsEagle.取列印物件寬度設定(riOrganizationID, iReportID, iDocumentID, "infSentence1")
                 Case 0
-                    If IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt") Then
-                        rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganitionID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
+                    If IO.File.Exists(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prCheque.rpt") Then
+                        rptTargetReport.Load(mdiBusinessSuite2.EAGLE_PROGRAM_DIRECTORY & riOrganizationID.ToString.PadLeft(2, "0"c) & "prCheque.rpt")
                     Else
                         'Did not install yet.
                         sbrReleaseReport()

@@ -54,20 +54,20 @@ Partial Public Class frmChequePrinter
                     ' While bSetDefault is True the settings are not reloaded, so the current
                     ' hashtable values stay in use.
                     If bSetDefault = False Then
-                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganitionID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), False)
+                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganizationID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), False)
                     End If
                 Case "tabBackPage"
                     '20110114
                     bShowBackGround = False
                     htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
                     If bSetDefault = False Then
-                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganitionID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), True)
+                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganizationID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, clsNebula.變長度為點(nudLeftOffset.Value, sMeasurement), clsNebula.變長度為點(nudTopOffset.Value, sMeasurement), True)
                     End If
                 Case "tabSetup"
                     bShowBackGround = True
                     htReportObjectSetting = clsMDI.換所有報告物件字型(htReportObjectSetting, rptTargetReport, mdiBusinessSuite2.FONT_REPORT)
                     If bSetDefault = False Then
-                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganitionID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, 0, 0, chkBackPage.Checked)
+                        htReportObjectSetting = clsEagle.維散列表_報告物件設定(htReportObjectSetting, riOrganizationID, clsNebula.取最後資料(rptTargetReport.ToString, "."), iDocumentID, 0, 0, chkBackPage.Checked)
                     End If
             End Select
             ' Each setting value is a "|" separated string whose second field is read as a length.
@@ -299,7 +299,7 @@ Partial Public Class frmChequePrinter
                 If chkByOrganization.Checked = True Then
                     .讀公司(fcbCompany.SelectedValue)
                 Else
-                    .讀組織(riOrganitionID)
+                    .讀組織(riOrganizationID)
                 End If
 
                 ' Contact details are read only when the company or organization read succeeded.

@@ -28,11 +28,11 @@ Partial Public Class frmChequePrinter
             .APPLICATION_DATA_DIRECTORY = mdiBusinessSuite2.APPLICATION_DATA_DIRECTORY
             .Translate = mdiBusinessSuite2.TRANSLATE_DATASET
 
-            sJoin = .取選擇值("txtJoin", riOrganitionID)
-            sEnding = .取選擇值("txtEnding", riOrganitionID)
+            sJoin = .取選擇值("txtJoin", riOrganizationID)
+            sEnding = .取選擇值("txtEnding", riOrganizationID)
 
             ' CBool throws InvalidCastException unless the stored option is a Boolean string.
-            bmm = CBool(.取選擇值("radmm", riOrganitionID))
+            bmm = CBool(.取選擇值("radmm", riOrganizationID))
 
             If bmm Then
                 sMeasurement = "mm"
@@ -74,7 +74,7 @@ Partial Public Class frmChequePrinter
 
         With fcbCompany
             .DisplayField = FieldComboBox.eField.Company
-            .FindByMasterORGANIZATION_IDs = riOrganitionID
+            .FindByMasterORGANIZATION_IDs = riOrganizationID
             .FindByDisconMasters = FieldComboBox.eBoolean.None
             .FindByCompanyGroup = FieldComboBox.eCompanyGroup.All
             .DisplayField = FieldComboBox.eField.Company
@@ -93,7 +93,7 @@ Partial Public Class frmChequePrinter
 
         With dcbToTransactionDescription
             .DisplayField = DistinctComboBox.eField.TransactDescription
-            If mdiBusinessSuite2.RIGHT_GLOBAL = False Then .FindByORGANIZATION_ID = riOrganitionID
+            If mdiBusinessSuite2.RIGHT_GLOBAL = False Then .FindByORGANIZATION_ID = riOrganizationID
             .FindFromDate = clsNebula.取時期之開始日(mdiBusinessSuite2.DATA_PERIOD)
             .FindTillDate = clsNebula.取時期之結束日(mdiBusinessSuite2.DATA_PERIOD)
             .DisplayField = DistinctComboBox.eField.TransactDescription
@@ -102,7 +102,7 @@ Partial Public Class frmChequePrinter
 
         With fcbFromAccountNo
             .DisplayField = FieldComboBox.eField.AccountNo
-            .FindByORGANIZATION_ID = riOrganitionID
+            .FindByORGANIZATION_ID = riOrganizationID
             ' The Professional edition passes -2 to the currency filter, and every other
             ' edition passes 0.
             If CStr(mdiBusinessSuite2.CONFIG_HASHTABLE("Edition")) = "Professional" Then
@@ -124,7 +124,7 @@ Partial Public Class frmChequePrinter
         With grdReportSetting
             If bmm Then .ShowColumn = ReportSettingGrid.eGridStyle.ObjectSize_mm_Auto Else _
             .ShowColumn = ReportSettingGrid.eGridStyle.ObjectSize_Inch_Auto
-            .FindByORGANIZATION_ID = riOrganitionID
+            .FindByORGANIZATION_ID = riOrganizationID
             If bmm Then .ShowColumn = ReportSettingGrid.eGridStyle.ObjectSize_mm_Auto Else _
                 .ShowColumn = ReportSettingGrid.eGridStyle.ObjectSize_Inch_Auto
             .CaptionText = clsEagle.譯句子("Print Setting: ")
@@ -136,7 +136,7 @@ Partial Public Class frmChequePrinter
             .UserID = mdiBusinessSuite2.USER_ID
             .Password = mdiBusinessSuite2.PASSWORD
             ' The stored option must be numeric, or CInt throws.
-            .DateFormat = CInt(clsEagle.取選擇值("rfbReportDateFormat|Index", riOrganitionID))
+            .DateFormat = CInt(clsEagle.取選擇值("rfbReportDateFormat|Index", riOrganizationID))
         End With
 
     End Sub
@@ -180,7 +180,7 @@ Partial Public Class frmChequePrinter
                 ' Saved settings are restored for the selected account. When the form is
                 ' opened by a caller, chkAddAfterPrint is then forced on, whatever value was
                 ' stored.
-                clsMDI.用表格物件最後設定值(riOrganitionID, Me, clsNebula.取最後資料(rptTargetReport.ToString(), "."c), CStr(fcbFromAccountNo.SelectedValue), mdiBusinessSuite2.PARAMETER_HASHTABLE)
+                clsMDI.用表格物件最後設定值(riOrganizationID, Me, clsNebula.取最後資料(rptTargetReport.ToString(), "."c), CStr(fcbFromAccountNo.SelectedValue), mdiBusinessSuite2.PARAMETER_HASHTABLE)
                 If rbFromCaller = True Then chkAddAfterPrint.Checked = True
             End If
 
@@ -198,33 +198,33 @@ Partial Public Class frmChequePrinter
                 ' Both offsets are converted with the current sMeasurement, so the stored
                 ' values depend on sbrApplyOption having chosen the unit first.
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, .取最後資料(rptTargetReport.ToString(), "."c), CStr(fcbFromAccountNo.SelectedValue)), _
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, .取最後資料(rptTargetReport.ToString(), "."c), CStr(fcbFromAccountNo.SelectedValue)), _
                 clsEagle.編最後列印設定值碼(.變長度為點(nudLeftOffset.Value, sMeasurement), .變長度為點(nudTopOffset.Value, sMeasurement), True, False, cbxPrinter.Text))
 
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkAddAfterPrint.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkAddAfterPrint.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkAddAfterPrint.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkAddAfterPrint.Checked))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkNameOnly.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkNameOnly.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkNameOnly.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkNameOnly.Checked))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkCrossOrBearer.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkCrossOrBearer.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkCrossOrBearer.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkCrossOrBearer.Checked))
 
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkPad.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkPad.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkPad.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkPad.Checked))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, dfbDateFormat.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(dfbDateFormat.SelectedIndex))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, dfbDateFormat.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(dfbDateFormat.SelectedIndex))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, nudDateSpace.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(nudDateSpace.Value))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, nudDateSpace.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(nudDateSpace.Value))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, nudAccountSpace.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(nudAccountSpace.Value))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, nudAccountSpace.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(nudAccountSpace.Value))
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkIncludeLabel.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkIncludeLabel.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkIncludeLabel.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkIncludeLabel.Checked))
 
                 ' Like the other entries, this key uses the account's SelectedValue.
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkSideLoading.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkSideLoading.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkSideLoading.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkSideLoading.Checked))
 
                 .維散列表(mdiBusinessSuite2.PARAMETER_HASHTABLE, _
-                clsEagle.編散列表匙(riOrganitionID, Me.Name, chkByOrganization.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkByOrganization.Checked))
+                clsEagle.編散列表匙(riOrganizationID, Me.Name, chkByOrganization.Name, CStr(fcbFromAccountNo.SelectedValue)), CStr(chkByOrganization.Checked))
 
                 ' The file is written once, after all entries are updated.
                 .存散列表至二元檔(mdiBusinessSuite2.PARAMETER_PATH, mdiBusinessSuite2.PARAMETER_HASHTABLE, True)
@@ -240,9 +240,9 @@ Partial Public Class frmChequePrinter
 
     Private Sub frmChequePrinter_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' A caller sets riOrganitionID beforehand. It must be final before sbrApplyOption,
+        ' A caller sets riOrganizationID beforehand. It must be final before sbrApplyOption,
         ' which reads every option by that organization.
-        If rbFromCaller = False Then riOrganitionID = mdiBusinessSuite2.ORGANIZATION_ID
+        If rbFromCaller = False Then riOrganizationID = mdiBusinessSuite2.ORGANIZATION_ID
 
         sbrApplyOption()
         sbrApplyConfig()
@@ -263,7 +263,7 @@ Partial Public Class frmChequePrinter
         ' radGroup_CheckedChanged, which reloads fcbCompany and fcbPay. That is why
         ' fcbCompany.SelectedValue is set after the Select Case and not before it.
         bNotInitialize = True
-        iOrganizationCurID = clsEagle.取證_依證(EagleClass.eTable.ORGANIZATION, riOrganitionID, 0, EagleClass.eGetInteger.CURRENCY_ID)
+        iOrganizationCurID = clsEagle.取證_依證(EagleClass.eTable.ORGANIZATION, riOrganizationID, 0, EagleClass.eGetInteger.CURRENCY_ID)
         fcbSymbol.SelectedValue = iOrganizationCurID
 
         If rbFromCaller = True Then
@@ -419,7 +419,7 @@ Partial Public Class frmChequePrinter
                             ' With no FONT_REPORT set, the font comes from the "infSentence1"
                             ' object of this report and document, always at 9.75 pt.
                             nblMeasureCharacterWidth.Font = New System.Drawing.Font( _
-                            .取列印物件字型(riOrganitionID, iReportID, iDocumentID, "infSentence1"), 9.75F, Drawing.FontStyle.Regular, _
+                            .取列印物件字型(riOrganizationID, iReportID, iDocumentID, "infSentence1"), 9.75F, Drawing.FontStyle.Regular, _
                                 Drawing.GraphicsUnit.Point, CType(0, Byte))
                         Else
                             nblMeasureCharacterWidth.Font = New System.Drawing.Font( _
@@ -434,10 +434,10 @@ Partial Public Class frmChequePrinter
 
                     ' An absent option is tested before CBool, because CBool("") throws. In
                     ' that case "Cent" is used as the prefix.
-                    If .取選擇值("radPrefixSmallerUnit", riOrganitionID) = "" Then
+                    If .取選擇值("radPrefixSmallerUnit", riOrganizationID) = "" Then
                         sPrefixSmallerUnit = "Cent"
                         sSuffixSmallerUnit = ""
-                    ElseIf CBool(.取選擇值("radPrefixSmallerUnit", riOrganitionID)) Then
+                    ElseIf CBool(.取選擇值("radPrefixSmallerUnit", riOrganizationID)) Then
                         sPrefixSmallerUnit = .psSmallerUnit
                         sSuffixSmallerUnit = ""
                     Else
@@ -455,7 +455,7 @@ Partial Public Class frmChequePrinter
                     ' If no print setting is stored for this organization, report and
                     ' document, the grid is seeded from the report document and defaults are
                     ' applied. Otherwise the saved layout is previewed directly.
-                    If CInt(fcbFromAccountNo.SelectedValue) > 0 And Not .查列印設定是否已設(riOrganitionID, iReportID, iDocumentID) Then
+                    If CInt(fcbFromAccountNo.SelectedValue) > 0 And Not .查列印設定是否已設(riOrganizationID, iReportID, iDocumentID) Then
                         batReload_grdReportSettingByReportDocument()
                         batSetDefault()
                     Else

@@ -1427,7 +1427,7 @@ Public Class frmInstalment
                     .chkAllOrganization.Checked = Me.chkAllOrganization.Checked
                     .chkAddAfterPrint.Checked = True
                     .riFromAccountID = Me.fcbFromAccountNo.SelectedValue
-                    .riOrganitionID = Me.fcbOrganization.SelectedValue
+                    .riOrganizationID = Me.fcbOrganization.SelectedValue
 
                     ' With a To account, the cheque is grouped by account name and its company
                     ' comes from the selected organisation. Without one, it is grouped by supplier
@@ -1506,7 +1506,7 @@ Public Class frmInstalment
                 frmChqReceiving = New frmChequeBankIn
                 With frmChqReceiving
                     .rbFromCaller = True
-                    .riOrganitionID = Me.fcbOrganization.SelectedValue
+                    .riOrganizationID = Me.fcbOrganization.SelectedValue
                     .chkAddAfterPrint.Checked = True
                     .riToAccountID = Me.fcbToAccountNo.SelectedValue
                     .dteDate.MinDate = Me.dteToTransactDate.MinDate

@@ -1531,7 +1531,7 @@ Public Class frmRemittance
                 .chkAddAfterPrint.Checked = True
 
                 .riFromAccountID = fcbFromAccountNo.SelectedValue
-                .riOrganitionID = MDI.ORGANIZATION_ID
+                .riOrganizationID = MDI.ORGANIZATION_ID
 
                 ' For a transfer the payee is the To account, with the company read from the remit
                 ' organization by 讀組織.
@@ -1613,7 +1613,7 @@ Public Class frmRemittance
 
             With frmChequeBankIn
                 .rbFromCaller = True
-                .riOrganitionID = MDI.ORGANIZATION_ID
+                .riOrganizationID = MDI.ORGANIZATION_ID
 
                 .chkAddAfterPrint.Checked = True
                 .riToAccountID = fcbFromAccountNo.SelectedValue
