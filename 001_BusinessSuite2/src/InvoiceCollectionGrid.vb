@@ -749,8 +749,8 @@ Public Class InvoiceCollectionGrid
                 .Width = 0
             End With
 
-            Dim iIRecieved As New DataGridTextBoxColumn
-            With iIRecieved
+            Dim iIReceived As New DataGridTextBoxColumn
+            With iIReceived
                 .MappingName = "InvoiceInstReceived"
                 .HeaderText = "Received"
                 .Format = mdiBusinessSuite2.FORMAT_CURRENCY
@@ -805,7 +805,7 @@ Public Class InvoiceCollectionGrid
                             .Width = CInt((Me.Width - iRowHeaderWidth - 300) * 0.25)
                             .Alignment = HorizontalAlignment.Right
                         End With
-                        With iIRecieved
+                        With iIReceived
                             .Width = CInt((Me.Width - iRowHeaderWidth - 300) * 0.25)
                             .Alignment = HorizontalAlignment.Right
                         End With
@@ -825,7 +825,7 @@ Public Class InvoiceCollectionGrid
                 .Add(iInvDate)
                 .Add(cSymbol)
                 .Add(iIAmount)
-                .Add(iIRecieved)
+                .Add(iIReceived)
                 .Add(iIBalance)
                 .Add(cColDate)
                 .Add(iRemark)

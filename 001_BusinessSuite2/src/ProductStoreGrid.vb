@@ -634,8 +634,8 @@ Partial Public Class ProductStoreGrid
             '--------------------------------------------------
             ' ProductReferenceNo     
             '--------------------------------------------------
-            Dim tsProductStoreRefrenceNo As New DataGridTextBoxColumn
-            With tsProductStoreRefrenceNo
+            Dim tsProductStoreReferenceNo As New DataGridTextBoxColumn
+            With tsProductStoreReferenceNo
                 .MappingName = "ProductStoreReference"
                 .HeaderText = "Ref No"
                 .Width = 0
@@ -683,7 +683,7 @@ Partial Public Class ProductStoreGrid
                         ' the rest is 458 - 57 - 70 = 331, giving 83, 66, 66 and 116, which sums
                         ' to 331. ProductNameNo and UnitSign stay hidden.
                         tsProductStoreDate.Width = 70
-                        tsProductStoreRefrenceNo.Width = CInt((Me.Width - iRowHeaderWidth - 70) * 0.25)
+                        tsProductStoreReferenceNo.Width = CInt((Me.Width - iRowHeaderWidth - 70) * 0.25)
                         With tsProductIn
                             .Width = CInt((Me.Width - iRowHeaderWidth - 70) * 0.2)
                             .Alignment = HorizontalAlignment.Right
@@ -701,7 +701,7 @@ Partial Public Class ProductStoreGrid
                 .Add(tsSaleID)
                 .Add(tsProductNameNo)
                 .Add(tsProductStoreDate)
-                .Add(tsProductStoreRefrenceNo)
+                .Add(tsProductStoreReferenceNo)
                 .Add(tsProductIn)
                 .Add(tsProductOut)
                 .Add(tsUnitSign)

@@ -933,8 +933,8 @@ Public Class frmCustomerInvoice
 #Region " Basic "
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         ' Cleared when the user cancels, which keeps the current invoice.
-        Dim bDestory As Boolean
-        bDestory = True
+        Dim bDestroy As Boolean
+        bDestroy = True
         With clsEagle
             ' Same rule as Closing: only the newest empty invoice is offered for removal.
             If fcbInvoiceNo.SelectedValue > 0 And grdCustomerInvoice.RowCount = 0 And fcbInvoiceNo.SelectedValue = .取最後證(EagleClass.eTable.CUSTOMERINVOICEINSTRUCTION, mdiBusinessSuite2.ORGANIZATION_ID) Then
@@ -944,17 +944,17 @@ Public Class frmCustomerInvoice
                         .除客戶發票指示(fcbInvoiceNo.SelectedValue, EagleClass.ePOP.ALL)
                     Case MsgBoxResult.No
                     Case Else
-                        bDestory = False
+                        bDestroy = False
                 End Select
             ElseIf grdCustomerInvoice.RowCount > 0 And bInvoiceInstPrint = False Then
                 mbrYesNo = MsgBox(.譯句子("Invoice Collection could not perform without issuing Customer Invoice." & vbCrLf & "Are you sure you want to leave this Customer Invoice without Print?"), MsgBoxStyle.YesNo, .譯句子("Next Customer Invoice"))
                 If mbrYesNo = MsgBoxResult.No Then
-                    bDestory = False
+                    bDestroy = False
                 End If
             End If
         End With
 
-        If bDestory Then
+        If bDestroy Then
             batReset()
             sbrDataGuard()
             sbrVariable()
