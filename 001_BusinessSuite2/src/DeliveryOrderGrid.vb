@@ -433,17 +433,17 @@ Public Class DeliveryOrderGrid
             Else
                 ' The no-data defaults here repeat the block used when there is no current row.
                 ' Change both together so callers see the same values either way.
-                piDeliveryID = CInt(0)
-                piDeliveryInstID = CInt(0)
-                piOrderID = CInt(0)
-                piOrderInstID = CInt(0)
-                piCustomerID = CInt(0)
-                piProductID = CInt(0)
-                piOfferID = CInt(0)
+                piDeliveryID = 0
+                piDeliveryInstID = 0
+                piOrderID = 0
+                piOrderInstID = 0
+                piCustomerID = 0
+                piProductID = 0
+                piOfferID = 0
                 ' PaymentID and OrganizationID reset to -1, while the other IDs reset to 0.
-                piPaymentID = CInt(-1)
-                piEmployeeID = CInt(0)
-                piOrganizationID = CInt(-1)
+                piPaymentID = -1
+                piEmployeeID = 0
+                piOrganizationID = -1
 
                 psCompanyNameBranch = ""
                 psOrderNo = ""
@@ -485,16 +485,16 @@ Public Class DeliveryOrderGrid
             End If
         Else
             ' Same defaults as the DBNull branch above. Keep the two blocks in step.
-            piDeliveryID = CInt(0)
-            piDeliveryInstID = CInt(0)
-            piOrderID = CInt(0)
-            piOrderInstID = CInt(0)
-            piCustomerID = CInt(0)
-            piProductID = CInt(0)
-            piOfferID = CInt(0)
-            piPaymentID = CInt(-1)
-            piEmployeeID = CInt(0)
-            piOrganizationID = CInt(-1)
+            piDeliveryID = 0
+            piDeliveryInstID = 0
+            piOrderID = 0
+            piOrderInstID = 0
+            piCustomerID = 0
+            piProductID = 0
+            piOfferID = 0
+            piPaymentID = -1
+            piEmployeeID = 0
+            piOrganizationID = -1
 
             psCompanyNameBranch = ""
             psOrderNo = ""

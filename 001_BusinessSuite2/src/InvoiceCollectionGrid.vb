@@ -446,7 +446,7 @@ Public Class InvoiceCollectionGrid
             _FindByInvoiceDate = Value
             If Not Value = Nothing Then
                 ' The format gives a four-digit year, month and day separated by dashes.
-                fsFindInvoicePeriod = " AND InvoiceDate = '" & CStr(Value.Date.ToString("yyy-MM-dd")) & "'"
+                fsFindInvoicePeriod = " AND InvoiceDate = '" & Value.Date.ToString("yyy-MM-dd") & "'"
             Else
                 fsFindInvoicePeriod = ""
             End If
@@ -510,7 +510,7 @@ Public Class InvoiceCollectionGrid
         Set(ByVal Value As Date)
             _FindByCollectionDate = Value
             If Not Value = Nothing Then
-                fsFindCollectionPeriod = " AND CollectionDate = '" & CStr(Value.Date.ToString("yyy-MM-dd")) & "'"
+                fsFindCollectionPeriod = " AND CollectionDate = '" & Value.Date.ToString("yyy-MM-dd") & "'"
             Else
                 fsFindCollectionPeriod = ""
             End If
@@ -590,7 +590,7 @@ Public Class InvoiceCollectionGrid
             ' Dates before this one, including Nothing, count as unset and remove the date filter.
             ' The filter is applied at once.
             If Value >= #1/1/2000# Then
-                vsFilterCollectionPeriod = " AND CollectionDate = '" & CStr(Value.Date.ToString("yyy-MM-dd")) & "'"
+                vsFilterCollectionPeriod = " AND CollectionDate = '" & Value.Date.ToString("yyy-MM-dd") & "'"
             Else
                 vsFilterCollectionPeriod = ""
             End If

@@ -460,7 +460,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindByPurchaseDate() As Date
         Set(ByVal Value As Date)
             _FindByPurchaseDate = Value
-            If Value <> CDate(System.DateTime.MinValue) Then
+            If Value <> System.DateTime.MinValue Then
                 fsFindPurchasePeriod = " AND PurchaseDate = '" & Value.Date.ToString("yyy-MM-dd") & "'"
             Else
                 fsFindPurchasePeriod = Nothing
@@ -478,9 +478,9 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindFromPurchaseDate() As Date
         Set(ByVal FromPurchaseDate As Date)
             _FindFromPurchaseDate = FromPurchaseDate
-            If FromPurchaseDate <> CDate(System.DateTime.MinValue) Then
+            If FromPurchaseDate <> System.DateTime.MinValue Then
                 If _FindTillPurchaseDate < _FindFromPurchaseDate Then
-                    If _FindTillPurchaseDate = CDate(System.DateTime.MinValue) Then
+                    If _FindTillPurchaseDate = System.DateTime.MinValue Then
                         _FindTillPurchaseDate = #12/31/2078#
                     Else
                         _FindTillPurchaseDate = _FindFromPurchaseDate
@@ -500,9 +500,9 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindTillPurchaseDate() As Date
         Set(ByVal TillPurchaseDate As Date)
             _FindTillPurchaseDate = TillPurchaseDate
-            If TillPurchaseDate <> CDate(System.DateTime.MinValue) Then
-                If _FindFromPurchaseDate > _FindTillPurchaseDate Or _FindFromPurchaseDate = CDate(System.DateTime.MinValue) Then
-                    If _FindFromPurchaseDate = CDate(System.DateTime.MinValue) Then
+            If TillPurchaseDate <> System.DateTime.MinValue Then
+                If _FindFromPurchaseDate > _FindTillPurchaseDate Or _FindFromPurchaseDate = System.DateTime.MinValue Then
+                    If _FindFromPurchaseDate = System.DateTime.MinValue Then
                         _FindFromPurchaseDate = #1/1/1920#
                     Else
                         _FindFromPurchaseDate = _FindTillPurchaseDate
@@ -524,7 +524,7 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindByETA() As Date
         Set(ByVal Value As Date)
             _FindByETA = Value
-            If Value <> CDate(System.DateTime.MinValue) Then
+            If Value <> System.DateTime.MinValue Then
                 fsFindETAPeriod = " AND PurchaseETA = '" & Value.Date.ToString("yyy-MM-dd") & "'"
             Else
                 fsFindETAPeriod = ""
@@ -536,9 +536,9 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindFromETA() As Date
         Set(ByVal FromPost As Date)
             _FindFromETA = FromPost
-            If FromPost <> CDate(System.DateTime.MinValue) Then
+            If FromPost <> System.DateTime.MinValue Then
                 If _FindTillETA < _FindFromETA Then
-                    If _FindTillETA = CDate(System.DateTime.MinValue) Then
+                    If _FindTillETA = System.DateTime.MinValue Then
                         _FindTillETA = #12/31/2078#
                     Else
                         _FindTillETA = _FindFromETA
@@ -554,9 +554,9 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
     Public WriteOnly Property FindTillETA() As Date
         Set(ByVal TillPost As Date)
             _FindTillETA = TillPost
-            If TillPost <> CDate(System.DateTime.MinValue) Then
-                If _FindFromETA > _FindTillETA Or _FindFromETA = CDate(System.DateTime.MinValue) Then
-                    If _FindFromETA = CDate(System.DateTime.MinValue) Then
+            If TillPost <> System.DateTime.MinValue Then
+                If _FindFromETA > _FindTillETA Or _FindFromETA = System.DateTime.MinValue Then
+                    If _FindFromETA = System.DateTime.MinValue Then
                         _FindFromETA = #1/1/1920#
                     Else
                         _FindFromETA = _FindTillETA

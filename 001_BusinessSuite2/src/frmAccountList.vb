@@ -77,7 +77,7 @@ Public Class frmAccountList
         ' The loop variable is the field ctlForm, which keeps the last control scanned after the
         ' loop ends.
         For Each Me.ctlForm In Me.Controls
-            sbrScanControl(CType(ctlForm, Control))
+            sbrScanControl(ctlForm)
         Next
     End Sub
 
@@ -88,7 +88,7 @@ Public Class frmAccountList
             ' other control get no tooltip.
             If System.Array.IndexOf(clsMDI.ContainerType, .GetType) >= 0 Then
                 For Each ctlContainer In .Controls
-                    sbrScanControl(CType(Me.ctlContainer, Control))
+                    sbrScanControl(Me.ctlContainer)
                 Next
             End If
         End With

@@ -243,7 +243,7 @@ Public Class frmChangeLabel
             ' controls are scanned.
             If System.Array.IndexOf(typContainer, .GetType) >= 0 Then
 
-                If Not .Text = "" Then sbrAddListView(.Text, .Name, clsMDI.取表格物件種類名(ctlContainer), CInt(.Width))
+                If Not .Text = "" Then sbrAddListView(.Text, .Name, clsMDI.取表格物件種類名(ctlContainer), .Width)
                 For Each ctlControl In ctlContainer.Controls
                     sbrScanLabelledControl(ctlControl)
                 Next
@@ -279,7 +279,7 @@ Public Class frmChangeLabel
                         If .Width > 0 Then
                             ' Columns of width zero are hidden and skipped. The "|" character is
                             ' removed from the header text before it is listed.
-                            sbrAddListView(clsNebula.除句間符號(.HeaderText, "|"c), .MappingName, "DataGrid", CInt(colColumnStyle.Width))
+                            sbrAddListView(clsNebula.除句間符號(.HeaderText, "|"c), .MappingName, "DataGrid", colColumnStyle.Width)
                         End If
                     End With
                 Next

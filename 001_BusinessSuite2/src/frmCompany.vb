@@ -604,10 +604,10 @@ Public Class frmCompany
             ' With no address record yet a new one is added and its ID kept. Otherwise the
             ' existing one is updated in place.
             If iCommunicationID <= 0 Then
-                clsEagle.增通訊(txtPlace.Text, txtPostalCode.Text, CType(fcbCityName.SelectedValue, Integer), CType(fcbStateName.SelectedValue, Integer), CType(fcbCountryName.SelectedValue, Integer), txtWebSite.Text, txtPhoneNo.Text, txtHandphone.Text, txtFaxNo.Text, txtEmail.Text, tMailAddress, CType(afbAddressFormat.SelectedIndex, Integer), EagleClass.ePOP.SYSTEM)
+                clsEagle.增通訊(txtPlace.Text, txtPostalCode.Text, CType(fcbCityName.SelectedValue, Integer), CType(fcbStateName.SelectedValue, Integer), CType(fcbCountryName.SelectedValue, Integer), txtWebSite.Text, txtPhoneNo.Text, txtHandphone.Text, txtFaxNo.Text, txtEmail.Text, tMailAddress, afbAddressFormat.SelectedIndex, EagleClass.ePOP.SYSTEM)
                 iCommunicationID = clsEagle.piCommunicationID
             Else
-                clsEagle.改通訊(iCommunicationID, txtPlace.Text, txtPostalCode.Text, CType(fcbCityName.SelectedValue, Integer), CType(fcbStateName.SelectedValue, Integer), CType(fcbCountryName.SelectedValue, Integer), txtWebSite.Text, txtPhoneNo.Text, txtHandphone.Text, txtFaxNo.Text, txtEmail.Text, tMailAddress, CType(afbAddressFormat.SelectedIndex, Integer), EagleClass.ePOP.SYSTEM)
+                clsEagle.改通訊(iCommunicationID, txtPlace.Text, txtPostalCode.Text, CType(fcbCityName.SelectedValue, Integer), CType(fcbStateName.SelectedValue, Integer), CType(fcbCountryName.SelectedValue, Integer), txtWebSite.Text, txtPhoneNo.Text, txtHandphone.Text, txtFaxNo.Text, txtEmail.Text, tMailAddress, afbAddressFormat.SelectedIndex, EagleClass.ePOP.SYSTEM)
             End If
 
         Catch ex As Exception
