@@ -567,8 +567,8 @@ Partial Public Class BankGrid
             ' two styles with the same MappingName.
             Me.TableStyles.Clear()
 
-            Dim ts1 As New DataGridTableStyle
-            With ts1
+            Dim tsBank As New DataGridTableStyle
+            With tsBank
                 .MappingName = "dtBank_Communication"
                 .AlternatingBackColor = System.Drawing.Color.WhiteSmoke
             End With
@@ -787,7 +787,7 @@ Partial Public Class BankGrid
             End With
 
 
-            With ts1.GridColumnStyles
+            With tsBank.GridColumnStyles
 
                 Select Case _ShowColumn
 
@@ -866,7 +866,7 @@ Partial Public Class BankGrid
 
             End With
 
-            Me.TableStyles.Add(ts1)
+            Me.TableStyles.Add(tsBank)
 
         End Set
 

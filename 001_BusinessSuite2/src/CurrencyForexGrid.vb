@@ -454,18 +454,18 @@ Public Class CurrencyForexGrid
 
         End Get
         Set(ByVal Value As eGridStyle)
-            Dim dt As DataGridTableStyle
-            Dim ct, ch, cb, cc, cu, rt, sy, s1 As DataGridTextBoxColumn
-            Dim c3, c4 As DataGridTextBoxColumn
-            Dim bn As DataGridBoolColumn
+            Dim tsCurrencyForex As DataGridTableStyle
+            Dim tbcCurrencyID, tbcRateWETill, tbcCountryID, tbcCountryName, tbcCurrencyName, tbcExchangeRate, tbcSymbol, tbcSmallerUnit As DataGridTextBoxColumn
+            Dim tbcRateID, tbcRateWEFrom As DataGridTextBoxColumn
+            Dim bcOldRate As DataGridBoolColumn
             _ShowColumn = Value
 
             ' Only one table style may map "dtCurrency_Forex". Adding a second one without
             ' clearing first raises an exception.
             Me.TableStyles.Clear()
 
-            dt = New DataGridTableStyle
-            With dt
+            tsCurrencyForex = New DataGridTableStyle
+            With tsCurrencyForex
                 ' This must match the table name passed to Fill in sbrFillCurrencyForexGrid, or
                 ' the style is not applied.
                 .MappingName = "dtCurrency_Forex"
@@ -479,93 +479,93 @@ Public Class CurrencyForexGrid
 
             ' Every column starts at width 0, which hides it. Only the columns widened in the
             ' Select Case below become visible.
-            ct = New DataGridTextBoxColumn
-            With ct
+            tbcCurrencyID = New DataGridTextBoxColumn
+            With tbcCurrencyID
                 .MappingName = "CurrencyID"
                 .HeaderText = "CurID"
                 .Width = 0
             End With
 
-            cb = New DataGridTextBoxColumn
-            With cb
+            tbcCountryID = New DataGridTextBoxColumn
+            With tbcCountryID
                 .MappingName = "CountryID"
                 .HeaderText = "CouID"
                 .Width = 0
             End With
 
-            c3 = New DataGridTextBoxColumn
-            With c3
+            tbcRateID = New DataGridTextBoxColumn
+            With tbcRateID
                 .MappingName = "RateID"
                 .HeaderText = "RatID"
                 .Width = 0
             End With
 
-            cc = New DataGridTextBoxColumn
-            With cc
+            tbcCountryName = New DataGridTextBoxColumn
+            With tbcCountryName
                 .MappingName = "CountryName"
                 .HeaderText = "Country"
                 .Width = 0
             End With
 
-            sy = New DataGridTextBoxColumn
-            With sy
+            tbcSymbol = New DataGridTextBoxColumn
+            With tbcSymbol
                 .MappingName = "Symbol"
                 .HeaderText = "Sym"
                 .Width = 0
             End With
 
-            cu = New DataGridTextBoxColumn
-            With cu
+            tbcCurrencyName = New DataGridTextBoxColumn
+            With tbcCurrencyName
                 .MappingName = "CurrencyName"
                 .HeaderText = "Currency"
                 .Width = 0
             End With
 
-            s1 = New DataGridTextBoxColumn
-            With s1
+            tbcSmallerUnit = New DataGridTextBoxColumn
+            With tbcSmallerUnit
                 .MappingName = "SmallerUnit"
                 .HeaderText = "Smaller Unit"
                 .Width = 0
             End With
 
-            rt = New DataGridTextBoxColumn
-            With rt
+            tbcExchangeRate = New DataGridTextBoxColumn
+            With tbcExchangeRate
                 .MappingName = "ExchangeRate"
                 .HeaderText = "Exchange Rate"
                 .Format = mdiBusinessSuite2.FORMAT_EXCHANGE_RATE
                 .Width = 0
             End With
 
-            c4 = New DataGridTextBoxColumn
-            With c4
+            tbcRateWEFrom = New DataGridTextBoxColumn
+            With tbcRateWEFrom
                 .MappingName = "RateWEFrom"
                 .HeaderText = "Eff. From"
                 .Format = mdiBusinessSuite2.FORMAT_DATE
                 .Width = 0
             End With
 
-            ch = New DataGridTextBoxColumn
-            With ch
+            tbcRateWETill = New DataGridTextBoxColumn
+            With tbcRateWETill
                 .MappingName = "RateWETill"
                 .HeaderText = "Eff. Till"
                 .Format = mdiBusinessSuite2.FORMAT_DATE
                 .Width = 0
             End With
 
-            bn = New DataGridBoolColumn
-            With bn
+            bcOldRate = New DataGridBoolColumn
+            With bcOldRate
                 .MappingName = "OldRate"
                 .HeaderText = "Old"
                 .Width = 0
             End With
 
-            With dt.GridColumnStyles
+            With tsCurrencyForex.GridColumnStyles
 
                 Select Case _ShowColumn
 
                     Case eGridStyle.CurrencyForex_Auto
 
-                        With sy
+                        With tbcSymbol
                             .Width = 60
                             .Alignment = HorizontalAlignment.Center
                         End With
@@ -573,19 +573,19 @@ Public Class CurrencyForexGrid
                         ' The 235 is the sum of the fixed Symbol, Exchange Rate and Eff. From
                         ' widths (60 + 100 + 75). With the designer width of 512, 512 - 57 - 235 =
                         ' 220, so Currency gets 132 and Smaller Unit gets 88.
-                        cu.Width = CInt((Me.Width - iRowHeaderWidth - 235) * 0.6)
-                        s1.Width = CInt((Me.Width - iRowHeaderWidth - 235) * 0.4)
+                        tbcCurrencyName.Width = CInt((Me.Width - iRowHeaderWidth - 235) * 0.6)
+                        tbcSmallerUnit.Width = CInt((Me.Width - iRowHeaderWidth - 235) * 0.4)
 
-                        With rt
+                        With tbcExchangeRate
                             .Width = 100
                             .Alignment = HorizontalAlignment.Right
                         End With
 
-                        c4.Width = 75
+                        tbcRateWEFrom.Width = 75
 
                     Case eGridStyle.ForexHistory_Auto
 
-                        With rt
+                        With tbcExchangeRate
                             ' Widths are taken from Me.Width only when ShowColumn is set, so a
                             ' later resize does not recompute them. At width 512, 455 is split
                             ' into 182, 136 and 136; CInt rounds 136.5 to even.
@@ -593,12 +593,12 @@ Public Class CurrencyForexGrid
                             .Alignment = HorizontalAlignment.Right
                         End With
 
-                        With c4
+                        With tbcRateWEFrom
                             .Width = CInt((Me.Width - iRowHeaderWidth - 0) * 0.3)
                             .Alignment = HorizontalAlignment.Center
                         End With
 
-                        With ch
+                        With tbcRateWETill
                             .Width = CInt((Me.Width - iRowHeaderWidth - 0) * 0.3)
                             .Alignment = HorizontalAlignment.Center
                         End With
@@ -608,20 +608,20 @@ Public Class CurrencyForexGrid
                 ' The order of these Add calls fixes the column indexes that sbrTransferToVariable
                 ' reads with Me.Item(row, n). Reordering, inserting or removing a column here
                 ' shifts those reads onto the wrong fields.
-                .Add(ct)
-                .Add(c3)
-                .Add(cb)
-                .Add(sy)
-                .Add(cu)
-                .Add(s1)
-                .Add(rt)
-                .Add(c4)
-                .Add(ch)
-                .Add(bn)
+                .Add(tbcCurrencyID)
+                .Add(tbcRateID)
+                .Add(tbcCountryID)
+                .Add(tbcSymbol)
+                .Add(tbcCurrencyName)
+                .Add(tbcSmallerUnit)
+                .Add(tbcExchangeRate)
+                .Add(tbcRateWEFrom)
+                .Add(tbcRateWETill)
+                .Add(bcOldRate)
 
             End With
 
-            Me.TableStyles.Add(dt)
+            Me.TableStyles.Add(tsCurrencyForex)
 
         End Set
     End Property

@@ -682,8 +682,8 @@ Public Class InvoiceCollectionGrid
             ' Each assignment rebuilds the style from scratch, so setting ShowColumn again does
             ' not stack duplicate styles.
             TableStyles.Clear()
-            Dim makeTableStyle1 As New DataGridTableStyle
-            With makeTableStyle1
+            Dim tsInvoiceCollection As New DataGridTableStyle
+            With tsInvoiceCollection
                 ' This must match the table name passed to Fill, otherwise the style is not
                 ' applied to the loaded table.
                 .MappingName = "dtCustomerInvoiceInstruction"
@@ -786,7 +786,7 @@ Public Class InvoiceCollectionGrid
                 .Width = 0
             End With
 
-            With makeTableStyle1.GridColumnStyles
+            With tsInvoiceCollection.GridColumnStyles
                 Select Case _ShowColumn
 
                     Case eGridStyle.InvoiceCollection_Auto
@@ -830,7 +830,7 @@ Public Class InvoiceCollectionGrid
                 .Add(cColDate)
                 .Add(iRemark)
             End With
-            TableStyles.Add(makeTableStyle1)
+            TableStyles.Add(tsInvoiceCollection)
 
         End Set
     End Property

@@ -377,10 +377,10 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
             ' dtItem.
             Me.TableStyles.Clear()
 
-            Dim whatever As New DataGridTableStyle()
+            Dim tsItem As New DataGridTableStyle()
             Dim BoolCol, BoolCol2 As DataGridBoolColumn
             Dim IDCol1, TextCol1, IDCol2, IDCol3, IDCol4, IDCol5, TextCol2, TextCol3, TextCol4, TextCol5, TextCol6 As DataGridTextBoxColumn
-            With whatever
+            With tsItem
                 ' Must match the table name used in adpItem.Fill, or the style is not applied.
                 .MappingName = "dtItem"
                 .AlternatingBackColor = System.Drawing.color.WhiteSmoke
@@ -453,7 +453,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
 
             ' Every column starts at width 0, so ID, unit, bar code and photo columns stay hidden
             ' but still count in the cell indexes used by sbrTransferToVariable.
-            With whatever.GridColumnStyles
+            With tsItem.GridColumnStyles
                 Select Case _ShowColumn
 
                     Case eGridStyle.FullList_Auto
@@ -491,7 +491,7 @@ Public Class ItemGrid : Inherits System.Windows.Forms.DataGrid
                 .Add(TextCol6)
             End With
 
-            Me.TableStyles.Add(whatever)
+            Me.TableStyles.Add(tsItem)
 
         End Set
     End Property

@@ -240,107 +240,107 @@ Partial Public Class PaymentGrid
         Set(ByVal Value As eGridStyle)
             _ShowColumn = Value
 
-            Dim widthUnitCost As DataGridTextBoxColumn
-            Dim widthPartNo As DataGridTextBoxColumn
+            Dim tbcPaymentFee As DataGridTextBoxColumn
+            Dim tbcPaymentID As DataGridTextBoxColumn
 
-            Dim txtbx11 As DataGridTextBoxColumn
-            Dim txtbx12 As DataGridTextBoxColumn
-            Dim txtbx13 As DataGridTextBoxColumn
-            Dim txtbx14 As DataGridTextBoxColumn
-            Dim txtbx15 As DataGridTextBoxColumn
+            Dim tbcPaymentMode As DataGridTextBoxColumn
+            Dim tbcPaymentCharge As DataGridTextBoxColumn
+            Dim tbcPaymentNote As DataGridTextBoxColumn
+            Dim tbcPaymentIcon As DataGridTextBoxColumn
+            Dim tbcPaymentTerm As DataGridTextBoxColumn
 
             ' Cleared first because TableStyles rejects a second style with the same MappingName
             ' when this is set again.
             TableStyles.Clear()
-            Dim ts1 As New DataGridTableStyle
-            With ts1
+            Dim tsPayment As New DataGridTableStyle
+            With tsPayment
                 .MappingName = "dtPayment"
                 .AlternatingBackColor = Color.WhiteSmoke
             End With
 
             'describes the Payment columns
-            widthPartNo = New DataGridTextBoxColumn
-            With widthPartNo
+            tbcPaymentID = New DataGridTextBoxColumn
+            With tbcPaymentID
                 .MappingName = "PaymentID"      'Name of the field in the Payment Table
                 .HeaderText = "PayID"           'Name of the Grid Column
                 .Width = 0
             End With
 
-            txtbx11 = New DataGridTextBoxColumn
-            With txtbx11
+            tbcPaymentMode = New DataGridTextBoxColumn
+            With tbcPaymentMode
                 .MappingName = "PaymentMode"    'Name of the field in the Payment Table
                 .HeaderText = "Payment Mode"    'Name of the Grid Column
                 .Width = 0
             End With
 
-            txtbx15 = New DataGridTextBoxColumn
-            With txtbx15
+            tbcPaymentTerm = New DataGridTextBoxColumn
+            With tbcPaymentTerm
                 .MappingName = "PaymentTerm"    'Name of the field in the Payment Table
                 .HeaderText = "Term"            'Name of the Grid Column
                 .Width = 0
             End With
 
-            widthUnitCost = New DataGridTextBoxColumn
-            With widthUnitCost
+            tbcPaymentFee = New DataGridTextBoxColumn
+            With tbcPaymentFee
                 .MappingName = "PaymentFee"     'Name of the field in the Payment Table
                 .HeaderText = "Fee"             'Name of the Grid Column
                 .Format = MDI.FORMAT_CURRENCY   'Dollar Format
                 .Width = 0
             End With
 
-            txtbx12 = New DataGridTextBoxColumn
-            With txtbx12
+            tbcPaymentCharge = New DataGridTextBoxColumn
+            With tbcPaymentCharge
                 .MappingName = "PaymentCharge"        'Name of the field in the Payment Table
                 .HeaderText = "Chrg"                  'Name of the Grid Column
                 .Format = MDI.FORMAT_PERCENT          'Percent Format
                 .Width = 0
             End With
 
-            txtbx13 = New DataGridTextBoxColumn
-            With txtbx13
+            tbcPaymentNote = New DataGridTextBoxColumn
+            With tbcPaymentNote
                 .MappingName = "PaymentNote"      'Name of the field in the table
                 .HeaderText = "Note"              'Name of the Grid Column
                 .Width = 0
             End With
 
-            txtbx14 = New DataGridTextBoxColumn
-            With txtbx14
+            tbcPaymentIcon = New DataGridTextBoxColumn
+            With tbcPaymentIcon
                 .MappingName = "PaymentIcon"    'Name of the field in the Payment Table
                 .HeaderText = "Icon"            'Name of the Grid Column
                 .Width = 0
             End With
 
-            With ts1.GridColumnStyles
+            With tsPayment.GridColumnStyles
                 Select Case _ShowColumn
                     Case eGridStyle.FullList_Auto
                         ' The 100 covers the two 50-wide Term and Chrg columns; at Width 368, (368
                         ' - 57 - 100) * 0.5 = 105.5, which CInt rounds to 106 for Mode and again
                         ' for Note.
-                        txtbx11.Width = CInt((Width - iRowHeaderWidth - 100) * 0.5)
-                        With txtbx15
+                        tbcPaymentMode.Width = CInt((Width - iRowHeaderWidth - 100) * 0.5)
+                        With tbcPaymentTerm
                             .Width = 50
                             .Alignment = HorizontalAlignment.Right
                         End With
-                        With widthUnitCost
+                        With tbcPaymentFee
                         End With
-                        With txtbx12
+                        With tbcPaymentCharge
                             .Width = 50
                             .Alignment = HorizontalAlignment.Right
                         End With
-                        txtbx13.Width = CInt((Width - iRowHeaderWidth - 100) * 0.5)
+                        tbcPaymentNote.Width = CInt((Width - iRowHeaderWidth - 100) * 0.5)
 
                 End Select
                 ' Columns left at width 0 take no screen space but stay in the style, keeping the
                 ' positions TransferToVariable reads.
-                .Add(widthPartNo)
-                .Add(txtbx11)
-                .Add(txtbx15)
-                .Add(widthUnitCost)
-                .Add(txtbx12)
-                .Add(txtbx13)
-                .Add(txtbx14)
+                .Add(tbcPaymentID)
+                .Add(tbcPaymentMode)
+                .Add(tbcPaymentTerm)
+                .Add(tbcPaymentFee)
+                .Add(tbcPaymentCharge)
+                .Add(tbcPaymentNote)
+                .Add(tbcPaymentIcon)
             End With
-            TableStyles.Add(ts1)
+            TableStyles.Add(tsPayment)
 
         End Set
     End Property

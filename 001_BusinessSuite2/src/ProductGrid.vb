@@ -463,9 +463,9 @@ Public Class ProductGrid
         End Get
         Set(ByVal Value As eGridStyle)
             _ShowColumn = Value
-            Dim cs As New DataGridTableStyle
+            Dim tsProduct As New DataGridTableStyle
             Me.TableStyles.Clear()
-            With cs
+            With tsProduct
                 .MappingName = "dtProduct"
                 .AlternatingBackColor = Color.WhiteSmoke
             End With
@@ -586,7 +586,7 @@ Public Class ProductGrid
                 .Width = 0
             End With
 
-            With cs.GridColumnStyles
+            With tsProduct.GridColumnStyles
                 Select Case _ShowColumn
                     Case eGridStyle.FullList_Auto
                         ' 120 reserves room for the three fixed 40-pixel columns, and the shares
@@ -640,7 +640,7 @@ Public Class ProductGrid
                 .Add(csItemPhoto)
             End With
             ' Clear was called at the start, so only this one style is mapped to dtProduct.
-            Me.TableStyles.Add(cs)
+            Me.TableStyles.Add(tsProduct)
         End Set
     End Property
     Private _ShowColumn As eGridStyle

@@ -223,94 +223,94 @@ Partial Public Class ShipGrid
         Set(ByVal Value As eGridStyle)
             _ShowColumn = Value
 
-            Dim widthUnitCost As DataGridTextBoxColumn
-            Dim widthPartNo As DataGridTextBoxColumn
+            Dim tbcShipFee As DataGridTextBoxColumn
+            Dim tbcShipID As DataGridTextBoxColumn
 
-            Dim txtbx11 As DataGridTextBoxColumn
-            Dim txtbx12 As DataGridTextBoxColumn
-            Dim txtbx13 As DataGridTextBoxColumn
-            Dim txtbx14 As DataGridTextBoxColumn
+            Dim tbcShipMethod As DataGridTextBoxColumn
+            Dim tbcShipCharge As DataGridTextBoxColumn
+            Dim tbcShipNote As DataGridTextBoxColumn
+            Dim tbcShipIcon As DataGridTextBoxColumn
 
             ' Cleared first since TableStyles rejects a second style with the same MappingName on
             ' a repeated set.
             TableStyles.Clear()
-            Dim ts1 As New DataGridTableStyle
-            With ts1
+            Dim tsShip As New DataGridTableStyle
+            With tsShip
                 .MappingName = "dtShip"
                 .AlternatingBackColor = Color.WhiteSmoke
             End With
 
             'describes the Ship columns
-            widthPartNo = New DataGridTextBoxColumn
-            With widthPartNo
+            tbcShipID = New DataGridTextBoxColumn
+            With tbcShipID
                 .MappingName = "ShipID"         'Name of the field in the Ship Table
                 .HeaderText = "ShpID"           'Name of the Grid Column
                 .Width = 0
             End With
 
-            txtbx11 = New DataGridTextBoxColumn
-            With txtbx11
+            tbcShipMethod = New DataGridTextBoxColumn
+            With tbcShipMethod
                 .MappingName = "ShipMethod"     'Name of the field in the Ship Table
                 .HeaderText = "Ship Method"     'Name of the Grid Column
                 .Width = 0
             End With
 
-            widthUnitCost = New DataGridTextBoxColumn
-            With widthUnitCost
+            tbcShipFee = New DataGridTextBoxColumn
+            With tbcShipFee
                 .MappingName = "ShipFee"        'Name of the field in the Ship Table
                 .HeaderText = "Fee"             'Name of the Grid Column
                 .Format = MDI.FORMAT_CURRENCY   'Dollar Format
                 .Width = 0
             End With
 
-            txtbx12 = New DataGridTextBoxColumn
-            With txtbx12
+            tbcShipCharge = New DataGridTextBoxColumn
+            With tbcShipCharge
                 .MappingName = "ShipCharge"           'Name of the field in the Ship Table
                 .HeaderText = "Chrg"                  'Name of the Grid Column
                 .Format = MDI.FORMAT_PERCENT          'Percent Format
                 .Width = 0
             End With
 
-            txtbx13 = New DataGridTextBoxColumn
-            With txtbx13
+            tbcShipNote = New DataGridTextBoxColumn
+            With tbcShipNote
                 .MappingName = "ShipNote"         'Name of the field in the table
                 .HeaderText = "Note"              'Name of the Grid Column
                 .Width = 0
             End With
 
-            txtbx14 = New DataGridTextBoxColumn
-            With txtbx14
+            tbcShipIcon = New DataGridTextBoxColumn
+            With tbcShipIcon
                 .MappingName = "ShipIcon"       'Name of the field in the Ship Table
                 .HeaderText = "Icon"            'Name of the Grid Column
                 .Width = 0
             End With
 
-            With ts1.GridColumnStyles
+            With tsShip.GridColumnStyles
                 Select Case _ShowColumn
                     Case eGridStyle.FullList_Auto
                         ' Only Chrg has a fixed 50; at Width 512, (512 - 57 - 50) * 0.5 = 202.5,
                         ' which CInt rounds to even, 202, for Method and again for Note.
-                        txtbx11.Width = CInt((Width - iRowHeaderWidth - 50) * 0.5)
-                        With widthUnitCost
+                        tbcShipMethod.Width = CInt((Width - iRowHeaderWidth - 50) * 0.5)
+                        With tbcShipFee
                         End With
-                        With txtbx12
+                        With tbcShipCharge
                             .Width = 50
                             .Alignment = HorizontalAlignment.Right
                         End With
-                        txtbx13.Width = CInt((Width - iRowHeaderWidth - 50) * 0.5)
+                        tbcShipNote.Width = CInt((Width - iRowHeaderWidth - 50) * 0.5)
                         ' Columns are added only inside this case, so a style value without a case
                         ' would leave the grid with no columns. Width-0 columns take no space but
                         ' keep their positions.
-                        .Add(widthPartNo)
-                        .Add(txtbx11)
-                        .Add(widthUnitCost)
-                        .Add(txtbx12)
-                        .Add(txtbx13)
-                        .Add(txtbx14)
+                        .Add(tbcShipID)
+                        .Add(tbcShipMethod)
+                        .Add(tbcShipFee)
+                        .Add(tbcShipCharge)
+                        .Add(tbcShipNote)
+                        .Add(tbcShipIcon)
 
                 End Select
             End With
-            TableStyles.Add(ts1)
+            TableStyles.Add(tsShip)
 
         End Set
     End Property
