@@ -625,10 +625,8 @@ Public Class frmCustomerInvoice
 #End Region
 
     Private Sub lnkTutorial_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTutorial.LinkClicked
-        Dim strB As String
         Try
-            strB = mdiBusinessSuite2.DOMAIN & "/?ProductID=" & mdiBusinessSuite2.PRODUCT_ID & "&Version=" & mdiBusinessSuite2.PRODUCT_VERSION & "&TopicID=152#Customer_Invoice"
-            System.Diagnostics.Process.Start(strB)
+            System.Diagnostics.Process.Start(mdiBusinessSuite2.DOMAIN & "/?ProductID=" & mdiBusinessSuite2.PRODUCT_ID & "&Version=" & mdiBusinessSuite2.PRODUCT_VERSION & "&TopicID=152#Customer_Invoice")
         Catch ex As Exception
             ' Shows the address so the user can open it in another browser.
             MsgBox("Error while open Web Browser, please visit '" + mdiBusinessSuite2.DOMAIN + "/?ProductID=" & mdiBusinessSuite2.PRODUCT_ID & "&Version=" & mdiBusinessSuite2.PRODUCT_VERSION & "&TopicID=152#Customer_Invoice' with other browser")

@@ -105,7 +105,6 @@ Partial Public Class frmCustomerOrder : Inherits System.Windows.Forms.Form
 	Private sOrderAttention As String
 	Private sDeliveryAttention As String
     Private sInvoiceAttention As String
-	Private sTEMP As String
 	''' <summary>
 	''' Decimal keeps money and quantity sums exact in base ten, so sums of prices such as 0.1 and
 	''' 0.2 do not pick up binary rounding error.
