@@ -328,8 +328,8 @@ Public Class frmCustomer : Inherits System.Windows.Forms.Form
         '選國家
         If fcbCountryName.NotSystemChange And bNotInitialize And Not bImport And Not bToTextSub And Not bReset And Not bSupportAdd Then
             ' A negative result leaves the current address format unchanged.
-            Dim iTemp As Integer = clsEagle.取證_依證(EagleClass.eTable.COMMUNICATION, fcbCountryName.SelectedValue, 0, EagleClass.eGetInteger.ADDRESS_FORMAT)
-            If iTemp >= 0 Then afbAddressFormat.SelectedIndex = iTemp
+            Dim iAddressFormat As Integer = clsEagle.取證_依證(EagleClass.eTable.COMMUNICATION, fcbCountryName.SelectedValue, 0, EagleClass.eGetInteger.ADDRESS_FORMAT)
+            If iAddressFormat >= 0 Then afbAddressFormat.SelectedIndex = iAddressFormat
             bDataChanged = True '設定資料已改
             sbrVariable()
         End If
