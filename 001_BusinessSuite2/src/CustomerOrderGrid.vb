@@ -452,7 +452,7 @@ Public Class CustomerOrderGrid
             End Select
         End Set
     End Property
-    Public WriteOnly Property FindByProductStoreOrgIDxx() As Integer
+    Public WriteOnly Property FindByProductStoreOrgID() As Integer
         Set(ByVal Value As Integer)
             Select Case Value
                 Case Is >= 0
