@@ -539,9 +539,9 @@ Public Class frmCustomerInvoiceSheet
             ' The lists are refiltered by the Printed choice and the invoice selection is cleared,
             ' so a printed invoice drops out when only unprinted ones are shown.
             sbrReload_fcbCustomerInvoiceNoByPrint_ViewCustomer()
-        Catch myErro As Exception
+        Catch myError As Exception
 
-            MsgBox(myErro.Message)
+            MsgBox(myError.Message)
 
         End Try
 
