@@ -238,13 +238,13 @@ Public Class CategoryGrid
         End Get
         Set(ByVal Value As eSortOrder)
             _SortBy = Value
-            ' The numeric cases follow the declaration order of eSortOrder, so reordering the enum
-            ' changes which sort each name picks. A value outside 0 to 3 keeps the previous sort.
+            ' The cases name enum members, so reordering eSortOrder keeps each mapping. A value
+            ' outside the enum keeps the previous sort.
             Select Case Value
-                Case 0 : osSortCategory = " CategoryID "
-                Case 1 : osSortCategory = " CategoryID DESC "
-                Case 2 : osSortCategory = " CategoryName "
-                Case 3 : osSortCategory = " CategoryName DESC "
+                Case eSortOrder.CategoryID : osSortCategory = " CategoryID "
+                Case eSortOrder.CategoryID_DESC : osSortCategory = " CategoryID DESC "
+                Case eSortOrder.CategoryName : osSortCategory = " CategoryName "
+                Case eSortOrder.CategoryName_DESC : osSortCategory = " CategoryName DESC "
             End Select
         End Set
     End Property

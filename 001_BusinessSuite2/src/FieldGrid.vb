@@ -239,13 +239,13 @@ Public Class FieldGrid
         End Get
         Set(ByVal Value As eSortOrder)
             _SortBy = Value
-            ' The numeric cases follow the declaration order of eSortOrder, so reordering the enum
-            ' changes which sort each name picks. A value outside 0 to 3 keeps the previous sort.
+            ' The cases name enum members, so reordering eSortOrder keeps each mapping. A value
+            ' outside the enum keeps the previous sort.
             Select Case Value
-                Case 0 : osSortField = " FieldID "
-                Case 1 : osSortField = " FieldID DESC "
-                Case 2 : osSortField = " FieldName "
-                Case 3 : osSortField = " FieldName DESC "
+                Case eSortOrder.FieldID : osSortField = " FieldID "
+                Case eSortOrder.FieldID_DESC : osSortField = " FieldID DESC "
+                Case eSortOrder.FieldName : osSortField = " FieldName "
+                Case eSortOrder.FieldName_DESC : osSortField = " FieldName DESC "
             End Select
         End Set
     End Property

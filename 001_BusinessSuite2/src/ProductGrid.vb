@@ -421,22 +421,21 @@ Public Class ProductGrid
         Set(ByVal Value As eSortOrder)
             Me._SortBy = Value
             Select Case Value
-                ' The Case values are the eSortOrder ordinals, so the enum order must not change.
-                Case 0
+                Case eSortOrder.ProductID
                     osSortProduct = " ProductID "
-                Case 1
+                Case eSortOrder.ProductID_Desc
                     osSortProduct = " ProductID DESC "
-                Case 2
+                Case eSortOrder.ItemName
                     osSortProduct = " ItemName "
-                Case 3
+                Case eSortOrder.ItemName_Desc
                     osSortProduct = " ItemName DESC "
-                Case 4
+                Case eSortOrder.ItemNo
                     osSortProduct = " ItemNo "
-                Case 5
+                Case eSortOrder.ItemNo_Desc
                     osSortProduct = " ItemNo DESC "
-                Case 6
+                Case eSortOrder.ItemNameNo
                     osSortProduct = " ItemName, ItemNo "
-                Case 7
+                Case eSortOrder.ItemNameNo_Desc
                     ' Only ItemName is descending; ItemNo stays ascending within each name.
                     osSortProduct = " ItemName DESC, ItemNo "
             End Select
