@@ -634,7 +634,7 @@ Public Class ProductSaleGrid
                 .AlternatingBackColor = Color.WhiteSmoke
             End With
 
-            '#9291 GridProductSale
+            ' GridProductSale columns
 
             Dim GridColumnSaleID As New DataGridTextBoxColumn
             With GridColumnSaleID
