@@ -145,7 +145,6 @@ Public Class AccountGrid
 
         Dim oConnection As New SqlClient.SqlConnection(sEagleControlString)
 
-        Dim oCommand As New SqlClient.SqlCommand
         Dim sSelectStyle, sSelectColumns As String
         Dim oAccount As SqlDataAdapter
 

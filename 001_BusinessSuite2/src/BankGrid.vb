@@ -179,7 +179,6 @@ Partial Public Class BankGrid
         End If
 
         Dim sbrEagleSqlConnection As New SqlConnection(sEagleControlString)
-        Dim sbrEagleSqlCommand As New SqlCommand
 
         ' Every Find fragment except fsFindBankID starts with " AND ". fsFindBankID is never empty
         ' (the constructor and FindByBankID always set a condition), so the WHERE clause always

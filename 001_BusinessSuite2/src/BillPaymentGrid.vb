@@ -629,9 +629,9 @@ Partial Public Class BillPaymentGrid
                 .AlternatingBackColor = Color.WhiteSmoke
             End With
 
-            Dim objColumnBillInstID, objColumnCurrencyID, objColumnMonth1Amount, objColumnMonth2Amount As DataGridTextBoxColumn
-            Dim objColumnMonth3Amount, objColumnSupplierID As DataGridTextBoxColumn
-            Dim objColumnPaymentDate, objColumnBillNo, objColumnBillPeriod, objColumnRemark, objColumnSupplierName As DataGridTextBoxColumn
+            Dim objColumnBillInstID, objColumnCurrencyID As DataGridTextBoxColumn
+            Dim objColumnSupplierID As DataGridTextBoxColumn
+            Dim objColumnPaymentDate, objColumnBillNo, objColumnBillPeriod, objColumnRemark As DataGridTextBoxColumn
             Dim objColumnBillPaymentDone As DataGridBoolColumn
             Dim objColumnCurrency, objColumnTotalAmount As DataGridTextBoxColumn
             Dim objColumnCurrencyName, objColumnBillInstPaid, objColumnBillInstBalance As DataGridTextBoxColumn

@@ -151,7 +151,6 @@ Public Class CategoryGrid
         End If
 
         Dim cnBS As New SqlConnection(sEagleControlString)
-        Dim cmdBS As New SqlCommand
 
         Try
 
@@ -201,7 +200,6 @@ Public Class CategoryGrid
         If iRowIndex >= 0 Then
             ' Only the ID cell is checked for DBNull. The name in column 1 is taken as it is.
             If IsDBNull(Me.Item(iRowIndex, 0)) = False Then
-                Dim NewConst As eGridStyle = _ShowColumn
                 piCategoryID = Me.Item(iRowIndex, 0)
                 psCategoryName = Me.Item(iRowIndex, 1)
             Else

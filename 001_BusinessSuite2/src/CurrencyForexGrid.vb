@@ -187,7 +187,6 @@ Public Class CurrencyForexGrid
             ' A null CurrencyID is treated like no selection and gets the same defaults as below.
             If Not IsDBNull(Me.Item(iRowIndex, 0)) Then
 
-                Dim e As eGridStyle = _ShowColumn
 
                 ' Indexes 0 to 9 follow the column order added in ShowColumn: CurrencyID, RateID,
                 ' CountryID, Symbol, CurrencyName, SmallerUnit, ExchangeRate, RateWEFrom,

@@ -200,7 +200,6 @@ Public Class CustomerOrderGrid
         End If
         '*****************************************************************
         Dim oConnection As New SqlClient.SqlConnection(sEagleControlString)
-        Dim oCommand As New SqlClient.SqlCommand
         ' Only fsFindOrderInstID lacks a leading AND, so FindByOrderInstID must always hold a
         ' complete condition. Every other fragment starts with AND or is empty. Fragments never
         ' set are Nothing and join as empty strings.

@@ -152,7 +152,6 @@ Public Class DepartmentGrid
         End If
 
         Dim cnBS As New SqlConnection(sEagleControlString)
-        Dim cmdBS As New SqlCommand
 
         Try
 
@@ -202,7 +201,6 @@ Public Class DepartmentGrid
         If iRowIndex >= 0 Then
             ' Only the ID cell is checked for DBNull. The name in column 1 is taken as it is.
             If IsDBNull(Me.Item(iRowIndex, 0)) = False Then
-                Dim NewConst As eGridStyle = _ShowColumn
                 ' CInt and CStr are required under Option Strict On. A cell value that cannot
                 ' convert raises InvalidCastException.
                 piDepartmentID = CInt(Me.Item(iRowIndex, 0))

@@ -187,7 +187,6 @@ Public Class DirectoryRecordGrid
 
       Dim cnEagleControl As New SqlClient.SqlConnection(sEagleControlString)
       Dim ssqlAdapter As SqlClient.SqlDataAdapter   ' DataAdaptor object
-      Dim sqlCommand As New SqlClient.SqlCommand    ' SqlCommand object
 
       Try
       ' The AddID fragment has no leading AND and every other fragment starts with one, so it must

@@ -134,7 +134,6 @@ Public Class EmployeeGrid
             End If
         End If
         Dim conBusinessSuite As SqlConnection = Nothing
-        Dim cmdEagle = New SqlCommand
         Dim sdaEagle As SqlDataAdapter
         Dim sSQL As String
 

@@ -151,7 +151,6 @@ Public Class FieldGrid
         End If
 
         Dim cnBS As New SqlConnection(sEagleControlString)
-        Dim cmdBS As New SqlCommand
 
         Try
 
@@ -200,7 +199,6 @@ Public Class FieldGrid
         If iRowIndex >= 0 Then
             ' Only the ID cell is checked for DBNull. The name in column 1 is taken as it is.
             If IsDBNull(Me.Item(iRowIndex, 0)) = False Then
-                Dim NewConst As eGridStyle = _ShowColumn
                 ' With Option Strict off the cell converts implicitly, and a value that is not
                 ' numeric raises InvalidCastException.
                 piFieldID = Me.Item(iRowIndex, 0)

@@ -117,7 +117,6 @@ Public Class FormGrid
 
         End If
         Dim cnnEagleControl As New SqlClient.SqlConnection(sEagleControlString)
-        Dim cmd As New SqlClient.SqlCommand
         Try
             ' fsFindFormID must come first because fsFindDesignMenu starts with AND. For example:
             ' " FormID > 0  AND HideMenu = 1  ORDER BY  FormTypeID ". FindByFormID,

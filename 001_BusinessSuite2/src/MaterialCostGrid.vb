@@ -185,7 +185,6 @@ Partial Public Class MaterialCostGrid
         End If
 
         Dim EagleControlConnection As New SqlConnection(sEagleControlString)
-        Dim EagleControlCommand As New SqlCommand()
         Dim CommandText As String
 
         Try

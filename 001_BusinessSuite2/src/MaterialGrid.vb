@@ -87,7 +87,6 @@ Partial Public Class MaterialGrid
         End If
 
         Dim sEagleSource As New SqlConnection(sEagleControlString)
-        Dim sEagleSelect As New SqlCommand
 
         Try
             ' fsFindMaterialID must open the WHERE clause with no leading AND, and every other

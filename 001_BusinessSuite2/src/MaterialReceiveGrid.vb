@@ -262,7 +262,6 @@ Partial Public Class MaterialReceiveGrid
         End If
 
         Dim EagleCnt As New SqlConnection(sEagleControlString)
-        Dim EagleCmd As New SqlCommand
         Dim sSQL As String
         Dim EagleDAd As SqlDataAdapter
 

@@ -103,7 +103,6 @@ Public Class OrganizationGrid
 
         Dim aSqlString As String
         Dim aSqlConnect As New SqlConnection(sEagleControlString)
-        Dim aSqlCommand As New SqlCommand
         Dim aSqlDataAdapter As SqlDataAdapter
 
         Try

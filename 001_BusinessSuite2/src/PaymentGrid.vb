@@ -123,7 +123,6 @@ Partial Public Class PaymentGrid
         End If
 
         Dim myConnection As SqlConnection = New SqlConnection(sEagleControlString)
-        Dim myCommand As SqlCommand = New SqlCommand()
 
         Try
             ' The fragments carry their own spaces, e.g. "SELECT * FROM Payment WHERE  PaymentID =

@@ -120,7 +120,6 @@ Public Class ProductGrid
 
         'Product Grid
         Dim Conn As New SqlConnection(sEagleControlString)
-        Dim DataCmd As New SqlCommand
 
         Try
             Dim strsql As String

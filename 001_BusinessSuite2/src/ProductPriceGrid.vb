@@ -193,7 +193,6 @@ Public Class ProductPriceGrid
         Dim sSQLstring As String
         Dim oDataAdapter As SqlDataAdapter
         Dim oSQLconnect As SqlConnection
-        Dim oSQLcommand As New SqlCommand
 
         '---------------------------------
         If mdiBusinessSuite2.USER_ID = "" Then

@@ -154,9 +154,8 @@ Public Class ProductSaleGrid
                        & "; Password=" & mdiBusinessSuite2.PASSWORD & "; "
             End If
         End If
-        Dim sProductSaleCountSQL, sProductSaleSelectSQL As String
+        Dim sProductSaleSelectSQL As String
         Dim dbcnProductSale As New SqlConnection(sEagleControlString)
-        Dim dbcmdProductSales As New SqlCommand
         Try
 
             ' The clause starts with fsFindSaleInstID, which always holds a condition; every other

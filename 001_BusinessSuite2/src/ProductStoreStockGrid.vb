@@ -64,7 +64,6 @@ Public Class ProductStoreStockGrid
         End If
 
         Dim Conn As New SqlConnection(sEagleControlString)
-        Dim Comm As New SqlCommand
         Dim SQLCommand As String
         Dim dscmd As SqlDataAdapter
 

@@ -124,7 +124,6 @@ Public Class PurchaseInstalmentGrid
 
         Dim oEagleConnection As New SqlClient.SqlConnection(sEagleControlString)
 
-        Dim mDatacommand As New SqlClient.SqlCommand
         Dim sSQLstring As String
 
         ' The first filter has no leading AND, so fsFindPurchaseInstID must never be empty. The

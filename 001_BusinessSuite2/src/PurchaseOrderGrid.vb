@@ -131,7 +131,6 @@ Public Class PurchaseOrderGrid : Inherits DataGrid
             sEagleControlString = "Server=" & mdiBusinessSuite2.SERVER_NAME & "; DataBase =" & mdiBusinessSuite2.DATABASE & "; User ID=" & mdiBusinessSuite2.USER_ID & "; Password=" & mdiBusinessSuite2.PASSWORD & "; "
         End If
         Dim sqlPurchaseOrder As SqlConnection = New SqlConnection(sEagleControlString)
-        Dim sqlcmdPurchaseOrder As SqlCommand = New SqlCommand()
         ' Only fsFindPurchaseInstID lacks a leading AND, so it must stay first after WHERE. Every
         ' other fragment starts with " AND " or is empty. Fragments never set are Nothing and
         ' concatenate as empty. Find and SortBy properties only change these strings, so they take

@@ -195,7 +195,6 @@ Public Class ReceiveDiscrepancyGrid
             sEagleControlString = "Server=" & SERVER_NAME & "; DataBase =" & DATABASE & "; User ID=" & USER_ID & "; Password=" & PASSWORD & "; "
         End If
         Dim oEagleConnection As New SqlClient.SqlConnection(sEagleControlString)
-        Dim oEagleCommand As New SqlClient.SqlCommand
         Dim oEagleAdapter As SqlClient.SqlDataAdapter
         Dim sEagleCommand As String
         ' fsFindDiscrepancyInstID comes straight after WHERE and is never empty, because New and
@@ -263,7 +262,6 @@ Public Class ReceiveDiscrepancyGrid
             ' A null DiscrepancyInstID in column 0 is treated as no row, and all public fields are
             ' reset as in the outer Else.
             If IsDBNull(Me.Item(iRowIndex, 0)) = False Then
-                Dim iColMax As Integer = _ShowColumn
                 ' The column numbers used below are positions in the table style built by
                 ' ShowColumn, not positions in the view. 0 is DiscrepancyInstID and 37 is
                 ' BillAfterInstClear, in the same order as the .Add calls there. Positions 15

@@ -215,7 +215,6 @@ Public Class RemittanceGrid
         End If
 
         Dim oConnection As New System.Data.SqlClient.SqlConnection(sEagleControlString)
-        Dim Command As New System.Data.SqlClient.SqlCommand
         ' fsFindFromTransactID is the only fragment without a leading AND and is never empty, so
         ' it must stay first after WHERE. The other fragments are either empty or start with AND.
         ' Every fragment is built from an Integer, an enum or a formatted Date.

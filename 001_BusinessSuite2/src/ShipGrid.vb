@@ -114,7 +114,6 @@ Partial Public Class ShipGrid
         End If
 
         Dim myConnection As SqlConnection = New SqlConnection(sEagleControlString)
-        Dim myCommand As SqlCommand = New SqlCommand()
 
         Try
             ' Fragments bring their own spaces, e.g. "SELECT * FROM Ship WHERE  ShipID > 0  ORDER

@@ -186,7 +186,6 @@ Public Class SoftwareRecordGrid
             End If
 
             Dim oEagleControlConnection As New SqlConnection(sEagleControlString)
-            Dim oEagleControlCommand As New SqlCommand
             Dim sSQLEagleControl As String
             Dim oAdapterEagleControl As SqlDataAdapter
 

@@ -160,7 +160,6 @@ Partial Public Class SupplierBillGrid
 			' Only BillID decides between copying the row and resetting. Any other column holding
 			' DBNull still reaches its CInt, CStr, CDate or CBool conversion.
 			If Not IsDBNull(Me.Item(iRowIndex, 0)) Then
-				Dim eStyle As eGridStyle = _ShowColumn
 				' These column positions follow the order of the Add calls at the end of
 				' ShowColumn. Adding, removing or reordering a column there shifts every index
 				' read here. Positions 15 (DiscrepancyNo), 19 (UnitSign) and 20 (Symbol) are

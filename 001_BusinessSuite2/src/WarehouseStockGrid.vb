@@ -107,7 +107,6 @@ Public Class WarehouseStockGrid
         End If
 
         Dim conEagleControl As SqlClient.SqlConnection = New SqlClient.SqlConnection(sEagleControlString)
-        Dim cmdEagleControl As New SqlClient.SqlCommand
         ' Only fsFindMaterialID has no leading AND, so it must stay first and never be empty. The
         ' constructor sets it. Unset AND parts are Nothing and add nothing to the text.
         Dim sSQLEagleControl As String = "SELECT * FROM vWarehouse_Stock " & _

@@ -396,7 +396,6 @@ Public Class frmBasicCompany
             Call clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim lstBox As ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
             .Dispose()
         End With

@@ -274,7 +274,6 @@ Public Class frmChequeBankIn
 
     Private Sub fcbAccountNo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fcbToAccountNo.SelectedIndexChanged
         If fcbToAccountNo.NotSystemChange And bNotInitialize Then
-            Dim htSetting As New Hashtable
             With clsEagle
                 .讀戶口(CInt(fcbToAccountNo.SelectedValue))
                 ' With no account selected, txtAccountNo and sAccountNo keep their earlier values

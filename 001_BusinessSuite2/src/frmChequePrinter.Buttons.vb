@@ -62,7 +62,6 @@ Partial Public Class frmChequePrinter
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
-            Dim lstItems As ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
             .Dispose()

@@ -128,7 +128,6 @@ Public Class frmCurrencyConverter
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim objListItem As ListBox.ObjectCollection = .lstStatus.Items
             .ShowDialog()
             .Dispose()
         End With

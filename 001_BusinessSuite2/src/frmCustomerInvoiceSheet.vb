@@ -431,7 +431,6 @@ Public Class frmCustomerInvoiceSheet
             clsEagle.讀幫助(Me.Name, Me.Name)
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
-            Dim slsStatus As ListBox.ObjectCollection = .lstStatus.Items
 
 
             .ShowDialog()

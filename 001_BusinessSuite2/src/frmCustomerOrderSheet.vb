@@ -353,7 +353,6 @@ Public Class frmCustomerOrderSheet
             .txtHelpTitle.Text = clsEagle.psHelpTipTitle
             .txtHelpNote.Text = clsEagle.psHelpTipNote
 
-            Dim lstObjectCollection As ListBox.ObjectCollection = .lstStatus.Items
 
             .ShowDialog()
             .Dispose()
