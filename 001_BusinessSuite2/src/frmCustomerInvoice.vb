@@ -397,14 +397,14 @@ Public Class frmCustomerInvoice
 #Region " fcb EventHandle and Basic SBR "
     Private Sub fcbFieldname_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fcbFieldWithCustomer.SelectedIndexChanged
         If fcbFieldWithCustomer.NotSystemChange And bNotInitialize Then
-            Dim fcbTempBox1 As FieldComboBox
-            fcbTempBox1 = fcbCustomerWithDeliveryUnCollect
+            Dim fcbCustomer As FieldComboBox
+            fcbCustomer = fcbCustomerWithDeliveryUnCollect
             ' Drops the current customer before the view narrows to the new field. With a field
             ' chosen, the customer is set to 0 so no customer outside that field stays selected.
-            If fcbTempBox1.SelectedIndex > 0 Then fcbTempBox1.SelectedIndex = 0
-            fcbTempBox1.ViewByFieldID = fcbFieldWithCustomer.SelectedValue
-            If fcbFieldWithCustomer.SelectedValue > 0 Then fcbTempBox1.SelectedValue = 0
-            fcbTempBox1 = Nothing
+            If fcbCustomer.SelectedIndex > 0 Then fcbCustomer.SelectedIndex = 0
+            fcbCustomer.ViewByFieldID = fcbFieldWithCustomer.SelectedValue
+            If fcbFieldWithCustomer.SelectedValue > 0 Then fcbCustomer.SelectedValue = 0
+            fcbCustomer = Nothing
             batReloadView_grdDeliveryOrder_ByCustomerPayment_ViewDeliveryOrderNo()
 
             sbrToText_DeliveryOrderGrid()
