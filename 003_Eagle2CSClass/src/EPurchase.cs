@@ -47,7 +47,7 @@ namespace Eagle2CSClass
         /// <param name="tPurchaseRemark">採購備註</param>
         /// <param name="bBillAfterInstClear">所有物料收到帳單處理才開帳單</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 新採購訂單指示(Int32 iSupplierID, Int32 iPurchasePerID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sPurchaseNo, DateTime yPurchaseDate, Decimal mPurchaseSurcharge, Decimal cPurchaseDiscount, string sPurchaseAttention, Int32 iShipOrgID, Int32 iShipPerID, string sShipAttention, string sShipTo, string tShipAddress, Int32 iBillOrgID, Int32 iBillPerID, string sBillAttention, string sBillTo, string tBillAddress, string tPurchaseRemark, Boolean bBillAfterInstClear, NEnum.POP ePopMessage = 0)
+		public static void 新採購訂單指示(Int32 iSupplierID, Int32 iPurchasePerID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sPurchaseNo, DateTime yPurchaseDate, Decimal mPurchaseSurcharge, Decimal cPurchaseDiscount, string sPurchaseAttention, Int32 iShipOrgID, Int32 iShipPerID, string sShipAttention, string sShipTo, string tShipAddress, Int32 iBillOrgID, Int32 iBillPerID, string sBillAttention, string sBillTo, string tBillAddress, string tPurchaseRemark, Boolean bBillAfterInstClear, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Every writing method sets the pop-up title first, so that NSQL.寫 and any message box
             // below report under this operation's name.
@@ -165,7 +165,7 @@ namespace Eagle2CSClass
         /// <param name="tPurchaseRemark">採購備註</param>
         /// <param name="bBillAfterInstClear">所有物料收到帳單處理才開帳單</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更採購訂單指示(Int32 iPurchaseInstID, Int32 iPurchasePerID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, DateTime yPurchaseDate, Decimal mPurchaseSurcharge, Decimal cPurchaseDiscount, string sPurchaseAttention, Int32 iShipOrgID, Int32 iShipPerID, string sShipAttention, string sShipTo, string tShipAddress, Int32 iBillOrgID, Int32 iBillPerID, string sBillAttention, string sBillTo, string tBillAddress, string tPurchaseRemark, Boolean bBillAfterInstClear, NEnum.POP ePopMessage = 0)
+		public static void 更採購訂單指示(Int32 iPurchaseInstID, Int32 iPurchasePerID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, DateTime yPurchaseDate, Decimal mPurchaseSurcharge, Decimal cPurchaseDiscount, string sPurchaseAttention, Int32 iShipOrgID, Int32 iShipPerID, string sShipAttention, string sShipTo, string tShipAddress, Int32 iBillOrgID, Int32 iBillPerID, string sBillAttention, string sBillTo, string tBillAddress, string tPurchaseRemark, Boolean bBillAfterInstClear, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Rewrites every editable header field of an order. The supplier, organisation and
             // order number are not in the SET list, so they stay as they were at creation.
@@ -236,7 +236,7 @@ namespace Eagle2CSClass
         /// Stores the order total that was worked out elsewhere. Negative totals are rejected. A
         /// total of zero is allowed.
         /// </summary>
-        public static void 更採購訂單指示_總額(Int32 iPurchaseInstID, Decimal mPurchaseInstAmount, NEnum.POP ePopMessage = 0)
+        public static void 更採購訂單指示_總額(Int32 iPurchaseInstID, Decimal mPurchaseInstAmount, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Update Purchase Order Total Amount");
             NVar.SUCCESS = false;
@@ -274,7 +274,7 @@ namespace Eagle2CSClass
         /// Stores the deposit total for the order. The rules match the amount update: id above
         /// zero, deposit not negative, order not printed.
         /// </summary>
-        public static void 更採購訂單指示_總押金(Int32 iPurchaseInstID, Decimal mPurchaseInstDeposit, NEnum.POP ePopMessage = 0)
+        public static void 更採購訂單指示_總押金(Int32 iPurchaseInstID, Decimal mPurchaseInstDeposit, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Update Purchase Order Total Deposit");
             NVar.SUCCESS = false;
@@ -311,7 +311,7 @@ namespace Eagle2CSClass
         /// Changes only the three attention names on an order, leaving all other header fields
         /// untouched.
         /// </summary>
-        public static void 更採購訂單指示_接收人(Int32 iPurchaseInstID, string sPurchaseAttention, string sShipAttention, string sBillAttention, NEnum.POP ePopMessage = 0)
+        public static void 更採購訂單指示_接收人(Int32 iPurchaseInstID, string sPurchaseAttention, string sShipAttention, string sBillAttention, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Update Purchase Order Attention");
             NVar.SUCCESS = false;
@@ -351,7 +351,7 @@ namespace Eagle2CSClass
         /// Sets or clears the printed flag. There is no printed check here, so this call can reopen
         /// a printed order for editing by passing false.
         /// </summary>
-        public static void 更採購訂單指示_已列印(Int32 iPurchaseInstID, Boolean bPurchaseInstPrint, NEnum.POP ePopMessage = 0)
+        public static void 更採購訂單指示_已列印(Int32 iPurchaseInstID, Boolean bPurchaseInstPrint, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Update Purchase Order Printed");
             NVar.SUCCESS = false;
@@ -382,7 +382,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iPurchaseInstID">採購訂單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 驗採購訂單指示_已收清(Int32 iPurchaseInstID, NEnum.POP ePopMessage = 0)
+		public static void 驗採購訂單指示_已收清(Int32 iPurchaseInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Recomputes the order's cleared flag instead of taking it from the caller. The stored
             // value is whatever EShare.查已完成 reports for INST_CLEAR at the time of the call.
@@ -418,7 +418,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iPurchaseInstID">採購訂單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 除採購訂單指示(Int32 iPurchaseInstID, NEnum.POP ePopMessage = 0)
+		public static void 除採購訂單指示(Int32 iPurchaseInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Removes an order header only while it has no content and is not printed.
             EVar.sPopTitle = ESystem.譯句子("Remove Purchase Order");
@@ -469,7 +469,7 @@ namespace Eagle2CSClass
         /// <param name="yPurchaseETA">採購預定到貨日</param>
         /// <param name="tPurchaseNote">採購備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 積採購訂單(Int32 iPurchaseInstID, Int32 iCostID, Decimal dPurchaseQuantity, Decimal mPurchaseCost, Decimal mPurchaseFee, Decimal cPurchaseCharge, DateTime yPurchaseETA, string tPurchaseNote, NEnum.POP ePopMessage = 0)
+		public static void 積採購訂單(Int32 iPurchaseInstID, Int32 iCostID, Decimal dPurchaseQuantity, Decimal mPurchaseCost, Decimal mPurchaseFee, Decimal cPurchaseCharge, DateTime yPurchaseETA, string tPurchaseNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Adds a quantity to an order. If a line with the same cost, fee, charge and ETA
             // already exists on the order, that line's quantity grows. Otherwise a new line is
@@ -536,7 +536,7 @@ namespace Eagle2CSClass
         /// <param name="yPurchaseETA">採購預定到貨日</param>
         /// <param name="tPurchaseNote">採購備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 改採購訂單(Int32 iPurchaseID, Decimal dPurchaseQuantity, Decimal mPurchaseCost, Decimal mPurchaseFee, Decimal cPurchaseCharge, DateTime yPurchaseETA, string tPurchaseNote, NEnum.POP ePopMessage = 0)
+		public static void 改採購訂單(Int32 iPurchaseID, Decimal dPurchaseQuantity, Decimal mPurchaseCost, Decimal mPurchaseFee, Decimal cPurchaseCharge, DateTime yPurchaseETA, string tPurchaseNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Overwrites a line with the given values. Unlike 積採購訂單, the quantity here replaces
             // the stored amount rather than adding to it.
@@ -590,7 +590,7 @@ namespace Eagle2CSClass
         /// <param name="iPurchaseID">採購訂單ID</param>
         /// <param name="cMaterialTolerance">材料容差</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 驗採購訂單_已收清(Int32 iPurchaseID, Decimal cMaterialTolerance, NEnum.POP ePopMessage = 0)
+		public static void 驗採購訂單_已收清(Int32 iPurchaseID, Decimal cMaterialTolerance, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Recalculates the line's received quantity and decides whether the line counts as
             // fully received within the material tolerance.
@@ -670,7 +670,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iPurchaseID">採購訂單ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 刪採購訂單(Int32 iPurchaseID, NEnum.POP ePopMessage = 0)
+		public static void 刪採購訂單(Int32 iPurchaseID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Deletes a line outright. There is no received or billed check here, so it is up to
             // the caller to guard a line that already has receipts.
@@ -1044,7 +1044,7 @@ namespace Eagle2CSClass
         /// <param name="tReceiveRemark">收貨備註</param>
         /// <param name="bInstDiscrepancy">允許收貨差異</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 新材料接收指示(Int32 iSupplierID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sReceiveNo, DateTime yReceiveDate, string tReceiveRemark, Boolean bInstDiscrepancy, NEnum.POP ePopMessage = 0)
+		public static void 新材料接收指示(Int32 iSupplierID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sReceiveNo, DateTime yReceiveDate, string tReceiveRemark, Boolean bInstDiscrepancy, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Creates a supplier delivery order header that receipts are added to.
             EVar.sPopTitle = ESystem.譯句子("New Material Receive");
@@ -1105,7 +1105,7 @@ namespace Eagle2CSClass
         /// <param name="yReceiveDate">收貨日期</param>
         /// <param name="tReceiveRemark">收貨備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-        public static void 更材料接收指示(Int32 iReceiveInstID, Int32 iSupplierID, Int32 EMPLOYEE_ID, string sReceiveNo, DateTime yReceiveDate, string tReceiveRemark, NEnum.POP ePopMessage = 0)
+        public static void 更材料接收指示(Int32 iReceiveInstID, Int32 iSupplierID, Int32 EMPLOYEE_ID, string sReceiveNo, DateTime yReceiveDate, string tReceiveRemark, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Updates a delivery order header. The supplier id only takes part in the duplicate
             // check; it is not in the SET list.
@@ -1155,7 +1155,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iReceiveInstID">收貨單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-        public static void 驗材料接收指示_已帳單(Int32 iReceiveInstID, NEnum.POP ePopMessage = 0)
+        public static void 驗材料接收指示_已帳單(Int32 iReceiveInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Recomputes the billed flag of a delivery order from its receipts, through
             // EShare.查已完成 with INST_BILL. The flag is rewritten either way.
@@ -1189,7 +1189,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iReceiveInstID">收貨單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 除材料接收指示(Int32 iReceiveInstID, NEnum.POP ePopMessage = 0)
+		public static void 除材料接收指示(Int32 iReceiveInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // A delivery order can only be removed once it has no receipt lines.
             EVar.sPopTitle = ESystem.譯句子("Remove Material Receive");
@@ -1225,7 +1225,7 @@ namespace Eagle2CSClass
         /// <param name="tReceiveNote">接收備註</param>
         /// <param name="bShipToStock">直接入庫</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 增材料接收(Int32 iReceiveInstID, Int32 iPurchaseID, Decimal dReceiveQuantity, string tReceiveNote, Boolean bShipToStock, NEnum.POP ePopMessage = 0)
+		public static void 增材料接收(Int32 iReceiveInstID, Int32 iPurchaseID, Decimal dReceiveQuantity, string tReceiveNote, Boolean bShipToStock, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Adds one receipt line for an order line to a delivery order. A second receipt for
             // the same order line in the same delivery order is refused, not merged.
@@ -1285,7 +1285,7 @@ namespace Eagle2CSClass
         /// <param name="tReceiveNote">接收備註</param>
         /// <param name="bShipToStock">直接入庫</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 改材料接收(Int32 iReceiveID, Int32 iPurchaseID, Decimal dReceiveQuantity, string tReceiveNote, Boolean bShipToStock, NEnum.POP ePopMessage = 0)
+		public static void 改材料接收(Int32 iReceiveID, Int32 iPurchaseID, Decimal dReceiveQuantity, string tReceiveNote, Boolean bShipToStock, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Corrects a receipt line. Billed receipts are frozen.
             EVar.sPopTitle = ESystem.譯句子("Correct MaterialReceive");
@@ -1345,7 +1345,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iReceiveID">收貨單ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 刪材料接收(Int32 iReceiveID, NEnum.POP ePopMessage = 0)
+		public static void 刪材料接收(Int32 iReceiveID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Deletes a receipt line with no billed check. Callers must guard receipts that have
             // already been billed.
@@ -1398,7 +1398,7 @@ namespace Eagle2CSClass
         /// <param name="iReceiveInstID">收貨單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
         /// <returns>數據集</returns>
-		public static DataSet 選材料接收_非差異未帳單(Int32 iReceiveInstID, NEnum.POP ePopMessage = 0)
+		public static DataSet 選材料接收_非差異未帳單(Int32 iReceiveInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Lists receipts that are neither billed nor tied to a discrepancy. DISTINCT is used
             // because the view can repeat a receipt.
@@ -1624,7 +1624,7 @@ namespace Eagle2CSClass
         /// <param name="yPaymentDate">付款日期</param>
         /// <param name="tBillRemark">帳單備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 新供應商帳單指示(Int32 iSupplierID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sBillNo, DateTime yBillDate, DateTime yPaymentDate, string tBillRemark, NEnum.POP ePopMessage = 0)
+		public static void 新供應商帳單指示(Int32 iSupplierID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sBillNo, DateTime yBillDate, DateTime yPaymentDate, string tBillRemark, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Creates a supplier bill header. The header starts with its debit note printed flag
             // set to 1.
@@ -1688,7 +1688,7 @@ namespace Eagle2CSClass
         /// <param name="yPaymentDate">付款日期</param>
         /// <param name="tBillRemark">帳單備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>		
-		public static void 更供應商帳單指示(Int32 iBillInstID, Int32 iSupplierID, Int32 iPaymentID, Int32 EMPLOYEE_ID, string sBillNo, DateTime yBillDate, DateTime yPaymentDate, string tBillRemark, NEnum.POP ePopMessage = 0)
+		public static void 更供應商帳單指示(Int32 iBillInstID, Int32 iSupplierID, Int32 iPaymentID, Int32 EMPLOYEE_ID, string sBillNo, DateTime yBillDate, DateTime yPaymentDate, string tBillRemark, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Updates a bill header. The supplier id is used for the duplicate check and is not
             // written.
@@ -1739,7 +1739,7 @@ namespace Eagle2CSClass
         /// <param name="iBillInstID">供應商帳單指示ID</param>
         /// <param name="mBillInstAmount">帳單指示金額</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更供應商帳單指示總額_驗已付款(Int32 iBillInstID, Decimal mBillInstAmount, NEnum.POP ePopMessage = 0)
+		public static void 更供應商帳單指示總額_驗已付款(Int32 iBillInstID, Decimal mBillInstAmount, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Stores a new bill total and recomputes the payment-done flag from it.
             EVar.sPopTitle = ESystem.譯句子("Update Supplier Bill Bill Amount verify Payment Done");
@@ -1790,7 +1790,7 @@ namespace Eagle2CSClass
         /// <param name="iSupplierID">供應商ID</param>
         /// <param name="yTillPaymentDate">付款日至期</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更供應商帳單指示付款_驗已付款(Int32 iBillInstID, Decimal mBillInstPaid, Int32 iSupplierID = 0, DateTime yTillPaymentDate = default(DateTime), NEnum.POP ePopMessage = 0)
+		public static void 更供應商帳單指示付款_驗已付款(Int32 iBillInstID, Decimal mBillInstPaid, Int32 iSupplierID = 0, DateTime yTillPaymentDate = default(DateTime), NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Either records the paid amount of one bill, or with iBillInstID of zero or less
             // marks every bill of a supplier due by a date as fully paid.
@@ -1869,7 +1869,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iBillInstID">供應商帳單指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更供應商帳單指示_驗已付款_NOT_USE_YET(Int32 iBillInstID, NEnum.POP ePopMessage = 0)
+		public static void 更供應商帳單指示_驗已付款_NOT_USE_YET(Int32 iBillInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Recomputes the payment-done flag from the stored total and paid amounts, without
             // changing either.
@@ -1913,7 +1913,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iBillInstID">指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 除供應商帳單指示(Int32 iBillInstID, NEnum.POP ePopMessage = 0)
+		public static void 除供應商帳單指示(Int32 iBillInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // A bill header can only be removed once it has no bill lines.
             EVar.sPopTitle = ESystem.譯句子("Remove Supplier Bill");
@@ -1944,7 +1944,7 @@ namespace Eagle2CSClass
         /// Adds one receipt to a bill and marks the receipt as billed. Both statements go in one
         /// write call.
         /// </summary>
-        public static void 增供應商帳單_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveID, Decimal mBillDiscountSum, string tBillNote, NEnum.POP ePopMessage = 0)
+        public static void 增供應商帳單_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveID, Decimal mBillDiscountSum, string tBillNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Add Bill Item");
             NVar.SUCCESS = false;
@@ -2018,7 +2018,7 @@ namespace Eagle2CSClass
         /// Bills every eligible receipt of a purchase order. The filter repeats the clear rule of
         /// 查材料接收_可帳單, and TO_DEBIT receipts are left out.
         /// </summary>
-        public static void 增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iPurchaseInstID, string tBillNote, NEnum.POP ePopMessage = 0)
+        public static void 增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iPurchaseInstID, string tBillNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString();
             DataTable tTable;
@@ -2037,7 +2037,7 @@ namespace Eagle2CSClass
         /// <summary>
         /// Same as above, for every eligible receipt of one delivery order.
         /// </summary>
-        public static void 增加供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, string tBillNote, NEnum.POP ePopMessage = 0)
+        public static void 增加供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, string tBillNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND ReceiveInstID=" + iReceiveInstID.ToString();
             DataTable tTable;
@@ -2055,7 +2055,7 @@ namespace Eagle2CSClass
         /// Removes this bill's lines for one delivery order. Only bills with nothing paid are
         /// selected.
         /// </summary>
-        public static void 刪去供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, NEnum.POP ePopMessage = 0)
+        public static void 刪去供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             NVar.SUCCESS = false;
 
@@ -2072,7 +2072,7 @@ namespace Eagle2CSClass
         /// Removes this bill's lines for one purchase order, then refreshes the billed flag of each
         /// delivery order involved.
         /// </summary>
-        public static void 刪去供應商帳單_依採購訂單指示_標材料接收_已帳單及處理_驗材料接收指示_已帳單(Int32 iBillInstID, Int32 iPurchaseInstID, NEnum.POP ePopMessage = 0)
+        public static void 刪去供應商帳單_依採購訂單指示_標材料接收_已帳單及處理_驗材料接收指示_已帳單(Int32 iBillInstID, Int32 iPurchaseInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             NVar.SUCCESS = false;
 
@@ -2091,7 +2091,7 @@ namespace Eagle2CSClass
         /// <summary>
         /// Removes every line of an unpaid bill and refreshes the affected delivery orders.
         /// </summary>
-        public static void 刪去供應商帳單_依供應商帳單指示_標材料接收_已帳單及處理_驗材料接收指示_已帳單(Int32 iBillInstID, NEnum.POP ePopMessage = 0)
+        public static void 刪去供應商帳單_依供應商帳單指示_標材料接收_已帳單及處理_驗材料接收指示_已帳單(Int32 iBillInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             NVar.SUCCESS = false;
 
@@ -2110,7 +2110,7 @@ namespace Eagle2CSClass
         /// Removes one bill line and returns its receipt to unbilled. This is refused once any
         /// payment has been recorded on the bill.
         /// </summary>
-        public static void 刪供應商帳單_標材料接收_已帳單及處理(Int32 iBillID, NEnum.POP ePopMessage = 0)
+        public static void 刪供應商帳單_標材料接收_已帳單及處理(Int32 iBillID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.sPopTitle = ESystem.譯句子("Correct SupplierBill");
             NVar.SUCCESS = false;
@@ -2546,7 +2546,7 @@ namespace Eagle2CSClass
         /// <param name="sPaymentNo">付款號碼</param>
         /// <param name="tBuyRemark">購買備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 新材料購買指示(Int32 iSupplierID, Int32 iCurrencyID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sBuyFrom, string sBuyNo, DateTime yBuyDate, Decimal cBuyTax, Decimal cBuyGST, Decimal mBuySurcharge, Decimal cBuyDiscount, Int32 iReceptionOrgID, Int32 iReceptionPerID, string sReceptionAttention, string sReceptionOrganization, string tReceptionAddress, string sPaymentNo, string tBuyRemark, Boolean bUseQuoteCost, NEnum.POP ePopMessage = 0)
+		public static void 新材料購買指示(Int32 iSupplierID, Int32 iCurrencyID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, string sBuyFrom, string sBuyNo, DateTime yBuyDate, Decimal cBuyTax, Decimal cBuyGST, Decimal mBuySurcharge, Decimal cBuyDiscount, Int32 iReceptionOrgID, Int32 iReceptionPerID, string sReceptionAttention, string sReceptionOrganization, string tReceptionAddress, string sPaymentNo, string tBuyRemark, Boolean bUseQuoteCost, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Creates a direct material buy header. Unlike orders and receipts, the supplier id is
             // not required to be positive.
@@ -2634,7 +2634,7 @@ namespace Eagle2CSClass
         /// <param name="sPaymentNo">付款號碼</param>
         /// <param name="tBuyRemark">購買備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更材料購買指示(Int32 iBuyInstID, Int32 iSupplierID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, string sBuyFrom, string sBuyNo, DateTime yBuyDate, Decimal cBuyTax, Decimal cBuyGST, Decimal mBuySurcharge, Decimal cBuyDiscount, Int32 iReceptionOrgID, Int32 iReceptionPerID, string sReceptionAttention, string sReceptionOrganization, string tReceptionAddress, string sPaymentNo, string tBuyRemark, Boolean bUseQuoteCost, NEnum.POP ePopMessage = 0)
+		public static void 更材料購買指示(Int32 iBuyInstID, Int32 iSupplierID, Int32 iShipID, Int32 iPaymentID, Int32 EMPLOYEE_ID, string sBuyFrom, string sBuyNo, DateTime yBuyDate, Decimal cBuyTax, Decimal cBuyGST, Decimal mBuySurcharge, Decimal cBuyDiscount, Int32 iReceptionOrgID, Int32 iReceptionPerID, string sReceptionAttention, string sReceptionOrganization, string tReceptionAddress, string sPaymentNo, string tBuyRemark, Boolean bUseQuoteCost, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Updates a buy header. Unlike the bill and receipt updates, it does write the
             // supplier id. The currency is not in the SET list.
@@ -2697,7 +2697,7 @@ namespace Eagle2CSClass
         /// <param name="iBuyInstID">購買指示ID</param>
         /// <param name="mBuyInstAmount">購買金額</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更材料購買指示總額_驗已付錢(Int32 iBuyInstID, Decimal mBuyInstAmount, NEnum.POP ePopMessage = 0)
+		public static void 更材料購買指示總額_驗已付錢(Int32 iBuyInstID, Decimal mBuyInstAmount, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Stores the buy total and recomputes the payment-done flag, with the same rule as
             // bills: content present and total equal to paid.
@@ -2744,7 +2744,7 @@ namespace Eagle2CSClass
         /// <param name="sPaymentNo">付款號碼</param>
         /// <param name="mBuyInstPaid">已付金額</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更材料購買指示付錢_驗已付錢(Int32 iBuyInstID, string sPaymentNo, Decimal mBuyInstPaid, NEnum.POP ePopMessage = 0)
+		public static void 更材料購買指示付錢_驗已付錢(Int32 iBuyInstID, string sPaymentNo, Decimal mBuyInstPaid, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Stores the paid amount and payment number, then recomputes the payment-done flag
             // against the stored total.
@@ -2793,7 +2793,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iBuyInstID">購買指示ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 除材料購買指示(Int32 iBuyInstID, NEnum.POP ePopMessage = 0)
+		public static void 除材料購買指示(Int32 iBuyInstID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // A buy header can only be removed once it has no lines.
             EVar.sPopTitle = ESystem.譯句子("Remove Material Buying");
@@ -2832,7 +2832,7 @@ namespace Eagle2CSClass
         /// <param name="tBuyNote">購買備註</param>
         /// <param name="bShipToStock">直接入庫</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 積材料購買(Int32 iBuyInstID, Int32 iMaterialID, Decimal dBuyQuantity, Decimal mBuyCost, Decimal mBuyFee, Decimal cBuyCharge, string tBuyNote, Boolean bShipToStock, NEnum.POP ePopMessage = 0)
+		public static void 積材料購買(Int32 iBuyInstID, Int32 iMaterialID, Decimal dBuyQuantity, Decimal mBuyCost, Decimal mBuyFee, Decimal cBuyCharge, string tBuyNote, Boolean bShipToStock, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Adds a quantity to a buy. A line with the same material, cost, fee, charge and stock
             // flag takes the added quantity; otherwise a new line is created.
@@ -2890,7 +2890,7 @@ namespace Eagle2CSClass
         /// <param name="tBuyNote">購買備註</param>
         /// <param name="bShipToStock">直接入庫</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 改材料購買(Int32 iBuyID, Decimal dBuyQuantity, Decimal mBuyCost, Decimal mBuyFee, Decimal cBuyCharge, string tBuyNote, Boolean bShipToStock, NEnum.POP ePopMessage = 0)
+		public static void 改材料購買(Int32 iBuyID, Decimal dBuyQuantity, Decimal mBuyCost, Decimal mBuyFee, Decimal cBuyCharge, string tBuyNote, Boolean bShipToStock, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Overwrites a buy line, including its quantity. There is no received or stocked check
             // here.
@@ -2933,7 +2933,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iBuyID">購買ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 刪材料購買(Int32 iBuyID, NEnum.POP ePopMessage = 0)
+		public static void 刪材料購買(Int32 iBuyID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Deletes a buy line with no further check.
             EVar.sPopTitle = ESystem.譯句子("Delete MaterialBuy");
@@ -3194,7 +3194,7 @@ namespace Eagle2CSClass
         /// <param name="sWarehouseReference">倉庫參考</param>
         /// <param name="tWarehouseNote">倉庫備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 增材料倉庫(Int32 iMaterialID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, DateTime yWarehouseDate, Decimal dMaterialIn, Decimal dMaterialOut, string sWarehouseReference, string tWarehouseNote, NEnum.POP ePopMessage = 0)
+		public static void 增材料倉庫(Int32 iMaterialID, Int32 EMPLOYEE_ID, Int32 ORGANIZATION_ID, DateTime yWarehouseDate, Decimal dMaterialIn, Decimal dMaterialOut, string sWarehouseReference, string tWarehouseNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Records a manual stock movement that is not tied to any receipt or buy. ReceiveID
             // and BuyID are written as 0.
@@ -3250,7 +3250,7 @@ namespace Eagle2CSClass
         /// <param name="sWarehouseReference">倉庫參考</param>
         /// <param name="tWarehouseNote">倉庫備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 改材料倉庫(Int32 iWarehouseID, Int32 EMPLOYEE_ID, DateTime yWarehouseDate, Decimal dMaterialIn, Decimal dMaterialOut, string sWarehouseReference, string tWarehouseNote, NEnum.POP ePopMessage = 0)
+		public static void 改材料倉庫(Int32 iWarehouseID, Int32 EMPLOYEE_ID, DateTime yWarehouseDate, Decimal dMaterialIn, Decimal dMaterialOut, string sWarehouseReference, string tWarehouseNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Corrects a stock movement. Material, organisation and the receipt or buy link are
             // left as they were.
@@ -3299,7 +3299,7 @@ namespace Eagle2CSClass
         /// <param name="iReceiveInstID">收貨單指示ID</param>
         /// <param name="sReceiveNo">收貨編號</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更改材料倉庫參考_依材料接收指示(Int32 iReceiveInstID, string sReceiveNo, NEnum.POP ePopMessage = 0)
+		public static void 更改材料倉庫參考_依材料接收指示(Int32 iReceiveInstID, string sReceiveNo, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Copies a delivery order's number onto the stock rows of its direct-to-stock
             // receipts, so that their reference follows a renamed delivery order.
@@ -3321,7 +3321,7 @@ namespace Eagle2CSClass
         /// <param name="iBuyInstID">購買指示ID</param>
         /// <param name="sBuyNo">購買編號</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 更改材料倉庫參考_依材料購買指示(Int32 iBuyInstID, string sBuyNo, NEnum.POP ePopMessage = 0)
+		public static void 更改材料倉庫參考_依材料購買指示(Int32 iBuyInstID, string sBuyNo, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Same as above, for the direct-to-stock lines of a buy.
             EVar.sPopTitle = ESystem.譯句子("Correct Warehouse Reference By Buying No");
@@ -3350,7 +3350,7 @@ namespace Eagle2CSClass
         /// <param name="sWarehouseReference">倉庫參考</param>
         /// <param name="tWarehouseNote">倉庫備註</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 維材料倉庫_依直接入庫(Int32 iReceiveID, Int32 iBuyID, DateTime yWarehouseDate, Int32 EMPLOYEE_ID = 0, Int32 iMaterialID = 0, Int32 ORGANIZATION_ID = 0, Decimal dMaterialIn = 0, Decimal dMaterialOut = 0, string sWarehouseReference = "", string tWarehouseNote = "", NEnum.POP ePopMessage = 0)
+		public static void 維材料倉庫_依直接入庫(Int32 iReceiveID, Int32 iBuyID, DateTime yWarehouseDate, Int32 EMPLOYEE_ID = 0, Int32 iMaterialID = 0, Int32 ORGANIZATION_ID = 0, Decimal dMaterialIn = 0, Decimal dMaterialOut = 0, string sWarehouseReference = "", string tWarehouseNote = "", NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Keeps exactly one stock row per receipt or buy line. It inserts the row when none
             // exists, updates it when an amount is given, and deletes it when both amounts are
@@ -3427,7 +3427,7 @@ namespace Eagle2CSClass
         /// </summary>
         /// <param name="iWarehouseID">材料倉庫ID</param>
         /// <param name="ePopMessage">是否顯示錯誤信息</param>
-		public static void 刪材料倉庫(Int32 iWarehouseID, NEnum.POP ePopMessage = 0)
+		public static void 刪材料倉庫(Int32 iWarehouseID, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             // Deletes one stock movement by id, with no check on what it is linked to.
             EVar.sPopTitle = ESystem.譯句子("Delete Warehouse");
