@@ -112,12 +112,12 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT DocumentName, DocumentImageFront, DocumentImageBack, DisconDocument " +
                 "FROM Document WHERE DocumentID= " + iDocumentID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Document"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Document"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.psDocumentName = Convert.ToString(K["DocumentName"]);
-                EVar.pgDocumentImageFront = (byte[])K["DocumentImageFront"];
-                EVar.pgDocumentImageBack = (byte[])K["DocumentImageBack"];
-                EVar.pbDisconDocument = Convert.ToBoolean(K["DisconDocument"]);
+                EVar.psDocumentName = Convert.ToString(drData["DocumentName"]);
+                EVar.pgDocumentImageFront = (byte[])drData["DocumentImageFront"];
+                EVar.pgDocumentImageBack = (byte[])drData["DocumentImageBack"];
+                EVar.pbDisconDocument = Convert.ToBoolean(drData["DisconDocument"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -255,20 +255,20 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT Place, PostalCode, CityID, StateID, CountryID, WebSite, PhoneNo, Handphone, FaxNo, Email, MailAddress, AddressFormat " +
                 "FROM Communication WHERE CommunicationID= " + iCommunicationID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Location / Contact"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Location / Contact"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.ptPlace = Convert.ToString(K["Place"]);
-                EVar.psPostalCode = Convert.ToString(K["PostalCode"]);
-                EVar.piCityID = Convert.ToInt32(K["CityID"]);
-                EVar.piStateID = Convert.ToInt32(K["StateID"]);
-                EVar.piCountryID = Convert.ToInt32(K["CountryID"]);
-                EVar.psWebSite = Convert.ToString(K["WebSite"]);
-                EVar.psPhoneNo = Convert.ToString(K["PhoneNo"]);
-                EVar.psHandphone = Convert.ToString(K["Handphone"]);
-                EVar.psFaxNo = Convert.ToString(K["FaxNo"]);
-                EVar.psEmail = Convert.ToString(K["Email"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.piAddressFormat = Convert.ToInt32(K["AddressFormat"]);
+                EVar.ptPlace = Convert.ToString(drData["Place"]);
+                EVar.psPostalCode = Convert.ToString(drData["PostalCode"]);
+                EVar.piCityID = Convert.ToInt32(drData["CityID"]);
+                EVar.piStateID = Convert.ToInt32(drData["StateID"]);
+                EVar.piCountryID = Convert.ToInt32(drData["CountryID"]);
+                EVar.psWebSite = Convert.ToString(drData["WebSite"]);
+                EVar.psPhoneNo = Convert.ToString(drData["PhoneNo"]);
+                EVar.psHandphone = Convert.ToString(drData["Handphone"]);
+                EVar.psFaxNo = Convert.ToString(drData["FaxNo"]);
+                EVar.psEmail = Convert.ToString(drData["Email"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.piAddressFormat = Convert.ToInt32(drData["AddressFormat"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -558,18 +558,18 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT CommunicationID, SaluteID, GenderID, FullName, GivenName, Surname, IdentityNo, PersonNote, MailAddress, DisconPerson " +
                 "FROM vPerson_Communication WHERE PersonID= " + PersonID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Person"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Person"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.piSaluteID = Convert.ToInt32(K["SaluteID"]);
-                EVar.piGenderID = Convert.ToInt32(K["GenderID"]);
-                EVar.psFullName = Convert.ToString(K["FullName"]);
-                EVar.psGivenName = Convert.ToString(K["GivenName"]);
-                EVar.psSurname = Convert.ToString(K["Surname"]);
-                EVar.psIdentityNo = Convert.ToString(K["IdentityNo"]);
-                EVar.ptPersonNote = Convert.ToString(K["PersonNote"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.pbDisconPerson = Convert.ToBoolean(K["DisconPerson"]);
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.piSaluteID = Convert.ToInt32(drData["SaluteID"]);
+                EVar.piGenderID = Convert.ToInt32(drData["GenderID"]);
+                EVar.psFullName = Convert.ToString(drData["FullName"]);
+                EVar.psGivenName = Convert.ToString(drData["GivenName"]);
+                EVar.psSurname = Convert.ToString(drData["Surname"]);
+                EVar.psIdentityNo = Convert.ToString(drData["IdentityNo"]);
+                EVar.ptPersonNote = Convert.ToString(drData["PersonNote"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.pbDisconPerson = Convert.ToBoolean(drData["DisconPerson"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -589,14 +589,14 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT " + CalvaFen.NVar.SQL_TOP + " PersonID, OrganizationID, FullName, PersonnelDept, AllowRemote, LastLoginDate " +
                 "FROM vPerson_UserLevel WHERE UserName= " + CalvaFen.NVar.SQL_N + (sUserName ?? "").Replace("'", "''") + "' AND UserPassword=" + CalvaFen.NVar.SQL_N + (sUserPassword ?? "").Replace("'", "''") + "' ORDER BY EmployeeID DESC " + CalvaFen.NVar.SQL_LIMIT;
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read User Login"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read User Login"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piPersonID = Convert.ToInt32(K["PersonID"]);
-                EVar.piOrganizationID = Convert.ToInt32(K["OrganizationID"]);
-                EVar.psFullName = Convert.ToString(K["FullName"]);
-                EVar.pbPersonnelDept = Convert.ToBoolean(K["PersonnelDept"]);
-                EVar.pbAllowRemote = Convert.ToBoolean(K["AllowRemote"]);
-                EVar.pyLastLoginDate = Convert.ToDateTime(K["LastLoginDate"]);
+                EVar.piPersonID = Convert.ToInt32(drData["PersonID"]);
+                EVar.piOrganizationID = Convert.ToInt32(drData["OrganizationID"]);
+                EVar.psFullName = Convert.ToString(drData["FullName"]);
+                EVar.pbPersonnelDept = Convert.ToBoolean(drData["PersonnelDept"]);
+                EVar.pbAllowRemote = Convert.ToBoolean(drData["AllowRemote"]);
+                EVar.pyLastLoginDate = Convert.ToDateTime(drData["LastLoginDate"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -733,8 +733,8 @@ namespace Eagle2CSClass {
         public static byte[] 取員工簽名(int EMPLOYEE_ID) {
             EVar.selQuery = "SELECT Signature FROM Employee WHERE EmployeeID= " + EMPLOYEE_ID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Get Employee's Signature"));
-            return CalvaFen.NVar.SUCCESS && K["Signature"] != DBNull.Value ? (byte[])K["Signature"] : null;
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Get Employee's Signature"));
+            return CalvaFen.NVar.SUCCESS && drData["Signature"] != DBNull.Value ? (byte[])drData["Signature"] : null;
         }
 
         /// <summary>
@@ -803,24 +803,24 @@ namespace Eagle2CSClass {
                 "IdentityNo, DateBirth, DateJoin, EmergencyContact, ContactPerson, EmployeeNote, EmployeePhoto, Signature " +
                 "FROM vEmployee_Communication WHERE EmployeeID= " + EMPLOYEE_ID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Employee"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Employee"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.piPersonID = Convert.ToInt32(K["PersonID"]);
-                EVar.piSaluteID = Convert.ToInt32(K["SaluteID"]);
-                EVar.piGenderID = Convert.ToInt32(K["GenderID"]);
-                EVar.psEmployeeNo = Convert.ToString(K["EmployeeNo"]);
-                EVar.psFullName = Convert.ToString(K["FullName"]);
-                EVar.psGivenName = Convert.ToString(K["GivenName"]);
-                EVar.psSurname = Convert.ToString(K["Surname"]);
-                EVar.psIdentityNo = Convert.ToString(K["IdentityNo"]);
-                EVar.pyDateBirth = Convert.ToDateTime(K["DateBirth"]);
-                EVar.pyDateJoin = Convert.ToDateTime(K["DateJoin"]);
-                EVar.psEmergencyContact = Convert.ToString(K["EmergencyContact"]);
-                EVar.psContactPerson = Convert.ToString(K["ContactPerson"]);
-                EVar.ptEmployeeNote = Convert.ToString(K["EmployeeNote"]);
-                EVar.pgEmployeePhoto = (byte[])K["EmployeePhoto"];
-                EVar.pgSignature = (byte[])K["Signature"];
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.piPersonID = Convert.ToInt32(drData["PersonID"]);
+                EVar.piSaluteID = Convert.ToInt32(drData["SaluteID"]);
+                EVar.piGenderID = Convert.ToInt32(drData["GenderID"]);
+                EVar.psEmployeeNo = Convert.ToString(drData["EmployeeNo"]);
+                EVar.psFullName = Convert.ToString(drData["FullName"]);
+                EVar.psGivenName = Convert.ToString(drData["GivenName"]);
+                EVar.psSurname = Convert.ToString(drData["Surname"]);
+                EVar.psIdentityNo = Convert.ToString(drData["IdentityNo"]);
+                EVar.pyDateBirth = Convert.ToDateTime(drData["DateBirth"]);
+                EVar.pyDateJoin = Convert.ToDateTime(drData["DateJoin"]);
+                EVar.psEmergencyContact = Convert.ToString(drData["EmergencyContact"]);
+                EVar.psContactPerson = Convert.ToString(drData["ContactPerson"]);
+                EVar.ptEmployeeNote = Convert.ToString(drData["EmployeeNote"]);
+                EVar.pgEmployeePhoto = (byte[])drData["EmployeePhoto"];
+                EVar.pgSignature = (byte[])drData["Signature"];
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -1014,20 +1014,20 @@ namespace Eagle2CSClass {
             EVar.selQuery = "SELECT UnitID, CategoryID, ItemCode, ItemName, ItemNo, ItemBarCode, ItemFeature, ItemSpecification, ItemNote, IntangibleItem, DisconItem, ItemPhoto " +
                 "FROM Item WHERE ItemID= " + iItemID.ToString();
 
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Item"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Item"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piUnitID = Convert.ToInt32(K["UnitID"]);
-                EVar.piCategoryID = Convert.ToInt32(K["CategoryID"]);
-                EVar.psItemCode = Convert.ToString(K["ItemCode"]);
-                EVar.psItemName = Convert.ToString(K["ItemName"]);
-                EVar.psItemNo = Convert.ToString(K["ItemNo"]);
-                EVar.psItemBarCode = Convert.ToString(K["ItemBarCode"]);
-                EVar.ptItemFeature = Convert.ToString(K["ItemFeature"]);
-                EVar.ptItemSpecification = Convert.ToString(K["ItemSpecification"]);
-                EVar.ptItemNote = Convert.ToString(K["ItemNote"]);
-                EVar.pbIntangibleItem = Convert.ToBoolean(K["IntangibleItem"]);
-                EVar.pbDisconItem = Convert.ToBoolean(K["DisconItem"]);
-                EVar.pgItemPhoto = (byte[])K["ItemPhoto"];
+                EVar.piUnitID = Convert.ToInt32(drData["UnitID"]);
+                EVar.piCategoryID = Convert.ToInt32(drData["CategoryID"]);
+                EVar.psItemCode = Convert.ToString(drData["ItemCode"]);
+                EVar.psItemName = Convert.ToString(drData["ItemName"]);
+                EVar.psItemNo = Convert.ToString(drData["ItemNo"]);
+                EVar.psItemBarCode = Convert.ToString(drData["ItemBarCode"]);
+                EVar.ptItemFeature = Convert.ToString(drData["ItemFeature"]);
+                EVar.ptItemSpecification = Convert.ToString(drData["ItemSpecification"]);
+                EVar.ptItemNote = Convert.ToString(drData["ItemNote"]);
+                EVar.pbIntangibleItem = Convert.ToBoolean(drData["IntangibleItem"]);
+                EVar.pbDisconItem = Convert.ToBoolean(drData["DisconItem"]);
+                EVar.pgItemPhoto = (byte[])drData["ItemPhoto"];
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -1412,17 +1412,17 @@ namespace Eagle2CSClass {
             CalvaFen.NVar.DATA_READ = false;
             EVar.selQuery = "SELECT CommunicationID, FieldID, RegistrationNo, CompanyCode, CompanyName, CompanyBranch, CompanyNote, MailAddress, DisconCompany " +
                 "FROM vCompany_Communication WHERE CompanyID= " + iCompanyID.ToString();
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Company"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Company"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.piFieldID = Convert.ToInt32(K["FieldID"]);
-                EVar.psRegistrationNo = Convert.ToString(K["RegistrationNo"]);
-                EVar.psCompanyCode = Convert.ToString(K["CompanyCode"]);
-                EVar.psCompanyName = Convert.ToString(K["CompanyName"]);
-                EVar.psCompanyBranch = Convert.ToString(K["CompanyBranch"]);
-                EVar.ptCompanyNote = Convert.ToString(K["CompanyNote"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.pbDisconCompany = Convert.ToBoolean(K["DisconCompany"]);
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.piFieldID = Convert.ToInt32(drData["FieldID"]);
+                EVar.psRegistrationNo = Convert.ToString(drData["RegistrationNo"]);
+                EVar.psCompanyCode = Convert.ToString(drData["CompanyCode"]);
+                EVar.psCompanyName = Convert.ToString(drData["CompanyName"]);
+                EVar.psCompanyBranch = Convert.ToString(drData["CompanyBranch"]);
+                EVar.ptCompanyNote = Convert.ToString(drData["CompanyNote"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.pbDisconCompany = Convert.ToBoolean(drData["DisconCompany"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -1582,18 +1582,18 @@ namespace Eagle2CSClass {
             CalvaFen.NVar.DATA_READ = false;
             EVar.selQuery = "SELECT FieldID, CompanyID, CommunicationID, CompanyCode, CompanyName, CompanyBranch, RegistrationNo, BankNote, MailAddress, OrganizationID " +
                 "FROM vBank_Communication WHERE BankID= " + iBankID.ToString();
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Bank"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Bank"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piFieldID = Convert.ToInt32(K["FieldID"]);
-                EVar.piCompanyID = Convert.ToInt32(K["CompanyID"]);
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.psCompanyCode = Convert.ToString(K["CompanyCode"]);
-                EVar.psCompanyName = Convert.ToString(K["CompanyName"]);
-                EVar.psCompanyBranch = Convert.ToString(K["CompanyBranch"]);
-                EVar.psRegistrationNo = Convert.ToString(K["RegistrationNo"]);
-                EVar.ptBankNote = Convert.ToString(K["BankNote"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.piOrganizationID = Convert.ToInt32(K["OrganizationID"]);
+                EVar.piFieldID = Convert.ToInt32(drData["FieldID"]);
+                EVar.piCompanyID = Convert.ToInt32(drData["CompanyID"]);
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.psCompanyCode = Convert.ToString(drData["CompanyCode"]);
+                EVar.psCompanyName = Convert.ToString(drData["CompanyName"]);
+                EVar.psCompanyBranch = Convert.ToString(drData["CompanyBranch"]);
+                EVar.psRegistrationNo = Convert.ToString(drData["RegistrationNo"]);
+                EVar.ptBankNote = Convert.ToString(drData["BankNote"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.piOrganizationID = Convert.ToInt32(drData["OrganizationID"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -1774,19 +1774,19 @@ namespace Eagle2CSClass {
             CalvaFen.NVar.DATA_READ = false;
             EVar.selQuery = "SELECT FieldID, CurrencyID, CompanyID, CommunicationID, PaymentID, CompanyCode, CompanyName, CompanyBranch, SupplierNote, MailAddress, OrganizationID " +
                 "FROM vSupplier_Communication WHERE SupplierID= " + iSupplierID.ToString();
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piFieldID = Convert.ToInt32(K["FieldID"]);
-                EVar.piCurrencyID = Convert.ToInt32(K["CurrencyID"]);
-                EVar.piCompanyID = Convert.ToInt32(K["CompanyID"]);
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.piPaymentID = Convert.ToInt32(K["PaymentID"]);
-                EVar.psCompanyCode = Convert.ToString(K["CompanyCode"]);
-                EVar.psCompanyName = Convert.ToString(K["CompanyName"]);
-                EVar.psCompanyBranch = Convert.ToString(K["CompanyBranch"]);
-                EVar.ptSupplierNote = Convert.ToString(K["SupplierNote"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.piOrganizationID = Convert.ToInt32(K["OrganizationID"]);
+                EVar.piFieldID = Convert.ToInt32(drData["FieldID"]);
+                EVar.piCurrencyID = Convert.ToInt32(drData["CurrencyID"]);
+                EVar.piCompanyID = Convert.ToInt32(drData["CompanyID"]);
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.piPaymentID = Convert.ToInt32(drData["PaymentID"]);
+                EVar.psCompanyCode = Convert.ToString(drData["CompanyCode"]);
+                EVar.psCompanyName = Convert.ToString(drData["CompanyName"]);
+                EVar.psCompanyBranch = Convert.ToString(drData["CompanyBranch"]);
+                EVar.ptSupplierNote = Convert.ToString(drData["SupplierNote"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.piOrganizationID = Convert.ToInt32(drData["OrganizationID"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }
@@ -1963,19 +1963,19 @@ namespace Eagle2CSClass {
             CalvaFen.NVar.DATA_READ = false;
             EVar.selQuery = "SELECT FieldID, CurrencyID, CompanyID, CommunicationID, PaymentID, CompanyCode, CompanyName, CompanyBranch, CustomerNote, MailAddress, OrganizationID " +
                 "FROM vCustomer_Communication WHERE CustomerID= " + iCustomerID.ToString();
-            DataRow K = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Select Customer"));
+            DataRow drData = CalvaFen.NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Select Customer"));
             if (CalvaFen.NVar.SUCCESS) {
-                EVar.piFieldID = Convert.ToInt32(K["FieldID"]);
-                EVar.piCurrencyID = Convert.ToInt32(K["CurrencyID"]);
-                EVar.piCompanyID = Convert.ToInt32(K["CompanyID"]);
-                EVar.piCommunicationID = Convert.ToInt32(K["CommunicationID"]);
-                EVar.piPaymentID = Convert.ToInt32(K["PaymentID"]);
-                EVar.psCompanyCode = Convert.ToString(K["CompanyCode"]);
-                EVar.psCompanyName = Convert.ToString(K["CompanyName"]);
-                EVar.psCompanyBranch = Convert.ToString(K["CompanyBranch"]);
-                EVar.ptCustomerNote = Convert.ToString(K["CustomerNote"]);
-                EVar.ptMailAddress = Convert.ToString(K["MailAddress"]);
-                EVar.piOrganizationID = Convert.ToInt32(K["OrganizationID"]);
+                EVar.piFieldID = Convert.ToInt32(drData["FieldID"]);
+                EVar.piCurrencyID = Convert.ToInt32(drData["CurrencyID"]);
+                EVar.piCompanyID = Convert.ToInt32(drData["CompanyID"]);
+                EVar.piCommunicationID = Convert.ToInt32(drData["CommunicationID"]);
+                EVar.piPaymentID = Convert.ToInt32(drData["PaymentID"]);
+                EVar.psCompanyCode = Convert.ToString(drData["CompanyCode"]);
+                EVar.psCompanyName = Convert.ToString(drData["CompanyName"]);
+                EVar.psCompanyBranch = Convert.ToString(drData["CompanyBranch"]);
+                EVar.ptCustomerNote = Convert.ToString(drData["CustomerNote"]);
+                EVar.ptMailAddress = Convert.ToString(drData["MailAddress"]);
+                EVar.piOrganizationID = Convert.ToInt32(drData["OrganizationID"]);
                 CalvaFen.NVar.DATA_READ = true;
             }
         }

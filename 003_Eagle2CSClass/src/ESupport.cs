@@ -226,14 +226,14 @@ namespace Eagle2CSClass
 
             EVar.selQuery = "SELECT FirstNo, PrefixLength, DigitLength FROM AutoNumber WHERE NumberName=" + NVar.SQL_N + sCode + "' AND OrganizationID=" + NVar.ORGANIZATION_ID.ToString();
 
-            DataRow daData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子(EVar.sPopTitle));
-            // The SUCCESS flag set by the row read decides whether the row can be used. daData is
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子(EVar.sPopTitle));
+            // The SUCCESS flag set by the row read decides whether the row can be used. drData is
             // read only on that path.
             if (NVar.SUCCESS)
             {
-                EVar.psFirstNo = Convert.ToString(daData["FirstNo"]);
-                EVar.piPrefixLength = Convert.ToInt32(daData["PrefixLength"]);
-                EVar.piDigitLength = Convert.ToInt32(daData["DigitLength"]);
+                EVar.psFirstNo = Convert.ToString(drData["FirstNo"]);
+                EVar.piPrefixLength = Convert.ToInt32(drData["PrefixLength"]);
+                EVar.piDigitLength = Convert.ToInt32(drData["DigitLength"]);
                 NVar.DATA_READ = true;
             }
         }
@@ -308,12 +308,12 @@ namespace Eagle2CSClass
             // name saved with surrounding spaces still matches.
             EVar.selQuery = "SELECT FirstNo, PrefixLength, DigitLength FROM AutoNumber WHERE NumberName= " + NVar.SQL_N + sNumberName.Replace("'", "''").Trim() + "' AND OrganizationID=" + ORGANIZATION_ID.ToString();
 
-            DataRow daData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Auto Number"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Auto Number"));
             if (NVar.SUCCESS)
             {
-                EVar.psFirstNo = Convert.ToString(daData["FirstNo"]);
-                EVar.piPrefixLength = Convert.ToInt32(daData["PrefixLength"]);
-                EVar.piDigitLength = Convert.ToInt32(daData["DigitLength"]);
+                EVar.psFirstNo = Convert.ToString(drData["FirstNo"]);
+                EVar.piPrefixLength = Convert.ToInt32(drData["PrefixLength"]);
+                EVar.piDigitLength = Convert.ToInt32(drData["DigitLength"]);
                 NVar.DATA_READ = true;
             }
         }
