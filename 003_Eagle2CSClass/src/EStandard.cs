@@ -373,32 +373,32 @@ namespace Eagle2CSClass
                 if (EShare.查存在(EEnum.Table.FOREX, iRateID, "", "", 0, 0, 0, 0, default(DateTime), EEnum.Exist.LEAD_ID))
                 {
                     StringBuilder sbSQL = new StringBuilder();
-                    int iRateID_Get = 0;
-                    int iRateID_Geted = 0;
-                    DateTime yRateRefDateGeted = default(DateTime);
+                    int iRateID_LastRecord = 0;
+                    int iRateID_NextRecord = 0;
+                    DateTime yRateWEFrom_NextRecord = default(DateTime);
                     讀兌換(EEnum.Row.Previous, iCurrencyID, yOldRateWEFrom);
-                    iRateID_Get = EVar.piRateID;
+                    iRateID_LastRecord = EVar.piRateID;
                     讀兌換(EEnum.Row.Next, iCurrencyID, yOldRateWEFrom);
-                    iRateID_Geted = EVar.piRateID;
-                    yRateRefDateGeted = EVar.pyRateWEFrom;
+                    iRateID_NextRecord = EVar.piRateID;
+                    yRateWEFrom_NextRecord = EVar.pyRateWEFrom;
                     // When neither neighbour exists, this is the only rate for the currency.
                     // Deleting it is refused, so a currency keeps at least one rate once it has
                     // any.
-                    if ((iRateID_Get > 0) || (iRateID_Geted > 0))
+                    if ((iRateID_LastRecord > 0) || (iRateID_NextRecord > 0))
                     {
                         // Deleting a middle period: the previous period is stretched to end the
                         // day before the next one starts, which closes the gap.
-                        if ((iRateID_Get > 0) && (iRateID_Geted > 0))
+                        if ((iRateID_LastRecord > 0) && (iRateID_NextRecord > 0))
                         {
-                            sbSQL.Append("UPDATE Forex SET RateWETill='" + yRateRefDateGeted.AddDays(-1.0).Date.ToString("yyy-MM-dd") + "' ");
-                            sbSQL.Append("WHERE RateID=" + iRateID_Get.ToString() + "; ");
+                            sbSQL.Append("UPDATE Forex SET RateWETill='" + yRateWEFrom_NextRecord.AddDays(-1.0).Date.ToString("yyy-MM-dd") + "' ");
+                            sbSQL.Append("WHERE RateID=" + iRateID_LastRecord.ToString() + "; ");
                         }
-                        else if ((iRateID_Geted <= 0) && (iRateID_Get > 0))
+                        else if ((iRateID_NextRecord <= 0) && (iRateID_LastRecord > 0))
                         {
                             sbSQL.Append("UPDATE Forex SET ");
                             sbSQL.Append("RateWETill='2078-12-31', ");
                             sbSQL.Append("OldRate='0' ");
-                            sbSQL.Append("WHERE RateID=" + iRateID_Get.ToString() + "; ");
+                            sbSQL.Append("WHERE RateID=" + iRateID_LastRecord.ToString() + "; ");
                         }
                         sbSQL.Append("DELETE FROM Forex WHERE RateID=" + iRateID.ToString());
                         NSQL.寫(Convert.ToString(sbSQL), EVar.sPopTitle, NEnum.POP.evError);
