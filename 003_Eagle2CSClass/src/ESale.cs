@@ -1205,10 +1205,10 @@ namespace Eagle2CSClass
         }
         static public string 取客戶發票號碼(int iCustomerID, int iInvoiceInstID, int ORGANIZATION_ID, DateTime yCollectionDate, bool bCollectionDone)
         {
-            string sdInvoiceNo = null;
+            string sInvoiceList = null;
             string sInvoiceInstID = null;
             string getInvoiceNo;
-            sdInvoiceNo         = "";
+            sInvoiceList         = "";
             if (iInvoiceInstID == 0)
             {
                 sInvoiceInstID  = "";
@@ -1222,8 +1222,8 @@ namespace Eagle2CSClass
             try
             {
                 foreach (DataRow drData in dtData.Rows)
-                    { sdInvoiceNo = sdInvoiceNo + Convert.ToString(drData["InvoiceNo"]) + " "; }
-                getInvoiceNo = sdInvoiceNo.Trim();
+                    { sInvoiceList = sInvoiceList + Convert.ToString(drData["InvoiceNo"]) + " "; }
+                getInvoiceNo = sInvoiceList.Trim();
             }
             catch (Exception ex)
             {
