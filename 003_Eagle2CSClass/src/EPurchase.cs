@@ -850,38 +850,38 @@ namespace Eagle2CSClass
 
             // The PurchaseInstID > 0 condition means ids of zero or less never read a row.
             EVar.selQuery = "SELECT SupplierID, PurchasePerID, ShipID, PaymentID, PurchaseDate, PurchaseSurcharge, PurchaseDiscount, PurchaseInstAmount, PurchaseInstDeposit, PurchaseAttention, ShipOrgID, ShipPerID, ShipAttention, ShipTo, ShipAddress, BillOrgID, BillPerID, BillAttention, BillTo, BillAddress, PurchaseRemark, BillAfterInstClear, PurchaseInstPrint, PurchaseInstClear FROM PurchaseOrderInstruction WHERE PurchaseInstID >0 AND PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Purchase Order"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Purchase Order"));
             // NSQL.讀數據行 reports through NVar.SUCCESS. The row is only used when that flag is set.
             if (NVar.SUCCESS == true)
             {
-                EVar.piSupplierID = Convert.ToInt32(tRows["SupplierID"]);
-                EVar.piPurchasePerID = Convert.ToInt32(tRows["PurchasePerID"]);
-                EVar.piShipID = Convert.ToInt32(tRows["ShipID"]);
-                EVar.piPaymentID = Convert.ToInt32(tRows["PaymentID"]);
-                EVar.pyPurchaseDate = Convert.ToDateTime(tRows["PurchaseDate"]);
-                EVar.pmPurchaseSurcharge = Convert.ToDecimal(tRows["PurchaseSurcharge"]);
-                EVar.pcPurchaseDiscount = Convert.ToDecimal(tRows["PurchaseDiscount"]);
-                EVar.pmPurchaseInstAmount = Convert.ToDecimal(tRows["PurchaseInstAmount"]);
-                EVar.pmPurchaseInstDeposit = Convert.ToDecimal(tRows["PurchaseInstDeposit"]);
+                EVar.piSupplierID = Convert.ToInt32(drData["SupplierID"]);
+                EVar.piPurchasePerID = Convert.ToInt32(drData["PurchasePerID"]);
+                EVar.piShipID = Convert.ToInt32(drData["ShipID"]);
+                EVar.piPaymentID = Convert.ToInt32(drData["PaymentID"]);
+                EVar.pyPurchaseDate = Convert.ToDateTime(drData["PurchaseDate"]);
+                EVar.pmPurchaseSurcharge = Convert.ToDecimal(drData["PurchaseSurcharge"]);
+                EVar.pcPurchaseDiscount = Convert.ToDecimal(drData["PurchaseDiscount"]);
+                EVar.pmPurchaseInstAmount = Convert.ToDecimal(drData["PurchaseInstAmount"]);
+                EVar.pmPurchaseInstDeposit = Convert.ToDecimal(drData["PurchaseInstDeposit"]);
 
-                EVar.psPurchaseAttention = Convert.ToString(tRows["PurchaseAttention"]);
+                EVar.psPurchaseAttention = Convert.ToString(drData["PurchaseAttention"]);
 
-                EVar.piShipOrgID = Convert.ToInt32(tRows["ShipOrgID"]);
-                EVar.piShipPerID = Convert.ToInt32(tRows["ShipPerID"]);
-                EVar.psShipAttention = Convert.ToString(tRows["ShipAttention"]);
-                EVar.psShipTo = Convert.ToString(tRows["ShipTo"]);
-                EVar.ptShipAddress = Convert.ToString(tRows["ShipAddress"]);
+                EVar.piShipOrgID = Convert.ToInt32(drData["ShipOrgID"]);
+                EVar.piShipPerID = Convert.ToInt32(drData["ShipPerID"]);
+                EVar.psShipAttention = Convert.ToString(drData["ShipAttention"]);
+                EVar.psShipTo = Convert.ToString(drData["ShipTo"]);
+                EVar.ptShipAddress = Convert.ToString(drData["ShipAddress"]);
 
-                EVar.piBillOrgID = Convert.ToInt32(tRows["BillOrgID"]);
-                EVar.piBillPerID = Convert.ToInt32(tRows["BillPerID"]);
-                EVar.psBillAttention = Convert.ToString(tRows["BillAttention"]);
-                EVar.psBillTo = Convert.ToString(tRows["BillTo"]);
-                EVar.ptBillAddress = Convert.ToString(tRows["BillAddress"]);
+                EVar.piBillOrgID = Convert.ToInt32(drData["BillOrgID"]);
+                EVar.piBillPerID = Convert.ToInt32(drData["BillPerID"]);
+                EVar.psBillAttention = Convert.ToString(drData["BillAttention"]);
+                EVar.psBillTo = Convert.ToString(drData["BillTo"]);
+                EVar.ptBillAddress = Convert.ToString(drData["BillAddress"]);
 
-                EVar.ptPurchaseRemark = Convert.ToString(tRows["PurchaseRemark"]);
-                EVar.pbBillAfterInstClear = Convert.ToBoolean(tRows["BillAfterInstClear"]);
-                EVar.pbPurchaseInstPrint = Convert.ToBoolean(tRows["PurchaseInstPrint"]);
-                EVar.pbPurchaseInstClear = Convert.ToBoolean(tRows["PurchaseInstClear"]);
+                EVar.ptPurchaseRemark = Convert.ToString(drData["PurchaseRemark"]);
+                EVar.pbBillAfterInstClear = Convert.ToBoolean(drData["BillAfterInstClear"]);
+                EVar.pbPurchaseInstPrint = Convert.ToBoolean(drData["PurchaseInstPrint"]);
+                EVar.pbPurchaseInstClear = Convert.ToBoolean(drData["PurchaseInstClear"]);
 
                 NVar.DATA_READ = true;
             }
@@ -908,19 +908,19 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT PurchaseInstID, CostID, PurchaseQuantity, PurchaseCost, PurchaseFee, PurchaseCharge, PurchaseETA, ClearQuantity, PurchaseNote, PurchaseClear FROM PurchaseOrder WHERE PurchaseID >0 AND PurchaseID=" + iPurchaseID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Purchase Item"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Purchase Item"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piPurchaseInstID = Convert.ToInt32(tRows["PurchaseInstID"]);
-                EVar.piCostID = Convert.ToInt32(tRows["CostID"]);
-                EVar.pdPurchaseQuantity = Convert.ToDecimal(tRows["PurchaseQuantity"]);
-                EVar.pmPurchaseCost = Convert.ToDecimal(tRows["PurchaseCost"]);
-                EVar.pmPurchaseFee = Convert.ToDecimal(tRows["PurchaseFee"]);
-                EVar.pcPurchaseCharge = Convert.ToDecimal(tRows["PurchaseCharge"]);
-                EVar.pyPurchaseETA = Convert.ToDateTime(tRows["PurchaseETA"]);
-                EVar.pdClearQuantity = Convert.ToDecimal(tRows["ClearQuantity"]);
-                EVar.ptPurchaseNote = Convert.ToString(tRows["PurchaseNote"]);
-                EVar.pbPurchaseClear = Convert.ToBoolean(tRows["PurchaseClear"]);
+                EVar.piPurchaseInstID = Convert.ToInt32(drData["PurchaseInstID"]);
+                EVar.piCostID = Convert.ToInt32(drData["CostID"]);
+                EVar.pdPurchaseQuantity = Convert.ToDecimal(drData["PurchaseQuantity"]);
+                EVar.pmPurchaseCost = Convert.ToDecimal(drData["PurchaseCost"]);
+                EVar.pmPurchaseFee = Convert.ToDecimal(drData["PurchaseFee"]);
+                EVar.pcPurchaseCharge = Convert.ToDecimal(drData["PurchaseCharge"]);
+                EVar.pyPurchaseETA = Convert.ToDateTime(drData["PurchaseETA"]);
+                EVar.pdClearQuantity = Convert.ToDecimal(drData["ClearQuantity"]);
+                EVar.ptPurchaseNote = Convert.ToString(drData["PurchaseNote"]);
+                EVar.pbPurchaseClear = Convert.ToBoolean(drData["PurchaseClear"]);
 
                 NVar.DATA_READ = true;
             }
@@ -1423,14 +1423,14 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT SupplierID, ReceiveNo, ReceiveDate, ReceiveRemark, InstBillDone FROM MaterialReceiveInstruction WHERE ReceiveInstID >0 AND ReceiveInstID=" + iReceiveInstID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier DO"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier DO"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piSupplierID = Convert.ToInt32(tRows["SupplierID"]);
-                EVar.psReceiveNo = Convert.ToString(tRows["ReceiveNo"]);
-                EVar.pyReceiveDate = Convert.ToDateTime(tRows["ReceiveDate"]);
-                EVar.ptReceiveRemark = Convert.ToString(tRows["ReceiveRemark"]);
-                EVar.pbInstBillDone = Convert.ToBoolean(tRows["InstBillDone"]);
+                EVar.piSupplierID = Convert.ToInt32(drData["SupplierID"]);
+                EVar.psReceiveNo = Convert.ToString(drData["ReceiveNo"]);
+                EVar.pyReceiveDate = Convert.ToDateTime(drData["ReceiveDate"]);
+                EVar.ptReceiveRemark = Convert.ToString(drData["ReceiveRemark"]);
+                EVar.pbInstBillDone = Convert.ToBoolean(drData["InstBillDone"]);
 
                 NVar.DATA_READ = true;
             }
@@ -1453,14 +1453,14 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT PurchaseID, ReceiveQuantity, ShipToStock, DiscrepancyClear, BillDone FROM MaterialReceive WHERE ReceiveID=" + iReceiveID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Receive item"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Receive item"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piPurchaseID = Convert.ToInt32(tRows["PurchaseID"]);
-                EVar.pdReceiveQuantity = Convert.ToDecimal(tRows["ReceiveQuantity"]);
-                EVar.pbShipToStock = Convert.ToBoolean(tRows["ShipToStock"]);
-                EVar.pbDiscrepancyClear = Convert.ToBoolean(tRows["DiscrepancyClear"]);
-                EVar.pbBillDone = Convert.ToBoolean(tRows["BillDone"]);
+                EVar.piPurchaseID = Convert.ToInt32(drData["PurchaseID"]);
+                EVar.pdReceiveQuantity = Convert.ToDecimal(drData["ReceiveQuantity"]);
+                EVar.pbShipToStock = Convert.ToBoolean(drData["ShipToStock"]);
+                EVar.pbDiscrepancyClear = Convert.ToBoolean(drData["DiscrepancyClear"]);
+                EVar.pbBillDone = Convert.ToBoolean(drData["BillDone"]);
 
                 NVar.DATA_READ = true;
             }
@@ -1477,16 +1477,16 @@ namespace Eagle2CSClass
             // Refreshes the billed flag of every delivery order that has receipts against this
             // purchase order.
             EVar.selQuery = "SELECT DISTINCT ReceiveInstID FROM vMaterialReceive_Value WHERE PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive Instruction ID"), 0, 0);
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive Instruction ID"), 0, 0);
 
             // A failure on one row stops the loop and shows the exception text. Delivery orders
             // after it are left unrefreshed.
             try
             {
-                foreach (DataRow tRow in tTable.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    驗材料接收指示_已帳單(Convert.ToInt32(tRow["ReceiveInstID"]));
+                    驗材料接收指示_已帳單(Convert.ToInt32(drData["ReceiveInstID"]));
                 }
             }
             catch (Exception ex)
@@ -1504,14 +1504,14 @@ namespace Eagle2CSClass
         {
             // Same refresh as above, for every delivery order covered by one supplier bill.
             EVar.selQuery = "SELECT DISTINCT ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstID=" + iBillInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Verify Supplier DO had Billed"), 0, 0);
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Verify Supplier DO had Billed"), 0, 0);
 
             try
             {
-                foreach (DataRow tRow in tTable.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    驗材料接收指示_已帳單(Convert.ToInt32(tRow["ReceiveInstID"]));
+                    驗材料接收指示_已帳單(Convert.ToInt32(drData["ReceiveInstID"]));
                 }
             }
             catch (Exception ex)
@@ -2021,14 +2021,14 @@ namespace Eagle2CSClass
         public static void 增加供應商帳單_依採購訂單指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iPurchaseInstID, string tBillNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Purchase Instruction"));
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Purchase Instruction"));
             bool bAnyBilled = false;
-            foreach (DataRow tRow in tTable.Rows)
+            foreach (DataRow drData in dtData.Rows)
             {
                 // POP.NUMBER is passed on, but the called method reads ePopMessage only for its
                 // own messages. A refused receipt still shows its message box.
-                EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(tRow["ReceiveID"]), Convert.ToDecimal(tRow["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
+                EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(drData["ReceiveID"]), Convert.ToDecimal(drData["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
                 bAnyBilled = bAnyBilled || NVar.SUCCESS;
             }
             NVar.SUCCESS = bAnyBilled;
@@ -2040,12 +2040,12 @@ namespace Eagle2CSClass
         public static void 增加供應商帳單_依材料接收指示_標材料接收_已帳單及處理(Int32 iBillInstID, Int32 iReceiveInstID, string tBillNote, NEnum.POP ePopMessage = NEnum.POP.ALL)
         {
             EVar.selQuery = "SELECT ReceiveID, ReceiveDiscountSum FROM vMaterialReceive_Value WHERE ((BillAfterInstClear=1 AND PurchaseInstClear=1) OR BillAfterInstClear=0) AND BillDone=0 AND ToDebit=0 AND ReceiveInstID=" + iReceiveInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Receive Instruction"));
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Receive by Receive Instruction"));
             bool bAnyBilled = false;
-            foreach (DataRow tRow in tTable.Rows)
+            foreach (DataRow drData in dtData.Rows)
             {
-                EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(tRow["ReceiveID"]), Convert.ToDecimal(tRow["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
+                EPurchase.增供應商帳單_標材料接收_已帳單及處理(iBillInstID, Convert.ToInt32(drData["ReceiveID"]), Convert.ToDecimal(drData["ReceiveDiscountSum"]), tBillNote, NEnum.POP.NUMBER);
                 bAnyBilled = bAnyBilled || NVar.SUCCESS;
             }
             NVar.SUCCESS = bAnyBilled;
@@ -2060,11 +2060,11 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString() + " AND ReceiveInstID=" + iReceiveInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Receive Instruction"));
-            foreach (DataRow tRow in tTable.Rows)
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Receive Instruction"));
+            foreach (DataRow drData in dtData.Rows)
             {
-                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(tRow["BillID"]));
+                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(drData["BillID"]));
             }
         }
 
@@ -2077,14 +2077,14 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID, ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString() + " AND PurchaseInstID=" + iPurchaseInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Purchase Instruction"));
-            foreach (DataRow tRow in tTable.Rows)
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill & Purchase Instruction"));
+            foreach (DataRow drData in dtData.Rows)
             {
-                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(tRow["BillID"]));
+                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(drData["BillID"]));
                 // Each refresh runs right after its line is removed, so it sees the receipt
                 // already unbilled.
-                EPurchase.驗材料接收指示_已帳單(Convert.ToInt32(tRow["ReceiveInstID"]));
+                EPurchase.驗材料接收指示_已帳單(Convert.ToInt32(drData["ReceiveInstID"]));
             }
         }
 
@@ -2096,12 +2096,12 @@ namespace Eagle2CSClass
             NVar.SUCCESS = false;
 
             EVar.selQuery = "SELECT DISTINCT BillID, ReceiveInstID FROM vMaterialReceive_Value WHERE BillInstPaid=0 AND BillDone=1 AND BillInstID=" + iBillInstID.ToString();
-            DataTable tTable;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill Instruction"));
-            foreach (DataRow tRow in tTable.Rows)
+            DataTable dtData;
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Select Bill by Bill Instruction"));
+            foreach (DataRow drData in dtData.Rows)
             {
-                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(tRow["BillID"]));
-                EPurchase.驗材料接收指示_已帳單(Convert.ToInt32(tRow["ReceiveInstID"]));
+                EPurchase.刪供應商帳單_標材料接收_已帳單及處理(Convert.ToInt32(drData["BillID"]));
+                EPurchase.驗材料接收指示_已帳單(Convert.ToInt32(drData["ReceiveInstID"]));
             }
         }
 
@@ -2235,24 +2235,24 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT SupplierID, PaymentID, BillNo, DebitNo, BillDate, PaymentDate, DebitPerID, DebitAttention, DebitTo, DebitAddress, BillInstAmount, BillInstPaid, BillRemark, BillPaymentDone, DebitInstPrint FROM SupplierBillInstruction WHERE BillInstID >0 AND BillInstID=" + iBillInstID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier Bill"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier Bill"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piSupplierID = Convert.ToInt32(tRows["SupplierID"]);
-                EVar.piPaymentID = Convert.ToInt32(tRows["PaymentID"]);
-                EVar.psBillNo = Convert.ToString(tRows["BillNo"]);
-                EVar.psDebitNo = Convert.ToString(tRows["DebitNo"]);
-                EVar.pyBillDate = Convert.ToDateTime(tRows["BillDate"]);
-                EVar.pyPaymentDate = Convert.ToDateTime(tRows["PaymentDate"]);
-                EVar.piDebitPerID = Convert.ToInt32(tRows["DebitPerID"]);
-                EVar.psDebitAttention = Convert.ToString(tRows["DebitAttention"]);
-                EVar.psDebitTo = Convert.ToString(tRows["DebitTo"]);
-                EVar.ptDebitAddress = Convert.ToString(tRows["DebitAddress"]);
-                EVar.pmBillInstAmount = Convert.ToDecimal(tRows["BillInstAmount"]);
-                EVar.pmBillInstPaid = Convert.ToDecimal(tRows["BillInstPaid"]);
-                EVar.ptBillRemark = Convert.ToString(tRows["BillRemark"]);
-                EVar.pbBillPaymentDone = Convert.ToBoolean(tRows["BillPaymentDone"]);
-                EVar.pbDebitInstPrint = Convert.ToBoolean(tRows["DebitInstPrint"]);
+                EVar.piSupplierID = Convert.ToInt32(drData["SupplierID"]);
+                EVar.piPaymentID = Convert.ToInt32(drData["PaymentID"]);
+                EVar.psBillNo = Convert.ToString(drData["BillNo"]);
+                EVar.psDebitNo = Convert.ToString(drData["DebitNo"]);
+                EVar.pyBillDate = Convert.ToDateTime(drData["BillDate"]);
+                EVar.pyPaymentDate = Convert.ToDateTime(drData["PaymentDate"]);
+                EVar.piDebitPerID = Convert.ToInt32(drData["DebitPerID"]);
+                EVar.psDebitAttention = Convert.ToString(drData["DebitAttention"]);
+                EVar.psDebitTo = Convert.ToString(drData["DebitTo"]);
+                EVar.ptDebitAddress = Convert.ToString(drData["DebitAddress"]);
+                EVar.pmBillInstAmount = Convert.ToDecimal(drData["BillInstAmount"]);
+                EVar.pmBillInstPaid = Convert.ToDecimal(drData["BillInstPaid"]);
+                EVar.ptBillRemark = Convert.ToString(drData["BillRemark"]);
+                EVar.pbBillPaymentDone = Convert.ToBoolean(drData["BillPaymentDone"]);
+                EVar.pbDebitInstPrint = Convert.ToBoolean(drData["DebitInstPrint"]);
 
                 NVar.DATA_READ = true;
             }
@@ -2273,12 +2273,12 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT BillInstID, ReceiveID, BillDiscountSum FROM SupplierBill WHERE BillID=" + iBillID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier Bill"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Supplier Bill"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piBillInstID = Convert.ToInt32(tRows["BillInstID"]);
-                EVar.piReceiveID = Convert.ToInt32(tRows["ReceiveID"]);
-                EVar.pmBillDiscountSum = Convert.ToDecimal(tRows["BillDiscountSum"]);
+                EVar.piBillInstID = Convert.ToInt32(drData["BillInstID"]);
+                EVar.piReceiveID = Convert.ToInt32(drData["ReceiveID"]);
+                EVar.pmBillDiscountSum = Convert.ToDecimal(drData["BillDiscountSum"]);
 
                 NVar.DATA_READ = true;
             }
@@ -2310,22 +2310,22 @@ namespace Eagle2CSClass
             // use their transaction amount. Other rows convert their system amount at the rate of
             // their own date.
             EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemDebit, TransactDebit FROM vInstalment_Transact WHERE BillInstID=" + iBillInstID.ToString();
-            DataTable tTable;
+            DataTable dtData;
             Decimal mAmount = 0;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"));
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Total Paid"));
             try
             {
-                foreach (DataRow tRow in tTable.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
                     // The row's currency decides which column is used. TransactDebit is taken as
                     // is only when its currency matches.
-                    if (iInstCurrencyID == Convert.ToInt32(tRow["FromCurID"]))
+                    if (iInstCurrencyID == Convert.ToInt32(drData["FromCurID"]))
                     {
-                        mAmount += Convert.ToDecimal(tRow["TransactDebit"]);
+                        mAmount += Convert.ToDecimal(drData["TransactDebit"]);
                     }
                     else
                     {
-                        mAmount += EStandard.算日期之貨幣兌換(Convert.ToInt32(tRow["FromCurID"]), Convert.ToDecimal(tRow["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(tRow["FromTransactDate"]));
+                        mAmount += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["FromCurID"]), Convert.ToDecimal(drData["SystemDebit"]), iInstCurrencyID, Convert.ToDateTime(drData["FromTransactDate"]));
                     }
                 }
                 return mAmount;
@@ -2409,7 +2409,7 @@ namespace Eagle2CSClass
         {
             // Adds up the deposit credits applied to bills, in the bill currency, with the same
             // currency handling as the paid total above.
-            System.Data.DataTable tTable;
+            System.Data.DataTable dtData;
             Decimal mAmount;
             // With a bill id of 0, the query filters by supplier, organisation and due date, and
             // still adds BillInstID = 0.
@@ -2423,18 +2423,18 @@ namespace Eagle2CSClass
                 EVar.selQuery = "SELECT FromTransactDate, FromCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE PurchaseInstID >0 AND BillPaymentDone='" + NConvert.翻是否為一零(bBillPaymentDone) + "' AND BillInstID =" + iBillInstID.ToString();
             }
             mAmount = 0;
-            tTable = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Deposit Used"));
+            dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Supplier Bill Deposit Used"));
             try
             {
-                foreach (DataRow tRow in tTable.Rows)
+                foreach (DataRow drData in dtData.Rows)
                 {
-                    if (iInstCurrencyID == Convert.ToInt32(tRow["FromCurID"]))
+                    if (iInstCurrencyID == Convert.ToInt32(drData["FromCurID"]))
                     {
-                        mAmount += Convert.ToDecimal(tRow["TransactCredit"]);
+                        mAmount += Convert.ToDecimal(drData["TransactCredit"]);
                     }
                     else
                     {
-                        mAmount += EStandard.算日期之貨幣兌換(Convert.ToInt32(tRow["FromCurID"]), Convert.ToDecimal(tRow["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(tRow["FromTransactDate"]));
+                        mAmount += EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["FromCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["FromTransactDate"]));
                     }
                 }
                 return mAmount;
@@ -3072,30 +3072,30 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT SupplierID, CurrencyID, PaymentID, ShipID, BuyDate, BuyTax, BuyGST, BuySurcharge, BuyDiscount, BuyInstAmount, BuyInstPaid, BuyFrom, ReceptionOrgID, ReceptionPerID, ReceptionAttention, ReceptionOrganization, ReceptionAddress, PaymentNo, BuyRemark, BuyPaymentDone, UseQuoteCost FROM MaterialBuyInstruction WHERE BuyInstID >0 AND BuyInstID=" + iBuyInstID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Material Buy"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Material Buy"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piSupplierID = Convert.ToInt32(tRows["SupplierID"]);
-                EVar.piCurrencyID = Convert.ToInt32(tRows["CurrencyID"]);
-                EVar.piPaymentID = Convert.ToInt32(tRows["PaymentID"]);
-                EVar.piShipID = Convert.ToInt32(tRows["ShipID"]);
-                EVar.pyBuyDate = Convert.ToDateTime(tRows["BuyDate"]);
-                EVar.pcBuyTax = Convert.ToDecimal(tRows["BuyTax"]);
-                EVar.pcBuyGST = Convert.ToDecimal(tRows["BuyGST"]);
-                EVar.pmBuySurcharge = Convert.ToDecimal(tRows["BuySurcharge"]);
-                EVar.pcBuyDiscount = Convert.ToDecimal(tRows["BuyDiscount"]);
-                EVar.pmBuyInstAmount = Convert.ToDecimal(tRows["BuyInstAmount"]);
-                EVar.pmBuyInstPaid = Convert.ToDecimal(tRows["BuyInstPaid"]);
-                EVar.psBuyFrom = Convert.ToString(tRows["BuyFrom"]);
-                EVar.piReceptionOrgID = Convert.ToInt32(tRows["ReceptionOrgID"]);
-                EVar.piReceptionPerID = Convert.ToInt32(tRows["ReceptionPerID"]);
-                EVar.psReceptionAttention = Convert.ToString(tRows["ReceptionAttention"]);
-                EVar.psReceptionOrganization = Convert.ToString(tRows["ReceptionOrganization"]);
-                EVar.ptReceptionAddress = Convert.ToString(tRows["ReceptionAddress"]);
-                EVar.psPaymentNo = Convert.ToString(tRows["PaymentNo"]);
-                EVar.ptBuyRemark = Convert.ToString(tRows["BuyRemark"]);
-                EVar.pbBuyPaymentDone = Convert.ToBoolean(tRows["BuyPaymentDone"]);
-                EVar.pbUseQuoteCost = Convert.ToBoolean(tRows["UseQuoteCost"]);
+                EVar.piSupplierID = Convert.ToInt32(drData["SupplierID"]);
+                EVar.piCurrencyID = Convert.ToInt32(drData["CurrencyID"]);
+                EVar.piPaymentID = Convert.ToInt32(drData["PaymentID"]);
+                EVar.piShipID = Convert.ToInt32(drData["ShipID"]);
+                EVar.pyBuyDate = Convert.ToDateTime(drData["BuyDate"]);
+                EVar.pcBuyTax = Convert.ToDecimal(drData["BuyTax"]);
+                EVar.pcBuyGST = Convert.ToDecimal(drData["BuyGST"]);
+                EVar.pmBuySurcharge = Convert.ToDecimal(drData["BuySurcharge"]);
+                EVar.pcBuyDiscount = Convert.ToDecimal(drData["BuyDiscount"]);
+                EVar.pmBuyInstAmount = Convert.ToDecimal(drData["BuyInstAmount"]);
+                EVar.pmBuyInstPaid = Convert.ToDecimal(drData["BuyInstPaid"]);
+                EVar.psBuyFrom = Convert.ToString(drData["BuyFrom"]);
+                EVar.piReceptionOrgID = Convert.ToInt32(drData["ReceptionOrgID"]);
+                EVar.piReceptionPerID = Convert.ToInt32(drData["ReceptionPerID"]);
+                EVar.psReceptionAttention = Convert.ToString(drData["ReceptionAttention"]);
+                EVar.psReceptionOrganization = Convert.ToString(drData["ReceptionOrganization"]);
+                EVar.ptReceptionAddress = Convert.ToString(drData["ReceptionAddress"]);
+                EVar.psPaymentNo = Convert.ToString(drData["PaymentNo"]);
+                EVar.ptBuyRemark = Convert.ToString(drData["BuyRemark"]);
+                EVar.pbBuyPaymentDone = Convert.ToBoolean(drData["BuyPaymentDone"]);
+                EVar.pbUseQuoteCost = Convert.ToBoolean(drData["UseQuoteCost"]);
 
                 NVar.DATA_READ = true;
             }
@@ -3121,17 +3121,17 @@ namespace Eagle2CSClass
             NVar.DATA_READ = false;
 
             EVar.selQuery = "SELECT BuyInstID, MaterialID, BuyQuantity, BuyCost, BuyFee, BuyCharge, BuyNote, ShipToStock FROM MaterialBuy WHERE BuyID >0 AND BuyID=" + iBuyID.ToString();
-            DataRow tRows = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Buy Item"));
+            DataRow drData = NSQL.讀數據行(EVar.selQuery, ESystem.譯句子("Read Buy Item"));
             if (NVar.SUCCESS == true)
             {
-                EVar.piBuyInstID = Convert.ToInt32(tRows["BuyInstID"]);
-                EVar.piMaterialID = Convert.ToInt32(tRows["MaterialID"]);
-                EVar.pdBuyQuantity = Convert.ToDecimal(tRows["BuyQuantity"]);
-                EVar.pmBuyCost = Convert.ToDecimal(tRows["BuyCost"]);
-                EVar.pmBuyFee = Convert.ToDecimal(tRows["BuyFee"]);
-                EVar.pcBuyCharge = Convert.ToDecimal(tRows["BuyCharge"]);
-                EVar.ptBuyNote = Convert.ToString(tRows["BuyNote"]);
-                EVar.pbShipToStock = Convert.ToBoolean(tRows["ShipToStock"]);
+                EVar.piBuyInstID = Convert.ToInt32(drData["BuyInstID"]);
+                EVar.piMaterialID = Convert.ToInt32(drData["MaterialID"]);
+                EVar.pdBuyQuantity = Convert.ToDecimal(drData["BuyQuantity"]);
+                EVar.pmBuyCost = Convert.ToDecimal(drData["BuyCost"]);
+                EVar.pmBuyFee = Convert.ToDecimal(drData["BuyFee"]);
+                EVar.pcBuyCharge = Convert.ToDecimal(drData["BuyCharge"]);
+                EVar.ptBuyNote = Convert.ToString(drData["BuyNote"]);
+                EVar.pbShipToStock = Convert.ToBoolean(drData["ShipToStock"]);
 
                 NVar.DATA_READ = true;
             }
