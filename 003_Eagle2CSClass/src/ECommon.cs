@@ -642,7 +642,7 @@ namespace Eagle2CSClass
             sTransactNo = NSQL.取字串(EVar.selQuery, ESystem.譯句子("Get last Cheque No"), "000000");
             // The width comes from the stored text. PadLeft never truncates, so "999" gives
             // "1000".
-            iDigit = Convert.ToInt32(sTransactNo.Length);
+            iDigit = sTransactNo.Length;
 
             // int.Parse throws FormatException if the last cheque number contains anything other
             // than digits, and OverflowException above int.MaxValue.
