@@ -114,7 +114,7 @@ namespace Eagle2CSClass
                     // bill-adding queries.
                     tSQL.Append("'" + NConvert.翻是否為一零(bBillAfterInstClear) + "') ");
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -213,7 +213,7 @@ namespace Eagle2CSClass
                         // The WHERE clause limits the update to this one order.
                         tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -252,7 +252,7 @@ namespace Eagle2CSClass
                         tSQL.Append("UPDATE PurchaseOrderInstruction SET PurchaseInstAmount='" + mPurchaseInstAmount.ToString() + "' ");
                         tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -289,7 +289,7 @@ namespace Eagle2CSClass
                         tSQL.Append("UPDATE PurchaseOrderInstruction SET PurchaseInstDeposit='" + mPurchaseInstDeposit.ToString() + "' ");
                         tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -329,7 +329,7 @@ namespace Eagle2CSClass
                         tSQL.Append("BillAttention= " + NVar.SQL_N + sBillAttention.Replace("'", "''").Trim() + "' ");
                         tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -364,7 +364,7 @@ namespace Eagle2CSClass
                     tSQL.Append("UPDATE PurchaseOrderInstruction SET PurchaseInstPrint='" + NConvert.翻是否為一零(bPurchaseInstPrint) + "' ");
                     tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -399,7 +399,7 @@ namespace Eagle2CSClass
                     tSQL.Append("UPDATE PurchaseOrderInstruction SET PurchaseInstClear='" + NConvert.翻是否為一零(EShare.查已完成(EEnum.Table.PURCHASE_ORDER_INSTRUCTION, iPurchaseInstID, EEnum.Done.INST_CLEAR)) + "' ");
                     tSQL.Append("WHERE PurchaseInstID=" + iPurchaseInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -436,7 +436,7 @@ namespace Eagle2CSClass
                     {
                         EVar.selQuery = "DELETE FROM PurchaseOrderInstruction WHERE PurchaseInstID=" + iPurchaseInstID.ToString();
 
-                        NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                        NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -513,7 +513,7 @@ namespace Eagle2CSClass
                     tSQL.Append("WHERE PurchaseID=" + EVar.piPurchaseID.ToString());
                 }
 
-                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -563,7 +563,7 @@ namespace Eagle2CSClass
                         tSQL.Append("PurchaseNote= " + NVar.SQL_N + tPurchaseNote.Replace("'", "''").Trim() + "' ");
                         tSQL.Append("WHERE PurchaseID=" + iPurchaseID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -649,7 +649,7 @@ namespace Eagle2CSClass
                     }
                     tSQL.Append("WHERE PurchaseID=" + iPurchaseID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -681,7 +681,7 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "DELETE FROM PurchaseOrder WHERE PurchaseID=" + iPurchaseID.ToString();
 
-                NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -1073,7 +1073,7 @@ namespace Eagle2CSClass
                     tSQL.Append(NVar.SQL_N + tReceiveRemark.Replace("'", "''").Trim() + "', ");
                     tSQL.Append("'" + NConvert.翻是否為一零(bInstDiscrepancy) + "') ");
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1131,7 +1131,7 @@ namespace Eagle2CSClass
 
                         tSQL.Append("WHERE ReceiveInstID=" + iReceiveInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -1171,7 +1171,7 @@ namespace Eagle2CSClass
                     tSQL.Append("InstBillDone='" + NConvert.翻是否為一零(EShare.查已完成(EEnum.Table.MATERIAL_RECEIVE_INSTRUCTION, iReceiveInstID, EEnum.Done.INST_BILL)) + "' ");
                     tSQL.Append("WHERE ReceiveInstID=" + iReceiveInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1201,7 +1201,7 @@ namespace Eagle2CSClass
                 {
                     EVar.selQuery = "DELETE FROM MaterialReceiveInstruction WHERE ReceiveInstID=" + iReceiveInstID.ToString();
 
-                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1257,7 +1257,7 @@ namespace Eagle2CSClass
                                 // New receipts start with DiscrepancyClear set to 1.
                                 tSQL.Append("'1') ");
 
-                                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -1316,7 +1316,7 @@ namespace Eagle2CSClass
 
                             tSQL.Append("WHERE ReceiveID=" + iReceiveID.ToString());
 
-                            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                         }
                         else
                         {
@@ -1356,7 +1356,7 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "DELETE FROM MaterialReceive WHERE ReceiveID=" + iReceiveID.ToString();
 
-                NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -1654,7 +1654,7 @@ namespace Eagle2CSClass
                     tSQL.Append(NVar.SQL_N + tBillRemark.Replace("'", "''").Trim() + "', ");
                     tSQL.Append("'1') ");
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1713,7 +1713,7 @@ namespace Eagle2CSClass
 
                         tSQL.Append("WHERE BillInstID=" + iBillInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -1768,7 +1768,7 @@ namespace Eagle2CSClass
                     }
                     tSQL.Append("WHERE BillInstID=" + iBillInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1820,7 +1820,7 @@ namespace Eagle2CSClass
                         }
                         tSQL.Append("WHERE BillInstID=" + iBillInstID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -1849,7 +1849,7 @@ namespace Eagle2CSClass
 						tSQL.Append("BillPaymentDone='1' ");
 	                    tSQL.Append("WHERE SupplierID=" + iSupplierID.ToString() + " AND PaymentDate <='" + yTillPaymentDate.Date.ToString("yyy-MM-dd") + "' ");
 	
-	                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+	                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
 					}
 					else
 					{
@@ -1893,7 +1893,7 @@ namespace Eagle2CSClass
                     }
                     tSQL.Append("WHERE BillInstID=" + iBillInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1925,7 +1925,7 @@ namespace Eagle2CSClass
                 {
                     EVar.selQuery = "DELETE FROM SupplierBillInstruction WHERE BillInstID=" + iBillInstID.ToString();
 
-                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -1990,7 +1990,7 @@ namespace Eagle2CSClass
                             tSQL.Append("BillDone='1' ");
                             tSQL.Append("WHERE ReceiveID=" + iReceiveID.ToString());
 
-                            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                         }
                         else
                         {
@@ -2142,7 +2142,7 @@ namespace Eagle2CSClass
                         tSQL.Append("DELETE FROM SupplierBill ");
                         tSQL.Append("WHERE BillID=" + iBillID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -2587,7 +2587,7 @@ namespace Eagle2CSClass
                     tSQL.Append(NVar.SQL_N + tBuyRemark.Replace("'", "''").Trim() + "', ");
                     tSQL.Append("'" + NConvert.翻是否為一零(bUseQuoteCost) + "') ");
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -2672,7 +2672,7 @@ namespace Eagle2CSClass
                         tSQL.Append("UseQuoteCost='" + NConvert.翻是否為一零(bUseQuoteCost) + "' ");
 
                         tSQL.Append("WHERE BuyInstID=" + iBuyInstID.ToString());
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -2723,7 +2723,7 @@ namespace Eagle2CSClass
                     }
                     tSQL.Append("WHERE BuyInstID=" + iBuyInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -2772,7 +2772,7 @@ namespace Eagle2CSClass
                     }
                     tSQL.Append("WHERE BuyInstID=" + iBuyInstID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -2805,7 +2805,7 @@ namespace Eagle2CSClass
                 {
                     EVar.selQuery = "DELETE FROM MaterialBuyInstruction WHERE BuyInstID=" + iBuyInstID.ToString();
 
-                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                    NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -2870,7 +2870,7 @@ namespace Eagle2CSClass
                     tSQL.Append("WHERE BuyID=" + EVar.piBuyID.ToString());
                 }
 
-                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -2914,7 +2914,7 @@ namespace Eagle2CSClass
 
                     tSQL.Append("WHERE BuyID=" + iBuyID.ToString());
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -2943,7 +2943,7 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "DELETE FROM MaterialBuy WHERE BuyID=" + iBuyID.ToString();
 
-                NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -3225,7 +3225,7 @@ namespace Eagle2CSClass
                     tSQL.Append(NVar.SQL_N + sWarehouseReference.Replace("'", "''").Trim() + "', ");
                     tSQL.Append(NVar.SQL_N + tWarehouseNote.Replace("'", "''").Trim() + "') ");
 
-                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                    NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                 }
                 else
                 {
@@ -3275,7 +3275,7 @@ namespace Eagle2CSClass
 
                         tSQL.Append("WHERE WarehouseID=" + iWarehouseID.ToString());
 
-                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                        NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
                     }
                     else
                     {
@@ -3311,7 +3311,7 @@ namespace Eagle2CSClass
             tSQL.Append("WarehouseReference= " + NVar.SQL_N + sReceiveNo.Replace("'", "''").Trim() + "' ");
             tSQL.Append("WHERE ReceiveID IN (SELECT ReceiveID FROM MaterialReceive WHERE ShipToStock=1 AND ReceiveInstID=" + iReceiveInstID.ToString() + ") ");
 
-            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
         }
 
 
@@ -3332,7 +3332,7 @@ namespace Eagle2CSClass
             tSQL.Append("WarehouseReference= " + NVar.SQL_N + sBuyNo.Replace("'", "''").Trim() + "' ");
             tSQL.Append("WHERE BuyID IN (SELECT BuyID FROM MaterialBuy WHERE ShipToStock=1 AND BuyInstID=" + iBuyInstID.ToString() + ") ");
 
-            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+            NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
         }
 
 
@@ -3413,7 +3413,7 @@ namespace Eagle2CSClass
                     }
                 }
 
-                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, 0);
+                NSQL.寫(Convert.ToString(tSQL), EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
@@ -3437,7 +3437,7 @@ namespace Eagle2CSClass
             {
                 EVar.selQuery = "DELETE FROM Warehouse WHERE WarehouseID=" + iWarehouseID.ToString();
 
-                NSQL.寫(EVar.selQuery, EVar.sPopTitle, 0);
+                NSQL.寫(EVar.selQuery, EVar.sPopTitle, NEnum.POP.ALL);
             }
             else
             {
