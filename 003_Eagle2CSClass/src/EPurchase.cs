@@ -603,14 +603,14 @@ namespace Eagle2CSClass
                 {
                     // Both quantities are read before the UPDATE is built. Between them,
                     // ClearQuantity and PurchaseClear are set from the same snapshot.
-                    Decimal mPurchaseQuantity = 取採購訂單_採購數(iPurchaseID);
-                    Decimal mReceiveQuantity = 算採購訂單_總接收(iPurchaseID);
+                    Decimal dPurchaseQuantity = 取採購訂單_採購數(iPurchaseID);
+                    Decimal dReceiveQuantity = 算採購訂單_總接收(iPurchaseID);
                     StringBuilder tSQL = new StringBuilder();
 
                     tSQL.Append("UPDATE PurchaseOrder SET ");
                     // ClearQuantity is always refreshed to the current received total, whichever
                     // way the clear flag goes.
-                    tSQL.Append("ClearQuantity='" + mReceiveQuantity.ToString() + "', ");
+                    tSQL.Append("ClearQuantity='" + dReceiveQuantity.ToString() + "', ");
                     // When the order bills only after it is cleared, every discrepancy on the line
                     // must also be cleared before the line can count as cleared.
                     if (EShare.查是否_依證(EEnum.Table.PURCHASE_ORDER, iPurchaseID, 0, EEnum.GetBoolean.BILL_AFTER_INST_CLEAR))
@@ -621,7 +621,7 @@ namespace Eagle2CSClass
                             // 100 ordered with tolerance 0.05 clears at 95 received or more. A
                             // receipt above the order gives a negative shortfall, which also
                             // clears.
-                            if ((mPurchaseQuantity - mReceiveQuantity) <= mPurchaseQuantity * cMaterialTolerance)
+                            if ((dPurchaseQuantity - dReceiveQuantity) <= dPurchaseQuantity * cMaterialTolerance)
                             {
                                 tSQL.Append("PurchaseClear='1' ");
                             }
@@ -638,7 +638,7 @@ namespace Eagle2CSClass
                     else
                     {
                         // Without bill-after-clear, only the tolerance test decides the flag.
-                        if ((mPurchaseQuantity - mReceiveQuantity) <= mPurchaseQuantity * cMaterialTolerance)
+                        if ((dPurchaseQuantity - dReceiveQuantity) <= dPurchaseQuantity * cMaterialTolerance)
                         {
                             tSQL.Append("PurchaseClear='1' ");
                         }
