@@ -1285,7 +1285,7 @@ namespace Eagle2CSClass
         {
             EVar.selQuery = "SELECT ToTransactDate, ToCurID, SystemCredit, TransactCredit FROM vInstalment_Transact WHERE InvoiceInstID=" + iInvoiceInstID.ToString();
             DataTable dtData;
-            decimal mInvoiceInstAmount = 0M;
+            decimal mInvoiceInstReceived = 0M;
             dtData = NSQL.選數據表(EVar.selQuery, ESystem.譯句子("Calculate Customer Invoice Collected Amount"), 0, 0, "", "", "", NEnum.POP.空白);
             try
             {
@@ -1293,14 +1293,14 @@ namespace Eagle2CSClass
                 {
                     if (iInstCurrencyID == Convert.ToInt32(drData["ToCurID"]))
                     {
-                        mInvoiceInstAmount = mInvoiceInstAmount + Convert.ToDecimal(drData["TransactCredit"]);
+                        mInvoiceInstReceived = mInvoiceInstReceived + Convert.ToDecimal(drData["TransactCredit"]);
                     }
                     else
                     {
-                        mInvoiceInstAmount = mInvoiceInstAmount + EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
+                        mInvoiceInstReceived = mInvoiceInstReceived + EStandard.算日期之貨幣兌換(Convert.ToInt32(drData["ToCurID"]), Convert.ToDecimal(drData["SystemCredit"]), iInstCurrencyID, Convert.ToDateTime(drData["ToTransactDate"]));
                     }
                 }
-                return mInvoiceInstAmount;
+                return mInvoiceInstReceived;
             }
             catch (Exception ex)
             {
