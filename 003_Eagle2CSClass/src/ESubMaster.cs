@@ -1416,19 +1416,19 @@ namespace Eagle2CSClass
 		
         public static DataSet 選負責人電郵(int iCompanyID, bool bDisconPerson, _ENum.POP ePopMessage = _ENum.POP.硬報)
         {
-            int iPersonID =0;
+            int iDisconPerson =0;
 			if (bDisconPerson == true)
 			{
-				iPersonID = 1;
+				iDisconPerson = 1;
 			}
 			else 
 			{
-				iPersonID = 0;
+				iDisconPerson = 0;
 			}
 			
 			_EVar.selQuery ="SELECT DISTINCT FullName, Email FROM vPerson_Communication "
 				+ "WHERE PersonID >0 AND Email<>'' AND CompanyID=" + iCompanyID.ToString()
-				+ " AND DisconPerson =" + iPersonID.ToString();
+				+ " AND DisconPerson =" + iDisconPerson.ToString();
             return _NebulaClass.NSQL.選數據集(_EVar.selQuery, _ESys.譯句子("Select In Charge Email"), 0, 0);
         }
 		#endregion
