@@ -1878,8 +1878,8 @@ namespace Eagle2CSClass
         /// </summary>
         public static Hashtable 維散列表_箋頭設定(Hashtable htReportObjectSetting, int ORGANIZATION_ID, int iDotLeftOffset, int iDotTopOffset)
         {
-            int piWidth = 0;
-            int piHeight = 0;
+            int iWidth = 0;
+            int iHeight = 0;
 
             EStandard.讀組織標誌尺寸(ORGANIZATION_ID);
             try
@@ -1893,28 +1893,28 @@ namespace Eagle2CSClass
                     switch (Convert.ToString(drPrintSetting["ReportObject"]))
                     {
                         case "imgLogo":
-                            piWidth = EVar.piLogoWidth;
-                            piHeight = EVar.piLogoHeight;
+                            iWidth = EVar.piLogoWidth;
+                            iHeight = EVar.piLogoHeight;
                             break;
                         case "imgArtisticName":
-                            piWidth = EVar.piArtisticNameWidth;
-                            piHeight = EVar.piArtisticNameHeight;
+                            iWidth = EVar.piArtisticNameWidth;
+                            iHeight = EVar.piArtisticNameHeight;
                             break;
                         case "imgAccreditor":
-                            piWidth = EVar.piAccreditorWidth;
-                            piHeight = EVar.piAccreditorHeight;
+                            iWidth = EVar.piAccreditorWidth;
+                            iHeight = EVar.piAccreditorHeight;
                             break;
                         case "imgCertificationBody":
-                            piWidth = EVar.piCertificationBodyWidth;
-                            piHeight = EVar.piCertificationBodyHeight;
+                            iWidth = EVar.piCertificationBodyWidth;
+                            iHeight = EVar.piCertificationBodyHeight;
                             break;
                         case "imgTradeMark":
-                            piWidth = EVar.piTradeMarkWidth;
-                            piHeight = EVar.piTradeMarkHeight;
+                            iWidth = EVar.piTradeMarkWidth;
+                            iHeight = EVar.piTradeMarkHeight;
                             break;
                         default:
-                            piWidth = Convert.ToInt32(drPrintSetting["DotWidth"]);
-                            piHeight = Convert.ToInt32(drPrintSetting["DotHeight"]);
+                            iWidth = Convert.ToInt32(drPrintSetting["DotWidth"]);
+                            iHeight = Convert.ToInt32(drPrintSetting["DotHeight"]);
                             break;
                     };
 
@@ -1922,7 +1922,7 @@ namespace Eagle2CSClass
                     {
                         htReportObjectSetting.Remove(drPrintSetting["ReportObject"]);
                     };
-                    htReportObjectSetting.Add(drPrintSetting["ReportObject"], ((Convert.ToInt32(drPrintSetting["DotLeft"]) + iDotLeftOffset) < 0 ? 0 : (Convert.ToInt32(drPrintSetting["DotLeft"]) + iDotLeftOffset)) + "|" + ((Convert.ToInt32(drPrintSetting["DotTop"]) + iDotTopOffset) < 0 ? 0 : (Convert.ToInt32(drPrintSetting["DotTop"]) + iDotTopOffset)) + "|" + piWidth + "|" + piHeight + "|" + Convert.ToString(drPrintSetting["FontName"]) + "|" + Convert.ToString(drPrintSetting["FontSize"]) + "|" + Convert.ToString(drPrintSetting["FontStyleCode"]) + "|" + Convert.ToString(drPrintSetting["FontColor"]) + "|" + Convert.ToString(drPrintSetting["Alignment"]) + "|" + Convert.ToString(drPrintSetting["DecimalPlace"]) + "|" + Convert.ToString(drPrintSetting["ShowObject"]));
+                    htReportObjectSetting.Add(drPrintSetting["ReportObject"], ((Convert.ToInt32(drPrintSetting["DotLeft"]) + iDotLeftOffset) < 0 ? 0 : (Convert.ToInt32(drPrintSetting["DotLeft"]) + iDotLeftOffset)) + "|" + ((Convert.ToInt32(drPrintSetting["DotTop"]) + iDotTopOffset) < 0 ? 0 : (Convert.ToInt32(drPrintSetting["DotTop"]) + iDotTopOffset)) + "|" + iWidth + "|" + iHeight + "|" + Convert.ToString(drPrintSetting["FontName"]) + "|" + Convert.ToString(drPrintSetting["FontSize"]) + "|" + Convert.ToString(drPrintSetting["FontStyleCode"]) + "|" + Convert.ToString(drPrintSetting["FontColor"]) + "|" + Convert.ToString(drPrintSetting["Alignment"]) + "|" + Convert.ToString(drPrintSetting["DecimalPlace"]) + "|" + Convert.ToString(drPrintSetting["ShowObject"]));
                 }
             }
             catch (Exception err)
