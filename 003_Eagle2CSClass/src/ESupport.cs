@@ -477,19 +477,19 @@ namespace Eagle2CSClass
         public static int 取選擇值_小數點(EEnum.Decimal eOptionKey)
         {
             string sOptionKey = "";
-            int piDecimalLength = 0;
+            int iDecimalLength = 0;
 
             switch (eOptionKey)
             {
-                case EEnum.Decimal.QUANTITY:                { sOptionKey = "nudQuantityDecimal";                piDecimalLength = 0; break; }
-                case EEnum.Decimal.MATERIAL_QUANTITY:       { sOptionKey = "nudMaterialQuantityDecimal";        piDecimalLength = 0; break; }
-                case EEnum.Decimal.PRODUCT_QUANTITY:        { sOptionKey = "nudProductQuantityDecimal";         piDecimalLength = 0; break; }
-                case EEnum.Decimal.CURRENCY:                { sOptionKey = "nudCurrencyDecimal";                piDecimalLength = 2; break; }
-                case EEnum.Decimal.SMALLER_UNIT:            { sOptionKey = "nudSmallerUnitDecimal";             piDecimalLength = 0; break; }
-                case EEnum.Decimal.UNIT_PRICE:              { sOptionKey = "nudUnitPriceDecimal";               piDecimalLength = 2; break; }
-                case EEnum.Decimal.UNIT_COST:               { sOptionKey = "nudUnitCostDecimal";                piDecimalLength = 2; break; }
-                case EEnum.Decimal.PERCENT:                 { sOptionKey = "nudPercentDecimal";                 piDecimalLength = 1; break; }
-                case EEnum.Decimal.EXCHANGE_RATE:           { sOptionKey = "nudExchangeRateDecimal";            piDecimalLength = 6; break; }
+                case EEnum.Decimal.QUANTITY:                { sOptionKey = "nudQuantityDecimal";                iDecimalLength = 0; break; }
+                case EEnum.Decimal.MATERIAL_QUANTITY:       { sOptionKey = "nudMaterialQuantityDecimal";        iDecimalLength = 0; break; }
+                case EEnum.Decimal.PRODUCT_QUANTITY:        { sOptionKey = "nudProductQuantityDecimal";         iDecimalLength = 0; break; }
+                case EEnum.Decimal.CURRENCY:                { sOptionKey = "nudCurrencyDecimal";                iDecimalLength = 2; break; }
+                case EEnum.Decimal.SMALLER_UNIT:            { sOptionKey = "nudSmallerUnitDecimal";             iDecimalLength = 0; break; }
+                case EEnum.Decimal.UNIT_PRICE:              { sOptionKey = "nudUnitPriceDecimal";               iDecimalLength = 2; break; }
+                case EEnum.Decimal.UNIT_COST:               { sOptionKey = "nudUnitCostDecimal";                iDecimalLength = 2; break; }
+                case EEnum.Decimal.PERCENT:                 { sOptionKey = "nudPercentDecimal";                 iDecimalLength = 1; break; }
+                case EEnum.Decimal.EXCHANGE_RATE:           { sOptionKey = "nudExchangeRateDecimal";            iDecimalLength = 6; break; }
             }
 
             // The key comes only from the fixed names in the switch, so no quote doubling is
@@ -497,11 +497,11 @@ namespace Eagle2CSClass
             // below can apply the per-kind default.
             EVar.selQuery = "SELECT OptionValue FROM Optional WHERE OptionKey= " + NVar.SQL_N + sOptionKey.Trim() + "' AND OrganizationID=" + NVar.ORGANIZATION_ID.ToString();
 
-            string sDefaultValue = NSQL.取字串(EVar.selQuery, ESystem.譯整段句子("Option"), "");
+            string sOptionValue = NSQL.取字串(EVar.selQuery, ESystem.譯整段句子("Option"), "");
 
-            // An empty or non-numeric stored value turns into piDecimalLength. For example, an
+            // An empty or non-numeric stored value turns into iDecimalLength. For example, an
             // unset "nudPercentDecimal" gives 1.
-            return NConvert.翻無為整數(sDefaultValue, piDecimalLength);
+            return NConvert.翻無為整數(sOptionValue, iDecimalLength);
         }
 
         //讀入資料庫
