@@ -76,7 +76,7 @@ namespace Eagle2CSClass
         {
             // This is the fallback text. It is passed to NSQL.取字串 and is also returned as is when
             // the table is not supported.
-            string sStringName;
+            string sDefaultValue;
             EVar.selQuery = "";
 
             switch (eTableName)
@@ -204,20 +204,20 @@ namespace Eagle2CSClass
             // string.
             switch (eStringName)
             {
-                case EEnum.GetString.CURRENCY_NAME: sStringName = "Dollar"; break;
-                case EEnum.GetString.SYMBOL: sStringName = "$"; break;
-                default: sStringName = ""; break;
+                case EEnum.GetString.CURRENCY_NAME: sDefaultValue = "Dollar"; break;
+                case EEnum.GetString.SYMBOL: sDefaultValue = "$"; break;
+                default: sDefaultValue = ""; break;
             }
 
             // For an unsupported table, EVar.sTableName is empty, so the caption reads "Get  Name
             // / No".
             EVar.sPopSub = "Get " + EVar.sTableName + " Name / No";
             if (!String.IsNullOrWhiteSpace(EVar.selQuery))
-                return CalvaFen.NSQL.取字串(EVar.selQuery, EVar.sPopSub, sStringName);
+                return CalvaFen.NSQL.取字串(EVar.selQuery, EVar.sPopSub, sDefaultValue);
             MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));
             // For an unsupported table, the caller receives the same fallback text, such as "$"
             // for SYMBOL, rather than a special error value.
-            return sStringName;    // 系統錯誤
+            return sDefaultValue;    // 系統錯誤
         }
         /// <summary>
         /// 取證_依證
