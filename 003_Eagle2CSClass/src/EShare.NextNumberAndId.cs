@@ -8,7 +8,7 @@ namespace Eagle2CSClass
     {
         public static string 取下號碼(EEnum.Table eTableName, int iPrefixLen, int iDigitLen, string sFirstCodeNo)
         {
-            bool bNumeric = true;
+            bool bByOrganization = true;
 
             switch (eTableName)
             {
@@ -34,7 +34,7 @@ namespace Eagle2CSClass
                     break;
                 case EEnum.Table.ITEM:
                     EVar.sTableName = "Item";
-                    bNumeric = false;
+                    bByOrganization = false;
                     EVar.selQuery = "SELECT ItemCode FROM Item WHERE ItemID=(SELECT max(ItemID) FROM Item WHERE ItemID >0 AND ItemCode<>'') ";
                     break;
                 case EEnum.Table.OFFER:
@@ -74,12 +74,12 @@ namespace Eagle2CSClass
             EVar.sPopSub = "Get Next " + EVar.sTableName + " Code/No";
             if (!string.IsNullOrWhiteSpace(EVar.selQuery))
             {
-                string sFillNo = NSQL.取字串(EVar.selQuery, EVar.sPopSub);
+                string sPresentNumber = NSQL.取字串(EVar.selQuery, EVar.sPopSub);
 
-                if (sFillNo == "")
+                if (sPresentNumber == "")
                     return sFirstCodeNo;
 
-                return fxNextNumber(iPrefixLen, iDigitLen, sFillNo, bNumeric);
+                return fxNextNumber(iPrefixLen, iDigitLen, sPresentNumber, bByOrganization);
             }
 
             MessageBox.Show("Table Not available", ESystem.譯句子(EVar.sPopSub));
