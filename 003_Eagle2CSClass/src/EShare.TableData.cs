@@ -774,9 +774,7 @@ namespace Eagle2CSClass
 
         public static bool 檢景物無誤(string sViewName)
         {
-            var sqlWHERE = " * FROM " + sViewName; 
-
-            return NSQL.查有無(sqlWHERE, "Verify View", false);
+            return NSQL.查有無(" * FROM " + sViewName, "Verify View", false);
 
         }
 
@@ -799,7 +797,7 @@ namespace Eagle2CSClass
                 if (NVerify.查是數字(sPresentNumber.Substring(iPrefixLen + iByOrgLen, iDigitLen)))
                 {
                     iCurrent = Convert.ToInt32(sPresentNumber.Substring(iPrefixLen + iByOrgLen, iDigitLen));
-                    return (sPrefix + sOrgCode + (iCurrent + 1).ToString().PadLeft(iDigitLen, '0').ToString());
+                    return (sPrefix + sOrgCode + (iCurrent + 1).ToString().PadLeft(iDigitLen, '0'));
                 }
                 else return (sPresentNumber + "a");  //invalid number format
             }
