@@ -160,7 +160,7 @@ namespace Eagle2CSClass
             // Org number padded to two digits followed by a six-digit sequence. For organization 3
             // this gives "03000001", so an offer number starts as "F03000001". Organizations 100
             // and above are not padded and give a longer string.
-            string sThisMonth = NVar.ORGANIZATION_ID.ToString().PadLeft(2, '0') + "000001";
+            string sOrgFirstNo = NVar.ORGANIZATION_ID.ToString().PadLeft(2, '0') + "000001";
 
             switch (eAutoNumber)
             {
@@ -169,31 +169,31 @@ namespace Eagle2CSClass
                 case EEnum.AutoNumber.ITEM_CODE:
                     { sCode = "Item Code"; EVar.psFirstNo = "0001"; break; }
                 case EEnum.AutoNumber.OFFER_NO:
-                    { sCode = "Offer No"; EVar.psFirstNo = "F" + sThisMonth; break; }
+                    { sCode = "Offer No"; EVar.psFirstNo = "F" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.PURCHASE_NO:
-                    { sCode = "Purchase No"; EVar.psFirstNo = "P" + sThisMonth; break; }
+                    { sCode = "Purchase No"; EVar.psFirstNo = "P" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.DELIVERY_NO:
-                    { sCode = "Delivery No"; EVar.psFirstNo = "D" + sThisMonth; break; }
+                    { sCode = "Delivery No"; EVar.psFirstNo = "D" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.INVOICE_NO:
-                    { sCode = "Invoice No"; EVar.psFirstNo = "I" + sThisMonth; break; }
+                    { sCode = "Invoice No"; EVar.psFirstNo = "I" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.SALE_NO:
-                    { sCode = "Sale No"; EVar.psFirstNo = "S" + sThisMonth; break; }
+                    { sCode = "Sale No"; EVar.psFirstNo = "S" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.RECEIPT_NO:
-                    { sCode = "Receipt No"; EVar.psFirstNo = "R" + sThisMonth; break; }
+                    { sCode = "Receipt No"; EVar.psFirstNo = "R" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.PAYMENT_VOUCHER_NO:
-                    { sCode = "Payment Voucher No"; EVar.psFirstNo = "V" + sThisMonth; break; }
+                    { sCode = "Payment Voucher No"; EVar.psFirstNo = "V" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.DISCREPANCY_NO:
-                    { sCode = "Discrepancy No"; EVar.psFirstNo = "Y" + sThisMonth; break; }
+                    { sCode = "Discrepancy No"; EVar.psFirstNo = "Y" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.DEBIT_NO:
-                    { sCode = "Debit No"; EVar.psFirstNo = "B" + sThisMonth; break; }
+                    { sCode = "Debit No"; EVar.psFirstNo = "B" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.RETURN_NO:
-                    { sCode = "Return No"; EVar.psFirstNo = "T" + sThisMonth; break; }
+                    { sCode = "Return No"; EVar.psFirstNo = "T" + sOrgFirstNo; break; }
                 case EEnum.AutoNumber.DISPOSE_NO:
-                    { sCode = "Dispose No"; EVar.psFirstNo = "L" + sThisMonth; break; }
+                    { sCode = "Dispose No"; EVar.psFirstNo = "L" + sOrgFirstNo; break; }
                 // Any number type not listed gets the "X" prefix and no name, so the lookup below
                 // matches no row and the built-in defaults are kept.
                 default:
-                    { EVar.psFirstNo = "X" + sThisMonth; break; }
+                    { EVar.psFirstNo = "X" + sOrgFirstNo; break; }
             }
 
             // Item codes carry no letter prefix, so both lengths are 0. Every other type has a
@@ -248,7 +248,7 @@ namespace Eagle2CSClass
         {
             // As in the enum overload, for organization 3 this gives "03000001", so "Invoice No"
             // starts as "I03000001".
-            string sThisMonth = ORGANIZATION_ID.ToString().PadLeft(2, '0') + "000001";
+            string sOrgFirstNo = ORGANIZATION_ID.ToString().PadLeft(2, '0') + "000001";
 
             switch (sNumberName)
             {
@@ -257,29 +257,29 @@ namespace Eagle2CSClass
                 case "Item Code":
                     { EVar.psFirstNo = "0001"; break; }
                 case "Offer No":
-                    { EVar.psFirstNo = "F" + sThisMonth; break; }
+                    { EVar.psFirstNo = "F" + sOrgFirstNo; break; }
                 case "Purchase No":
-                    { EVar.psFirstNo = "P" + sThisMonth; break; }
+                    { EVar.psFirstNo = "P" + sOrgFirstNo; break; }
                 case "Delivery No":
-                    { EVar.psFirstNo = "D" + sThisMonth; break; }
+                    { EVar.psFirstNo = "D" + sOrgFirstNo; break; }
                 case "Invoice No":
-                    { EVar.psFirstNo = "I" + sThisMonth; break; }
+                    { EVar.psFirstNo = "I" + sOrgFirstNo; break; }
                 case "Sale No":
-                    { EVar.psFirstNo = "S" + sThisMonth; break; }
+                    { EVar.psFirstNo = "S" + sOrgFirstNo; break; }
                 case "Receipt No":
-                    { EVar.psFirstNo = "R" + sThisMonth; break; }
+                    { EVar.psFirstNo = "R" + sOrgFirstNo; break; }
                 case "Payment Voucher No":
-                    { EVar.psFirstNo = "V" + sThisMonth; break; }
+                    { EVar.psFirstNo = "V" + sOrgFirstNo; break; }
                 case "Discrepancy No":
-                    { EVar.psFirstNo = "Y" + sThisMonth; break; }
+                    { EVar.psFirstNo = "Y" + sOrgFirstNo; break; }
                 case "Debit No":
-                    { EVar.psFirstNo = "B" + sThisMonth; break; }
+                    { EVar.psFirstNo = "B" + sOrgFirstNo; break; }
                 case "Return No":
-                    { EVar.psFirstNo = "T" + sThisMonth; break; }
+                    { EVar.psFirstNo = "T" + sOrgFirstNo; break; }
                 case "Dispose No":
-                    { EVar.psFirstNo = "L" + sThisMonth; break; }
+                    { EVar.psFirstNo = "L" + sOrgFirstNo; break; }
                  default:
-                    { EVar.psFirstNo = "X" + sThisMonth; break; }
+                    { EVar.psFirstNo = "X" + sOrgFirstNo; break; }
             }
 
             if (sNumberName == "Item Code")
