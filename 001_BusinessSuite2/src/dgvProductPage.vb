@@ -577,6 +577,7 @@ Public Class dgvProductPage
 
         If Me.IsCurrentCellDirty Then
             With clsNebula
+                Dim str As String = Me.Columns(e.ColumnIndex).Name
             End With
         End If
 
