@@ -306,7 +306,7 @@ Partial Public Class EagleClass
         mSQLString = "SELECT TOP 1 PersonID, OrganizationID, FullName, PersonnelDept, AllowRemote FROM vPerson_UserLevel WHERE UserName= @UserName AND UserPassword=@UserPassword ORDER BY EmployeeID DESC "
         Dim mSQLCommand As New SqlCommand(mSQLString, mSQLconnect)
         mSQLCommand.Parameters.Add(New SqlParameter("@UserName", SqlDbType.NVarChar)).Value = If(sUserName, "")
-        mSQLCommand.Parameters.Add(New SqlParameter("@UserPassword", SqlDbType.VarChar)).Value = If(sUserPassword, "")
+        mSQLCommand.Parameters.Add(New SqlParameter("@UserPassword", SqlDbType.NVarChar)).Value = If(sUserPassword, "")
         Dim mSQLreader As SqlDataReader
 
         Try

@@ -69,6 +69,21 @@ Namespace Jobs
             End Using
         End Sub
 
+        ''' <summary>Login: a user whose password holds Chinese characters signs in with that password.</summary>
+        <Fact>
+        Public Sub Login_WithAChinesePassword_FindsTheUser()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim sUserName As String = Global.VBTests.BusinessSuite2.Db.Unique("usr")
+            clsEagle.增人物(0, 0, 0, "User " & sUserName, "", "", "ID" & sUserName, "", False, EagleClass.ePOP.NONE)
+            Dim iPersonID As Integer = clsEagle.piPersonID
+            clsEagle.增員工(iPersonID, Global.VBTests.Forms.FormRun.ORG, "E" & sUserName, #1/1/1990#, Today, #12/31/2050#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
+            clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "密碼abc", True, False, EagleClass.ePOP.NONE)
+            clsEagle.維用戶權限(iPersonID, Global.VBTests.Forms.FormRun.ORG, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+            clsEagle.讀用戶登入(mdiBusinessSuite2.SERVER_NAME, mdiBusinessSuite2.DATABASE, "sa", mdiBusinessSuite2.SA_PASSWORD, sUserName, "密碼abc")
+            Assert.True(clsEagle.pbDataRead)
+            Assert.Equal(iPersonID, clsEagle.piPersonID)
+        End Sub
+
         ''' <summary>Option: a period chosen and then discarded at the close prompt leaves the period in use as it was.</summary>
         <Fact>
         Public Sub Option_DiscardedPeriod_LeavesThePeriodInUse()
