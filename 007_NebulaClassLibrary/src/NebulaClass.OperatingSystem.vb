@@ -226,17 +226,17 @@ Partial Public Class NebulaClass
                         Dim UAC為Power As Boolean = wp.IsInRole(System.Security.Principal.WindowsBuiltInRole.PowerUser)
                         ' 檢查是否是Guest
                         Dim UAC為Guest As Boolean = wp.IsInRole(System.Security.Principal.WindowsBuiltInRole.Guest)
-                        ' On Vista or later, a token outside the Administrators role still counts
-                        ' as administrator unless it is in the Replicator, Power Users or Guests
-                        ' role.
+                        ' On Vista or later, a token outside the Administrators role is not
+                        ' administrator, whether or not it is in the Replicator, Power Users or
+                        ' Guests role.
                         If False = UAC為Replicator And False = UAC為Power And False = UAC為Guest Then
-                            Return True
+                            Return False
                         Else
                             Return False
                         End If
                     Catch ex As Exception
-                        ' Any exception during these role checks also yields True.
-                        Return True
+                        ' An exception during these role checks also yields False.
+                        Return False
                     End Try
                 Else
                     ' Before Vista, a token outside the Administrators role always yields False.
