@@ -258,9 +258,9 @@ namespace DrabeNix
                         }
                         else
                         {
-                              // From Vista on, a user outside the Administrator role is still
-                              // treated as admin if they are in none of Replicator, PowerUser or
-                              // Guest. A role lookup failure also counts as admin. Before Vista,
+                              // From Vista on, a user outside the Administrator role is not
+                              // admin, whether or not they are in Replicator, PowerUser or Guest.
+                              // A role lookup failure also counts as not admin. Before Vista,
                               // failing the Administrator test means false.
                               if (DrabeNix.NSystem.查作業系統大或等於(NEnum.OS.VISTA)) //else if Vista/ Server 2008 and up
                               {
@@ -270,7 +270,7 @@ namespace DrabeNix
                                                 (!principal.IsInRole(WindowsBuiltInRole.PowerUser)) &&
                                                 (!principal.IsInRole(WindowsBuiltInRole.Guest)))
                                           {
-                                                return true;
+                                                return false;
                                           }
                                           else
                                           {
@@ -279,7 +279,7 @@ namespace DrabeNix
                                     }
                                     catch
                                     {
-                                          return true;
+                                          return false;
                                     }
                               }
                               else
