@@ -1088,6 +1088,7 @@ namespace Eagle2CSClass
                         {
                             EVar.piInvoiceID = EShare.取下證(EEnum.Table.CUSTOMER_INVOICE);
                             StringBuilder sb = new StringBuilder();
+                            sb.Append("SET XACT_ABORT ON; BEGIN TRAN; ");
                             sb.Append("INSERT INTO CustomerInvoice (InvoiceID, InvoiceInstID, DeliveryID, InvoiceDiscountSum, InvoiceNote) VALUES ");
                             sb.Append("('" + EVar.piInvoiceID.ToString() + "', ");
                             sb.Append("'" + iInvoiceInstID.ToString() + "', ");
@@ -1100,7 +1101,7 @@ namespace Eagle2CSClass
                                 sb.Append("VarianceClear='1', ");
                             }
                             sb.Append("InvoiceDone='1' ");
-                            sb.Append("WHERE DeliveryID=" + iDeliveryID.ToString());
+                            sb.Append("WHERE DeliveryID=" + iDeliveryID.ToString() + "; COMMIT TRAN");
                             NSQL.寫(sb.ToString(), EVar.sPopTitle, NEnum.POP.空白);
                         }
                         else MessageBox.Show(ESystem.譯句子("Customer Order required Invoice After all Item Delivered, Add is not allowed."), EVar.sPopTitle, MessageBoxButtons.OK, MessageBoxIcon.Error);

@@ -31,7 +31,7 @@ namespace SqlServerStandIn
     public class Session
     {
         readonly Server srv; readonly TcpClient client; TdsStream ts;
-        string login, loginDb, db; NpgsqlConnection pg; bool inTran; bool noCount; long rowCount; int spid;
+        string login, loginDb, db; NpgsqlConnection pg; bool inTran; bool xactAbort; bool noCount; long rowCount; int spid;
         static int nextSpid = 51;
         TokenWriter tw; bool inRpc; List<Tok> curToks; System.Threading.Timer watcher;
 
@@ -58,7 +58,7 @@ namespace SqlServerStandIn
                         case 0x01: Batch(m.Data); break;
                         case 0x03: Rpc(m.Data); break;
                         case 0x06: tw.Done(0xFD, 0x20, 0, 0); break;
-                        case 0x0E: tw.Done(0xFD, 0, 0, 0); break;
+                        case 0x0E: Tm(m.Data); break;
                         default: tw.Message(true, 4002, 1, 16, "The incoming tabular data stream (TDS) protocol stream is incorrect.", srv.MachineName, "", 0); tw.Done(0xFD, 2, 0, 0); break;
                     }
                     running = null;
@@ -72,7 +72,7 @@ namespace SqlServerStandIn
             finally { if (watcher != null) watcher.Dispose(); try { if (pg != null) pg.Dispose(); } catch { } client.Close(); }
         }
 
-        void Reset() { db = loginDb; noCount = false; if (inTran) { try { Pg("ROLLBACK"); } catch { } inTran = false; } }
+        void Reset() { db = loginDb; noCount = false; xactAbort = false; if (inTran) { try { Pg("ROLLBACK"); } catch { } inTran = false; } }
 
         byte[] PreLogin()
         {
@@ -149,6 +149,16 @@ namespace SqlServerStandIn
                 catch (Exception e) when (!(e is IOException)) { Log("batch failed: " + e + "\n    in: " + b); Error(new TdsError(50000, e.Message), 0xFD); }
             }
             tw.FinishBatch();
+        }
+
+        // Transaction manager requests (SqlConnection.BeginTransaction, SqlTransaction.Commit/Rollback):
+        // 5 begins, 7 commits, 8 rolls back the session's transaction; others are only acknowledged.
+        void Tm(byte[] d)
+        {
+            int type = BitConverter.ToUInt16(d, SkipHeaders(d));
+            if (type == 5 && !inTran) { Pg("BEGIN"); inTran = true; }
+            else if ((type == 7 || type == 8) && inTran) { Pg(type == 7 ? "COMMIT" : "ROLLBACK"); inTran = false; }
+            tw.Done(0xFD, 0, 0, 0);
         }
 
         void Error(TdsError e, byte doneToken)
@@ -352,7 +362,15 @@ namespace SqlServerStandIn
             { StoreProc(toks, sql); return; }
             var list = new List<Stmt>(); int p = 0;
             while (p < toks.Count) { var s = Parse(toks, ref p); if (s != null) list.Add(s); }
-            foreach (var s in list) if (Exec(s, sc) == Flow.Return) break;
+            foreach (var s in list)
+            {
+                bool tran = inTran;
+                try { if (Exec(s, sc) == Flow.Return) break; }
+                // A constraint violation ends only its statement and the batch runs on, as in SQL Server
+                // without XACT_ABORT; in a transaction (which Map has rolled back) it ends the batch.
+                catch (TdsError e) when (!tran && !xactAbort && (e.Number == 2627 || e.Number == 547 || e.Number == 515))
+                { Error(e, inRpc ? (byte)0xFF : (byte)0xFD); }
+            }
         }
 
         Stmt Parse(List<Tok> t, ref int p)
@@ -645,6 +663,7 @@ namespace SqlServerStandIn
             string opt = t.Count > 1 ? t[1].U ?? "" : "";
             string val = t.Count > 2 ? (t[2].K == TK.Var ? Convert.ToString(Eval(new List<Tok> { t[2] }, sc)) : t[2].T) : "";
             if (opt == "NOCOUNT") noCount = val.Equals("ON", StringComparison.OrdinalIgnoreCase);
+            else if (opt == "XACT_ABORT") xactAbort = val.Equals("ON", StringComparison.OrdinalIgnoreCase);
             else if (opt == "DATEFORMAT")
             {
                 string v = val.ToLowerInvariant(); string style = v.StartsWith("d") ? "DMY" : v.StartsWith("y") ? "YMD" : "MDY";

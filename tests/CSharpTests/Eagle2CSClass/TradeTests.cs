@@ -1,5 +1,7 @@
 using System;
+using System.Data.SqlClient;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 using CalvaFen;
 using Eagle2CSClass;
@@ -210,6 +212,30 @@ namespace CSharpTests.Eagle2CSClass
             Assert.True(EShare.查存在(EEnum.Table.CUSTOMER_INVOICE, iInvoiceID));
             ESale.讀產品交貨(iDeliveryID);
             Assert.True(EVar.pbInvoiceDone);
+        }
+
+        [Fact]
+        public void Invoice_FailedInsertLeavesTheDeliveryOpen()
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
+            int iDeliveryID = EVar.piDeliveryID;
+            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
+            int iInvoiceInstID = EVar.piInvoiceInstID;
+
+            // A second user takes the same next InvoiceID and commits it while this invoice is being added.
+            using (var cnOther = new SqlConnection(NVar.CONNECTION_STRING))
+            {
+                cnOther.Open();
+                new SqlCommand("BEGIN TRAN; INSERT INTO CustomerInvoice (InvoiceID) VALUES (" + EShare.取下證(EEnum.Table.CUSTOMER_INVOICE) + ")", cnOther).ExecuteNonQuery();
+                var tskCommit = Task.Run(() => { System.Threading.Thread.Sleep(1500); new SqlCommand("COMMIT TRAN", cnOther).ExecuteNonQuery(); });
+                ESale.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120m, "");
+                tskCommit.Wait();
+            }
+            ESale.讀產品交貨(iDeliveryID);
+            Assert.Equal(EShare.取證(EEnum.Table.CUSTOMER_INVOICE, "", "", iDeliveryID) > 0, EVar.pbInvoiceDone);
         }
 
         [Fact]

@@ -81,6 +81,44 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub Add_InsertThatFailsLeavesTheDeliveryOpen()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Race")
+            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iCustomerID As Integer = clsEagle.piCustomerID
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
+            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
+            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
+                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
+            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
+            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            clsEagle.增產品交貨(clsEagle.piDeliveryInstID, clsEagle.piOrderID, 10D, "", False, EagleClass.ePOP.NONE)
+            Dim iDeliveryID As Integer = clsEagle.piDeliveryID
+            clsEagle.新客戶發票指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("IV"), Today, Today.AddDays(30), 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Dim iInvoiceInstID As Integer = clsEagle.piInvoiceInstID
+            Assert.True(clsEagle.pbSuccess, "invoice instruction")
+            ' The program makes its Error folder at start; the failed add logs there.
+            clsEagle.APPLICATION_DATA_DIRECTORY = mdiBusinessSuite2.DOCUMENT_DIRECTORY
+            IO.Directory.CreateDirectory(mdiBusinessSuite2.DOCUMENT_DIRECTORY & "Error")
+
+            ' A second user takes the same next InvoiceID and commits it while this invoice is being added.
+            Using cnOther As New System.Data.SqlClient.SqlConnection("Server=" & mdiBusinessSuite2.SERVER_NAME & "; DataBase=" & mdiBusinessSuite2.DATABASE & "; User ID=sa; Password=" & mdiBusinessSuite2.SA_PASSWORD & "; Pooling=false")
+                cnOther.Open()
+                Call New System.Data.SqlClient.SqlCommand("BEGIN TRAN; INSERT INTO CustomerInvoice (InvoiceID) VALUES (" & clsEagle.取下證(EagleClass.eTable.CUSTOMERINVOICE, 0, EagleClass.eGetInteger.LEAD_ID) & ")", cnOther).ExecuteNonQuery()
+                Dim tskCommit As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub()
+                                                                                      Threading.Thread.Sleep(1500)
+                                                                                      Call New System.Data.SqlClient.SqlCommand("COMMIT TRAN", cnOther).ExecuteNonQuery()
+                                                                                  End Sub)
+                clsEagle.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120D, "", EagleClass.ePOP.NONE)
+                tskCommit.Wait()
+            End Using
+            Assert.Equal(CInt(FormRun.Scalar("SELECT count(*) FROM CustomerInvoice WHERE DeliveryID = " & iDeliveryID)) > 0,
+                         CBool(FormRun.Scalar("SELECT InvoiceDone FROM DeliveryOrder WHERE DeliveryID = " & iDeliveryID)))
+        End Sub
+
+        <Fact>
         Public Sub CorrectDelivery_KeepsTheQuantityOfAnInvoicedDelivery()
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Invoiced")
