@@ -134,6 +134,8 @@ Public Class DirectoryRecordGrid
                 ' remain and RowCount is 0.
                 If System.IO.File.Exists(_PROGRAM_DIRECTORY & "DirectoryRecord.xml") Then
                     Me.DataSource = Nothing
+                    ' Reset drops the table an earlier load left, as ReadSchema throws on a table that exists.
+                    .Reset()
                     .ReadXml(_PROGRAM_DIRECTORY & "DirectoryRecord.xml", XmlReadMode.ReadSchema)
                     ' Deleting and accepting leaves an empty table carrying the file's schema,
                     ' ready to receive only the rows that pass the filter.
@@ -141,7 +143,7 @@ Public Class DirectoryRecordGrid
                         rwRow.Delete()
                     Next
                     .Tables(0).AcceptChanges()
-                    dsTempDataSet.Clear()
+                    dsTempDataSet.Reset()
                     dsTempDataSet.ReadXml(_PROGRAM_DIRECTORY & "DirectoryRecord.xml", XmlReadMode.ReadSchema)
                     iColumnCount = dsTempDataSet.Tables(0).Columns.Count
                     ' These filter and sort strings are the same ones used in the SQL WHERE and
@@ -219,9 +221,10 @@ Public Class DirectoryRecordGrid
   End Sub
     Private Sub sbrInsertColumn()
         ' Delete is appended last so it shifts no positional index, and it is added only once
-        ' because clDel is a single column object, which can belong to only one table. Rows
-        ' already loaded take its default value.
+        ' to each table. A column can belong to only one table, so each table a load makes gets a
+        ' new clDel. Rows already loaded take its default value.
         If Not dsDirectoryRecord.Tables(0).Columns.Contains("Delete") Then ''check to see if the column name is exist or not
+            clDel = New DataColumn
             With clDel
                 .DataType = GetType(System.Boolean)
                 .DefaultValue = 0
