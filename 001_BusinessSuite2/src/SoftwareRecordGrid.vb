@@ -132,6 +132,8 @@ Public Class SoftwareRecordGrid
                 ' directory separator.
                 If System.IO.File.Exists(_PROGRAM_DIRECTORY & "SoftwareRecord.xml") Then
                     Me.DataSource = Nothing
+                    ' Reset drops the table an earlier load left, as ReadSchema throws on a table that exists.
+                    .Reset()
                     .ReadXml(_PROGRAM_DIRECTORY & "SoftwareRecord.xml", XmlReadMode.ReadSchema)
 
                     ' This first read only brings in the schema. Every row is then deleted and
@@ -142,7 +144,7 @@ Public Class SoftwareRecordGrid
 
                     .Tables(0).AcceptChanges()
 
-                    dsTempDataSet.Clear()
+                    dsTempDataSet.Reset()
 
                     dsTempDataSet.ReadXml(_PROGRAM_DIRECTORY & "SoftwareRecord.xml", XmlReadMode.ReadSchema)
                     iColumnCount = dsTempDataSet.Tables(0).Columns.Count
@@ -220,9 +222,10 @@ Public Class SoftwareRecordGrid
 
     Private Sub sbrInsertColumn()
         With dsSoftwareRecord
-            ' The column is added only once. clDel is a single instance and stays attached to the
-            ' table it first joined.
+            ' The column is added only once to each table. A column stays attached to the table it
+            ' first joined, so each table a load makes gets a new clDel.
             If Not .Tables(0).Columns.Contains("Delete") Then
+                clDel = New DataColumn
                 With clDel
                     .DataType = System.Type.GetType("System.Boolean")
                     ' New rows take this default, so the Delete box starts unticked.
