@@ -460,10 +460,10 @@ Partial Public Class EagleClass
         psMessage = ""
         Try
             If File.Exists(_PROGRAM_DIRECTORY & "DirectoryContent.xml") Then
-                ' dsDataset here is the class field, not the local in 選目錄內容_給XML. Clear empties
-                ' its rows but keeps its tables, and every call returns this same instance, so a
-                ' later load also replaces the rows a caller still holds.
-                dsDataset.Clear()
+                ' dsDataset here is the class field, not the local in 選目錄內容_給XML. Reset removes
+                ' its rows and tables, and every call returns this same instance, so a later load
+                ' also replaces the rows a caller still holds.
+                dsDataset.Reset()
                 ' ReadSchema rebuilds the column types that WriteSchema stored on save; the two
                 ' modes must stay paired.
                 dsDataset.ReadXml(_PROGRAM_DIRECTORY & "DirectoryContent.xml", XmlReadMode.ReadSchema)

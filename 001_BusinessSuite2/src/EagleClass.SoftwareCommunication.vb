@@ -108,10 +108,10 @@ Partial Public Class EagleClass
 
 		Try
 			If System.IO.File.Exists(_PROGRAM_DIRECTORY & "Software.xml") Then
-				' Clear empties the rows but keeps the tables, so a second load does not add to
-				' the first. The same shared DataSet is returned each time, so an earlier result
-				' is cleared too.
-				dsDataset.Clear()
+				' Reset removes the rows and the tables of earlier loads, so a second load does not
+				' add to the first. The same shared DataSet is returned each time, so an earlier
+				' result is cleared too.
+				dsDataset.Reset()
 				dsDataset.ReadXml((_PROGRAM_DIRECTORY & "Software.xml"), XmlReadMode.ReadSchema)
 				Return dsDataset
 			Else

@@ -115,5 +115,21 @@ Namespace BusinessSuite2
             Assert.True(clsEagle.查職位_有重疊(0, iEmployeeID, 1, 1, #3/1/2030#, #4/30/2030#))
             Assert.False(clsEagle.查職位_有重疊(0, iEmployeeID, 1, 1, #1/1/2031#, #3/31/2031#))
         End Sub
+
+        <Fact>
+        Public Sub XmlLoads_EachGiveTheTableOfTheirOwnFile()
+            Dim clsEagle As EagleClass = Db.NewEagle()
+            Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "bs2xml" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+            IO.Directory.CreateDirectory(sDir)
+            clsEagle.PROGRAM_DIRECTORY = sDir
+            clsEagle.存目錄紀錄XML(-3, -3)
+            clsEagle.存軟件XML(-3)
+            clsEagle.存目錄內容XML(-3)
+            ' The loaders share one DataSet, loaded one after another and the last one twice.
+            Assert.Equal("dtDirectoryRecord", clsEagle.開目錄紀錄XML().Tables(0).TableName)
+            Assert.Equal("dtSoftware", clsEagle.開軟件XML().Tables(0).TableName)
+            Assert.Equal("dtDirectoryContent", clsEagle.開目錄內容XML().Tables(0).TableName)
+            Assert.Equal(1, clsEagle.開目錄內容XML().Tables.Count)
+        End Sub
     End Class
 End Namespace
