@@ -181,12 +181,9 @@ Public Class frmBasicCompany
             Call infExist.ResetText()
             bCompanyExist = False : bBnkSupCusExist = False
             With clsEagle
-                ' Once a bank, supplier or customer ID is held, riCompanyID is kept and not looked
-                ' up again from the name and branch text. batReset clears all four IDs so that the
-                ' next selection searches by name again.
-                If riBankID <= 0 And riSupplierID <= 0 And riCustomerID <= 0 Then
-                    riCompanyID = .取證(EagleClass.eTable.COMPANY, dcbCompanyName.Text, dcbCompanyBranch.Text, 0, 0, 0, 0, #1/1/2000#)
-                End If
+                ' riCompanyID is looked up again from the name and branch text on every selection,
+                ' also while a bank, supplier or customer ID is held, so the picked entry is loaded.
+                riCompanyID = .取證(EagleClass.eTable.COMPANY, dcbCompanyName.Text, dcbCompanyBranch.Text, 0, 0, 0, 0, #1/1/2000#)
                 If riCompanyID > 0 Then bCompanyExist = True Else bCompanyExist = False
                 Select Case reCompanyType
                     Case eCompanyType.Company

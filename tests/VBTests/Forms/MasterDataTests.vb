@@ -10,7 +10,8 @@ Namespace Forms
     ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
     ''' no content while its product list is empty; the first account of an organization starts in the
     ''' default currency; Material's Add after a name typed over a picked item adds a new item; Signature
-    ''' closes without asking after a cancelled Load Image; Site Builder leaves out an image whose Show Image is cleared.
+    ''' closes without asking after a cancelled Load Image; Site Builder leaves out an image whose Show Image is cleared;
+    ''' Edit Bank corrects the bank picked after another.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -280,6 +281,32 @@ Namespace Forms
             End Using
             For Each sName As String In {sOld, sNew}
                 Assert.Equal(If(sName = sNew, 1, 0), CInt(FormRun.Scalar("SELECT count(*) FROM Material m JOIN Item i ON i.ItemID = m.ItemID WHERE i.ItemName = N'" & sName & "'")))
+            Next
+        End Sub
+
+        <Fact>
+        Public Sub BasicCompany_BankPickedAfterAnother_CorrectsThePickedBank()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            Dim sFirst As String = Global.VBTests.BusinessSuite2.Db.Unique("Kappa Bank "), sSecond As String = Global.VBTests.BusinessSuite2.Db.Unique("Lambda Bank ")
+            For Each sName As String In {sFirst, sSecond}
+                clsEagle.增銀行(FormRun.NewCompany(clsEagle, sName), FormRun.ORG, "", False, EagleClass.ePOP.NONE)
+                Assert.True(clsEagle.pbSuccess, "bank " & sName)
+            Next
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As New frmBasicCompany
+                FormRun.SetField(frm, "reCompanyType", frmBasicCompany.eCompanyType.Bank)
+                frm.Show()
+                Application.DoEvents()
+                Dim dcbCompanyName As ComboBox = FormRun.Find(Of ComboBox)(frm, "dcbCompanyName")
+                ' The first bank is picked, then the second; Correct changes the second's phone alone.
+                For Each sName As String In {sFirst, sSecond}
+                    dcbCompanyName.SelectedIndex = dcbCompanyName.FindStringExact(sName)
+                Next
+                FormRun.Find(Of TextBox)(frm, "txtPhoneNo").Text = "555 0100"
+                FormRun.Click(frm, "btnCorrect")
+                frm.Close()
+            End Using
+            For Each sName As String In {sFirst, sSecond}
+                Assert.Equal(If(sName = sSecond, "555 0100", ""), FormRun.Scalar("SELECT m.PhoneNo FROM Company c JOIN Communication m ON m.CommunicationID = c.CommunicationID WHERE c.CompanyName = N'" & sName & "'"))
             Next
         End Sub
 
