@@ -606,7 +606,7 @@ Public Class frmMaterial
                 mbrYesNoCancel = MsgBoxResult.Cancel
                 mbrOkCancel = MsgBoxResult.Cancel
                 If iProductID > 0 Then
-                    If Not .查已使用(EagleClass.eTable.MATERIAL, iMaterialID) Then
+                    If Not .查已使用(EagleClass.eTable.PRODUCT, iProductID) Then
                         ' Yes deletes both the material and its product, No deletes the material
                         ' only, and Cancel deletes nothing. Any answer except Cancel sets
                         ' mbrOkCancel to Ok so that the single check below covers both dialogs.

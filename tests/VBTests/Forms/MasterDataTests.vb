@@ -11,7 +11,7 @@ Namespace Forms
     ''' no content while its product list is empty; the first account of an organization starts in the
     ''' default currency; Material's Add after a name typed over a picked item adds a new item; Signature
     ''' closes without asking after a cancelled Load Image; Site Builder leaves out an image whose Show Image is cleared;
-    ''' Edit Bank corrects the bank picked after another.
+    ''' Edit Bank corrects the bank picked after another; Material's Delete offers only the material when its product is used.
     ''' </summary>
     <Collection("BusinessSuite2")>
     Public Class MasterDataTests
@@ -308,6 +308,28 @@ Namespace Forms
             For Each sName As String In {sFirst, sSecond}
                 Assert.Equal(If(sName = sSecond, "555 0100", ""), FormRun.Scalar("SELECT m.PhoneNo FROM Company c JOIN Communication m ON m.CommunicationID = c.CommunicationID WHERE c.CompanyName = N'" & sName & "'"))
             Next
+        End Sub
+
+        <Fact>
+        Public Sub Material_DeleteWithAUsedProduct_OffersTheMaterialAlone()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            ' An organization of its own: the grid lists only this material.
+            mdiBusinessSuite2.ORGANIZATION_ID = 27
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", Global.VBTests.BusinessSuite2.Db.Unique("Gasket "), "G1", False, gItemPhoto:=New Byte() {}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增材料(clsEagle.piItemID, 27, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iMaterialID As Integer = clsEagle.piMaterialID
+            clsEagle.增產品(clsEagle.piItemID, 27, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iProductID As Integer = clsEagle.piProductID
+            ' The product has a standard price, so it is used.
+            clsEagle.增產品價格(0, iProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess)
+            Using drv As New Global.VBTests.FirstRun.DialogDriver With {.MessageAnswer = DialogResult.OK}, frm As frmMaterial = FormRun.Open(Of frmMaterial)()
+                FormRun.Click(frm, "btnDelete")
+                frm.Close()
+                Assert.StartsWith("Delete Material: ", drv.Messages(0))
+            End Using
+            Assert.Equal(0, CInt(FormRun.Scalar("SELECT count(*) FROM Material WHERE MaterialID = " & iMaterialID)))
+            Assert.Equal(1, CInt(FormRun.Scalar("SELECT count(*) FROM Product WHERE ProductID = " & iProductID)))
         End Sub
 
         <Fact>
