@@ -1849,7 +1849,7 @@ Public Class frmRemittance
                     If CDec(clsNebula.翻無為零數(numFromDebit.Text)) = 0 Then
                         numCreditTo.Text = Format(Math.Abs(mToBalance), MDI.FORMAT_CURRENCY)
                     Else
-                        numCreditTo.Text = numFromDebit.Text
+                        numCreditTo.Text = Format(clsNebula.翻無為零數(numFromDebit.Text) * clsNebula.翻無為零數(numExchangeRate.Text), MDI.FORMAT_CURRENCY)
                     End If
                     If numFromDebit.IsZero = True And numExchangeRate.IsNumber = True Then
                         numFromDebit.Text = Format(Math.Abs(mToBalance) / CDec(numExchangeRate.Text), MDI.FORMAT_CURRENCY)
