@@ -225,6 +225,7 @@ Public Class frmBasicCompany
                 txtEmail.Text = .psEmail
                 txtWebSite.Text = .psWebSite
                 tMailAddress = .ptMailAddress
+                afbAddressFormat.SelectedIndex = .piAddressFormat
             End With
             ' This marks the form as changed even when the values only came from the database.
             ' Closing then asks for confirmation.

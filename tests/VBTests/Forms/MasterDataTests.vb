@@ -291,6 +291,7 @@ Namespace Forms
             For Each sName As String In {sFirst, sSecond}
                 clsEagle.增銀行(FormRun.NewCompany(clsEagle, sName), FormRun.ORG, "", False, EagleClass.ePOP.NONE)
                 Assert.True(clsEagle.pbSuccess, "bank " & sName)
+                FormRun.Scalar("UPDATE Communication SET AddressFormat = 1 WHERE CommunicationID = " & clsEagle.piCommunicationID)
             Next
             Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As New frmBasicCompany
                 FormRun.SetField(frm, "reCompanyType", frmBasicCompany.eCompanyType.Bank)
@@ -308,6 +309,8 @@ Namespace Forms
             For Each sName As String In {sFirst, sSecond}
                 Assert.Equal(If(sName = sSecond, "555 0100", ""), FormRun.Scalar("SELECT m.PhoneNo FROM Company c JOIN Communication m ON m.CommunicationID = c.CommunicationID WHERE c.CompanyName = N'" & sName & "'"))
             Next
+            ' The picked bank's address format is kept, not taken from the country's.
+            Assert.Equal(1, CInt(FormRun.Scalar("SELECT m.AddressFormat FROM Company c JOIN Communication m ON m.CommunicationID = c.CommunicationID WHERE c.CompanyName = N'" & sSecond & "'")))
         End Sub
 
         <Fact>
