@@ -83,22 +83,9 @@ Namespace Forms
         <Fact>
         Public Sub Add_InsertThatFailsLeavesTheDeliveryOpen()
             Dim clsEagle As EagleClass = FormRun.Eagle()
-            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Race")
-            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            Dim iCustomerID As Integer = clsEagle.piCustomerID
-            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
-            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
-            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
-            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
-                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
-            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
-            clsEagle.增產品交貨(clsEagle.piDeliveryInstID, clsEagle.piOrderID, 10D, "", False, EagleClass.ePOP.NONE)
-            Dim iDeliveryID As Integer = clsEagle.piDeliveryID
-            clsEagle.新客戶發票指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("IV"), Today, Today.AddDays(30), 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Dim iOrderID As Integer
+            Dim iDeliveryID As Integer = DeliveryToInvoice(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Race"), 10D, iOrderID)
             Dim iInvoiceInstID As Integer = clsEagle.piInvoiceInstID
-            Assert.True(clsEagle.pbSuccess, "invoice instruction")
             ' The program makes its Error folder at start; the failed add logs there.
             clsEagle.APPLICATION_DATA_DIRECTORY = mdiBusinessSuite2.DOCUMENT_DIRECTORY
             IO.Directory.CreateDirectory(mdiBusinessSuite2.DOCUMENT_DIRECTORY & "Error")
@@ -121,21 +108,8 @@ Namespace Forms
         <Fact>
         Public Sub CorrectDelivery_KeepsTheQuantityOfAnInvoicedDelivery()
             Dim clsEagle As EagleClass = FormRun.Eagle()
-            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Invoiced")
-            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            Dim iCustomerID As Integer = clsEagle.piCustomerID
-            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
-            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
-            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
-            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
-                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
-            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
-            Dim iOrderID As Integer = clsEagle.piOrderID
-            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
-            clsEagle.增產品交貨(clsEagle.piDeliveryInstID, iOrderID, 6D, "", False, EagleClass.ePOP.NONE)
-            Dim iDeliveryID As Integer = clsEagle.piDeliveryID
-            clsEagle.新客戶發票指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("IV"), Today, Today.AddDays(30), 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Dim iOrderID As Integer
+            Dim iDeliveryID As Integer = DeliveryToInvoice(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Invoiced"), 6D, iOrderID)
             clsEagle.增客戶發票_標產品交貨_已發票及解決(clsEagle.piInvoiceInstID, iDeliveryID, 72D, "", EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "invoice")
 
@@ -145,5 +119,25 @@ Namespace Forms
             Assert.False(clsEagle.pbSuccess)
             Assert.Equal(6D, CDec(FormRun.Scalar("SELECT DeliveryQuantity FROM DeliveryOrder WHERE DeliveryID = " & iDeliveryID)))
         End Sub
+
+        ''' <summary>A new customer's order of 10 and a delivery of dQuantity from it, with an invoice instruction made for the customer; gives the delivery's ID.</summary>
+        Private Function DeliveryToInvoice(ByVal clsEagle As EagleClass, ByVal sName As String, ByVal dQuantity As Decimal, ByRef iOrderID As Integer) As Integer
+            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            Dim iCustomerID As Integer = clsEagle.piCustomerID
+            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
+            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
+            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
+            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
+            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
+                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
+            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
+            iOrderID = clsEagle.piOrderID
+            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            clsEagle.增產品交貨(clsEagle.piDeliveryInstID, iOrderID, dQuantity, "", False, EagleClass.ePOP.NONE)
+            Dim iDeliveryID As Integer = clsEagle.piDeliveryID
+            clsEagle.新客戶發票指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("IV"), Today, Today.AddDays(30), 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "invoice instruction")
+            Return iDeliveryID
+        End Function
     End Class
 End Namespace
