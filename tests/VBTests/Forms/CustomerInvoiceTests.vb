@@ -50,22 +50,9 @@ Namespace Forms
         <Fact>
         Public Sub DeleteItem_KeepsTheItemOfAPrintedInvoice()
             Dim clsEagle As EagleClass = FormRun.Eagle()
-            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Printed")
-            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            Dim iCustomerID As Integer = clsEagle.piCustomerID
-            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
-            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
-            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
-            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
-                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
-            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
-            Dim iDeliveryInstID As Integer = clsEagle.piDeliveryInstID
-            clsEagle.增產品交貨(iDeliveryInstID, clsEagle.piOrderID, 10D, "", False, EagleClass.ePOP.NONE)
-            Dim iDeliveryID As Integer = clsEagle.piDeliveryID
-            clsEagle.更產品交貨指示_已列印(iDeliveryInstID, True, EagleClass.ePOP.NONE)
-            clsEagle.新客戶發票指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("IV"), Today, Today.AddDays(30), 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
+            Dim iOrderID As Integer
+            Dim iDeliveryID As Integer = DeliveryToInvoice(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Printed"), 10D, iOrderID)
+            clsEagle.更產品交貨指示_已列印(clsEagle.piDeliveryInstID, True, EagleClass.ePOP.NONE)
             Dim iInvoiceInstID As Integer = clsEagle.piInvoiceInstID
             clsEagle.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120D, "", EagleClass.ePOP.NONE)
             Dim iInvoiceID As Integer = clsEagle.piInvoiceID

@@ -47,11 +47,7 @@ Namespace Jobs
         Public Sub UserEditor_UpdateOfAUser_ReportsThePasswordItSets()
             Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
             Dim sUserName As String = Global.VBTests.BusinessSuite2.Db.Unique("usr")
-            clsEagle.增人物(0, 0, 0, "User " & sUserName, "", "", "ID" & sUserName, "", False, EagleClass.ePOP.NONE)
-            Dim iPersonID As Integer = clsEagle.piPersonID
-            clsEagle.增員工(iPersonID, Global.VBTests.Forms.FormRun.ORG, "E" & sUserName, #1/1/1990#, Today, #12/31/2050#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
-            clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "old", True, False, EagleClass.ePOP.NONE)
-            clsEagle.維用戶權限(iPersonID, Global.VBTests.Forms.FormRun.ORG, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+            Dim iPersonID As Integer = NewUser(clsEagle, sUserName, "old")
             Using drv As New Global.VBTests.FirstRun.DialogDriver
                 Using frm As Form = Global.VBTests.Forms.FormRun.Open("frmUser")
                     ' Newest person first, then a click on the grid picks that row.
@@ -74,11 +70,7 @@ Namespace Jobs
         Public Sub Login_WithAChinesePassword_FindsTheUser()
             Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
             Dim sUserName As String = Global.VBTests.BusinessSuite2.Db.Unique("usr")
-            clsEagle.增人物(0, 0, 0, "User " & sUserName, "", "", "ID" & sUserName, "", False, EagleClass.ePOP.NONE)
-            Dim iPersonID As Integer = clsEagle.piPersonID
-            clsEagle.增員工(iPersonID, Global.VBTests.Forms.FormRun.ORG, "E" & sUserName, #1/1/1990#, Today, #12/31/2050#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
-            clsEagle.改人物_用戶名密碼(iPersonID, sUserName, "密碼abc", True, False, EagleClass.ePOP.NONE)
-            clsEagle.維用戶權限(iPersonID, Global.VBTests.Forms.FormRun.ORG, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+            Dim iPersonID As Integer = NewUser(clsEagle, sUserName, "密碼abc")
             clsEagle.讀用戶登入(mdiBusinessSuite2.SERVER_NAME, mdiBusinessSuite2.DATABASE, "sa", mdiBusinessSuite2.SA_PASSWORD, sUserName, "密碼abc")
             Assert.True(clsEagle.pbDataRead)
             Assert.Equal(iPersonID, clsEagle.piPersonID)
@@ -102,6 +94,16 @@ Namespace Jobs
                 End Try
             End Using
         End Sub
+
+        ''' <summary>An employee of the organization with user name sUserName, password sPassword and every level at 5; gives the person's ID.</summary>
+        Private Function NewUser(ByVal clsEagle As EagleClass, ByVal sUserName As String, ByVal sPassword As String) As Integer
+            clsEagle.增人物(0, 0, 0, "User " & sUserName, "", "", "ID" & sUserName, "", False, EagleClass.ePOP.NONE)
+            Dim iPersonID As Integer = clsEagle.piPersonID
+            clsEagle.增員工(iPersonID, Global.VBTests.Forms.FormRun.ORG, "E" & sUserName, #1/1/1990#, Today, #12/31/2050#, "", "", "", False, Nothing, Nothing, EagleClass.ePOP.NONE)
+            clsEagle.改人物_用戶名密碼(iPersonID, sUserName, sPassword, True, False, EagleClass.ePOP.NONE)
+            clsEagle.維用戶權限(iPersonID, Global.VBTests.Forms.FormRun.ORG, 5, 5, 5, 5, 5, 5, False, EagleClass.ePOP.NONE)
+            Return iPersonID
+        End Function
     End Class
 
 End Namespace
