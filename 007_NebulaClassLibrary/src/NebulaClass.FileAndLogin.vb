@@ -119,7 +119,7 @@ Partial Public Class NebulaClass
                 Me.pbSuccess = True
                 Return
             End If
-            If File.Exists(pathToFilePath) Then
+            If File.Exists(pathToFilePath) AndAlso File.Exists(pathFromFilePath) Then
                 File.Delete(pathToFilePath)
             End If
 

@@ -34,5 +34,20 @@ Namespace Nebula
                 File.Delete(pathFile)
             End Try
         End Sub
+
+        <Fact>
+        Public Sub CopyFromAMissingFile_KeepsTheTarget()
+            ' Attach copies the picked .mdf over the one in the data folder; a source not there leaves it.
+            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".mdf")
+            File.WriteAllText(pathFile, "data")
+            Try
+                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
+                clsNebula.檢抄和取代文件(pathFile & ".missing", pathFile, False)
+                Assert.False(clsNebula.pbSuccess)
+                Assert.Equal("data", File.ReadAllText(pathFile))
+            Finally
+                File.Delete(pathFile)
+            End Try
+        End Sub
     End Class
 End Namespace
