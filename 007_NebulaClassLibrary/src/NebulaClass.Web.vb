@@ -325,6 +325,7 @@ Partial Public Class NebulaClass
                 Else
                     sText = objWebResponse.ResponseUri.ToString.ToLower
                 End If
+                objWebResponse.Close()
                 ' The three results: the same final URI is Yes. A redirect within the same clean
                 ' domain is No. Any other domain is Redirect, with the target domain left in
                 ' psMessage.
