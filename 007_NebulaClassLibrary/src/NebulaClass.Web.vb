@@ -496,9 +496,10 @@ Partial Public Class NebulaClass
         If sHTML.Trim <> "" Then
             ' Table tags are handled before the general tag strip below. Otherwise cells and rows
             ' would run together with no space or line break.
-            sHTML = Regex.Replace(sHTML, "&nbsp|</td>|<tr.+?>", "", RegexOptions.IgnoreCase)
+            sHTML = Regex.Replace(sHTML, "</td>|<tr.+?>", "", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "<td[^>]*>", " ", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "</tr>|</ul>|<ol>", vbNewLine, RegexOptions.IgnoreCase)
+            sHTML = Regex.Replace(sHTML, "&nbsp;?", " ", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "&amp;", "&", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "&#39;", "'", RegexOptions.IgnoreCase)
             sHTML = Regex.Replace(sHTML, "<[^>]*>", "", RegexOptions.IgnoreCase) '간혹 저게 안먹는 경우가 생긴다.

@@ -158,6 +158,11 @@ Namespace Nebula
         End Sub
 
         <Fact>
+        Public Sub HtmlToText_TurnsNonBreakingSpacesIntoSpaces()
+            Assert.Equal("Total: 10 Dollars", clsNebula.翻HTML為文字("<b>Total:</b>&nbsp;10&nbspDollars"))
+        End Sub
+
+        <Fact>
         Public Sub ReportObjectKind_IsTheShortClassName()
             Assert.Equal("TextObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.TextObject("txtTitle", "Quotation")))
             Assert.Equal("BlobFieldObject", clsNebula.取報告物件種類(New CrystalDecisions.CrystalReports.Engine.BlobFieldObject("picLogo", "Organization.Logo")))
