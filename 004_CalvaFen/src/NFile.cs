@@ -684,7 +684,7 @@ namespace CalvaFen
         {NVar.FILE_WRITE = false;
             try
             {  if (System.IO.File.Exists(pathFromFilePath) && string.Equals(Path.GetFullPath(pathFromFilePath), Path.GetFullPath(pathToFilePath), StringComparison.OrdinalIgnoreCase)) { NVar.FILE_WRITE = true; return; }
-                if (System.IO.File.Exists(pathToFilePath)) { System.IO.File.Delete(pathToFilePath); }
+                if (System.IO.File.Exists(pathToFilePath) && System.IO.File.Exists(pathFromFilePath)) { System.IO.File.Delete(pathToFilePath); }
                 if (!System.IO.Directory.Exists(NExtract.取文件夾路徑(pathToFilePath))) { System.IO.Directory.CreateDirectory(NExtract.取文件夾路徑(pathToFilePath)); }
                 System.IO.File.Copy(pathFromFilePath, pathToFilePath);
                 NVar.FILE_WRITE = true;

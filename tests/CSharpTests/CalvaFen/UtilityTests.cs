@@ -93,5 +93,21 @@ namespace CSharpTests.CalvaFen
             }
             finally { Directory.Delete(dirTemp, true); }
         }
+
+        [Fact]
+        public void CopyFromAMissingFile_KeepsTheTarget()
+        {
+            string dirTemp = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N"));
+            string pathFile = dirTemp + @"\Eagle2.mdf";
+            Directory.CreateDirectory(dirTemp);
+            try
+            {
+                File.WriteAllText(pathFile, "data");
+                Assert.ThrowsAny<IOException>(() => NFile.檢抄和取代文件(pathFile + ".missing", pathFile, false));
+                Assert.False(NVar.FILE_WRITE);
+                Assert.Equal("data", File.ReadAllText(pathFile));
+            }
+            finally { Directory.Delete(dirTemp, true); }
+        }
     }
 }
