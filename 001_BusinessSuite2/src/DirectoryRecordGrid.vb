@@ -254,7 +254,7 @@ Public Class DirectoryRecordGrid
                 psWebTitle = Me.Item(iRowIndex, 4)
                 psDirectoryName = Me.Item(iRowIndex, 5)
                 pbDirectoryListed = Me.Item(iRowIndex, 6)
-                pyDirectoryAddDate = Me.Item(iRowIndex, 7)
+                pyDirectoryAddDate = If(IsDBNull(Me.Item(iRowIndex, 7)), Today, Me.Item(iRowIndex, 7))
                 psDirectoryAddCategory = Me.Item(iRowIndex, 8)
                 ptDirectoryAddNote = Me.Item(iRowIndex, 9)
             Else

@@ -261,7 +261,7 @@ Public Class SoftwareRecordGrid
                                 psSoftwareVersion = .Item(iRowIndex, 6)
 
                                 pbSoftwareListed = .Item(iRowIndex, 7)
-                                pySoftwareAddDate = .Item(iRowIndex, 8)
+                                pySoftwareAddDate = If(IsDBNull(.Item(iRowIndex, 8)), Today, .Item(iRowIndex, 8))
                                 psSoftwareAddCategory = .Item(iRowIndex, 9)
                                 ptSoftwareAddNote = .Item(iRowIndex, 10)
                         End Select

@@ -370,5 +370,64 @@ Namespace Grids
                 frm.Close()
             End Using
         End Sub
+
+        <Fact>
+        Public Sub SoftwareAndDirectoryRecordGrids_TransferARecordSavedWithoutADate()
+            Dim clsEagle As EagleClass = FormRun.Eagle()
+            ' A dated record added as the program adds it, then one the table holds with no date.
+            Dim iSiteID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(SoftwareSiteID), 0) + 1 FROM SoftwareRecord"))
+            clsEagle.增軟件紀錄(iSiteID, 1, "1.0", Date.Today.AddDays(-3), "Dated", "Dated note", True, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "software record")
+            Dim iSoftwareAddID As Integer = CInt(FormRun.Scalar("SELECT max(SoftwareAddID) + 1 FROM SoftwareRecord"))
+            FormRun.Scalar("INSERT INTO SoftwareRecord (SoftwareAddID, SoftwareSiteID, SoftwareID, SoftwareVersion, SoftwareAddCategory, SoftwareAddNote, SoftwareListed) VALUES (" &
+                           iSoftwareAddID & ", " & iSiteID & ", 2, N'2.0', N'Undated', N'Undated note', 0)")
+            Dim iListID As Integer = CInt(FormRun.Scalar("SELECT ISNULL(max(DirectoryListID), 0) + 1 FROM DirectoryRecord"))
+            clsEagle.增目錄紀錄(iListID, 1, Date.Today.AddDays(-3), "Dated", "Dated note", True, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "directory record")
+            Dim iDirectoryAddID As Integer = CInt(FormRun.Scalar("SELECT max(DirectoryAddID) + 1 FROM DirectoryRecord"))
+            FormRun.Scalar("INSERT INTO DirectoryRecord (DirectoryAddID, DirectoryListID, WebID, DirectoryAddCategory, DirectoryAddNote, DirectoryListed) VALUES (" &
+                           iDirectoryAddID & ", " & iListID & ", 2, N'Undated', N'Undated note', 0)")
+
+            ' The undated row is picked after the dated one: it gets today, and its own category and note.
+            Dim grdSoftware As New SoftwareRecordGrid
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As Form = Host(grdSoftware)
+                With grdSoftware
+                    .ShowColumn = SoftwareRecordGrid.eGridStyle.FullList_Auto
+                    .FindBySoftwareSiteID = iSiteID
+                    .SortBy = SoftwareRecordGrid.eSortOrder.SoftwareAddID
+                    .LoadSoftwareRecord()
+                    Assert.Equal(2, .RowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    .CurrentRowIndex = 1
+                    .TransferToVariable()
+                    Assert.Empty(drv.Messages)
+                    Assert.Equal(iSoftwareAddID, .piSoftwareAddID)
+                    Assert.Equal(Date.Today, .pySoftwareAddDate)
+                    Assert.Equal("Undated", .psSoftwareAddCategory)
+                    Assert.Equal("Undated note", .ptSoftwareAddNote)
+                End With
+                frm.Close()
+            End Using
+            Dim grdDirectory As New DirectoryRecordGrid
+            Using frm As Form = Host(grdDirectory)
+                With grdDirectory
+                    .ShowColumn = DirectoryRecordGrid.eGridStyle.FullList_Auto
+                    .FindByDirectoryListID = iListID
+                    .SortBy = DirectoryRecordGrid.eSortOrder.DirectoryAddID
+                    .LoadDirectoryRecord()
+                    Assert.Equal(2, .RowCount)
+                    .CurrentRowIndex = 0
+                    .TransferToVariable()
+                    .CurrentRowIndex = 1
+                    .TransferToVariable()
+                    Assert.Equal(iDirectoryAddID, .piDirectoryAddID)
+                    Assert.Equal(Date.Today, .pyDirectoryAddDate)
+                    Assert.Equal("Undated", .psDirectoryAddCategory)
+                    Assert.Equal("Undated note", .ptDirectoryAddNote)
+                End With
+                frm.Close()
+            End Using
+        End Sub
     End Class
 End Namespace
