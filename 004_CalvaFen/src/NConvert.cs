@@ -1616,9 +1616,10 @@ namespace CalvaFen
         {
             if (!String.IsNullOrEmpty(sHTML.Trim()))
             {
-                sHTML = Regex.Replace(sHTML, "&nbsp|</td>|<tr.+?>", "", RegexOptions.IgnoreCase);
+                sHTML = Regex.Replace(sHTML, "</td>|<tr.+?>", "", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "<td[^>]*>", " ", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "</tr>|</ul>|<ol>", Environment.NewLine, RegexOptions.IgnoreCase);
+                sHTML = Regex.Replace(sHTML, "&nbsp;?", " ", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "&amp;", "&", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "&#39;", "'", RegexOptions.IgnoreCase);
                 sHTML = Regex.Replace(sHTML, "<[^>]*>", "", RegexOptions.IgnoreCase);

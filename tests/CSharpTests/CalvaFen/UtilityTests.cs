@@ -38,6 +38,12 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void HtmlToText_TurnsNonBreakingSpacesIntoSpaces()
+        {
+            Assert.Equal("Total: 10 Dollars", NConvert.翻HTML為文字("<b>Total:</b>&nbsp;10&nbspDollars"));
+        }
+
+        [Fact]
         public void PeriodNames_GiveStartAndEndDates()
         {
             DateTime yQuarter = new DateTime(DateTime.Today.Year, (DateTime.Today.Month - 1) / 3 * 3 + 1, 1);
