@@ -598,7 +598,7 @@ Public Class frmReceivingDiscrepancySheet
             ' document is picked.
             With fcbDiscrepancyNo
                 .LoadDataSet()
-                If CInt(fcbSupplierWithDiscrepancy.SelectedValue) = 0 Then .ViewByCustomerID = -2 Else .ViewByCustomerID = fcbSupplierWithDiscrepancy.SelectedValue
+                If CInt(fcbSupplierWithDiscrepancy.SelectedValue) = 0 Then .ViewBySupplierID = -2 Else .ViewBySupplierID = fcbSupplierWithDiscrepancy.SelectedValue
                 .SelectedValue = 0
                 sbrResetText()
             End With

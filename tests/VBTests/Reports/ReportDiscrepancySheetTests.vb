@@ -39,5 +39,42 @@ Namespace Reports
             End Using
             Assert.True(CBool(Global.VBTests.Forms.FormRun.Scalar("SELECT ReturnInstPrint FROM MaterialReturnInstruction WHERE ReturnInstID = " & iReturnInstID)))
         End Sub
+
+        ''' <summary>
+        ''' A discrepancy sheet exported for one supplier: the discrepancy list it is reloaded with
+        ''' after the output holds that supplier's discrepancies, not another supplier's.
+        ''' </summary>
+        <Fact>
+        Public Sub DiscrepancyExported_ListKeepsToTheSupplier()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim iSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim iDiscrepancyInstID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT DiscrepancyInstID FROM MaterialReceive WHERE ReceiveID = " &
+                                                                                         Global.VBTests.Forms.FormRun.NewDiscrepancy(clsEagle, iSupplierID, 2D, True, False, False, False)))
+            Dim iOtherSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim iOtherDiscrepancyInstID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT DiscrepancyInstID FROM MaterialReceive WHERE ReceiveID = " &
+                                                                                              Global.VBTests.Forms.FormRun.NewDiscrepancy(clsEagle, iOtherSupplierID, 2D, True, False, False, False)))
+            Dim iListed As Integer() = Nothing
+
+            Using driver As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As New frmReceivingDiscrepancySheet
+                Try
+                    frm.Show()
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDiscrepancyNo").SelectedValue = iDiscrepancyInstID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
+                    iListed = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDiscrepancyNo").Items.Cast(Of DataRowView)().Select(Function(r) CInt(r("DiscrepancyInstID"))).ToArray()
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+                Assert.True(driver.Messages.Any(Function(s) s.Contains(".pdf")), String.Join(" | ", driver.Messages))
+            End Using
+            Assert.Contains(iDiscrepancyInstID, iListed)
+            Assert.DoesNotContain(iOtherDiscrepancyInstID, iListed)
+        End Sub
     End Class
 End Namespace
