@@ -570,12 +570,12 @@ Public Class frmReceivingDiscrepancySheet
                 .PrintOptions.PaperOrientation = CrystalDecisions.Shared.PaperOrientation.Portrait
                 If chkExport.Checked Then
                     btnPrint.Enabled = False
-                    ' The file is DOCUMENT_DIRECTORY plus 檢改檔名 of title, a space and
-                    ' fcbDiscrepancyNo.Text, plus ".pdf". Example: "Receive Discrepancy" and
+                    ' The file is DOCUMENT_DIRECTORY plus 檢改檔名 of title, a space and the picked
+                    ' combo's Text (sFieldComboBoxName), plus ".pdf". Example: "Receive Discrepancy" and
                     ' "RD01" go in as "Receive Discrepancy RD01". If export throws, the button is
                     ' re-enabled by the sbrDataGuard call after the Try.
-                    .ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, mdiBusinessSuite2.DOCUMENT_DIRECTORY & clsNebula.檢改檔名(txtReportTitle.Text & " " & fcbDiscrepancyNo.Text) & ".pdf")
-                    MsgBox(clsEagle.譯句子("Report exported to '") & mdiBusinessSuite2.DOCUMENT_DIRECTORY & clsNebula.檢改檔名(txtReportTitle.Text & " " & fcbDiscrepancyNo.Text) & ".pdf'")
+                    .ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, mdiBusinessSuite2.DOCUMENT_DIRECTORY & clsNebula.檢改檔名(txtReportTitle.Text & " " & Me.Controls(sFieldComboBoxName).Text) & ".pdf")
+                    MsgBox(clsEagle.譯句子("Report exported to '") & mdiBusinessSuite2.DOCUMENT_DIRECTORY & clsNebula.檢改檔名(txtReportTitle.Text & " " & Me.Controls(sFieldComboBoxName).Text) & ".pdf'")
                     btnPrint.Enabled = True
                 Else
                     .PrintOptions.PrinterName = cbxPrinter.Text

@@ -76,5 +76,40 @@ Namespace Reports
             Assert.Contains(iDiscrepancyInstID, iListed)
             Assert.DoesNotContain(iOtherDiscrepancyInstID, iListed)
         End Sub
+
+        ''' <summary>
+        ''' A disposal advice exported to PDF is named by its dispose number, not by the discrepancy
+        ''' list that picking it leaves empty.
+        ''' </summary>
+        <Fact>
+        Public Sub DisposalExportedToPdf_IsNamedByItsNumber()
+            Dim clsEagle As EagleClass = Global.VBTests.Forms.FormRun.Eagle()
+            Dim iSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
+            Dim iReceiveID As Integer = Global.VBTests.Forms.FormRun.NewDiscrepancy(clsEagle, iSupplierID, 2D, False, True, False, False)
+            Dim sDisposeNo As String = Global.VBTests.BusinessSuite2.Db.Unique("X")
+            clsEagle.新材料破棄指示(iSupplierID, 0, Global.VBTests.Forms.FormRun.ORG, sDisposeNo, Date.Today, "", EagleClass.ePOP.NONE)
+            Dim iDisposeInstID As Integer = clsEagle.piDisposeInstID
+            clsEagle.增材料破棄(iDisposeInstID, CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT DiscrepancyInstID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 0,
+                               CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT PurchaseID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 2D, "", False, EagleClass.ePOP.NONE)
+            Assert.True(clsEagle.pbSuccess, "dispose line")
+
+            Using driver As New Global.VBTests.FirstRun.DialogDriver
+                Dim frm As New frmReceivingDiscrepancySheet
+                Try
+                    frm.Show()
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDisposeNo").SelectedValue = iDisposeInstID
+                    Application.DoEvents()
+                    Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
+                    Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
+                Finally
+                    frm.Close()
+                    frm.Dispose()
+                End Try
+                Assert.True(driver.Messages.Any(Function(s) s.Contains(" " & sDisposeNo & ".pdf")), String.Join(" | ", driver.Messages))
+            End Using
+        End Sub
     End Class
 End Namespace
