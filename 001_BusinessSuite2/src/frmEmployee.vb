@@ -391,7 +391,7 @@ Public Class frmEmployee
             .ViewByFullName = Trim(Me.txtSearchFullName.Text)
         End With
 
-        Me.sbrToText_EmployeeGrid()
+        If Me.bReset = False Then Me.sbrToText_EmployeeGrid()
 
     End Sub
 
@@ -451,7 +451,7 @@ Public Class frmEmployee
     Private Sub chkSearchResignedEmployee_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDisconEmployee.CheckedChanged
 
         Me.batReloadView_grdEmployeeByResigned_ViewCountryFullName()
-        Me.sbrToText_EmployeeGrid()
+        If Me.bReset = False Then Me.sbrToText_EmployeeGrid()
 
     End Sub
 

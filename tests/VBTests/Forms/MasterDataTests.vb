@@ -6,7 +6,7 @@ Namespace Forms
     ''' In Charge corrects the note alone; Unit Edit corrects the unit it has just added and the one it
     ''' shows after a Delete; Material and Product Query list a discontinued item under Discontinued only;
     ''' an editor's Add after one refused as a duplicate adds a new record; the Employee editor keeps a new
-    ''' entry over a switch to its Communication tab; Product's Correct and Employee's Add store the photo as saved;
+    ''' entry over a switch to its Communication tab and clears its fields on Next with a search name or Show Left set; Product's Correct and Employee's Add store the photo as saved;
     ''' Position's Old box, ticked and cleared on a new entry, gives the Till back; Product Content Query lists
     ''' no content while its product list is empty; the first account of an organization starts in the
     ''' default currency; Material's Add after a name typed over a picked item adds a new item; Signature
@@ -135,6 +135,26 @@ Namespace Forms
                 frm.Close()
             End Using
             Assert.Equal("desk@example.org", FormRun.Scalar("SELECT Email FROM vEmployee_Communication WHERE FullName = N'" & sName & " B'"))
+        End Sub
+
+        <Fact>
+        Public Sub Employee_NextWithASearchNameOrShowLeft_ClearsTheForm()
+            FormRun.Eagle()
+            Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Ada ")
+            Using drv As New Global.VBTests.FirstRun.DialogDriver, frm As frmEmployee = FormRun.Open(Of frmEmployee)()
+                FormRun.Click(frm, "btnNext")
+                FormRun.Find(Of TextBox)(frm, "txtFullName").Text = sName
+                FormRun.Find(Of TextBox)(frm, "txtIdentityNo").Text = "ID" & sName
+                FormRun.Find(Of TextBox)(frm, "txtEmail").Text = "desk@example.org"
+                FormRun.Click(frm, "btnAdd")
+                FormRun.Find(Of TextBox)(frm, "txtSearchFullName").Text = sName
+                FormRun.Click(frm, "btnNext")
+                Assert.Equal("", FormRun.Find(Of TextBox)(frm, "txtFullName").Text)
+                FormRun.Find(Of CheckBox)(frm, "chkShowDisconEmployee").Checked = True
+                FormRun.Click(frm, "btnNext")
+                Assert.Equal("", FormRun.Find(Of TextBox)(frm, "txtFullName").Text)
+                frm.Close()
+            End Using
         End Sub
 
         ''' <summary>Item: the photo Add and Correct store is the image's bytes alone, without the stream's spare capacity.</summary>
