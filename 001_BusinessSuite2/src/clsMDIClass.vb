@@ -791,7 +791,8 @@ Public Class clsMDIClass
         End If
     End Function
     ''' <summary>
-    ''' Changes the font name of every text and field object in the setting table. Existing entries
+    ''' Changes the font name of every text and field object in the setting table, leaving out the
+    ''' three internal version, copyright and character width text objects. Existing entries
     ''' have only part 4 replaced. Missing entries are built from the object's present layout with
     ''' an empty colour, for example "120|240|2000|240|Arial|10|1||DefaultAlign|0|True". A blank
     ''' font name changes nothing, and Nothing is replaced by a table holding one "Dummy" entry. An
@@ -818,8 +819,8 @@ Public Class clsMDIClass
                                                     "|" & .Font.Style.GetHashCode & "||" & _
                                                     .ObjectFormat.HorizontalAlignment.ToString & "|0|" & Not .ObjectFormat.EnableSuppress
                                     End If
+                                    clsNebula.維散列表(htReportObjectSetting, .Name, sNewValue)
                                 End If
-                                clsNebula.維散列表(htReportObjectSetting, .Name, sNewValue)
                             End With
                         Case ReportObjectKind.FieldObject
                             objFieldObject = DirectCast(objReportObject, FieldObject)
