@@ -20,23 +20,7 @@ Namespace Reports
                                CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT PurchaseID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 2D, "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "return line")
 
-            Using driver As New Global.VBTests.FirstRun.DialogDriver
-                Dim frm As New frmReceivingDiscrepancySheet
-                Try
-                    frm.Show()
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbReturnNo").SelectedValue = iReturnInstID
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
-                    Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
-                Finally
-                    frm.Close()
-                    frm.Dispose()
-                End Try
-                Assert.True(driver.Messages.Any(Function(s) s.Contains(".pdf")), String.Join(" | ", driver.Messages))
-            End Using
+            Assert.True(ExportPicked(iSupplierID, "fcbReturnNo", iReturnInstID, Nothing).Any(Function(m) m.Contains(".pdf")))
             Assert.True(CBool(Global.VBTests.Forms.FormRun.Scalar("SELECT ReturnInstPrint FROM MaterialReturnInstruction WHERE ReturnInstID = " & iReturnInstID)))
         End Sub
 
@@ -53,26 +37,9 @@ Namespace Reports
             Dim iOtherSupplierID As Integer = Global.VBTests.Forms.FormRun.NewSupplier(clsEagle, Global.VBTests.BusinessSuite2.Db.Unique("Supplier "))
             Dim iOtherDiscrepancyInstID As Integer = CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT DiscrepancyInstID FROM MaterialReceive WHERE ReceiveID = " &
                                                                                               Global.VBTests.Forms.FormRun.NewDiscrepancy(clsEagle, iOtherSupplierID, 2D, True, False, False, False)))
-            Dim iListed As Integer() = Nothing
 
-            Using driver As New Global.VBTests.FirstRun.DialogDriver
-                Dim frm As New frmReceivingDiscrepancySheet
-                Try
-                    frm.Show()
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDiscrepancyNo").SelectedValue = iDiscrepancyInstID
-                    Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
-                    Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
-                    iListed = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDiscrepancyNo").Items.Cast(Of DataRowView)().Select(Function(r) CInt(r("DiscrepancyInstID"))).ToArray()
-                Finally
-                    frm.Close()
-                    frm.Dispose()
-                End Try
-                Assert.True(driver.Messages.Any(Function(s) s.Contains(".pdf")), String.Join(" | ", driver.Messages))
-            End Using
+            Dim iListed As Integer() = Nothing
+            Assert.True(ExportPicked(iSupplierID, "fcbDiscrepancyNo", iDiscrepancyInstID, iListed).Any(Function(m) m.Contains(".pdf")))
             Assert.Contains(iDiscrepancyInstID, iListed)
             Assert.DoesNotContain(iOtherDiscrepancyInstID, iListed)
         End Sub
@@ -93,6 +60,13 @@ Namespace Reports
                                CInt(Global.VBTests.Forms.FormRun.Scalar("SELECT PurchaseID FROM MaterialReceive WHERE ReceiveID = " & iReceiveID)), 2D, "", False, EagleClass.ePOP.NONE)
             Assert.True(clsEagle.pbSuccess, "dispose line")
 
+            Dim sMessages As List(Of String) = ExportPicked(iSupplierID, "fcbDisposeNo", iDisposeInstID, Nothing)
+            Assert.True(sMessages.Any(Function(m) m.Contains(" " & sDisposeNo & ".pdf")), String.Join(" | ", sMessages))
+        End Sub
+
+        ''' <summary>Opens the sheet, picks the supplier and the document in the named combo, exports it to PDF and
+        ''' returns the messages shown, with the discrepancy list the sheet is left with.</summary>
+        Private Function ExportPicked(ByVal iSupplierID As Integer, ByVal sComboName As String, ByVal iDocumentID As Integer, ByRef iListed As Integer()) As List(Of String)
             Using driver As New Global.VBTests.FirstRun.DialogDriver
                 Dim frm As New frmReceivingDiscrepancySheet
                 Try
@@ -100,16 +74,17 @@ Namespace Reports
                     Application.DoEvents()
                     Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbSupplierWithDiscrepancy").SelectedValue = iSupplierID
                     Application.DoEvents()
-                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDisposeNo").SelectedValue = iDisposeInstID
+                    Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, sComboName).SelectedValue = iDocumentID
                     Application.DoEvents()
                     Global.VBTests.Forms.FormRun.Find(Of CheckBox)(frm, "chkExport").Checked = True
                     Global.VBTests.Forms.FormRun.Click(frm, "btnPrint")
+                    iListed = Global.VBTests.Forms.FormRun.Find(Of ComboBox)(frm, "fcbDiscrepancyNo").Items.Cast(Of DataRowView)().Select(Function(r) CInt(r("DiscrepancyInstID"))).ToArray()
                 Finally
                     frm.Close()
                     frm.Dispose()
                 End Try
-                Assert.True(driver.Messages.Any(Function(s) s.Contains(" " & sDisposeNo & ".pdf")), String.Join(" | ", driver.Messages))
+                Return driver.Messages
             End Using
-        End Sub
+        End Function
     End Class
 End Namespace
