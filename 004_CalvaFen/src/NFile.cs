@@ -26,9 +26,10 @@ namespace CalvaFen
         /// <summary>
         /// Only Hashtable, string, DateTime, decimal and primitive types may be read back from a
         /// binary file; any other type throws SerializationException. A new value type stored in a
-        /// saved hashtable must be added here too, or the file will no longer open.
+        /// saved hashtable must be added here too, or the file will no longer open. DrabeNix reads its
+        /// binary files through this binder too.
         /// </summary>
-        private sealed class HashtableBinder : SerializationBinder
+        public sealed class HashtableBinder : SerializationBinder
         {
             public override Type BindToType(string assemblyName, string typeName)
             {

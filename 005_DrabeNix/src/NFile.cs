@@ -8,7 +8,6 @@ using System.IO;
 using System.Net;
 using System.Text.RegularExpressions;
 using System.Collections;
-using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Security.AccessControl;
 using NVar = CalvaFen.NVar;
@@ -30,23 +29,6 @@ namespace DrabeNix
     ///</summary>
     public static class NFile
     {
-        ///<summary>
-        ///Only Hashtable, string, DateTime, decimal and primitive types may be read back from a
-        ///binary file; any other type throws SerializationException.
-        ///</summary>
-        private sealed class HashtableBinder : SerializationBinder
-        {
-            public override Type BindToType(string assemblyName, string typeName)
-            {
-                Type allowedType = Type.GetType(typeName + ", " + assemblyName, false);
-                if (allowedType != null && (allowedType == typeof(Hashtable) || allowedType == typeof(string) || allowedType == typeof(DateTime) || allowedType == typeof(decimal) || allowedType.IsPrimitive))
-                {
-                    return allowedType;
-                }
-                throw new SerializationException("Unexpected type in binary file: " + typeName);
-            }
-        }
-
         #region "  >>>> Add To <<<<  "
         ///<summary>
         ///This method will save a log to text file as it's calling.
@@ -1186,7 +1168,7 @@ namespace DrabeNix
 
             FileStream fileStream;
             BinaryFormatter binaryFormatter = new BinaryFormatter();
-            binaryFormatter.Binder = new HashtableBinder();
+            binaryFormatter.Binder = new CalvaFen.NFile.HashtableBinder();
 
             try
             {
