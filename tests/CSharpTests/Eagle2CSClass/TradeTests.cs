@@ -35,6 +35,18 @@ namespace CSharpTests.Eagle2CSClass
             return EVar.piOrderID;
         }
 
+        /// <summary>An order line of 10 delivered whole, and an invoice instruction for its customer; gives the instruction's ID.</summary>
+        private static int DeliveredWithInvoiceInstruction(out int iDeliveryID)
+        {
+            int iCustomerID, iProductID;
+            int iOrderID = OrderLine(out iCustomerID, out iProductID);
+            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
+            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
+            iDeliveryID = EVar.piDeliveryID;
+            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
+            return EVar.piInvoiceInstID;
+        }
+
         /// <summary>Runs a job that may refuse with a message box, and closes the box it shows.</summary>
         private static void ClosingMessageBoxes(Action job)
         {
@@ -154,14 +166,8 @@ namespace CSharpTests.Eagle2CSClass
         [Fact]
         public void Invoice_MarksTheDeliveryInvoiced()
         {
-            int iCustomerID, iProductID;
-            int iOrderID = OrderLine(out iCustomerID, out iProductID);
-            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
-            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
-            int iDeliveryID = EVar.piDeliveryID;
-
-            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
-            int iInvoiceInstID = EVar.piInvoiceInstID;
+            int iDeliveryID;
+            int iInvoiceInstID = DeliveredWithInvoiceInstruction(out iDeliveryID);
             ESale.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120m, "");
             Assert.True(NVar.SUCCESS, NVar.ERROR_MESSAGE);
 
@@ -195,13 +201,8 @@ namespace CSharpTests.Eagle2CSClass
         [Fact]
         public void Invoice_ItemOfAPrintedInvoiceIsKept()
         {
-            int iCustomerID, iProductID;
-            int iOrderID = OrderLine(out iCustomerID, out iProductID);
-            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
-            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
-            int iDeliveryID = EVar.piDeliveryID;
-            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
-            int iInvoiceInstID = EVar.piInvoiceInstID;
+            int iDeliveryID;
+            int iInvoiceInstID = DeliveredWithInvoiceInstruction(out iDeliveryID);
             ESale.讀客戶發票指示(iInvoiceInstID);
             ESale.增客戶發票_標產品交貨_已發票及解決(iInvoiceInstID, iDeliveryID, 120m, "");
             int iInvoiceID = EVar.piInvoiceID;
@@ -217,13 +218,8 @@ namespace CSharpTests.Eagle2CSClass
         [Fact]
         public void Invoice_FailedInsertLeavesTheDeliveryOpen()
         {
-            int iCustomerID, iProductID;
-            int iOrderID = OrderLine(out iCustomerID, out iProductID);
-            ESale.新產品交貨指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("DN"), DateTime.Today, 0, "", "", "", "");
-            ESale.增產品交貨(EVar.piDeliveryInstID, iOrderID, 10m, "", false);
-            int iDeliveryID = EVar.piDeliveryID;
-            ESale.新客戶發票指示(iCustomerID, 0, 0, NVar.ORGANIZATION_ID, Db.Unique("IV"), DateTime.Today, DateTime.Today.AddDays(30), 0, "", "", "", "");
-            int iInvoiceInstID = EVar.piInvoiceInstID;
+            int iDeliveryID;
+            int iInvoiceInstID = DeliveredWithInvoiceInstruction(out iDeliveryID);
 
             // A second user takes the same next InvoiceID and commits it while this invoice is being added.
             using (var cnOther = new SqlConnection(NVar.CONNECTION_STRING))

@@ -13,16 +13,8 @@ Namespace Forms
         Public Sub New_KeepsACustomerNamedAcmeAndItsDeliveryLines()
             Dim clsEagle As EagleClass = FormRun.Eagle()
             Dim sName As String = Global.VBTests.BusinessSuite2.Db.Unique("Acme")
-            clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            Dim iCustomerID As Integer = clsEagle.piCustomerID
-            clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
-            clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
-            clsEagle.增產品價格(clsEagle.piOfferID, clsEagle.piProductID, 0, 12D, 0D, 0D, 1D, 0D, 3, "", EagleClass.ePOP.NONE)
-            clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
-                                iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
-            clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
-            Dim iOrderID As Integer = clsEagle.piOrderID
+            Dim iCustomerID As Integer
+            Dim iOrderID As Integer = CustomerOrder(clsEagle, sName, iCustomerID)
             ' Delivered and printed, as Delivery Order leaves it ready to invoice.
             clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
             Dim iDeliveryInstID As Integer = clsEagle.piDeliveryInstID
@@ -107,10 +99,10 @@ Namespace Forms
             Assert.Equal(6D, CDec(FormRun.Scalar("SELECT DeliveryQuantity FROM DeliveryOrder WHERE DeliveryID = " & iDeliveryID)))
         End Sub
 
-        ''' <summary>A new customer's order of 10 and a delivery of dQuantity from it, with an invoice instruction made for the customer; gives the delivery's ID.</summary>
-        Private Function DeliveryToInvoice(ByVal clsEagle As EagleClass, ByVal sName As String, ByVal dQuantity As Decimal, ByRef iOrderID As Integer) As Integer
+        ''' <summary>A new customer, named sName, with a priced product and an order of 10 of it at 12; gives the order line's ID.</summary>
+        Private Function CustomerOrder(ByVal clsEagle As EagleClass, ByVal sName As String, ByRef iCustomerID As Integer) As Integer
             clsEagle.增客戶(FormRun.NewCompany(clsEagle, sName), 0, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
-            Dim iCustomerID As Integer = clsEagle.piCustomerID
+            iCustomerID = clsEagle.piCustomerID
             clsEagle.增項目(EagleClass.eUpdate.All, 0, 0, "", sName, "P1", False, gItemPhoto:=New Byte() {0}, ePopMessage:=EagleClass.ePOP.NONE)
             clsEagle.增產品(clsEagle.piItemID, FormRun.ORG, 0, "", False, EagleClass.ePOP.NONE)
             clsEagle.新產品出價(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("F"), Today, 0, "", 0D, 0D, "", EagleClass.ePOP.NONE)
@@ -118,7 +110,13 @@ Namespace Forms
             clsEagle.新客戶訂單指示(iCustomerID, 0, 0, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("SO"), Today, 0D, 0D, "",
                                 iCustomerID, 0, "", sName & "()", "", iCustomerID, 0, "", sName & "()", "", "", False, EagleClass.ePOP.NONE)
             clsEagle.增客戶訂單(clsEagle.piOrderInstID, clsEagle.piPriceID, 10D, 12D, 0D, 0D, Today.AddDays(7), "", False, EagleClass.ePOP.NONE)
-            iOrderID = clsEagle.piOrderID
+            Return clsEagle.piOrderID
+        End Function
+
+        ''' <summary>A new customer's order of 10 and a delivery of dQuantity from it, with an invoice instruction made for the customer; gives the delivery's ID.</summary>
+        Private Function DeliveryToInvoice(ByVal clsEagle As EagleClass, ByVal sName As String, ByVal dQuantity As Decimal, ByRef iOrderID As Integer) As Integer
+            Dim iCustomerID As Integer
+            iOrderID = CustomerOrder(clsEagle, sName, iCustomerID)
             clsEagle.新產品交貨指示(iCustomerID, 0, 0, FormRun.ORG, Global.VBTests.BusinessSuite2.Db.Unique("DO"), Today, 0, "", sName & "()", "", "", EagleClass.ePOP.NONE)
             clsEagle.增產品交貨(clsEagle.piDeliveryInstID, iOrderID, dQuantity, "", False, EagleClass.ePOP.NONE)
             Dim iDeliveryID As Integer = clsEagle.piDeliveryID
