@@ -530,7 +530,6 @@ namespace CalvaFen
                     // SUCCESS is set only after the whole file has been read. A partial read
                     // leaves it false.
                     NVar.SUCCESS = true;
-                    sr.Close();
                     return hashLine;
                 }
                 catch (Exception ex)
@@ -542,6 +541,8 @@ namespace CalvaFen
                     // read before the failure.
                     return 創虛擬散列表();
                 }
+                finally
+                { if (sr != null) sr.Close(); }
             }
             else
             { if (bPopMessage)

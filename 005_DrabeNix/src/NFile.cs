@@ -1239,7 +1239,6 @@ namespace DrabeNix
                     while (sLine != null);
 
                     NVar.SUCCESS = true;
-                    streamReader.Close();
 
                     return htHashtable;
                 }
@@ -1254,6 +1253,10 @@ namespace DrabeNix
                         throw ex;
                     }
                     return 創虛擬散列表();
+                }
+                finally
+                {
+                    if (streamReader != null) streamReader.Close();
                 }
             }
             else

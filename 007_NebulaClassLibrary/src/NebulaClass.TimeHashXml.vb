@@ -191,19 +191,19 @@ Partial Public Class NebulaClass
             Dim sArray(), sLine As String
             Dim htHashTable As New Hashtable
             Try
-                Dim stmTextfile As StreamReader = System.IO.File.OpenText(pathTextFilePath)
-                Do
-                    sLine = stmTextfile.ReadLine
-                    If Not sLine Is Nothing Then
-                        sArray = sLine.Split("|")
-                        If UBound(sArray) = 1 Then
-                            With htHashTable
-                                .Add(sArray(0).Trim, sArray(1).Trim)
-                            End With
+                Using stmTextfile As StreamReader = System.IO.File.OpenText(pathTextFilePath)
+                    Do
+                        sLine = stmTextfile.ReadLine
+                        If Not sLine Is Nothing Then
+                            sArray = sLine.Split("|")
+                            If UBound(sArray) = 1 Then
+                                With htHashTable
+                                    .Add(sArray(0).Trim, sArray(1).Trim)
+                                End With
+                            End If
                         End If
-                    End If
-                Loop Until sLine Is Nothing
-                stmTextfile.Close()
+                    Loop Until sLine Is Nothing
+                End Using
                 pbSuccess = True
                 Return htHashTable
             Catch ve As Exception

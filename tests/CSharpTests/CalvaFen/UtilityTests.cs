@@ -83,6 +83,19 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void TextFileWithARepeatedKey_IsLeftFree()
+        {
+            string pathFile = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N") + ".ini");
+            File.WriteAllText(pathFile, "Stock|1\nStock|0");
+            try
+            {
+                Assert.Throws<ArgumentException>(() => NFile.開文件檔至散列表(pathFile, false));
+                new FileStream(pathFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close();
+            }
+            finally { File.Delete(pathFile); }
+        }
+
+        [Fact]
         public void CopyOrMoveOntoItself_KeepsTheFile()
         {
             string dirTemp = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N"));

@@ -173,5 +173,13 @@ namespace CSharpTests.DrabeNix
             NFile.存字串至文件檔("second", dirWeb + "Log.txt", false);
             Assert.Equal("second", File.ReadAllText(dirWeb + "Log.txt"));
         }
+
+        [Fact]
+        public void TextFileWithARepeatedKey_IsLeftFree()
+        {
+            File.WriteAllText(dirWeb + "Module.ini", "Stock|1\nStock|0");
+            Assert.Throws<ArgumentException>(() => NFile.開文件檔至散列表(dirWeb + "Module.ini", false));
+            new FileStream(dirWeb + "Module.ini", FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close();
+        }
     }
 }

@@ -49,5 +49,19 @@ Namespace Nebula
                 File.Delete(pathFile)
             End Try
         End Sub
+
+        <Fact>
+        Public Sub TextFileWithARepeatedKey_IsLeftFree()
+            ' The start reads Module.ini as key|value lines; a key given twice fails the read.
+            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".ini")
+            File.WriteAllText(pathFile, "Stock|1" & vbLf & "Stock|0")
+            Try
+                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
+                Assert.Throws(Of ArgumentException)(Function() clsNebula.開文件檔至散列表(pathFile, False))
+                Call New FileStream(pathFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+            Finally
+                File.Delete(pathFile)
+            End Try
+        End Sub
     End Class
 End Namespace
