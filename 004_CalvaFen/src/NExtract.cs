@@ -379,9 +379,7 @@ namespace CalvaFen
 
             for (iWord = iWordStart; iWord <= iWordEnd; iWord++)
             {
-                // Each segment is followed by the separator, and Trim removes only whitespace. So
-                // ("a,b,c", 0, 1, ',') returns "a,b," with the trailing comma.
-                sSet = sSet + aSegment[iWord] + chrSplitter;
+                sSet = sSet + (iWord > iWordStart ? chrSplitter.ToString() : "") + aSegment[iWord];
             }
 
             return sSet.Trim();

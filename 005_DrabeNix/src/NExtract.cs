@@ -366,9 +366,7 @@ namespace DrabeNix
                 {
                     for (iIndex = iWordStart; iIndex <= iWordEnd; iIndex++)
                     {
-                        // Each part is followed by the separator, so the joined text ends with one
-                        // separator too.
-                        sIndexLine = sIndexLine + aData[iIndex] + chrSplitter;
+                        sIndexLine = sIndexLine + (iIndex > iWordStart ? chrSplitter.ToString() : "") + aData[iIndex];
                     }
                     return sIndexLine.Trim();
                 }

@@ -44,6 +44,12 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void SegmentRange_IsJoinedByTheSeparator()
+        {
+            Assert.Equal("a,b", NExtract.取指定資料("a,b,c", 0, 1, ','));
+        }
+
+        [Fact]
         public void PeriodNames_GiveStartAndEndDates()
         {
             DateTime yQuarter = new DateTime(DateTime.Today.Year, (DateTime.Today.Month - 1) / 3 * 3 + 1, 1);

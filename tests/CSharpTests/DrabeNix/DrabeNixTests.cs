@@ -139,6 +139,12 @@ namespace CSharpTests.DrabeNix
         }
 
         [Fact]
+        public void SegmentRange_IsJoinedByTheSeparator()
+        {
+            Assert.Equal("a,b", NExtract.取指定資料("a,b,c", 0, 1, ','));
+        }
+
+        [Fact]
         public void FolderOfPath_IgnoresLeadingSpaces()
         {
             Assert.Equal(@"C:\Data\", NExtract.取文件夾路徑(@"  C:\Data\Note.txt"));
