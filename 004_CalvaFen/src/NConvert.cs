@@ -1154,7 +1154,7 @@ namespace CalvaFen
             sDecimal = _Decimal.ToString("f" + _MaxDecimalPoint);
             if (Convert.ToDecimal(sDecimal) > 0)
             {
-                aPart = sDecimal.Split(new Char[] { '.' });
+                aPart = sDecimal.Split(new String[] { System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator }, StringSplitOptions.None);
                 // Walks back from the last digit until it finds one that is not '0'. The loop
                 // relies on the value being above zero, so at least one non-zero digit exists.
                 while (bLoop)

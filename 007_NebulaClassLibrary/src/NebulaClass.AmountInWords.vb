@@ -360,7 +360,7 @@ Partial Public Class NebulaClass
         '
         sTemp = Format(_Decimal, "f" & _MaxDecimalPoint.ToString)
         If CDec(sTemp) > 0 Then
-            sSplit = sTemp.Split(".")
+            sSplit = sTemp.Split(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             Do While Loop_ClearZeroBehindDecimal
                 sTemp = sSplit(1)
                 _MaxDecimalPoint = _MaxDecimalPoint - 1

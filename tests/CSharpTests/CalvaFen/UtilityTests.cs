@@ -27,6 +27,15 @@ namespace CSharpTests.CalvaFen
         }
 
         [Fact]
+        public void PartCents_SpelledInACommaDecimalCulture()
+        {
+            var ciThread = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+            try { Assert.Equal("Twelve Dollars and Thirty Four Point Five Cents Only", NConvert.翻金額為拉丁文(12.345m, 2, 2, "", "Dollars", "and", "", "Cents", "Only", "")); }
+            finally { System.Threading.Thread.CurrentThread.CurrentCulture = ciThread; }
+        }
+
+        [Fact]
         public void SentenceWithNoSpaceBeforeTheCapacity_IsCutAtTheCapacity()
         {
             NTrim.字句分行("ChequeAmount", 6, 1);

@@ -105,6 +105,17 @@ Namespace Nebula
         End Sub
 
         <Fact>
+        Public Sub AmountInWords_SpellsPartCentsInACommaDecimalCulture()
+            Dim ciUser As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                Assert.Equal("Twelve Dollars and Thirty Four Point Five Cents Only", clsNebula.翻金額為拉丁文(12.345D, 2, 2, "", "Dollars", "and", "", "Cents", "Only", ""))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = ciUser
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub SentenceSplit_CutsAtTheLastSpaceThatFits()
             ' The cheque splits its amount in words over two lines; here 15 characters fit.
             clsNebula.字句分行("**One Hundred Only**", 150, 10)
