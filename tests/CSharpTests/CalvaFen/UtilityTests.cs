@@ -113,23 +113,29 @@ namespace CSharpTests.CalvaFen
         [Fact]
         public void CopyOrMoveOntoItself_KeepsTheFile()
         {
-            string dirTemp = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N"));
-            string pathFile = dirTemp + @"\Eagle2.mdf";
-            Directory.CreateDirectory(dirTemp);
-            try
+            WithDataFile(pathFile =>
             {
-                File.WriteAllText(pathFile, "data");
                 NFile.檢抄和取代文件(pathFile, pathFile, false);
                 Assert.True(NVar.FILE_WRITE);
                 NFile.檢移和取代文件(pathFile, pathFile, false);
                 Assert.True(NVar.FILE_WRITE);
                 Assert.Equal("data", File.ReadAllText(pathFile));
-            }
-            finally { Directory.Delete(dirTemp, true); }
+            });
         }
 
         [Fact]
         public void CopyFromAMissingFile_KeepsTheTarget()
+        {
+            WithDataFile(pathFile =>
+            {
+                Assert.ThrowsAny<IOException>(() => NFile.檢抄和取代文件(pathFile + ".missing", pathFile, false));
+                Assert.False(NVar.FILE_WRITE);
+                Assert.Equal("data", File.ReadAllText(pathFile));
+            });
+        }
+
+        /// <summary>Runs a case on a database file holding "data" in a temp folder, then deletes the folder.</summary>
+        private static void WithDataFile(Action<string> testCase)
         {
             string dirTemp = Path.Combine(Path.GetTempPath(), "cftest-" + Guid.NewGuid().ToString("N"));
             string pathFile = dirTemp + @"\Eagle2.mdf";
@@ -137,9 +143,7 @@ namespace CSharpTests.CalvaFen
             try
             {
                 File.WriteAllText(pathFile, "data");
-                Assert.ThrowsAny<IOException>(() => NFile.檢抄和取代文件(pathFile + ".missing", pathFile, false));
-                Assert.False(NVar.FILE_WRITE);
-                Assert.Equal("data", File.ReadAllText(pathFile));
+                testCase(pathFile);
             }
             finally { Directory.Delete(dirTemp, true); }
         }

@@ -24,41 +24,37 @@ Namespace Nebula
         <Fact>
         Public Sub CopyOntoItself_KeepsTheDatabaseFile()
             ' Attach copies the picked .mdf into the data folder; the file picked may be the one there.
-            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".mdf")
-            File.WriteAllText(pathFile, "data")
-            Try
-                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
-                clsNebula.檢抄和取代文件(pathFile, pathFile, False)
-                Assert.Equal("data", File.ReadAllText(pathFile))
-            Finally
-                File.Delete(pathFile)
-            End Try
+            WithTempFile(".mdf", "data", Sub(clsNebula, pathFile)
+                                             clsNebula.檢抄和取代文件(pathFile, pathFile, False)
+                                             Assert.Equal("data", File.ReadAllText(pathFile))
+                                         End Sub)
         End Sub
 
         <Fact>
         Public Sub CopyFromAMissingFile_KeepsTheTarget()
             ' Attach copies the picked .mdf over the one in the data folder; a source not there leaves it.
-            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".mdf")
-            File.WriteAllText(pathFile, "data")
-            Try
-                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
-                clsNebula.檢抄和取代文件(pathFile & ".missing", pathFile, False)
-                Assert.False(clsNebula.pbSuccess)
-                Assert.Equal("data", File.ReadAllText(pathFile))
-            Finally
-                File.Delete(pathFile)
-            End Try
+            WithTempFile(".mdf", "data", Sub(clsNebula, pathFile)
+                                             clsNebula.檢抄和取代文件(pathFile & ".missing", pathFile, False)
+                                             Assert.False(clsNebula.pbSuccess)
+                                             Assert.Equal("data", File.ReadAllText(pathFile))
+                                         End Sub)
         End Sub
 
         <Fact>
         Public Sub TextFileWithARepeatedKey_IsLeftFree()
             ' The start reads Module.ini as key|value lines; a key given twice fails the read.
-            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & ".ini")
-            File.WriteAllText(pathFile, "Stock|1" & vbLf & "Stock|0")
+            WithTempFile(".ini", "Stock|1" & vbLf & "Stock|0", Sub(clsNebula, pathFile)
+                                                                   Assert.Throws(Of ArgumentException)(Function() clsNebula.開文件檔至散列表(pathFile, False))
+                                                                   Call New FileStream(pathFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+                                                               End Sub)
+        End Sub
+
+        ''' <summary>Runs a case on a temp file holding the given text, through a NebulaClass without forms, then deletes the file.</summary>
+        Private Shared Sub WithTempFile(sExtension As String, sText As String, testCase As Action(Of NebulaClass, String))
+            Dim pathFile As String = Path.Combine(Path.GetTempPath, "nebtest_" & Guid.NewGuid.ToString("N") & sExtension)
+            File.WriteAllText(pathFile, sText)
             Try
-                Dim clsNebula As New NebulaClass With {.IsWinForm = False}
-                Assert.Throws(Of ArgumentException)(Function() clsNebula.開文件檔至散列表(pathFile, False))
-                Call New FileStream(pathFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+                testCase(New NebulaClass With {.IsWinForm = False}, pathFile)
             Finally
                 File.Delete(pathFile)
             End Try
